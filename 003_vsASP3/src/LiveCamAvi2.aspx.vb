@@ -1,0 +1,64 @@
+Imports System.Web.Profile
+Imports System.Data.SqlClient
+
+Partial Public Class LiveCamA
+    Inherits System.Web.UI.Page
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim SIP As String = ""
+        Dim SID As String = ""
+        Dim SPASS As String = ""
+        Dim SPORT As String = ""
+        Dim ipos As Integer
+        Dim txt As String
+        Dim SCAMID As Integer = 1
+        Dim SCAMNAME As String = ""
+
+        ipos = Request.Url.ToString.IndexOf("?")
+        If ipos > 0 Then
+            Dim SQLConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+            SQLConn.Open()
+            Dim SQLcmd As SqlCommand = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", SQLConn)
+            SQLcmd.Parameters.AddWithValue("@CamName", Request.Params("CamID").ToString)
+            Dim dr As SqlDataReader = SQLcmd.ExecuteReader()
+            If dr.Read Then
+                SIP = dr("Table11_02").ToString
+                SPORT = dr("Table11_03").ToString
+                SCAMID = dr("Table16_03").ToString
+                SID = dr("Table11_05").ToString
+                SPASS = dr("Table11_06").ToString
+                SCAMNAME = Request.Params("CamID").ToString
+            End If
+            dr.Close()
+            SQLConn.Close()
+        Else
+            If Not Cache("SIP") = "" Then
+                SIP = Cache("SIP")
+            End If
+            If Not Cache("SPORT") = "" Then
+                SPORT = Cache("SPORT")
+            End If
+            If Not Cache("SCAMID") = "" Then
+                SCAMID = Cache("SCAMID")
+            End If
+            If Not Cache("SID") = "" Then
+                SID = Cache("SID")
+            End If
+            If Not Cache("SPASS") = "" Then
+                SPASS = Cache("SPASS")
+            End If
+            If Not Cache("SCAMNAME") = "" Then
+                SCAMNAME = Cache("SCAMNAME")
+            End If
+        End If
+        txt = "<script language='javascript'>"
+        txt += "avigilon.m_portno='" & SPORT & "';"
+        txt += "avigilon.m_userName='" & SID & "';"
+        txt += "avigilon.m_password='" & SPASS & "';"
+        txt += "avigilon.m_ipaddress='" & SIP & "';"
+        txt += "avigilon.m_CameraID='" & SCAMID & "' ;"
+        txt += "<" & "/script>"
+        Me.Page.RegisterClientScriptBlock("SetVar2", txt)
+    End Sub
+
+End Class

@@ -1,0 +1,75 @@
+Imports System.Data.SqlClient
+
+Partial Public Class Cam_CamTrackN2
+    Inherits System.Web.UI.Page
+
+    Protected Sub ASPxCallbackPanel1_Callback(source As Object, e As DevExpress.Web.ASPxClasses.CallbackEventArgsBase) Handles ASPxCallbackPanel1.Callback
+
+
+        Dim tconn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+
+        Dim TrDateTime As String = ""
+        Dim TrdateTimeLast As String = ""
+        Dim str1 As String
+
+        str1 = ""
+
+
+        tconn.Open()
+
+        Dim Tmcmd As SqlCommand
+        Dim TmMyConn As SqlDataReader
+
+
+        ' The newest row is chosen by highest ID, but change is detected by the date-time text.
+        str1 = "SELECT TOP 1 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransaction Where CardNo=@CardNo ORDER BY ID DESC"
+
+        Tmcmd = New SqlCommand(str1, tconn)
+        ' Appending "" turns a missing cache entry into an empty string, so the parameter is never
+        ' null.
+        Tmcmd.Parameters.AddWithValue("@CardNo", Cache("ctcardno") & "")
+
+        TmMyConn = Tmcmd.ExecuteReader
+
+
+        If TmMyConn.Read() Then
+
+            TrDateTime = TmMyConn("TrDateTime").ToString
+
+        End If
+
+        TmMyConn.Close()
+
+        ' LastDateTime must already be cached; ToString on a missing entry throws.
+        TrdateTimeLast = Cache("LastDateTime").ToString
+
+        If TrDateTime <> TrdateTimeLast Then
+
+            Cache("LastDateTime") = TrDateTime
+
+            ' The next tick redirects to CardTrack.aspx.
+            timer.Enabled = True
+
+        End If
+
+        tconn.Close()
+        tconn.Dispose()
+
+
+    End Sub
+
+
+    Protected Sub timer_Tick(sender As Object, e As EventArgs) Handles timer.Tick
+        timer.Enabled = False
+
+        Dim script As String
+        script = "<script>"
+        script += "window.location = 'CardTrack.aspx';"
+        script += "</script>"
+        Response.Write(script)
+
+
+        timer.Enabled = False
+
+    End Sub
+End Class

@@ -1,0 +1,379 @@
+Imports System.Data
+Imports Microsoft.VisualBasic
+Imports System.Data.SqlClient
+Imports System.Configuration
+Imports DevExpress.Web.ASPxEditors
+Imports TorteRix
+
+Partial Public Class UploadStatus
+    Inherits System.Web.UI.Page
+
+
+    ''' <summary>
+    ''' Reads every zone listed in the TimeZone table from each selected controller and stores one
+    ''' log row per result in Session("DResult").
+    ''' </summary>
+    Protected Sub UploadTimeZone()
+
+
+
+        Dim DResult As New DataTable("DResult")
+        Dim DRowDResult As DataRow
+        DResult.Columns.Add("Log", GetType(String))
+        DResult.Columns.Add("Status", GetType(String))
+        Dim FingerClient As New FalcoCommandClient
+        Dim RVal As Integer = 0
+        Dim IsConnected As Boolean = False
+        Dim Msg As String = ""
+        Dim DTController As DataTable
+        DTController = Session("DController")
+        ' Session("DController") must hold a DataTable with IP, TagName and DOORID columns. If it
+        ' is missing, the loop throws before any row is logged.
+        For i As Integer = 0 To DTController.Rows.Count - 1
+            Dim IP As String
+            Dim TagName As String
+            Dim DT1 As DateTimeStruct
+            IP = DTController.Rows(i)("IP")
+            TagName = DTController.Rows(i)("TagName")
+            Try
+                ' A missing resource must not stop the upload, so failures here are swallowed and
+                ' progress keeps its last text.
+                progress = GetLocalResourceObject("String90").ToString & " : " & DTController.Rows(i)("TagName") & "(" & IP & ")"
+            Catch ex As Exception
+            End Try
+            ' The returned date is not used later. A nonzero result marks the controller
+            ' unreachable, and no zones are queried for it. Val turns a non-numeric DOORID into 0.
+            RVal = FingerClient.FalcoGetDateTime(IP, 2003, Val(DTController.Rows(i)("DOORID")), DT1, Msg)
+            If RVal <> 0 Then
+                IsConnected = False
+            Else
+                IsConnected = True
+            End If
+            If IsConnected Then
+                ' Each reachable controller gets its own connection and query, which are closed
+                ' once the reader is exhausted.
+                Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                conn.Open()
+                Dim TZ As TorteRix.TimezoneStruct = Nothing
+                ' Assigning the structure to Object boxes it. The member reads on vnil below are
+                ' late-bound, so a misspelt field compiles and fails only when that branch runs.
+                Dim vnil As Object = TZ
+                Dim cmd As New SqlCommand("select * from TimeZone ", conn)
+                Dim dr As SqlDataReader = cmd.ExecuteReader
+                While dr.Read
+                    With FingerClient
+                        ' Zone numbers come from the database, not the device. Every TimeZone row
+                        ' is asked for on every controller.
+                        If .FalcoQuickGetTimeZone(IP, 2003, Val(DTController.Rows(i)("DOORID")), Val(dr("TZNo").ToString), vnil, Msg) <> 0 Then
+                            DRowDResult = DResult.NewRow
+                            ' Replace swaps every "1" in the resource text for the zone number.
+                            ' For zone 5, each "1" in the text becomes "5".
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String44").ToString.Replace("1", dr("TZNo").ToString) & TagName
+                            DRowDResult("Status") = Me.GetLocalResourceObject("String49").ToString
+                            DResult.Rows.Add(DRowDResult)
+                        Else
+                            DRowDResult = DResult.NewRow
+                            ' For zone 1 the logged day values are always 1, whatever the device
+                            ' returned.
+                            If Val(dr("TZNo").ToString) = 1 Then
+                                vnil.MonTimeSet = 1
+                                vnil.TueTimeSet = 1
+                                vnil.WedTimeSet = 1
+                                vnil.ThuTimeSet = 1
+                                vnil.FriTimeSet = 1
+                                vnil.SatTimeSet = 1
+                                vnil.SunTimeSet = 1
+                            End If
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String55").ToString & dr("TZNo").ToString & "  : " & TagName
+                            DRowDResult("Status") = Me.GetLocalResourceObject("String50").ToString
+                            DResult.Rows.Add(DRowDResult)
+
+                            DRowDResult = DResult.NewRow
+                            ' "00" pads to two digits, so 3 is shown as "03" and 12 as "12".
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String78").ToString & Format(Val(vnil.MonTimeSet), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String79").ToString & Format(Val(vnil.TueTimeSet), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String80").ToString & Format(Val(vnil.WedTimeSet), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String81").ToString & Format(Val(vnil.ThuTimeSet), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String82").ToString & Format(Val(vnil.FriTimeSet), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String83").ToString & Format(Val(vnil.SatTimeSet), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String84").ToString & Format(Val(vnil.SunTimeSet), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+
+                        End If
+                    End With
+                End While
+
+                dr.Close()
+                conn.Close()
+            Else
+                DRowDResult = DResult.NewRow
+                ' The timestamp is the server's local time when the probe failed.
+                DRowDResult("Log") = Me.GetLocalResourceObject("String99").ToString & TagName & " <<" & DateTime.Now.ToString & ">>"
+                DRowDResult("Status") = Me.GetLocalResourceObject("String49").ToString
+                DResult.Rows.Add(DRowDResult)
+            End If
+
+        Next i
+        ' The client serves every controller in the loop, so it is released only after the last
+        ' one.
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(FingerClient)
+        ' This replaces any log left in the session by an earlier run.
+        Session("DResult") = DResult
+    End Sub
+
+    ''' <summary>
+    ''' Same flow as UploadTimeZone, but for the TimeSet table. Each time set is logged as three
+    ''' numbered periods, each with a start and an end time.
+    ''' </summary>
+    Protected Sub UploadTimeSet()
+
+        Dim DResult As New DataTable("DResult")
+        Dim DRowDResult As DataRow
+        DResult.Columns.Add("Log", GetType(String))
+        DResult.Columns.Add("Status", GetType(String))
+        Dim FingerClient As New FalcoCommandClient
+        Dim RVal As Integer = 0
+        Dim IsConnected As Boolean = False
+        Dim Msg As String = ""
+        Dim DTController As DataTable
+        DTController = Session("DController")
+        For i As Integer = 0 To DTController.Rows.Count - 1
+            Dim IP As String
+            Dim TagName As String
+            Dim DT1 As DateTimeStruct
+            IP = DTController.Rows(i)("IP")
+            TagName = DTController.Rows(i)("TagName")
+            Try
+                progress = GetLocalResourceObject("String90").ToString & " : " & DTController.Rows(i)("TagName") & "(" & IP & ")"
+            Catch ex As Exception
+            End Try
+            ' The date is read only as a reachability check. The value itself is not used.
+            RVal = FingerClient.FalcoGetDateTime(IP, 2003, Val(DTController.Rows(i)("DOORID")), DT1, Msg)
+            If RVal <> 0 Then
+                IsConnected = False
+            Else
+                IsConnected = True
+            End If
+            If IsConnected Then
+                Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                conn.Open()
+                Dim TS As TorteRix.TimesetStruct = Nothing
+                Dim vnil As Object = TS
+                Dim cmd As New SqlCommand("select * from TimeSet", conn)
+                Dim dr As SqlDataReader = cmd.ExecuteReader
+                While dr.Read
+                    With FingerClient
+                        If .FalcoQuickGetTimeset(IP, 2003, Val(DTController.Rows(i)("DOORID")), Val(dr("TSNo").ToString), vnil, Msg) <> 0 Then
+                            DRowDResult = DResult.NewRow
+                            ' Every "1" in the resource text is replaced by the time set number,
+                            ' as in the zone log.
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String45").ToString.Replace("1", dr("TSNo").ToString) & TagName
+                            DRowDResult("Status") = Me.GetLocalResourceObject("String49").ToString
+                            DResult.Rows.Add(DRowDResult)
+                        Else
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String85").ToString & dr("TSNo").ToString & "  : " & TagName
+                            DRowDResult("Status") = Me.GetLocalResourceObject("String50").ToString
+                            DResult.Rows.Add(DRowDResult)
+
+                            DRowDResult = DResult.NewRow
+                            ' The period number is appended literally, so the three periods log as
+                            ' " 1 ", " 2 " and " 3 ".
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String76").ToString & " 1 "
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+
+                            DRowDResult = DResult.NewRow
+                            ' Hours and minutes are padded separately. For example, 7 and 5 log as
+                            ' "07:05".
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String46").ToString & Format(Val(vnil.StartTimeHour1), "00") & ":" & Format(Val(vnil.StartTimeMin1), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String47").ToString & Format(Val(vnil.EndTimeHour1), "00") & ":" & Format(Val(vnil.EndTimeMin1), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String76").ToString & " 2 "
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String46").ToString & Format(Val(vnil.StartTimeHour2), "00") & ":" & Format(Val(vnil.StartTimeMin2), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String47").ToString & Format(Val(vnil.EndTimeHour2), "00") & ":" & Format(Val(vnil.EndTimeMin2), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String76").ToString & " 3 "
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String46").ToString & Format(Val(vnil.StartTimeHour3), "00") & ":" & Format(Val(vnil.StartTimeMin3), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+
+                            DRowDResult = DResult.NewRow
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String47").ToString & Format(Val(vnil.EndTimeHour3), "00") & ":" & Format(Val(vnil.EndTimeMin3), "00")
+                            DRowDResult("Status") = ""
+                            DResult.Rows.Add(DRowDResult)
+
+
+                        End If
+                    End With
+                End While
+                dr.Close()
+                conn.Close()
+            Else
+                DRowDResult = DResult.NewRow
+                DRowDResult("Log") = Me.GetLocalResourceObject("String99").ToString & TagName & " <<" & DateTime.Now.ToString & ">>"
+                DRowDResult("Status") = Me.GetLocalResourceObject("String49").ToString
+                DResult.Rows.Add(DRowDResult)
+            End If
+        Next i
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(FingerClient)
+        Session("DResult") = DResult
+    End Sub
+
+    ''' <summary>
+    ''' Reads the three display lines from each reachable controller. Unreachable controllers get a
+    ''' single failure row.
+    ''' </summary>
+    Protected Sub UploadLCD()
+
+        Dim DResult As New DataTable("DResult")
+        Dim DRowDResult As DataRow
+        DResult.Columns.Add("Log", GetType(String))
+        DResult.Columns.Add("Status", GetType(String))
+        Dim FingerClient As New FalcoCommandClient
+        Dim RVal As Integer = 0
+        Dim IsConnected As Boolean = False
+        Dim Msg As String = ""
+        Dim DTController As DataTable
+        DTController = Session("DController")
+        For i As Integer = 0 To DTController.Rows.Count - 1
+            Dim IP As String
+            Dim TagName As String
+            Dim DT1 As DateTimeStruct
+            IP = DTController.Rows(i)("IP")
+            TagName = DTController.Rows(i)("TagName")
+            ' A Dim without an initializer inside a loop keeps its value from the previous pass,
+            ' so the structure is not fresh for each controller.
+            Dim LCDMsg As LCDMessageStruct
+            Try
+                progress = GetLocalResourceObject("String90").ToString & " : " & DTController.Rows(i)("TagName") & "(" & IP & ")"
+            Catch ex As Exception
+            End Try
+            RVal = FingerClient.FalcoGetDateTime(IP, 2003, Val(DTController.Rows(i)("DOORID")), DT1, Msg)
+            If RVal <> 0 Then
+                IsConnected = False
+            Else
+                IsConnected = True
+            End If
+            ' The lines are cleared so that a controller's log never shows text read from the
+            ' previous controller.
+            LCDMsg.FirstLine = ""
+            LCDMsg.SecondLine = ""
+            LCDMsg.ThirdLine = ""
+
+            If IsConnected Then
+                RVal = FingerClient.FalcoGetLCDMessage(IP, 2003, Val(DTController.Rows(i)("DOORID")), LCDMsg, Msg)
+                ' On a nonzero result the heading and status match the success branch, and the
+                ' three line labels are logged with no text.
+                If RVal <> 0 Then
+                    DRowDResult = DResult.NewRow
+                    DRowDResult("Log") = Me.GetLocalResourceObject("String48").ToString & TagName
+                    DRowDResult("Status") = Me.GetLocalResourceObject("String50").ToString
+                    DResult.Rows.Add(DRowDResult)
+
+                    DRowDResult = DResult.NewRow
+                    DRowDResult("Log") = "Line 1 : "
+                    DRowDResult("Status") = ""
+                    DResult.Rows.Add(DRowDResult)
+
+                    DRowDResult = DResult.NewRow
+                    DRowDResult("Log") = "Line 2 : "
+                    DRowDResult("Status") = ""
+                    DResult.Rows.Add(DRowDResult)
+
+                    DRowDResult = DResult.NewRow
+                    DRowDResult("Log") = "Line 3 : "
+                    DRowDResult("Status") = ""
+                    DResult.Rows.Add(DRowDResult)
+
+                Else
+                    DRowDResult = DResult.NewRow
+                    DRowDResult("Log") = Me.GetLocalResourceObject("String48").ToString & TagName
+                    DRowDResult("Status") = Me.GetLocalResourceObject("String50").ToString
+                    DResult.Rows.Add(DRowDResult)
+
+                    DRowDResult = DResult.NewRow
+                    ' ToString on a line that is Nothing would throw. The clearing above
+                    ' guarantees a string before the call.
+                    DRowDResult("Log") = "Line 1 : " & LCDMsg.FirstLine.ToString
+                    DRowDResult("Status") = ""
+                    DResult.Rows.Add(DRowDResult)
+
+                    DRowDResult = DResult.NewRow
+                    DRowDResult("Log") = "Line 2 : " & LCDMsg.SecondLine.ToString
+                    DRowDResult("Status") = ""
+                    DResult.Rows.Add(DRowDResult)
+
+                    DRowDResult = DResult.NewRow
+                    DRowDResult("Log") = "Line 3 : " & LCDMsg.ThirdLine.ToString
+                    DRowDResult("Status") = ""
+                    DResult.Rows.Add(DRowDResult)
+
+                End If
+            Else
+                DRowDResult = DResult.NewRow
+                DRowDResult("Log") = Me.GetLocalResourceObject("String99").ToString & TagName & " <<" & DateTime.Now.ToString & ">>"
+                DRowDResult("Status") = Me.GetLocalResourceObject("String49").ToString
+                DResult.Rows.Add(DRowDResult)
+            End If
+        Next i
+        ' Released only after the loop, because every controller shares this client.
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(FingerClient)
+        Session("DResult") = DResult
+
+    End Sub
+
+    Protected Sub ASPxButton3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ASPxButton3.Click
+        ' The log is read from Session("DResult") on the next page, so it must already be stored
+        ' when this runs.
+        Response.Redirect("UploadStatusResult.aspx")
+    End Sub
+
+    Protected Sub CallBackPanelProgressBar_Callback(ByVal source As Object, ByVal e As DevExpress.Web.ASPxClasses.CallbackEventArgsBase) Handles CallBackPanelProgressBar.Callback
+        ' Only the most recent progress text is shown. Earlier controller messages are
+        ' overwritten, not appended.
+        lblProgressResult.Text = progress
+    End Sub
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class DVR
+    Inherits System.Web.UI.Page
+
+End Class

@@ -1,0 +1,15 @@
+#!/usr/bin/env bash
+# Installs what is missing, builds, starts the program and runs the tests.
+set -eu
+top=$(cd "$(dirname "$0")" && pwd)
+need=""
+for p in mono-complete mono-fastcgi-server4 nginx-light postgresql xvfb libgdiplus poppler-utils; do
+  dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
+done
+if [ -n "$need" ]; then
+  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null
+fi
+cd "$top"
+dotnet build AccessControl.slnx -v q -nologo -clp:ErrorsOnly
+./start.sh
+dotnet test tests/Tests.vbproj -nologo -v q

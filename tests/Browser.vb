@@ -1,0 +1,135 @@
+' Drives the started site as a browser does: GET a page, post its form back with the hidden
+' fields (__VIEWSTATE, __EVENTVALIDATION...) and the clicked control's name, follow redirects,
+' keep the session cookie. Db reads the database behind the SQL Server stand-in.
+Public Class Browser
+    Public Const Site As String = "http://127.0.0.1:8080/"
+    Private ReadOnly client As HttpClient
+    Public Property Url As String
+    Public Property Html As String = ""
+    Public Property Status As Integer
+
+    Public Sub New()
+        Dim handler As New HttpClientHandler With {.CookieContainer = New System.Net.CookieContainer(), .AllowAutoRedirect = True}
+        client = New HttpClient(handler) With {.Timeout = TimeSpan.FromSeconds(90)}
+    End Sub
+
+    Public Function [Get](path As String) As String
+        Return Send(New HttpRequestMessage(HttpMethod.Get, Resolve(path)))
+    End Function
+
+    ' Posts the current page's form with its hidden and filled fields, the given values over them.
+    Public Function Post(values As Dictionary(Of String, String)) As String
+        Dim form = Fields()
+        For Each kv In values
+            form(kv.Key) = kv.Value
+        Next
+        Dim req As New HttpRequestMessage(HttpMethod.Post, Resolve(FormAction()))
+        req.Content = New FormUrlEncodedContent(form)
+        Return Send(req)
+    End Function
+
+    ' Clicks a submit control by its name (UniqueID), with other fields set.
+    Public Function Click(name As String, Optional values As Dictionary(Of String, String) = Nothing) As String
+        Dim v = If(values, New Dictionary(Of String, String))
+        v(name) = If(Value(name), "x")
+        Return Post(v)
+    End Function
+
+    ' The full name of the first field whose name ends with the given ID (as ASP.NET prefixes it).
+    Public Function Name(id As String) As String
+        For Each m As Match In Regex.Matches(Html, "name=""([^""]*)""")
+            Dim n = System.Net.WebUtility.HtmlDecode(m.Groups(1).Value)
+            If n = id OrElse n.EndsWith("$" & id) Then Return n
+        Next
+        Throw New Xunit.Sdk.XunitException("no field " & id & " on " & Url)
+    End Function
+
+    Public Function Value(name As String) As String
+        Dim f = Fields()
+        Return If(f.ContainsKey(name), f(name), Nothing)
+    End Function
+
+    ' The input, select and textarea fields of the page with their current values.
+    Public Function Fields() As Dictionary(Of String, String)
+        Dim d As New Dictionary(Of String, String)
+        For Each m As Match In Regex.Matches(Html, "<input\b[^>]*>", RegexOptions.IgnoreCase)
+            Dim tag = m.Value
+            Dim n = Attr(tag, "name")
+            If n Is Nothing Then Continue For
+            Dim t = If(Attr(tag, "type"), "text").ToLower()
+            If t = "submit" OrElse t = "button" OrElse t = "image" OrElse t = "file" Then Continue For
+            If (t = "checkbox" OrElse t = "radio") AndAlso Not Regex.IsMatch(tag, "\bchecked\b", RegexOptions.IgnoreCase) Then Continue For
+            d(n) = If(Attr(tag, "value"), If(t = "checkbox", "on", ""))
+        Next
+        For Each m As Match In Regex.Matches(Html, "<select\b([^>]*)>(.*?)</select>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            Dim n = Attr("<x " & m.Groups(1).Value & ">", "name")
+            If n Is Nothing Then Continue For
+            Dim opts = Regex.Matches(m.Groups(2).Value, "<option\b[^>]*>", RegexOptions.IgnoreCase)
+            For Each o As Match In opts
+                If d.ContainsKey(n) AndAlso Not Regex.IsMatch(o.Value, "\bselected\b", RegexOptions.IgnoreCase) Then Continue For
+                d(n) = If(Attr(o.Value, "value"), "")
+            Next
+        Next
+        For Each m As Match In Regex.Matches(Html, "<textarea\b([^>]*)>(.*?)</textarea>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            Dim n = Attr("<x " & m.Groups(1).Value & ">", "name")
+            If n IsNot Nothing Then d(n) = System.Net.WebUtility.HtmlDecode(m.Groups(2).Value)
+        Next
+        Return d
+    End Function
+
+    Private Function FormAction() As String
+        Dim m = Regex.Match(Html, "<form\b[^>]*>", RegexOptions.IgnoreCase)
+        Dim a = If(m.Success, Attr(m.Value, "action"), Nothing)
+        Return If(String.IsNullOrEmpty(a), Url, a)
+    End Function
+
+    Private Shared Function Attr(tag As String, attrName As String) As String
+        Dim m = Regex.Match(tag, "\s" & attrName & "\s*=\s*(""([^""]*)""|'([^']*)')", RegexOptions.IgnoreCase)
+        If Not m.Success Then Return Nothing
+        Return System.Net.WebUtility.HtmlDecode(If(m.Groups(2).Success, m.Groups(2).Value, m.Groups(3).Value))
+    End Function
+
+    Private Function Resolve(path As String) As String
+        If path.StartsWith("http") Then Return path
+        Dim baseUri = If(Url, Site)
+        Return New Uri(New Uri(baseUri), path).ToString()
+    End Function
+
+    Private Function Send(req As HttpRequestMessage) As String
+        Dim resp = client.SendAsync(req).Result
+        Url = resp.RequestMessage.RequestUri.ToString()
+        Status = CInt(resp.StatusCode)
+        Html = resp.Content.ReadAsStringAsync().Result
+        Return Html
+    End Function
+End Class
+
+' Reads and writes the database behind the SQL Server stand-in (PostgreSQL).
+Public Module Db
+    Public Const Connection As String = "Host=127.0.0.1;Username=postgres;Password=postgres;Database=accesscontrol"
+
+    Public Function Scalar(sql As String, ParamArray args() As Object) As Object
+        Using cn As New Npgsql.NpgsqlConnection(Connection)
+            cn.Open()
+            Using cmd As New Npgsql.NpgsqlCommand(sql, cn)
+                For i = 0 To args.Length - 1
+                    cmd.Parameters.AddWithValue("p" & i, args(i))
+                Next
+                Dim r = cmd.ExecuteScalar()
+                Return If(r Is DBNull.Value, Nothing, r)
+            End Using
+        End Using
+    End Function
+
+    Public Sub Execute(sql As String, ParamArray args() As Object)
+        Using cn As New Npgsql.NpgsqlConnection(Connection)
+            cn.Open()
+            Using cmd As New Npgsql.NpgsqlCommand(sql, cn)
+                For i = 0 To args.Length - 1
+                    cmd.Parameters.AddWithValue("p" & i, args(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+End Module

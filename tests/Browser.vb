@@ -13,6 +13,12 @@ Public Class Browser
         client = New HttpClient(handler) With {.Timeout = TimeSpan.FromSeconds(90)}
     End Sub
 
+    ' Logs in on Login.aspx; the page the site lands on is then in Html.
+    Public Function Login(Optional user As String = "admin", Optional password As String = "admin") As String
+        [Get]("Login.aspx")
+        Return Click(Name("btnLogin"), New Dictionary(Of String, String) From {{Name("txtUserName"), user}, {Name("txtPass"), password}})
+    End Function
+
     Public Function [Get](path As String) As String
         Return Send(New HttpRequestMessage(HttpMethod.Get, Resolve(path)))
     End Function

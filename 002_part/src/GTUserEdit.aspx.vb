@@ -67,7 +67,7 @@ Partial Class GuardTour_GTUserEdit
         If Request.Params("Mode").ToString = "Edit" Then
             sSql = "UPDATE GTUser set "
             sSql = sSql & "UserID = @UserID,"
-            sSql = sSql & "Password = @Password"
+            sSql = sSql & "Password = @Password,AccessLevel = @AccessLevel"
             sSql = sSql & " where ID=@ID"
         ElseIf Request.Params("Mode").ToString = "New" Then
 
@@ -88,9 +88,8 @@ Partial Class GuardTour_GTUserEdit
         oCmd.Parameters.AddWithValue("@Password", txtPass.Text)
         If Request.Params("Mode").ToString = "Edit" Then
             oCmd.Parameters.AddWithValue("@ID", Request.Params("ID").ToString)
-        Else
-            oCmd.Parameters.AddWithValue("@AccessLevel", If(cboAccessLevel.Text, ""))
         End If
+        oCmd.Parameters.AddWithValue("@AccessLevel", If(cboAccessLevel.Text, ""))
         oCmd.ExecuteNonQuery()
         oConn.Close()
         Return True

@@ -78,8 +78,8 @@ Partial Class GuardTour_GTAlarmLogFilter
         WhereString = ""
         DateFrom = Format(CDate(cboDateFrom.Value), "yyyy/MM/dd")
         DateTo = Format(CDate(cboDateTo.Value), "yyyy/MM/dd")
-        TimeFrom = Replace(txtHourFrom.Text, "'", "''") & ":" & Replace(txtMinuteFrom.Text, "'", "''") & ":" & Format(0, "00")
-        TimeTo = Replace(txtHourTo.Text, "'", "''") & ":" & Replace(txtMinuteTo.Text, "'", "''") & ":" & Format(0, "00")
+        TimeFrom = Format(Val(txtHourFrom.Text), "00") & ":" & Format(Val(txtMinuteFrom.Text), "00") & ":" & Format(0, "00")
+        TimeTo = Format(Val(txtHourTo.Text), "00") & ":" & Format(Val(txtMinuteTo.Text), "00") & ":" & Format(0, "00")
         WhereString = "SELECT ID, TrDate, TrTime, TrDate + ' ' + TrTime AS TrDateTime, CardNo, CardName, RouteID, [Location], [CheckPoint], Status FROM GTAlarmTransaction"
         WhereString = WhereString & " Where TrDate >= '" & DateFrom & "' AND TrDate <= '" & DateTo & "' AND TrTime >='" & TimeFrom & "' AND TrTime <='" & TimeTo & "'"
         If chkignorecard.Checked = False Then

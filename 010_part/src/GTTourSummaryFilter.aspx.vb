@@ -42,7 +42,7 @@ Public Class GuardTour_GTTourSummaryFilter
     End Sub
 
     Protected Sub ASPxButton1_Click(sender As Object, e As EventArgs) Handles ASPxButton1.Click
-        Response.Redirect("GTTSReport.aspx?aDate=" & Format(Me.cboDateFrom.Value, "yyyy/MM/dd") & "&RouteID=" & IIf(Me.chkignoreroute.Checked, Me.cboRoute.Value, ""))
+        Response.Redirect("GTTSReport.aspx?aDate=" & Format(Me.cboDateFrom.Value, "yyyy/MM/dd") & "&RouteID=" & IIf(Me.chkignoreroute.Checked, "", Me.cboRoute.Value))
     End Sub
 
     Protected Sub ASPxButton2_Click(sender As Object, e As EventArgs) Handles ASPxButton2.Click

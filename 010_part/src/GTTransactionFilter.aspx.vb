@@ -80,8 +80,8 @@ Partial Class GuardTour_GTTransactionFilter
         Dim timefrom As String
         Dim timeto As String
 
-        timefrom = Replace(txtHourFrom.Text & ":" & txtMinuteFrom.Text & ":" & Format(0, "00"), "'", "''")
-        timeto = Replace(txtHourTo.Text & ":" & txtMinuteTo.Text & ":" & Format(0, "00"), "'", "''")
+        timefrom = Replace(Format(Val(txtHourFrom.Text), "00") & ":" & Format(Val(txtMinuteFrom.Text), "00") & ":" & Format(0, "00"), "'", "''")
+        timeto = Replace(Format(Val(txtHourTo.Text), "00") & ":" & Format(Val(txtMinuteTo.Text), "00") & ":" & Format(0, "00"), "'", "''")
         Dim ignoredate As Boolean = False
 
 
@@ -194,7 +194,7 @@ Partial Class GuardTour_GTTransactionFilter
             End If
         End If
 
-        Session("GTTSQL") = strsql2 & " AND [Transaction] In(" & tr & ")"
+        Session("GTTSQL") = strsql2 & IIf(tr <> "", " AND [Transaction] In(" & tr & ")", "")
         Response.Redirect("GTTransactionLog.aspx")
 
     End Sub

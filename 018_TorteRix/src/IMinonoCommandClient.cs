@@ -86,22 +86,22 @@ namespace TorteRix
         /// </summary>
         [TypeLibFunc(TypeLibFuncFlags.FHidden)]
         [DispId(201)]
-        Int16 MinonoSetDateTime(String aipaddress, Int32 aport, Int32 adoorid, short ayear, byte amonth, byte aday, byte ahour, byte aminute, byte asecond, out String aerrormsg);
+        Int16 FalcoSetDateTime(String aipaddress, Int32 aport, Int32 adoorid, short ayear, byte amonth, byte aday, byte ahour, byte aminute, byte asecond, out String aerrormsg);
 
         [DispId(202)]
-        Int16 MinonoGetDateTime(String aipaddress, Int32 aport, Int32 adoorid, out DateTimeStruct areplystruct, out String aerrormsg);
+        Int16 FalcoGetDateTime(String aipaddress, Int32 aport, Int32 adoorid, out DateTimeStruct areplystruct, out String aerrormsg);
 
         [DispId(203)]
-        Int16 MinonoSetDoorParameter(String aipaddress, Int32 aport, Int32 adoorid, ref DoorParameterStruct adoorparameter, out String aerrormsg);
+        Int16 FalcoSetDoorParameter(String aipaddress, Int32 aport, Int32 adoorid, ref DoorParameterStruct adoorparameter, out String aerrormsg);
 
         [DispId(204)]
-        Int16 MinonoGetDoorParameter(String aipaddress, Int32 aport, Int32 adoorid, out DoorParameterStruct areplystruct, out String aerrormsg);
+        Int16 FalcoGetDoorParameter(String aipaddress, Int32 aport, Int32 adoorid, out DoorParameterStruct areplystruct, out String aerrormsg);
 
         [DispId(205)]
         Int16 MinonoClearDoorParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(206)]
-        Int16 MinonoSetSecurityMode(String aipaddress, Int32 aport, Int32 adoorid, byte asecuritymode, out String aerrormsg);
+        Int16 FalcoSetSecurityMode(String aipaddress, Int32 aport, Int32 adoorid, byte asecuritymode, out String aerrormsg);
 
         /// <summary>
         /// The bulk Set and Get calls pair a packet count with an array struct. The count tells the
@@ -138,7 +138,7 @@ namespace TorteRix
         Int16 MinonoGetHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, byte apacketcount, ref TenByteArrayStruct aholidaytimeset, out HolidayTimesetArrayStruct areplystruct, out String aerrormsg);
 
         [DispId(215)]
-        Int16 MinonoClearHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoClearHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(216)]
         Int16 MinonoSetCardDb(String aipaddress, Int32 aport, Int32 adoorid, byte apacketcount, ref CardDbArrayStruct acarddb, out String aerrormsg);
@@ -163,7 +163,7 @@ namespace TorteRix
         Int16 MinonoResetAntipass(String aipaddress, Int32 aport, Int32 adoorid, byte apacketcount, ref TenLongArrayStruct acardno, out String aerrormsg);
 
         [DispId(222)]
-        Int16 MinonoClearAllCardDb(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoClearAllCardDb(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(224)]
         Int16 MinonoSetVisitorCardDb(String aipaddress, Int32 aport, Int32 adoorid, byte apacketcount, ref VisitorCardDbArrayStruct acarddb, out String aerrormsg);
@@ -184,16 +184,16 @@ namespace TorteRix
         Int16 MinonoResetVisitorAntipass(String aipaddress, Int32 aport, Int32 adoorid, byte apacketcount, ref TenLongArrayStruct acardno, out String aerrormsg);
 
         [DispId(230)]
-        Int16 MinonoClearAllVisitorCardDb(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoClearAllVisitorCardDb(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(232)]
-        Int16 MinonoClearAllMemory(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoClearAllMemory(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(233)]
-        Int16 MinonoResetAllCardLockOut(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoResetAllCardLockOut(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(234)]
-        Int16 MinonoResetAllCardAntipass(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoResetAllCardAntipass(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         /// <summary>
         /// The firmware reply is marshalled explicitly as a BSTR. The native side allocates it, and
@@ -203,19 +203,19 @@ namespace TorteRix
         Int16 MinonoGetFirmwareVersion(String aipaddress, Int32 aport, Int32 adoorid,  [MarshalAs(UnmanagedType.BStr)]     out String areplystruct, out String aerrormsg);
 
         [DispId(236)]
-        Int16 MinonoPulseDoorOpen(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoPulseDoorOpen(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(237)]
         Int16 MinonoPulseDoorClose(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(238)]
-        Int16 MinonoEntryBarrierOpen(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoEntryBarrierOpen(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(239)]
         Int16 MinonoEntryBarrierClose(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(240)]
-        Int16 MinonoExitBarrierOpen(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoExitBarrierOpen(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(241)]
         Int16 MinonoExitBarrierClose(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
@@ -230,7 +230,7 @@ namespace TorteRix
         Int16 MinonoResetAllCardReportStatus(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(245)]
-        Int16 MinonoAlarmArmControl(String aipaddress, Int32 aport, Int32 adoorid, byte aarmcontrol, out String aerrormsg);
+        Int16 FalcoAlarmArmControl(String aipaddress, Int32 aport, Int32 adoorid, byte aarmcontrol, out String aerrormsg);
 
         /// <summary>
         /// All nine status values come back as separate out bytes in a fixed order: arm status,
@@ -238,20 +238,20 @@ namespace TorteRix
         /// lands in which variable.
         /// </summary>
         [DispId(246)]
-        Int16 MinonoGetAlarmStatus(String aipaddress, Int32 aport, Int32 adoorid, out byte aarmstatus, out byte ainputstatus, out byte aoutputstatus, out byte ainputstatus2, out byte aoutputstatus2, out byte ainputstatus3, 
+        Int16 FalcoGetAlarmStatus(String aipaddress, Int32 aport, Int32 adoorid, out byte aarmstatus, out byte ainputstatus, out byte aoutputstatus, out byte ainputstatus2, out byte aoutputstatus2, out byte ainputstatus3, 
         out byte aoutputstatus3, out byte ainputstatus4, out byte aoutputstatus4, out String aerrormsg);
 
         [DispId(247)]
-        Int16 MinonoAlarmOutputControl(String aipaddress, Int32 aport, Int32 adoorid, byte aarmcontrolid, byte acontrolmask, byte acontrolstatus, out String aerrormsg);
+        Int16 FalcoAlarmOutputControl(String aipaddress, Int32 aport, Int32 adoorid, byte aarmcontrolid, byte acontrolmask, byte acontrolstatus, out String aerrormsg);
 
         [DispId(248)]
         Int16 MinonoSetAlarmParameter(String aipaddress, Int32 aport, Int32 adoorid, ref AlarmParameterStruct aalarmparameter, out String aerrormsg);
 
         [DispId(249)]
-        Int16 MinonoGetAlarmParameter(String aipaddress, Int32 aport, Int32 adoorid, out AlarmParameterStruct areplystruct, out String aerrormsg);
+        Int16 FalcoGetAlarmParameter(String aipaddress, Int32 aport, Int32 adoorid, out AlarmParameterStruct areplystruct, out String aerrormsg);
 
         [DispId(250)]
-        Int16 MinonoClearAlarmParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoClearAlarmParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(251)]
         Int16 MinonoSetAlarmHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, byte apacketcount, ref HolidayTimesetArrayStruct aholidaytimeset, out String aerrormsg);
@@ -269,7 +269,7 @@ namespace TorteRix
         Int16 MinonoGetLiftRangeSet(String aipaddress, Int32 aport, Int32 adoorid, byte apacketcount, ref TenByteArrayStruct aliftaccessrangeset, out LiftAccessRangeArrayStruct areplystruct, out String aerrormsg);
 
         [DispId(256)]
-        Int16 MinonoClearLiftRangeSet(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoClearLiftRangeSet(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(257)]
         Int16 MinonoSetOutputSirenTimeDuration(String aipaddress, Int32 aport, Int32 adoorid, byte apacketcount, ref OutputSirenTimeDurationArrayStruct aoutputsirentimeduration, out String aerrormsg);
@@ -332,7 +332,7 @@ namespace TorteRix
         String asrcip, Int16 asrcudpport, String ainfodestip, Int16 ainfodestport, String adevicename, String apassword, out String aerrormsg);
 
         [DispId(275)]
-        Int16 MinonoGetNetworkParameter(String aipaddress, Int32 aport, Int32 adoorid, out NetworkParameterStruct areplystruct, out String aerrormsg);
+        Int16 FalcoGetNetworkParameter(String aipaddress, Int32 aport, Int32 adoorid, out NetworkParameterStruct areplystruct, out String aerrormsg);
 
         [DispId(276)]
         Int16 MinonoClearNetworkParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
@@ -341,10 +341,10 @@ namespace TorteRix
         Int16 MinonoSetIPWithMAC(String aipaddress, Int32 aport, Int32 adoorid, String amac, String aip, out String aerrormsg);
 
         [DispId(278)]
-        Int16 MinonoLogin(String aipaddress, Int32 aport, Int32 adoorid, String apassword, out String aerrormsg);
+        Int16 FalcoLogin(String aipaddress, Int32 aport, Int32 adoorid, String apassword, out String aerrormsg);
 
         [DispId(279)]
-        Int16 MinonoLogout(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoLogout(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(280)]
         Int16 MinonoReboot(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
@@ -353,10 +353,10 @@ namespace TorteRix
         Int16 MinonoInit(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(282)]
-        Int16 MinonoSetTrPtr(String aipaddress, Int32 aport, Int32 adoorid, Int32 acurrenttrptr, Int32 atotaltrptr, out String aerrormsg);
+        Int16 FalcoSetTrPtr(String aipaddress, Int32 aport, Int32 adoorid, Int32 acurrenttrptr, Int32 atotaltrptr, out String aerrormsg);
 
         [DispId(283)]
-        Int16 MinonoGetTrPtr(String aipaddress, Int32 aport, Int32 adoorid, out Int32 acurrenttrptr, out Int32 atotaltrptr, out String aerrormsg);
+        Int16 FalcoGetTrPtr(String aipaddress, Int32 aport, Int32 adoorid, out Int32 acurrenttrptr, out Int32 atotaltrptr, out String aerrormsg);
 
         [DispId(284)]
         Int16 MinonoResetTrPtr(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
@@ -368,31 +368,31 @@ namespace TorteRix
         /// struct, or one id for a Get, and need no packet count.
         /// </summary>
         [DispId(301)]
-        Int16 MinonoQuickSetTimeset(String aipaddress, Int32 aport, Int32 adoorid, ref TimesetStruct atimeset, out String aerrormsg);
+        Int16 FalcoQuickSetTimeset(String aipaddress, Int32 aport, Int32 adoorid, ref TimesetStruct atimeset, out String aerrormsg);
 
         [DispId(302)]
-        Int16 MinonoQuickGetTimeset(String aipaddress, Int32 aport, Int32 adoorid, byte atimeset, out TimesetStruct areplystruct, out String aerrormsg);
+        Int16 FalcoQuickGetTimeset(String aipaddress, Int32 aport, Int32 adoorid, byte atimeset, out TimesetStruct areplystruct, out String aerrormsg);
 
         [DispId(303)]
-        Int16 MinonoQuickSetTimezone(String aipaddress, Int32 aport, Int32 adoorid, ref TimezoneStruct atimezone, out String aerrormsg);
+        Int16 FalcoQuickSetTimezone(String aipaddress, Int32 aport, Int32 adoorid, ref TimezoneStruct atimezone, out String aerrormsg);
 
         [DispId(304)]
-        Int16 MinonoQuickGetTimeZone(String aipaddress, Int32 aport, Int32 adoorid, byte atimezone, out TimezoneStruct areplystruct, out String aerrormsg);
+        Int16 FalcoQuickGetTimeZone(String aipaddress, Int32 aport, Int32 adoorid, byte atimezone, out TimezoneStruct areplystruct, out String aerrormsg);
 
         [DispId(305)]
-        Int16 MinonoQuickSetHolidayTimeset(String aipaddress, Int32 aport, Int32 adoorid, ref HolidayTimesetStruct aholidaytimeset, out String aerrormsg);
+        Int16 FalcoQuickSetHolidayTimeset(String aipaddress, Int32 aport, Int32 adoorid, ref HolidayTimesetStruct aholidaytimeset, out String aerrormsg);
 
         [DispId(306)]
-        Int16 MinonoQuickGetHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, byte aholidaytimeset, out HolidayTimesetStruct areplystruct, out String aerrormsg);
+        Int16 FalcoQuickGetHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, byte aholidaytimeset, out HolidayTimesetStruct areplystruct, out String aerrormsg);
 
         [DispId(307)]
-        Int16 MinonoQuickSetCardDb(String aipaddress, Int32 aport, Int32 adoorid, ref CardDbStruct acarddb, out String aerrormsg);
+        Int16 FalcoQuickSetCardDb(String aipaddress, Int32 aport, Int32 adoorid, ref CardDbStruct acarddb, out String aerrormsg);
 
         [DispId(308)]
-        Int16 MinonoQuickGetCardDb(String aipaddress, Int32 aport, Int32 adoorid, int acardno, out CardDbStruct areplystruct, out String aerrormsg);
+        Int16 FalcoQuickGetCardDb(String aipaddress, Int32 aport, Int32 adoorid, int acardno, out CardDbStruct areplystruct, out String aerrormsg);
 
         [DispId(309)]
-        Int16 MinonoQuickClearCardDb(String aipaddress, Int32 aport, Int32 adoorid, int acardno, out String aerrormsg);
+        Int16 FalcoQuickClearCardDb(String aipaddress, Int32 aport, Int32 adoorid, int acardno, out String aerrormsg);
 
         [DispId(310)]
         Int16 MinonoQuickUpdateCardDb(String aipaddress, Int32 aport, Int32 adoorid, ref CardDbStruct acarddb, out String aerrormsg);
@@ -404,13 +404,13 @@ namespace TorteRix
         Int16 MinonoQuickResetAntipass(String aipaddress, Int32 aport, Int32 adoorid, int acardno, out String aerrormsg);
 
         [DispId(313)]
-        Int16 MinonoQuickSetVisitorCardDb(String aipaddress, Int32 aport, Int32 adoorid, ref VisitorCardDbStruct acarddb, out String aerrormsg);
+        Int16 FalcoQuickSetVisitorCardDb(String aipaddress, Int32 aport, Int32 adoorid, ref VisitorCardDbStruct acarddb, out String aerrormsg);
 
         [DispId(314)]
-        Int16 MinonoQuickGetVisitorCardDb(String aipaddress, Int32 aport, Int32 adoorid, int acardno, out VisitorCardDbStruct areplystruct, out String aerrormsg);
+        Int16 FalcoQuickGetVisitorCardDb(String aipaddress, Int32 aport, Int32 adoorid, int acardno, out VisitorCardDbStruct areplystruct, out String aerrormsg);
 
         [DispId(315)]
-        Int16 MinonoQuickClearVisitorCardDb(String aipaddress, Int32 aport, Int32 adoorid, int acardno, out String aerrormsg);
+        Int16 FalcoQuickClearVisitorCardDb(String aipaddress, Int32 aport, Int32 adoorid, int acardno, out String aerrormsg);
 
         [DispId(316)]
         Int16 MinonoQuickUpdateVisitorCardDb(String aipaddress, Int32 aport, Int32 adoorid, ref VisitorCardDbStruct acarddb, out String aerrormsg);
@@ -422,13 +422,13 @@ namespace TorteRix
         Int16 MinonoQuickResetVisitorAntipass(String aipaddress, Int32 aport, Int32 adoorid, int acardno, out String aerrormsg);
 
         [DispId(319)]
-        Int16 MinonoQuickSetAlarmHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, ref HolidayTimesetStruct aholidaytimeset, out String aerrormsg);
+        Int16 FalcoQuickSetAlarmHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, ref HolidayTimesetStruct aholidaytimeset, out String aerrormsg);
 
         [DispId(320)]
-        Int16 MinonoQuickSetLiftRangeSet(String aipaddress, Int32 aport, Int32 adoorid, ref LiftAccessRangeStruct aliftaccessrangeset, out String aerrormsg);
+        Int16 FalcoQuickSetLiftRangeSet(String aipaddress, Int32 aport, Int32 adoorid, ref LiftAccessRangeStruct aliftaccessrangeset, out String aerrormsg);
 
         [DispId(321)]
-        Int16 MinonoQuickGetLiftRangeSet(String aipaddress, Int32 aport, Int32 adoorid, byte aliftaccessrangeset, out LiftAccessRangeStruct areplystruct, out String aerrormsg);
+        Int16 FalcoQuickGetLiftRangeSet(String aipaddress, Int32 aport, Int32 adoorid, byte aliftaccessrangeset, out LiftAccessRangeStruct areplystruct, out String aerrormsg);
 
         [DispId(322)]
         Int16 MinonoQuickSetOutputSirenTimeDuration(String aipaddress, Int32 aport, Int32 adoorid, ref OutputSirenTimeDurationStruct aoutputsirentimeduration, out String aerrormsg);
@@ -494,14 +494,14 @@ namespace TorteRix
         /// Int16 to match the native slot.
         /// </summary>
         [DispId(290)]
-        Int16 MinonoBroadcastGetNetworkParameter(String aipaddress, Int16 aport,  out String aerrormsg);
+        Int16 FalcoBroadcastGetNetworkParameter(String aipaddress, Int16 aport,  out String aerrormsg);
 
         /// <summary>
         /// This call addresses the target by reference MAC and takes the whole settings struct as
         /// input only. The struct is not written back.
         /// </summary>
         [DispId(291)]
-        Int16 MinonoSetNetworkParameterWithMAC(String aipaddress, String arefmac, [In] ref NetworkParameterStruct acmdstruct, out String aerrormsg);
+        Int16 FalcoSetNetworkParameterWithMAC(String aipaddress, String arefmac, [In] ref NetworkParameterStruct acmdstruct, out String aerrormsg);
 
         [DispId(292)]
         Int16 MinonoBroadcastPulseDoorOpen(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
@@ -515,13 +515,13 @@ namespace TorteRix
         /// Callers must pass an initialised string variable.
         /// </summary>
         [DispId(294)]
-        Int16 MinonoSetLCDMessage(String aipaddress, Int32 aport , Int32 adoorid, String afirstline, String asecondline, String athirdline, [In] ref String aerrormsg);
+        Int16 FalcoSetLCDMessage(String aipaddress, Int32 aport , Int32 adoorid, String afirstline, String asecondline, String athirdline, [In] ref String aerrormsg);
 
         [DispId(295)]
-        Int16 MinonoGetLCDMessage(String aipaddress, Int32 aport , Int32 adoorid, out LCDMessageStruct areplystruct, out String aerrormsg);
+        Int16 FalcoGetLCDMessage(String aipaddress, Int32 aport , Int32 adoorid, out LCDMessageStruct areplystruct, out String aerrormsg);
         
         [DispId(296)]
-        Int16 MinonoClearLCDMessage(String aipaddress, Int32 aport , Int32 adoorid, out String aerrormsg);
+        Int16 FalcoClearLCDMessage(String aipaddress, Int32 aport , Int32 adoorid, out String aerrormsg);
 
         /// <summary>
         /// DispId 298 is declared after 296, and 297 is not used by any member. DispIds need not be
@@ -531,13 +531,13 @@ namespace TorteRix
         Int16 MinonoQuickGetAlarmHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, byte aholidaytimeset, out HolidayTimesetStruct areplystruct, out String aerrormsg);
 
         [DispId(299)]
-        Int16 MinonoSetHardwareParameter(String aipaddress, Int32 aport, Int32 adoorid, ref HardwareParameterStruct ahardwareparameter, out String aerrormsg);
+        Int16 FalcoSetHardwareParameter(String aipaddress, Int32 aport, Int32 adoorid, ref HardwareParameterStruct ahardwareparameter, out String aerrormsg);
 
         [DispId(300)]
-        Int16 MinonoGetHardwareParameter(String aipaddress, Int32 aport, Int32 adoorid, out HardwareParameterStruct areplystruct, out String aerrormsg);
+        Int16 FalcoGetHardwareParameter(String aipaddress, Int32 aport, Int32 adoorid, out HardwareParameterStruct areplystruct, out String aerrormsg);
 
         [DispId(334)]
-        Int16 MinonoClearHardwareParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoClearHardwareParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         /// <summary>
         /// Person counter updates take no door id. The two reserve bytes are still part of the
@@ -559,22 +559,22 @@ namespace TorteRix
 
 
         [DispId(339)]
-        Int16 MinonoSetIOInputParameter(String aipaddress, Int32 aport, Int32 adoorid, ref IOInputParameterStruct ainputparameter, out String aerrormsg);
+        Int16 FalcoSetIOInputParameter(String aipaddress, Int32 aport, Int32 adoorid, ref IOInputParameterStruct ainputparameter, out String aerrormsg);
 
         /// <summary>
         /// The IO Get calls select one entry by an Int16 id, the input, zone, output type or output
         /// number. Their Set counterparts carry the id inside the struct.
         /// </summary>
         [DispId(340)]
-        Int16 MinonoGetIOInputParameter(String aipaddress, Int32 aport, Int32 adoorid, Int16 ainputid, out IOInputParameterStruct areplystruct, out String aerrormsg);
+        Int16 FalcoGetIOInputParameter(String aipaddress, Int32 aport, Int32 adoorid, Int16 ainputid, out IOInputParameterStruct areplystruct, out String aerrormsg);
 
         [DispId(341)]
-        Int16 MinonoClearIOInputParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
+        Int16 FalcoClearIOInputParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         
 
         [DispId(342)]
-        Int16 MinonoSetTriggerOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, ref IOOutputParameterStruct aoutputparameter, out String aerrormsg);
+        Int16 FalcoSetTriggerOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, ref IOOutputParameterStruct aoutputparameter, out String aerrormsg);
 
         [DispId(343)]
         Int16 MinonoGetTriggerOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, Int16 azoneno, 
@@ -584,7 +584,7 @@ namespace TorteRix
         Int16 MinonoClearTriggerOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
         
         [DispId(345)]
-        Int16 MinonoSetOutputTypeParameter(String aipaddress, Int32 aport, Int32 adoorid, ref OutputTypeParameterStruct aoutputtypeparameter, out String aerrormsg);
+        Int16 FalcoSetOutputTypeParameter(String aipaddress, Int32 aport, Int32 adoorid, ref OutputTypeParameterStruct aoutputtypeparameter, out String aerrormsg);
 
         [DispId(346)]
         Int16 MinonoGetOutputTypeParameter(String aipaddress, Int32 aport, Int32 adoorid, Int16 aoutputypeid, out OutputTypeParameterStruct areplystruct, out String aerrormsg);
@@ -593,7 +593,7 @@ namespace TorteRix
         Int16 MinonoClearOutputTypeParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(348)]
-        Int16 MinonoSetIOOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, ref IOIndOutputParameterStruct aindoutputparameter, out String aerrormsg);
+        Int16 FalcoSetIOOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, ref IOIndOutputParameterStruct aindoutputparameter, out String aerrormsg);
 
         [DispId(349)]
         Int16 MinonoGetIOOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, Int16 aoutputid, out IOIndOutputParameterStruct areplystruct, out String aerrormsg);
@@ -611,7 +611,7 @@ namespace TorteRix
         Int16 MinonoClearExtIOOperationType(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
 
         [DispId(354)]
-        Int16 MinonoSetInternalOutputControl(String aipaddress, Int32 aport, Int32 adoorid, ref InternalOutputControlParameterStruct ainternaloutputparameter, out String aerrormsg);
+        Int16 FalcoSetInternalOutputControl(String aipaddress, Int32 aport, Int32 adoorid, ref InternalOutputControlParameterStruct ainternaloutputparameter, out String aerrormsg);
 
         [DispId(355)]
         Int16 MinonoGetInternalOutputControl(String aipaddress, Int32 aport, Int32 adoorid, out InternalOutputControlParameterStruct areplystruct, out String aerrormsg);
@@ -634,13 +634,13 @@ namespace TorteRix
         /// Set calls carry the number inside CardDB64Struct.
         /// </summary>
         [DispId(359)]
-        Int16 MinonoSetCardDb64(String aipaddress, Int32 aport, Int32 adoorid, ref CardDB64Struct acarddb, out String aerrormsg);
+        Int16 FalcoSetCardDb64(String aipaddress, Int32 aport, Int32 adoorid, ref CardDB64Struct acarddb, out String aerrormsg);
 
         [DispId(360)]
-        Int16 MinonoGetCardDb64(String aipaddress, Int32 aport, Int32 adoorid, int acardno1, int acardno2, out CardDB64Struct areplystruct, out String aerrormsg);
+        Int16 FalcoGetCardDb64(String aipaddress, Int32 aport, Int32 adoorid, int acardno1, int acardno2, out CardDB64Struct areplystruct, out String aerrormsg);
 
         [DispId(361)]
-        Int16 MinonoClearCardDb64(String aipaddress, Int32 aport, Int32 adoorid, int acardno1, int acardno2, out String aerrormsg);
+        Int16 FalcoClearCardDb64(String aipaddress, Int32 aport, Int32 adoorid, int acardno1, int acardno2, out String aerrormsg);
 
         [DispId(362)]
         Int16 MinonoClearCardLockOut64(String aipaddress, Int32 aport, Int32 adoorid, int acardno1, int acardno2, out String aerrormsg);
@@ -703,7 +703,7 @@ namespace TorteRix
         /// door parameter calls are not interchangeable.
         /// </summary>
         [DispId(378)]
-        Int16 MinonoSetDoorParameter64(String aipaddress, Int32 aport, Int32 adoorid, ref DoorParameterStruct64 adoorparameter, out String aerrormsg);
+        Int16 FalcoSetDoorParameter64(String aipaddress, Int32 aport, Int32 adoorid, ref DoorParameterStruct64 adoorparameter, out String aerrormsg);
 
         [DispId(379)]
         Int16 MinonoGetDoorParameter64(String aipaddress, Int32 aport, Int32 adoorid,out DoorParameterStruct64 areplystruct, out String aerrormsg);

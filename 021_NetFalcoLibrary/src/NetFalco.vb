@@ -182,11 +182,24 @@ Public Class NetFalco
     End Structure
 
     Dim pDateTime As nDateTime
-    Dim pAlarmParameter As nAlarmParameter
+    Dim pAlarmParameter As New nAlarmParameter(10)
     Dim pRackAccessParameter As nRackAccessParameter
     Dim pLiftZoneParameter As nLiftTimeZoneParameter
-    Dim pDoorParameterExt As nDoorParameterExt
+    Dim pDoorParameterExt As New nDoorParameterExt(10)
 
+
+    ' Opens the socket on localPort (0: any free port) and starts the receive loop.
+    Public Sub New()
+        Me.New(0)
+    End Sub
+
+    Public Sub New(ByVal localPort As Integer)
+        udpClient = New UdpClient(localPort)
+        receivePoint = New IPEndPoint(IPAddress.Any, 0)
+        threadudp = New Thread(AddressOf WaitForPackets)
+        threadudp.IsBackground = True
+        threadudp.Start()
+    End Sub
 
     Public Sub Dispose()
         Try

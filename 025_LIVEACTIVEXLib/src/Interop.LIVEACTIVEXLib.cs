@@ -12,7 +12,7 @@ namespace LIVEACTIVEXLib
     [global::System.Runtime.InteropServices.ComSourceInterfacesAttribute("LIVEACTIVEXLib._DLiveActiveXEvents\0\0")]
     [global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
     [global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(34)))]
-    public class LiveActiveXClass : global::LIVEACTIVEXLib._DLiveActiveX, global::LIVEACTIVEXLib.LiveActiveX, global::LIVEACTIVEXLib._DLiveActiveXEvents_Event
+    public partial class LiveActiveXClass : global::LIVEACTIVEXLib._DLiveActiveX, global::LIVEACTIVEXLib.LiveActiveX, global::LIVEACTIVEXLib._DLiveActiveXEvents_Event
     {
         
         /// <summary>

@@ -60,7 +60,7 @@ namespace Interop.MediaAuthenticatorLib
 
     }
 
-    internal sealed class _IMediaFingerPrintCheckEvents_EventProvider : _IMediaFingerPrintCheckEvents_Event, IDisposable
+    internal sealed partial class _IMediaFingerPrintCheckEvents_EventProvider : _IMediaFingerPrintCheckEvents_Event, IDisposable
     {        
         private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
         private System.Collections.ArrayList m_aEventSinkHelpers;
@@ -202,7 +202,7 @@ namespace Interop.MediaAuthenticatorLib
     Guid("247F0AC9-959F-4795-9992-BE116226A522"),
     ComSourceInterfaces(typeof(_IMediaFingerPrintCheckEvents))]
     [ComImport]
-    public class MediaFingerPrintCheckClass : IMediaFingerPrintCheck, MediaFingerPrintCheck, _IMediaFingerPrintCheckEvents_Event
+    public partial class MediaFingerPrintCheckClass : IMediaFingerPrintCheck, MediaFingerPrintCheck, _IMediaFingerPrintCheckEvents_Event
     {
         /// <summary>
         /// The runtime forwards these calls to the COM object. The result code comes straight from

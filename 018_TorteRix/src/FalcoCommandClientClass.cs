@@ -16,7 +16,7 @@ namespace TorteRix
     TypeLibType(TypeLibTypeFlags.FCanCreate),
     ClassInterface(ClassInterfaceType.None),
     ComSourceInterfaces(typeof(IMinonoCommandClientEvents))]
-    public class MinonoCommandClientClass : IMinonoCommandClient, MinonoCommandClient, IMinonoCommandClientEvents_Event
+    public class FalcoCommandClientClass : IMinonoCommandClient, FalcoCommandClient, IMinonoCommandClientEvents_Event
     {
         /// <summary>
         /// TypeLibFunc 64 is the FHidden flag of TypeLibFuncFlags, so dummyFunc1 to dummyFunc15 are
@@ -62,7 +62,7 @@ namespace TorteRix
         /// other date parts are bytes, so values above 255 cannot reach the month to second fields.
         /// </summary>
         [DispId(201),MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc((short)64)]
-        public virtual extern short MinonoSetDateTime([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetDateTime([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] short ayear, [In] byte amonth, [In] byte aday, [In] byte ahour, [In] byte aminute, [In] byte asecond, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -70,7 +70,7 @@ namespace TorteRix
         /// caller held before is discarded.
         /// </summary>
         [DispId(202), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoGetDateTime([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetDateTime([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, out DateTimeStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -78,15 +78,15 @@ namespace TorteRix
         /// therefore hold changed values after the call; pass a copy if the original must be kept.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(203)]
-        public virtual extern short MinonoSetDoorParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetDoorParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref DoorParameterStruct adoorparameter, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
-        /// Reads back the same struct type that MinonoSetDoorParameter writes, as an out-only
+        /// Reads back the same struct type that FalcoSetDoorParameter writes, as an out-only
         /// value.
         /// </summary>
         [DispId(204), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoGetDoorParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetDoorParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, out DoorParameterStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -101,7 +101,7 @@ namespace TorteRix
         /// The security mode travels as a single byte, so only 0 to 255 can be expressed.
         /// </summary>
         [DispId(206), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoSetSecurityMode([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetSecurityMode([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte asecuritymode, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -163,7 +163,7 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte apacketcount, [In, Out] ref TenByteArrayStruct aholidaytimeset, out HolidayTimesetArrayStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(215)]
-        public virtual extern short MinonoClearHolidayTimeSet([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoClearHolidayTimeSet([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -183,7 +183,7 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte apacketcount, [In, Out] ref TenLongArrayStruct acardno, out CardDbArrayStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
-        /// Removes only the cards listed in acardno; MinonoClearAllCardDb removes the records
+        /// Removes only the cards listed in acardno; FalcoClearAllCardDb removes the records
         /// without a list.
         /// </summary>
         [DispId(218), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
@@ -215,7 +215,7 @@ namespace TorteRix
         /// defines it.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(222)]
-        public virtual extern short MinonoClearAllCardDb([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoClearAllCardDb([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -255,25 +255,25 @@ namespace TorteRix
         /// 222.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(230)]
-        public virtual extern short MinonoClearAllVisitorCardDb([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoClearAllVisitorCardDb([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// Takes no selector, so whatever the callee counts as all memory is affected in one call.
         /// </summary>
         [DispId(232), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoClearAllMemory([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoClearAllMemory([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// All-card form of the lockout reset, with no card list.
         /// </summary>
         [DispId(233), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoResetAllCardLockOut([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoResetAllCardLockOut([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(234), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoResetAllCardAntipass([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoResetAllCardAntipass([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -290,7 +290,7 @@ namespace TorteRix
         /// timing is not set through these signatures.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(236)]
-        public virtual extern short MinonoPulseDoorOpen([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoPulseDoorOpen([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -301,7 +301,7 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(238)]
-        public virtual extern short MinonoEntryBarrierOpen([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoEntryBarrierOpen([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(239), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
@@ -309,7 +309,7 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(240)]
-        public virtual extern short MinonoExitBarrierOpen([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoExitBarrierOpen([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(241), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
@@ -343,7 +343,7 @@ namespace TorteRix
         /// The arm command is a single byte.
         /// </summary>
         [DispId(245), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoAlarmArmControl([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoAlarmArmControl([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte aarmcontrol, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -351,7 +351,7 @@ namespace TorteRix
         /// supplied as out variables, even when only the first pair is used.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(246)]
-        public virtual extern short MinonoGetAlarmStatus([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetAlarmStatus([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, out byte aarmstatus, out byte ainputstatus, out byte aoutputstatus, out byte ainputstatus2, out byte aoutputstatus2, out byte ainputstatus3, out byte aoutputstatus3, out byte ainputstatus4, out byte aoutputstatus4, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -359,7 +359,7 @@ namespace TorteRix
         /// the 8 bits of a byte.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(247)]
-        public virtual extern short MinonoAlarmOutputControl([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoAlarmOutputControl([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte aarmcontrolid, [In] byte acontrolmask, [In] byte acontrolstatus, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -370,11 +370,11 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref AlarmParameterStruct aalarmparameter, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(249), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoGetAlarmParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetAlarmParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, out AlarmParameterStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(250), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoClearAlarmParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoClearAlarmParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -413,7 +413,7 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte apacketcount, [In, Out] ref TenByteArrayStruct aliftaccessrangeset, out LiftAccessRangeArrayStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(256)]
-        public virtual extern short MinonoClearLiftRangeSet([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoClearLiftRangeSet([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -524,7 +524,7 @@ namespace TorteRix
         /// field as a separate parameter.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(275)]
-        public virtual extern short MinonoGetNetworkParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetNetworkParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, out NetworkParameterStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(276), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
@@ -545,12 +545,12 @@ namespace TorteRix
         /// The password leaves as a BSTR on every call, in the same form as the other strings.
         /// </summary>
         [DispId(278), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoLogin([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoLogin([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, MarshalAs(UnmanagedType.BStr)]
         string apassword, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(279), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoLogout([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoLogout([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -568,14 +568,14 @@ namespace TorteRix
         /// Both pointers are 32-bit ints, so each must fit in the int range.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(282)]
-        public virtual extern short MinonoSetTrPtr([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetTrPtr([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] int acurrenttrptr, [In] int atotaltrptr, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// Both pointers are out-only and are set from the reply.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(283)]
-        public virtual extern short MinonoGetTrPtr([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetTrPtr([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, out int acurrenttrptr, out int atotaltrptr, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(284), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
@@ -588,56 +588,56 @@ namespace TorteRix
         /// count or array struct.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(301)]
-        public virtual extern short MinonoQuickSetTimeset([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickSetTimeset([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref TimesetStruct atimeset, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// The timeset to fetch is selected by a single byte id.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(302)]
-        public virtual extern short MinonoQuickGetTimeset([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickGetTimeset([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte atimeset, out TimesetStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(303), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoQuickSetTimezone([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickSetTimezone([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref TimezoneStruct atimezone, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// Single timezone read, selected by a byte id.
         /// </summary>
         [DispId(304), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoQuickGetTimeZone([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickGetTimeZone([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte atimezone, out TimezoneStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(305), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoQuickSetHolidayTimeset([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickSetHolidayTimeset([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref HolidayTimesetStruct aholidaytimeset, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(306), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoQuickGetHolidayTimeSet([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickGetHolidayTimeSet([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte aholidaytimeset, out HolidayTimesetStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(307)]
-        public virtual extern short MinonoQuickSetCardDb([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickSetCardDb([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref CardDbStruct acarddb, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// A single card is selected by its int card number, not by a TenLongArrayStruct list.
         /// </summary>
         [DispId(308), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoQuickGetCardDb([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickGetCardDb([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] int acardno, out CardDbStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// Removes one card by number; the list form is MinonoClearCardDb.
         /// </summary>
         [DispId(309), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoQuickClearCardDb([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickClearCardDb([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] int acardno, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// [In, Out] ref, so the single CardDbStruct may be rewritten on return, as with
-        /// MinonoQuickSetCardDb.
+        /// FalcoQuickSetCardDb.
         /// </summary>
         [DispId(310), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern short MinonoQuickUpdateCardDb([In, MarshalAs(UnmanagedType.BStr)]
@@ -652,18 +652,18 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [In] int acardno, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(313)]
-        public virtual extern short MinonoQuickSetVisitorCardDb([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickSetVisitorCardDb([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref VisitorCardDbStruct acarddb, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// Visitor card read by a single int number, returning VisitorCardDbStruct.
         /// </summary>
         [DispId(314), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoQuickGetVisitorCardDb([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickGetVisitorCardDb([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] int acardno, out VisitorCardDbStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(315)]
-        public virtual extern short MinonoQuickClearVisitorCardDb([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickClearVisitorCardDb([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] int acardno, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(316)]
@@ -683,18 +683,18 @@ namespace TorteRix
         /// both use HolidayTimesetStruct.
         /// </summary>
         [DispId(319), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoQuickSetAlarmHolidayTimeSet([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickSetAlarmHolidayTimeSet([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref HolidayTimesetStruct aholidaytimeset, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(320)]
-        public virtual extern short MinonoQuickSetLiftRangeSet([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickSetLiftRangeSet([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref LiftAccessRangeStruct aliftaccessrangeset, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// Lift range selected by a byte id.
         /// </summary>
         [DispId(321), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoQuickGetLiftRangeSet([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickGetLiftRangeSet([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte aliftaccessrangeset, out LiftAccessRangeStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(322), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
@@ -759,7 +759,7 @@ namespace TorteRix
         out string aerrormsg);
 
         /// <summary>
-        /// No door id is taken, unlike MinonoSetDateTime. The date parts use the same short year
+        /// No door id is taken, unlike FalcoSetDateTime. The date parts use the same short year
         /// and byte fields, so the same 255 limit applies.
         /// </summary>
         [DispId(223), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
@@ -785,7 +785,7 @@ namespace TorteRix
         /// unchecked cast. Only status and error text come back; there is no reply struct.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(290)]
-        public virtual extern short MinonoBroadcastGetNetworkParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoBroadcastGetNetworkParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] short aport, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -793,7 +793,7 @@ namespace TorteRix
         /// taken; the target is picked by arefmac.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(291)]
-        public virtual extern short MinonoSetNetworkParameterWithMAC([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetNetworkParameterWithMAC([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In, MarshalAs(UnmanagedType.BStr)]
         string arefmac, [In] ref NetworkParameterStruct acmdstruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
@@ -815,7 +815,7 @@ namespace TorteRix
         /// BSTR.
         /// </summary>
         [DispId(294), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoSetLCDMessage([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetLCDMessage([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, MarshalAs(UnmanagedType.BStr)]
         string afirstline, [In, MarshalAs(UnmanagedType.BStr)]
         string asecondline, [In, MarshalAs(UnmanagedType.BStr)]
@@ -825,16 +825,16 @@ namespace TorteRix
         /// The message reads back as LCDMessageStruct, not as three strings.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(295)]
-        public virtual extern short MinonoGetLCDMessage([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetLCDMessage([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, out LCDMessageStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(296), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoClearLCDMessage([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoClearLCDMessage([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
 
         /// <summary>
-        /// Getter for MinonoQuickSetAlarmHolidayTimeSet (DispId 319), selected by a byte id.
+        /// Getter for FalcoQuickSetAlarmHolidayTimeSet (DispId 319), selected by a byte id.
         /// </summary>
         [DispId(298), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern short MinonoQuickGetAlarmHolidayTimeSet([In, MarshalAs(UnmanagedType.BStr)]
@@ -844,11 +844,11 @@ namespace TorteRix
         /// [In, Out] ref, so the HardwareParameterStruct passed in may change.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(299)]
-        public virtual extern short MinonoSetHardwareParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetHardwareParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref HardwareParameterStruct ahardwareparameter, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(300), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoGetHardwareParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetHardwareParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, out HardwareParameterStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -856,7 +856,7 @@ namespace TorteRix
         /// by its own DispId.
         /// </summary>
         [DispId(334), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoClearHardwareParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoClearHardwareParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -885,22 +885,22 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(339)]
-        public virtual extern short MinonoSetIOInputParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetIOInputParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref IOInputParameterStruct ainputparameter, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// The input to read is selected by a short id, not the byte ids the schedule getters use.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(340)]
-        public virtual extern short MinonoGetIOInputParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetIOInputParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] short ainputid, out IOInputParameterStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(341), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoClearIOInputParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoClearIOInputParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(342), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoSetTriggerOutputParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetTriggerOutputParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref IOOutputParameterStruct aoutputparameter, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -915,7 +915,7 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(345)]
-        public virtual extern short MinonoSetOutputTypeParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetOutputTypeParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref OutputTypeParameterStruct aoutputtypeparameter, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -930,7 +930,7 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(348)]
-        public virtual extern short MinonoSetIOOutputParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetIOOutputParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref IOIndOutputParameterStruct aindoutputparameter, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -960,7 +960,7 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(354)]
-        public virtual extern short MinonoSetInternalOutputControl([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetInternalOutputControl([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref InternalOutputControlParameterStruct ainternaloutputparameter, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(355)]
@@ -994,7 +994,7 @@ namespace TorteRix
         /// same struct type.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(359)]
-        public virtual extern short MinonoSetCardDb64([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetCardDb64([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref CardDB64Struct acarddb, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -1002,14 +1002,14 @@ namespace TorteRix
         /// methods all use this pair where the older calls take one int.
         /// </summary>
         [DispId(360), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoGetCardDb64([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetCardDb64([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] int acardno1, [In] int acardno2, out CardDB64Struct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
         /// Removes one card named by the acardno1 and acardno2 pair.
         /// </summary>
         [DispId(361), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoClearCardDb64([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoClearCardDb64([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] int acardno1, [In] int acardno2, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [DispId(362), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
@@ -1088,14 +1088,14 @@ namespace TorteRix
         out string aerrormsg);
         /// <summary>
         /// Uses DoorParameterStruct64, not DoorParameterStruct, so values read with
-        /// MinonoGetDoorParameter cannot be passed here directly.
+        /// FalcoGetDoorParameter cannot be passed here directly.
         /// </summary>
         [DispId(378), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoSetDoorParameter64([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoSetDoorParameter64([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In, Out] ref DoorParameterStruct64 adoorparameter, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
-        /// Reads DoorParameterStruct64 out-only, matching MinonoSetDoorParameter64.
+        /// Reads DoorParameterStruct64 out-only, matching FalcoSetDoorParameter64.
         /// </summary>
         [DispId(379), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern short MinonoGetDoorParameter64([In, MarshalAs(UnmanagedType.BStr)]

@@ -1,0 +1,38 @@
+// The pieces of the LiveActiveX control's interop assembly (LIVEACTIVEXLib) that the other files use: the
+// co-class interface LiveActiveX, the managed event interface joined to the event provider, the control's
+// OnEvent event, and the provider's event and Finalize over its add_OnEvent/remove_OnEvent.
+using System.Runtime.InteropServices;
+
+namespace LIVEACTIVEXLib {
+    [ComImport, Guid("900145F7-5C4E-4B3F-B949-8FDC5AA426B4"), CoClass(typeof(LiveActiveXClass))]
+    public interface LiveActiveX : _DLiveActiveX, _DLiveActiveXEvents_Event { }
+
+    [ComVisible(false), ComEventInterface(typeof(_DLiveActiveXEvents), typeof(_DLiveActiveXEvents_EventProvider))]
+    public interface _DLiveActiveXEvents_Event {
+        event _DLiveActiveXEvents_OnEventEventHandler OnEvent;
+    }
+
+    public partial class LiveActiveXClass {
+        public virtual extern event _DLiveActiveXEvents_OnEventEventHandler OnEvent;
+    }
+
+    internal sealed partial class _DLiveActiveXEvents_EventProvider {
+        event _DLiveActiveXEvents_OnEventEventHandler _DLiveActiveXEvents_Event.OnEvent {
+            add { add_OnEvent(value); }
+            remove { remove_OnEvent(value); }
+        }
+
+        /// <summary>Unadvises every sink and releases the connection point.</summary>
+        void Finalize() {
+            lock (this) {
+                if (m_ConnectionPoint == null)
+                    return;
+                foreach (_DLiveActiveXEvents_SinkHelper helper in m_aEventSinkHelpers)
+                    m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                Marshal.ReleaseComObject(m_ConnectionPoint);
+                m_ConnectionPoint = null;
+                m_aEventSinkHelpers = null;
+            }
+        }
+    }
+}

@@ -970,7 +970,7 @@ CREATE TABLE [dbo].[DutySchedule] (
     [aDay] varchar(2) NULL,
     [DutyWorkTime] int NULL,
     [WorkDay] bit NOT NULL DEFAULT 0,
-    [OT] varchar(3) NULL,
+    [OT] int NULL,
     [NextDay] bit NOT NULL DEFAULT 0
 )
 GO
@@ -1108,7 +1108,7 @@ CREATE TABLE [dbo].[GTRoute] (
 GO
 
 CREATE TABLE [dbo].[GTRouteProcess] (
-    [RouteID] varchar(10) NULL,
+    [RouteID] int NULL,
     [TrDate] varchar(10) NULL,
     [Location] varchar(2) NULL,
     [CheckPoint] nvarchar(50) NULL,

@@ -18,7 +18,7 @@ Partial Public Class GuardTour_GTLogin
                 Exit Sub
             End If
 
-            Dim conn As New SqlConnection(Configuration.ConfigurationManager.AppSettings("ConnStr"))
+            Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             Try
                 conn.Open()
                 Dim stSQL As String = "Select * from GTUser WHere userid COLLATE Latin1_General_CS_AS = @userid AND password COLLATE Latin1_General_CS_AS = @password"

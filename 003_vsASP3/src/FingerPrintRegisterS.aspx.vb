@@ -205,8 +205,8 @@ Partial Public Class FingerPrintRegisterS
                 Else
                     ' The one scan fills the first two 384-byte slots, and slots 3 and 4 stay
                     ' zero.
-                    Buffer.BlockCopy(templateData, 0, m_TemplateData, 0, TEMPLATE_SIZE)
-                    Buffer.BlockCopy(templateData, 0, m_TemplateData, TEMPLATE_SIZE, TEMPLATE_SIZE)
+                    System.Buffer.BlockCopy(templateData, 0, m_TemplateData, 0, TEMPLATE_SIZE)
+                    System.Buffer.BlockCopy(templateData, 0, m_TemplateData, TEMPLATE_SIZE, TEMPLATE_SIZE)
                     Dim i As Integer
 
                     ' This is a 16-bit sum of the first template's bytes that wraps at 65536. For
@@ -225,7 +225,7 @@ Partial Public Class FingerPrintRegisterS
                     ' The four ASCII digits give four bytes, and the remaining password bytes stay
                     ' zero.
                     Dim bytePass() As Byte = System.Text.Encoding.Default.GetBytes("1234")
-                    Buffer.BlockCopy(bytePass, 0, userInfo.password, 0, 4)
+                    System.Buffer.BlockCopy(bytePass, 0, userInfo.password, 0, 4)
 
                     ' userID and cardID both come from the card number. Text that is not numeric
                     ' makes Val return 0.

@@ -14,7 +14,7 @@ Partial Public Class MasterPage
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        If Session("Username") Is Nothing Then
+        If Session("Username") Is Nothing OrElse Session("Username") = "" Then
             Dim pathSession As New System.Text.StringBuilder
 
             pathSession = pathSession.Append("")
@@ -23,10 +23,10 @@ Partial Public Class MasterPage
             pathSession = pathSession.Append("var answer = confirm('Application Session Expired Detected ! Please Login again .');")
 
             pathSession = pathSession.Append(" if (answer){")
-            pathSession = pathSession.Append("   window.location = '" + Request.ApplicationPath + "/Login.aspx';")
+            pathSession = pathSession.Append("   window.location = '" + ResolveUrl("~/Login.aspx") + "';")
             pathSession = pathSession.Append(" }")
             pathSession = pathSession.Append(" else{")
-            pathSession = pathSession.Append("   window.location = '" + Request.ApplicationPath + "/Login.aspx';")
+            pathSession = pathSession.Append("   window.location = '" + ResolveUrl("~/Login.aspx") + "';")
             pathSession = pathSession.Append(" }")
 
             pathSession = pathSession.Append("</script>")

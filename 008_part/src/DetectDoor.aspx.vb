@@ -23,8 +23,8 @@ Partial Public Class DetectDoor
         Dim selectedLanguage As String = If(Not Session("DL") = "", Session("DL").ToString(), "en-US")
         UICulture = selectedLanguage
         [Culture] = selectedLanguage
-        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture(selectedLanguage)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(selectedLanguage)
+        Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(selectedLanguage)
+        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(selectedLanguage)
         MyBase.InitializeCulture()
     End Sub
 

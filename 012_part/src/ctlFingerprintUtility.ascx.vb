@@ -268,7 +268,7 @@ Partial Public Class fingerprintUtility
                                 d_buffer = System.Text.Encoding.Default.GetBytes("1234")
                                 ' Only the first 4 password bytes receive "1234"; the other 13
                                 ' stay zero.
-                                Buffer.BlockCopy(d_buffer, 0, hdr.password, 0, 4)
+                                System.Buffer.BlockCopy(d_buffer, 0, hdr.password, 0, 4)
                                 hdr.userID = EmployeeIdx
                                 hdr.adminLevel = 0
                                 hdr.securityLevel = 0

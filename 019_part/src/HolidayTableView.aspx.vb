@@ -21,8 +21,8 @@ Partial Public Class HolidayTableView
         Culture = Cult
         ' CreateSpecificCulture is used here because number and date formatting need a specific
         ' culture rather than a neutral one.
-        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture(Cult)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(Cult)
+        Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(Cult)
+        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(Cult)
         MyBase.InitializeCulture()
 
     End Sub

@@ -400,6 +400,14 @@ Namespace DevExpress.Web.ASPxClasses
             End Get
         End Property
 
+        Private ReadOnly _paddings As New Paddings()
+        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
+        Public ReadOnly Property Paddings As Paddings
+            Get
+                Return _paddings
+            End Get
+        End Property
+
         ' Appearance settings that the markup may carry; the plain rendering ignores them.
         Public Property EnableClientSideAPI As Boolean = True
         Public Property EnableDefaultAppearance As Boolean = True
@@ -433,9 +441,25 @@ Namespace DevExpress.Web.ASPxClasses
             End If
         End Sub
 
+        ''' <summary>False when this control or any control around it is disabled.</summary>
+        Protected Shadows ReadOnly Property IsEnabled As Boolean
+            Get
+                Dim c As Control = Me
+                Do While c IsNot Nothing
+                    Dim w As WebControl = TryCast(c, WebControl)
+                    If w IsNot Nothing AndAlso Not w.Enabled Then Return False
+                    c = c.Parent
+                Loop
+                Return True
+            End Get
+        End Property
+
         Protected Overrides Sub AddAttributesToRender(writer As HtmlTextWriter)
             MyBase.AddAttributesToRender(writer)
+            ' Disabled by a container: the base class renders only the control's own Enabled.
+            If Enabled AndAlso Not IsEnabled AndAlso TagKey <> HtmlTextWriterTag.Div AndAlso TagKey <> HtmlTextWriterTag.Span Then writer.AddAttribute(HtmlTextWriterAttribute.Disabled, "disabled")
             If Not ClientVisible Then writer.AddStyleAttribute(HtmlTextWriterStyle.Display, "none")
+            _paddings.AddTo(writer)
         End Sub
 
         ''' <summary>The JavaScript constructor of the client object; extra arguments follow (id, uniqueId).</summary>
@@ -562,14 +586,50 @@ Namespace DevExpress.Web.ASPxClasses
     ''' <summary>A background image setting (rendered as CSS).</summary>
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class BackgroundImage
-        Public Property ImageUrl As String = ""
-        Public Property Repeat As BackgroundImageRepeat = BackgroundImageRepeat.NotSet
-        Public Property HorizontalPosition As String = ""
-        Public Property VerticalPosition As String = ""
+        ' Kept in the owner's view state when an owner gives its state bag.
+        Private ReadOnly _bag As StateBag
+        Public Sub New()
+            _bag = New StateBag()
+        End Sub
+        Friend Sub New(bag As StateBag)
+            _bag = bag
+        End Sub
+        Public Property ImageUrl As String
+            Get
+                Return CStr(If(_bag("BgImageUrl"), ""))
+            End Get
+            Set(value As String)
+                _bag("BgImageUrl") = value
+            End Set
+        End Property
+        Public Property Repeat As BackgroundImageRepeat
+            Get
+                Return CType(If(_bag("BgRepeat"), BackgroundImageRepeat.NotSet), BackgroundImageRepeat)
+            End Get
+            Set(value As BackgroundImageRepeat)
+                _bag("BgRepeat") = value
+            End Set
+        End Property
+        Public Property HorizontalPosition As String
+            Get
+                Return CStr(If(_bag("BgHPos"), ""))
+            End Get
+            Set(value As String)
+                _bag("BgHPos") = value
+            End Set
+        End Property
+        Public Property VerticalPosition As String
+            Get
+                Return CStr(If(_bag("BgVPos"), ""))
+            End Get
+            Set(value As String)
+                _bag("BgVPos") = value
+            End Set
+        End Property
 
         Friend Sub AddTo(writer As HtmlTextWriter, owner As Control)
             If String.IsNullOrEmpty(ImageUrl) Then Return
-            writer.AddStyleAttribute("background-image", "url(" & owner.ResolveClientUrl(ImageUrl) & ")")
+            writer.AddStyleAttribute(HtmlTextWriterStyle.BackgroundImage, owner.ResolveClientUrl(ImageUrl))
             Select Case Repeat
                 Case BackgroundImageRepeat.NoRepeat : writer.AddStyleAttribute("background-repeat", "no-repeat")
                 Case BackgroundImageRepeat.RepeatX : writer.AddStyleAttribute("background-repeat", "repeat-x")
@@ -579,6 +639,26 @@ Namespace DevExpress.Web.ASPxClasses
             If HorizontalPosition <> "" OrElse VerticalPosition <> "" Then
                 writer.AddStyleAttribute("background-position", (If(HorizontalPosition, "left") & " " & If(VerticalPosition, "top")).Trim())
             End If
+        End Sub
+        Public Overrides Function ToString() As String
+            Return ""
+        End Function
+    End Class
+
+    ''' <summary>Padding settings (rendered as CSS padding).</summary>
+    <TypeConverter(GetType(ExpandableObjectConverter))>
+    Public Class Paddings
+        Public Property Padding As Unit = Unit.Empty
+        Public Property PaddingLeft As Unit = Unit.Empty
+        Public Property PaddingTop As Unit = Unit.Empty
+        Public Property PaddingRight As Unit = Unit.Empty
+        Public Property PaddingBottom As Unit = Unit.Empty
+        Friend Sub AddTo(writer As HtmlTextWriter)
+            If Not Padding.IsEmpty Then writer.AddStyleAttribute("padding", Padding.ToString())
+            If Not PaddingLeft.IsEmpty Then writer.AddStyleAttribute("padding-left", PaddingLeft.ToString())
+            If Not PaddingTop.IsEmpty Then writer.AddStyleAttribute("padding-top", PaddingTop.ToString())
+            If Not PaddingRight.IsEmpty Then writer.AddStyleAttribute("padding-right", PaddingRight.ToString())
+            If Not PaddingBottom.IsEmpty Then writer.AddStyleAttribute("padding-bottom", PaddingBottom.ToString())
         End Sub
         Public Overrides Function ToString() As String
             Return ""

@@ -106,8 +106,8 @@ Namespace DevExpress.Web.ASPxGridView
     ''' <summary>A column of the grid.</summary>
     <ParseChildren(True), PersistChildren(False)>
     Public MustInherit Class GridViewColumn
-        Private ReadOnly _cellStyle As New Style()
-        Private ReadOnly _headerStyle As New Style()
+        Private ReadOnly _cellStyle As New TableItemStyle()
+        Private ReadOnly _headerStyle As New TableItemStyle()
         Friend Grid As ASPxGridView
 
         Public Property Name As String = ""
@@ -135,14 +135,14 @@ Namespace DevExpress.Web.ASPxGridView
         End Property
 
         <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property CellStyle As Style
+        Public ReadOnly Property CellStyle As TableItemStyle
             Get
                 Return _cellStyle
             End Get
         End Property
 
         <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property HeaderStyle As Style
+        Public ReadOnly Property HeaderStyle As TableItemStyle
             Get
                 Return _headerStyle
             End Get

@@ -426,7 +426,7 @@ Namespace DevExpress.Web.ASPxGridView
             Else
                 src = TryCast(ds, IEnumerable)
             End If
-            Dim fields As New List(Of String)()
+            Dim fieldList As New List(Of String)()
             Dim props As PropertyDescriptorCollection = Nothing
             If TypeOf src Is ITypedList Then
                 props = DirectCast(src, ITypedList).GetItemProperties(Nothing)
@@ -444,10 +444,10 @@ Namespace DevExpress.Web.ASPxGridView
             End If
             If props IsNot Nothing Then
                 For Each p As PropertyDescriptor In props
-                    fields.Add(p.Name)
+                    fieldList.Add(p.Name)
                 Next
             End If
-            Fields = fields.ToArray()
+            Me.Fields = fieldList.ToArray()
             Me.Rows = rows.ToArray()
         End Sub
 

@@ -24,11 +24,11 @@ Namespace DevExpress.Web.ASPxPopupControl
         Implements IPostBackDataHandler
 
         Private _content As ContentControlCollection
-        Private ReadOnly _backgroundImage As New BackgroundImage()
+        Private _backgroundImage As BackgroundImage
         Private ReadOnly _border As New Border()
         Private ReadOnly _borderBottom As New Border()
-        Private ReadOnly _headerStyle As New Style()
-        Private ReadOnly _contentStyle As New Style()
+        Private ReadOnly _headerStyle As New TableItemStyle()
+        Private ReadOnly _contentStyle As New TableItemStyle()
 
         Public Sub New()
             MyBase.New(HtmlTextWriterTag.Div)
@@ -45,6 +45,7 @@ Namespace DevExpress.Web.ASPxPopupControl
         <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property BackgroundImage As BackgroundImage
             Get
+                If _backgroundImage Is Nothing Then _backgroundImage = New BackgroundImage(ViewState)
                 Return _backgroundImage
             End Get
         End Property
@@ -64,14 +65,14 @@ Namespace DevExpress.Web.ASPxPopupControl
         End Property
 
         <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property HeaderStyle As Style
+        Public ReadOnly Property HeaderStyle As TableItemStyle
             Get
                 Return _headerStyle
             End Get
         End Property
 
         <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property ContentStyle As Style
+        Public ReadOnly Property ContentStyle As TableItemStyle
             Get
                 Return _contentStyle
             End Get
@@ -190,7 +191,7 @@ Namespace DevExpress.Web.ASPxPopupControl
             If st.BorderStyle = BorderStyle.NotSet AndAlso st.BorderWidth.IsEmpty Then st.BorderStyle = BorderStyle.Solid : st.BorderWidth = Unit.Pixel(1)
             If st.BackColor.IsEmpty Then st.BackColor = System.Drawing.Color.White
             st.AddAttributesToRender(writer, Me)
-            _backgroundImage.AddTo(writer, Me)
+            BackgroundImage.AddTo(writer, Me)
             If Positioned Then
                 writer.AddStyleAttribute(HtmlTextWriterStyle.Position, "absolute")
                 writer.AddStyleAttribute(HtmlTextWriterStyle.Left, Left & "px")

@@ -43,10 +43,11 @@ Namespace DevExpress.Web.ASPxRoundPanel
             End Get
         End Property
 
-        Private ReadOnly _backgroundImage As New BackgroundImage()
+        Private _backgroundImage As BackgroundImage
         <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property BackgroundImage As BackgroundImage
             Get
+                If _backgroundImage Is Nothing Then _backgroundImage = New BackgroundImage(ViewState)
                 Return _backgroundImage
             End Get
         End Property
@@ -56,7 +57,7 @@ Namespace DevExpress.Web.ASPxRoundPanel
 
         Protected Overrides Sub AddAttributesToRender(writer As HtmlTextWriter)
             MyBase.AddAttributesToRender(writer)
-            _backgroundImage.AddTo(writer, Me)
+            BackgroundImage.AddTo(writer, Me)
         End Sub
 
         Protected Sub RenderPanelChildren(writer As HtmlTextWriter)

@@ -122,9 +122,10 @@ Public Class Engine
             Return 0
         End If
         Dim errors = 0
+        Dim vars As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         For Each stmt In TSql.SplitStatements(toks)
             Try
-                RunStatement(stmt)
+                RunStatement(stmt, vars)
             Catch ex As Exception
                 errors += 1
                 Console.WriteLine("SqlServer stand-in: schema/seed statement failed: " & ex.Message & vbLf & "  " & TSql.Emit(stmt))
@@ -186,8 +187,19 @@ Public Class Engine
             results.Add(New StmtResult)
             Return
         End If
-        ExecuteStatements(toks, params, results)
+        ExecuteStatements(toks, If(params, New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)), results)
     End Sub
+
+    Private Shared Function SplitTop(toks As List(Of Tok)) As List(Of List(Of Tok))
+        Dim parts As New List(Of List(Of Tok)) From {New List(Of Tok)}
+        Dim d = 0
+        For Each t In toks
+            If t.IsOp("(") Then d += 1
+            If t.IsOp(")") Then d -= 1
+            If d = 0 AndAlso t.IsOp(",") Then parts.Add(New List(Of Tok)) Else parts(parts.Count - 1).Add(t)
+        Next
+        Return parts
+    End Function
 
     Private Sub ExecuteStatements(toks As List(Of Tok), params As IDictionary(Of String, Object), results As List(Of StmtResult))
         For Each stmt In TSql.SplitStatements(toks)
@@ -227,8 +239,26 @@ Public Class Engine
     Private Function RunStatement(stmt As List(Of Tok), Optional params As IDictionary(Of String, Object) = Nothing) As StmtResult
         Dim first = stmt(0)
         ' statements the stand-in answers itself
+        If first.IsWord("DECLARE") OrElse (first.IsWord("SET") AndAlso stmt.Count > 2 AndAlso stmt(1).Kind = TK.Param) Then
+            ' local variables: DECLARE @a type [= expr], ... / SET @a = expr
+            For Each part In SplitTop(stmt.Skip(1).ToList())
+                If part.Count = 0 OrElse part(0).Kind <> TK.Param Then Continue For
+                Dim eq = part.FindIndex(Function(t) t.IsOp("="))
+                Dim value As Object = DBNull.Value
+                If eq > 0 Then
+                    Dim expr = part.Skip(eq + 1).ToList()
+                    expr.Insert(0, New Tok(TK.Ident, "SELECT"))
+                    Ctx.Params = params
+                    value = Scalar(TSql.Rewrite(expr, Ctx).Sql)
+                    If value Is Nothing Then value = DBNull.Value
+                ElseIf first.IsWord("SET") Then
+                    Continue For
+                End If
+                params(part(0).Text) = value
+            Next
+            Return Nothing
+        End If
         If first.IsWord("SET") Then
-            If stmt.Count >= 2 AndAlso stmt(1).Kind = TK.Param Then Throw New TSqlError(50000, "Variables are not supported by the SQL Server stand-in.")
             If stmt.Count >= 4 AndAlso stmt(1).IsWord("IDENTITY_INSERT") AndAlso stmt(stmt.Count - 1).IsWord("OFF") Then
                 ResyncIdentities(stmt(stmt.Count - 2).Text)
             End If
@@ -261,7 +291,7 @@ Public Class Engine
             ExecuteProc(name, args, results)
             Return If(results.Count > 0, results(results.Count - 1), Nothing)
         End If
-        If first.IsWord("DECLARE", "IF", "WHILE", "RETURN", "BEGIN") AndAlso Not (stmt.Count > 1 AndAlso stmt(1).IsWord("TRAN", "TRANSACTION")) Then
+        If first.IsWord("IF", "WHILE", "RETURN", "BEGIN") AndAlso Not (stmt.Count > 1 AndAlso stmt(1).IsWord("TRAN", "TRANSACTION")) Then
             Throw New TSqlError(50000, "'" & first.Text & "' is not supported by the SQL Server stand-in.")
         End If
         If first.IsWord("DROP") AndAlso stmt.Count > 2 AndAlso stmt(1).IsWord("PROC", "PROCEDURE") Then
@@ -271,7 +301,7 @@ Public Class Engine
 
         Ctx.Params = params
         Dim rw = TSql.Rewrite(stmt, Ctx)
-        If Log Then Console.WriteLine("SQL> " & rw.Sql)
+        If Log Then Console.WriteLine("SQL> " & If(rw.Sql.Length > 600, rw.Sql.Substring(0, 600) & "...", rw.Sql))
         Dim res As New StmtResult
         Select Case rw.Verb
             Case "SELECT" : res.CurCmd = &HC1
@@ -304,7 +334,7 @@ Public Class Engine
                 End Using
             End Using
         Catch ex As PostgresException
-            If Log Then Console.WriteLine("ERR> " & ex.MessageText)
+            Console.WriteLine("SqlServer stand-in: PostgreSQL said """ & ex.MessageText & """ to: " & If(rw.Sql.Length > 600, rw.Sql.Substring(0, 600) & "...", rw.Sql))
             Throw Translate(ex, rw.Sql, stmt)
         End Try
         If res.Count >= 0 Then Ctx.LastRowCount = res.Count
@@ -344,8 +374,8 @@ Public Class Engine
             Case "22001" : Return New TSqlError(8152, "String or binary data would be truncated.")
             Case "22012" : Return New TSqlError(8134, "Divide by zero error encountered.")
             Case "42P07" : Return New TSqlError(2714, "There is already an object named '" & q() & "' in the database.")
-            Case "42601" : Return New TSqlError(102, "Incorrect syntax: " & m & " [" & sql & "]")
+            Case "42601" : Return New TSqlError(102, "Incorrect syntax: " & m)
         End Select
-        Return New TSqlError(50000, m & " [" & sql & "]")
+        Return New TSqlError(50000, m)
     End Function
 End Class

@@ -379,6 +379,8 @@ Public Module TSql
             toks.Insert(1, New Tok(TK.Ident, "FROM"))
         End If
         res.Sql = Emit(Xform(toks, 0, toks.Count - 1, ctx))
+        ' TRUNCATE restarts the identity as SQL Server's does
+        If stmt(0).IsWord("TRUNCATE") Then res.Sql &= " RESTART IDENTITY"
         Return res
     End Function
 
@@ -436,6 +438,7 @@ Public Module TSql
                         o.Add(t) : i += 1 : Continue While
                     End If
                     Dim w = t.Text.ToUpperInvariant()
+                    If w = "TOP" Then isCall = False
                     If isCall Then
                         Dim e = Match(toks, i + 1)
                         Dim args = SplitArgs(toks, i + 2, e - 1)
@@ -498,6 +501,10 @@ Public Module TSql
                             End If
                             If i <= [to] AndAlso toks(i).IsWord("PERCENT") Then i += 1
                             Continue While
+                        Case "INTO"
+                            ' SELECT ... INTO #temp makes a temporary table
+                            o.Add(t)
+                            If nxt IsNot Nothing AndAlso nxt.Text.StartsWith("#") AndAlso toks(from).IsWord("SELECT") Then o.Add(R("TEMP"))
                         Case "UNION", "EXCEPT", "INTERSECT"
                             If limit IsNot Nothing Then o.Add(R("LIMIT " & limit)) : limit = Nothing
                             o.Add(t)
@@ -538,7 +545,7 @@ Public Module TSql
     End Function
 
     Private Function KnownWord(t As Tok) As Boolean
-        Return t.IsWord("TOP", "UNION", "EXCEPT", "INTERSECT", "COLLATE", "WITH", "NOLOCK", "TRAN", "TRANSACTION")
+        Return t.IsWord("TOP", "INTO", "UNION", "EXCEPT", "INTERSECT", "COLLATE", "WITH", "NOLOCK", "TRAN", "TRANSACTION")
     End Function
 
     ''' <summary>CONVERT/CAST of expr to the type tn (PostgreSQL type pg).</summary>
@@ -796,8 +803,15 @@ Public Module TSql
         For k = 0 To stmt.Count - 1
             If IsPlainName(stmt, k) AndAlso String.Equals(stmt(k).Text, pgName, StringComparison.OrdinalIgnoreCase) Then Return stmt(k).Text
         Next
-        Return ""
+        ' an expression without a name has none in SQL Server either
+        If pgName = "?column?" OrElse pgName.StartsWith("tsql_") OrElse Unnamed.Contains(pgName) Then Return ""
+        For k = 0 To stmt.Count - 2
+            If stmt(k).Kind = TK.Ident AndAlso stmt(k + 1).IsOp("(") AndAlso String.Equals(stmt(k).Text, pgName, StringComparison.OrdinalIgnoreCase) Then Return ""
+        Next
+        Return pgName
     End Function
+
+    Private ReadOnly Unnamed As New HashSet(Of String) From {"trunc", "coalesce", "count", "case", "int4", "int8", "numeric", "text", "bool", "timestamp", "gen_random_uuid", "scope_identity", "getdate"}
 
     Private Function IsPlainName(stmt As List(Of Tok), k As Integer) As Boolean
         If stmt(k).Kind <> TK.Ident Then Return False

@@ -255,7 +255,7 @@ Public Class TdsSession
 
     Private Shared Function AsError(ex As Exception, sql As String) As TSqlError
         If TypeOf ex Is TSqlError Then
-            If Engine.Log Then Console.WriteLine("ERR> " & ex.Message)
+            Console.WriteLine("SqlServer stand-in: error " & DirectCast(ex, TSqlError).Number & ": " & ex.Message)
             Return DirectCast(ex, TSqlError)
         End If
         Console.WriteLine("SqlServer stand-in: " & ex.GetType().Name & ": " & ex.Message & " [" & sql & "]")
@@ -375,7 +375,9 @@ Public Class TdsSession
                 w.U8(8) : w.I32(days) : w.U32(CUInt(ticks))
             Case Col.Dec
                 Dim d = Decimal.Round(Convert.ToDecimal(v), scale)
-                Dim m = BigInteger.Abs(New BigInteger(d * CDec(Math.Pow(10, scale))))
+                Dim bits = Decimal.GetBits(d)
+                Dim m = New BigInteger(CUInt(bits(2))) * BigInteger.Pow(2, 64) + New BigInteger(CUInt(bits(1))) * BigInteger.Pow(2, 32) + New BigInteger(CUInt(bits(0)))
+                m *= BigInteger.Pow(10, scale - ((bits(3) >> 16) And &HFF))
                 Dim b = m.ToByteArray()
                 w.U8(17) : w.U8(If(d < 0, 0, 1))
                 For i = 0 To 15 : w.U8(If(i < b.Length, b(i), 0)) : Next

@@ -71,7 +71,7 @@ Public Class DailyInOut
         Me.dfDate.DataBindings.Add("Text", aInfo, "Date")
         Me.dfWorkIn.DataBindings.Add("Text", aInfo, "WorkIn")
         Me.dfWorkOut.DataBindings.Add("Text", aInfo, "WorkOut")
-        Me.dfRemark.DataBindings.Add("Text", aInfo, "Remark")
+        Me.dfRemark.DataBindings.Add("Text", aInfo, "Remarks")
         Me.lblDept.DataBindings.Add("Text", aInfo, "DepartmentCode")
 
         ' Same company lookup as the DataSet overload. Keep the two in step.

@@ -141,7 +141,7 @@ Partial Public Class MonthlyTimeAttendanceReport
         dfTimeOut.DataBindings.Add("Text", aInfo, "TimeOut")
         dfOT.DataBindings.Add("Text", aInfo, "OTHour")
         dfTotal.DataBindings.Add("Text", aInfo, "TotalHour")
-        dfShort.DataBindings.Add("Text", aInfo, "ShortHour")
+        dfShort.DataBindings.Add("Text", aInfo, "ShortHrs")
         dfReason.DataBindings.Add("Text", aInfo, "ManualReason")
         dfRemark.DataBindings.Add("Text", aInfo, "ManualRemark")
 

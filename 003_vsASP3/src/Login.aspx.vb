@@ -171,7 +171,7 @@ SkipIt:
                             End If
 
                             Dim au As New Utility
-                            au.AuditTrial(Request.UserHostName.ToString(), Session("Username").ToString, "System Login", "Login", lblMsg.Text)
+                            au.AuditTrial(Request.UserHostName.ToString(), txtUserName.Text, "System Login", "Login", lblMsg.Text)
                             au = Nothing
                             Session("NoOfTryLogin") = 0
                         End If

@@ -1320,7 +1320,7 @@ Partial Public Class Report
 
                         Case 23
                             If Not (Session("JOAttReport") Is Nothing) Then
-                                Dim dsrpt As DataSet
+                                Dim dsrpt As Object
                                 dsrpt = Session("JOAttReport")
                                 Dim rpt As New CheckList(dsrpt, Session("rDateFrom"), Session("rDateTo"), Session("rCardFrom"), Session("rCardTo"), Session("DL").ToString)
                                 ReportViewer1.Report = rpt
@@ -1714,6 +1714,8 @@ Partial Public Class Report
                 nRow("Shift") = aShift
                 nRow("SystemIn") = aSYIn
                 nRow("SystemOut") = aSYOut
+                nRow("DefinedTimeIn") = aSYIn
+                nRow("DefinedTimeOut") = aSYOut
 
                 nRow("TimeIn") = dsrpt.Tables(0).Rows(i)("TimeIn").ToString
                 nRow("TimeOut") = dsrpt.Tables(0).Rows(i)("TimeOut").ToString
@@ -1731,6 +1733,7 @@ Partial Public Class Report
 
                 ' TotalMin holds hh:mm text, not a number. For example, 465 minutes becomes 07:45.
                 nRow("TotalMin") = ConvertMinToHour(Val(dsrpt.Tables(0).Rows(i)("TotalMin").ToString))
+                nRow("TotalHour") = nRow("TotalMin")
                 nRow("CardNo") = dsrpt.Tables(0).Rows(i)("CardNo").ToString
 
                 dtResult.Rows.Add(nRow)

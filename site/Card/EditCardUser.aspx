@@ -41,8 +41,8 @@
 <td><asp:Label ID="lblTel" runat="server" Text="Tel No :" /></td><td><asp:TextBox ID="txtTel" runat="server" /></td></tr>
 <tr><td><asp:Label ID="lblHp" runat="server" Text="HP No :" /></td><td><asp:TextBox ID="txtHp" runat="server" /></td>
 <td><asp:Label ID="lblEmail" runat="server" Text="Email :" /></td><td><asp:TextBox ID="txtEmail" runat="server" /></td></tr>
-<tr><td><asp:Label ID="lblAddress" runat="server" Text="Address :" /></td><td><asp:TextBox ID="txtAddress" runat="server" TextMode="MultiLine" /></td>
-<td><asp:Label ID="Label14" runat="server" Text="Remark :" /></td><td><asp:TextBox ID="TxtRemark" runat="server" TextMode="MultiLine" /></td></tr>
+<tr><td><asp:Label ID="lblAddress" runat="server" Text="Address :" /></td><td><asp:TextBox ID="txtAddress" runat="server" /></td>
+<td><asp:Label ID="Label14" runat="server" Text="Remark :" /></td><td><asp:TextBox ID="TxtRemark" runat="server" /></td></tr>
 </table>
 </dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
 <dxrp:ASPxRoundPanel ID="ASPxRoundPanel2" runat="server" HeaderText="Work Time Mode" Width="100%"><PanelCollection><dxrp:PanelContent runat="server">

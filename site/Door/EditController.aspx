@@ -6,7 +6,7 @@
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceMain" runat="server">
 <dxrp:ASPxRoundPanel ID="ASPxRoundPanelBody" runat="server" Width="100%" HeaderText="Door Controller"><PanelCollection><dxrp:PanelContent runat="server">
   <asp:Label ID="lblNote" runat="server" Text="" ForeColor="Red" /><br />
-  <asp:Image ID="Image1" runat="server" ImageUrl="~/webimage/door.png" AlternateText="" /> <asp:Label ID="lblip" runat="server" Text="" />
+  <asp:Image ID="Image1" runat="server" AlternateText="" /> <asp:Label ID="lblip" runat="server" Text="" />
 <dxtc:ASPxPageControl ID="ASPxPageControl1" runat="server" ActiveTabIndex="0" Width="100%"><TabPages>
   <dxtc:TabPage Text="General"><ContentCollection><dx:ContentControl runat="server">
   <asp:Panel ID="Panel1" runat="server">

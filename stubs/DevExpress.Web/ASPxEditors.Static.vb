@@ -217,12 +217,20 @@ Namespace DevExpress.Web.ASPxEditors
 
         Protected Overrides Sub AddAttributesToRender(writer As HtmlTextWriter)
             MyBase.AddAttributesToRender(writer)
-            Dim posts As Boolean = AutoPostBack OrElse UseSubmitBehavior
-            writer.AddAttribute(HtmlTextWriterAttribute.Type, If(posts, "submit", "button"))
+            ' AutoPostBack gives the client Click handler's default e.processOnServer: a submit
+            ' input when the click goes to the server, else a plain button that posts back only
+            ' when the handler sets e.processOnServer = true.
+            writer.AddAttribute(HtmlTextWriterAttribute.Type, If(AutoPostBack, "submit", "button"))
             writer.AddAttribute(HtmlTextWriterAttribute.Name, UniqueID)
             writer.AddAttribute(HtmlTextWriterAttribute.Value, Text)
-            Dim clientCall As String = ClientEventCall("Click", posts)
-            If clientCall <> "" Then writer.AddAttribute(HtmlTextWriterAttribute.Onclick, "return " & clientCall & ";")
+            Dim clientCall As String = ClientEventCall("Click", AutoPostBack)
+            If clientCall <> "" Then
+                If AutoPostBack Then
+                    writer.AddAttribute(HtmlTextWriterAttribute.Onclick, "return " & clientCall & ";")
+                Else
+                    writer.AddAttribute(HtmlTextWriterAttribute.Onclick, "if(" & clientCall & ")__doPostBack(" & JsString(UniqueID) & ",'');return false;")
+                End If
+            End If
         End Sub
 
         Public Sub RaisePostBackEvent(eventArgument As String) Implements IPostBackEventHandler.RaisePostBackEvent

@@ -860,7 +860,28 @@ Namespace DevExpress.Web.ASPxGridView
                 "o.UnselectAllRowsOnPage=function(){o.f('SEL').value='';};" &
                 "o.GotoPage=function(p){__doPostBack(o.uid,'#PAGE:'+p);};" &
                 "o.GetVisibleRowsOnPage=function(){return o.GetMainElement().querySelectorAll('tr[data-vi]').length;};" &
+                "o.rv=" & PageRowValuesScript() & ";" &
+                "o.GetRowValues=function(i,f,cb){var r=o.rv[i]||{};var n=String(f).split(';');var v=n.length==1?r[n[0].toLowerCase()]:n.map(function(x){return r[x.toLowerCase()];});if(cb)setTimeout(function(){cb(v);},0);};" &
                 "return o;})(" & MyBase.ClientObjectScript() & ")"
+        End Function
+
+        ''' <summary>The field values of the rows on the current page, for the client GetRowValues(index, fields, callback).</summary>
+        Private Function PageRowValuesScript() As String
+            Dim n As Integer = VisibleRowCount
+            Dim ps As Integer = PageSizeOrAll
+            Dim first As Integer = If(ps > 0, Math.Max(Math.Min(PageIndex, PageCount - 1), 0) * ps, 0)
+            Dim last As Integer = If(ps > 0, Math.Min(first + ps, n), n) - 1
+            Dim sb As New Text.StringBuilder("{")
+            For i As Integer = first To last
+                sb.Append(i).Append(":{")
+                For Each f As String In Fields
+                    Dim v As Object = ValueAt(i, f)
+                    If TypeOf v Is Byte() Then Continue For
+                    sb.Append(JsString(f.ToLowerInvariant())).Append(":").Append(JsValue(v)).Append(",")
+                Next
+                sb.Append("},")
+            Next
+            Return sb.Append("}").ToString()
         End Function
     End Class
 End Namespace

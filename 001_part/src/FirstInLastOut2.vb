@@ -1,0 +1,24 @@
+Imports DevExpress.XtraReports.UI
+
+''' <summary>
+''' Report 244 of Report.aspx: each card's days with first in, lunch out/in, last out, hours,
+''' overtime, leave flags and every scan of the day (Scan1-Scan6), from the rows of
+''' sp_rpt_daily_combine_detail_status / sp_mix_rpt_daily_combine_detail_status. It is the
+''' monthly attendance layout with scans (MonthlyTimeAttendanceReport2) over the procedure's
+''' DataSet.
+''' </summary>
+Public Class FirstInLastOut2
+    Inherits MonthlyTimeAttendanceReport2
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    ''' <summary>
+    ''' datefrom and dateto come as dd/MM/yyyy text in the current culture, as Report.aspx formats
+    ''' them.
+    ''' </summary>
+    Public Sub New(ByVal aInfo As DataSet, ByVal datefrom As String, ByVal dateto As String, ByVal cardfrom As String, ByVal cardto As String, ByVal aLang As String)
+        MyBase.New(aInfo.Tables(0), DateTime.ParseExact(datefrom, "dd/MM/yyyy", Globalization.CultureInfo.CurrentCulture), DateTime.ParseExact(dateto, "dd/MM/yyyy", Globalization.CultureInfo.CurrentCulture), cardfrom, cardto, aLang)
+    End Sub
+End Class

@@ -18,7 +18,7 @@
 -- statements need (tblIOOutputGroup; VisitorDetailsTmp = VisitorDetails;
 -- tblTempCardHistory and tblTempCard, joined by UNION ALL SELECT *).
 --
--- The stored procedures of the report pages are not in this file.
+-- The stored procedures of the report pages are at the end of this file.
 -- Tables of the separate FVMS database (vis_*) are not part of this schema.
 -- =============================================================================
 
@@ -1039,7 +1039,7 @@ CREATE TABLE [dbo].[GTRoute] (
     [CardNo3] varchar(20) NULL,
     [SchID] int NULL,
     [GracePeriod] int NULL,
-    [Status] bit NULL,
+    [Status] bit NOT NULL DEFAULT 0,
     [CP1] nvarchar(50) NULL,
     [CP2] nvarchar(50) NULL,
     [CP3] nvarchar(50) NULL,
@@ -1116,7 +1116,9 @@ CREATE TABLE [dbo].[GTRouteProcess] (
     [EndTime] nvarchar(30) NULL,
     [RealEndTime] nvarchar(30) NULL,
     [AllowedTravelTime] varchar(10) NULL,
-    [Status] nvarchar(50) NULL
+    [Status] nvarchar(50) NULL,
+    [CardNo] varchar(20) NULL,
+    [Name] nvarchar(100) NULL
 )
 GO
 
@@ -1149,4 +1151,454 @@ CREATE TABLE [dbo].[GTAlarmTransaction] (
     [AknowledgeBy] nvarchar(50) NULL,
     [AknowledgeDate] datetime NULL
 )
+GO
+
+-- ------------------------------------------------------ report procedures ---
+-- Time attendance procedures of Report/Report.aspx. sp_ta_attendance works out each card's days
+-- from the transactions (in: C0/CO, out: CI/C1), the manual entries (ManualEntrytbl, counted as
+-- either direction), the work time of the card (Systemtbl by weekday, or the duty roster
+-- DutySchedule/DutyWorkTime when CardDB_13 is 'DUTY') and the holidays; the sp_rpt_daily_* procedures
+-- (in/out by direction) and the sp_mix_rpt_* procedures (first scan in, last scan out, any direction)
+-- return the rows of one report. Parameters: @date_from/@date_to (days), @card_from/@card_to
+-- (card numbers, compared zero-padded to 10 digits; empty: all), @door (door names separated by
+-- commas; empty: all), @department (DepartmenID; empty: all).
+CREATE PROCEDURE [dbo].[sp_ta_attendance]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = '',
+    @mix int = 0,
+    @report varchar(30) = 'detail'
+AS
+DECLARE @d1 varchar(10) = CONVERT(varchar(10), @date_from, 111)
+DECLARE @d2 varchar(10) = CONVERT(varchar(10), @date_to, 111)
+DECLARE @cf varchar(10) = RIGHT('0000000000' + ISNULL(NULLIF(CONVERT(varchar(20), @card_from), ''), '0'), 10)
+DECLARE @ct varchar(10) = RIGHT('0000000000' + ISNULL(NULLIF(CONVERT(varchar(20), @card_to), ''), '9999999999'), 10)
+DECLARE @dr varchar(2002) = ',' + ISNULL(@door, '') + ','
+DECLARE @dp varchar(20) = ISNULL(@department, '')
+
+CREATE TABLE #cal (d datetime)
+INSERT INTO #cal (d)
+SELECT DATEADD(day, a.n + b.n * 10 + c.n * 100, @date_from)
+FROM (SELECT 0 AS n UNION ALL SELECT 1 UNION ALL SELECT 2 UNION ALL SELECT 3 UNION ALL SELECT 4 UNION ALL SELECT 5 UNION ALL SELECT 6 UNION ALL SELECT 7 UNION ALL SELECT 8 UNION ALL SELECT 9) a
+CROSS JOIN (SELECT 0 AS n UNION ALL SELECT 1 UNION ALL SELECT 2 UNION ALL SELECT 3 UNION ALL SELECT 4 UNION ALL SELECT 5 UNION ALL SELECT 6 UNION ALL SELECT 7 UNION ALL SELECT 8 UNION ALL SELECT 9) b
+CROSS JOIN (SELECT 0 AS n UNION ALL SELECT 1 UNION ALL SELECT 2 UNION ALL SELECT 3 UNION ALL SELECT 4 UNION ALL SELECT 5 UNION ALL SELECT 6 UNION ALL SELECT 7 UNION ALL SELECT 8 UNION ALL SELECT 9) c
+WHERE a.n + b.n * 10 + c.n * 100 <= DATEDIFF(day, @date_from, @date_to)
+
+CREATE TABLE #day (
+    CardNo varchar(20), Name nvarchar(100), Region nvarchar(50), CompanyName nvarchar(100), DepartmentDesc nvarchar(255),
+    TrDate varchar(10), TrDate2 varchar(10), TrDay varchar(10), IsWorkDay int, IsHoliday int,
+    DefinedTimeIn varchar(5), DefinedTimeOut varchar(5), DefLunchOut varchar(5), DefLunchIn varchar(5),
+    DefBreakOut varchar(5), DefBreakIn varchar(5), GraceIn int, GraceOut int, MinOT int,
+    DefInMin int, DefOutMin int, DefLOMin int, DefLIMin int, DefBOMin int, DefBIMin int,
+    TimeIn varchar(8), TimeOut varchar(8), InMin int, OutMin int, ScanCount int,
+    TrController nvarchar(50), Door nvarchar(50), LunchOut varchar(8), LunchIn varchar(8), BreakOut varchar(8), BreakIn varchar(8),
+    Scan1 varchar(8), Scan2 varchar(8), Scan3 varchar(8), Scan4 varchar(8), Scan5 varchar(8), Scan6 varchar(8),
+    AL int, ML int, UL int, NPH int, ManualRemark nvarchar(255),
+    TotalMin int, OTMin int, LateMin int, EarlyMin int, LunchMin int, OTIn varchar(8),
+    Status varchar(30), StatusCode varchar(30), LunchStatus varchar(10))
+INSERT INTO #day (CardNo, Name, Region, CompanyName, DepartmentDesc, TrDate, TrDate2, TrDay, IsWorkDay, IsHoliday,
+    DefinedTimeIn, DefinedTimeOut, DefLunchOut, DefLunchIn, DefBreakOut, DefBreakIn, GraceIn, GraceOut, MinOT)
+SELECT c.CardNo, c.Name, c.Region, c.CardDB_09, dp.DepartmentDescription,
+    CONVERT(varchar(10), k.d, 23), CONVERT(varchar(10), k.d, 111), DATENAME(dw, k.d),
+    CASE WHEN c.CardDB_13 = 'DUTY' THEN CASE WHEN ds.WorkDay = 1 THEN 1 ELSE 0 END ELSE CASE DATEPART(dw, k.d) WHEN 1 THEN CASE WHEN s.Workday_Sun = 1 THEN 1 ELSE 0 END WHEN 2 THEN CASE WHEN s.Workday_Mon = 1 THEN 1 ELSE 0 END WHEN 3 THEN CASE WHEN s.Workday_Tue = 1 THEN 1 ELSE 0 END WHEN 4 THEN CASE WHEN s.Workday_Wed = 1 THEN 1 ELSE 0 END WHEN 5 THEN CASE WHEN s.Workday_Thr = 1 THEN 1 ELSE 0 END WHEN 6 THEN CASE WHEN s.Workday_Fri = 1 THEN 1 ELSE 0 END WHEN 7 THEN CASE WHEN s.Workday_Sat = 1 THEN 1 ELSE 0 END END END,
+    CASE WHEN EXISTS (SELECT * FROM Holiday h WHERE h.DD = CONVERT(varchar(2), DAY(k.d)) AND h.MM = CONVERT(varchar(2), MONTH(k.d))) THEN 1 ELSE 0 END,
+    CASE WHEN c.CardDB_13 = 'DUTY' THEN w.TimeIn ELSE CASE DATEPART(dw, k.d) WHEN 1 THEN s.TimeIn_Sun WHEN 2 THEN s.TimeIn_Mon WHEN 3 THEN s.TimeIn_Tue WHEN 4 THEN s.TimeIn_Wed WHEN 5 THEN s.TimeIn_Thr WHEN 6 THEN s.TimeIn_Fri WHEN 7 THEN s.TimeIn_Sat END END,
+    CASE WHEN c.CardDB_13 = 'DUTY' THEN w.TimeOut ELSE CASE DATEPART(dw, k.d) WHEN 1 THEN s.TimeOut_Sun WHEN 2 THEN s.TimeOut_Mon WHEN 3 THEN s.TimeOut_Tue WHEN 4 THEN s.TimeOut_Wed WHEN 5 THEN s.TimeOut_Thr WHEN 6 THEN s.TimeOut_Fri WHEN 7 THEN s.TimeOut_Sat END END,
+    CASE WHEN c.CardDB_13 = 'DUTY' THEN w.LunchOut ELSE CASE DATEPART(dw, k.d) WHEN 1 THEN s.LunchOut_Sun WHEN 2 THEN s.LunchOut_Mon WHEN 3 THEN s.LunchOut_Tue WHEN 4 THEN s.LunchOut_Wed WHEN 5 THEN s.LunchOut_Thr WHEN 6 THEN s.LunchOut_Fri WHEN 7 THEN s.LunchOut_Sat END END,
+    CASE WHEN c.CardDB_13 = 'DUTY' THEN w.LunchIn ELSE CASE DATEPART(dw, k.d) WHEN 1 THEN s.LunchIn_Sun WHEN 2 THEN s.LunchIn_Mon WHEN 3 THEN s.LunchIn_Tue WHEN 4 THEN s.LunchIn_Wed WHEN 5 THEN s.LunchIn_Thr WHEN 6 THEN s.LunchIn_Fri WHEN 7 THEN s.LunchIn_Sat END END,
+    CASE WHEN c.CardDB_13 = 'DUTY' THEN w.BreakOut ELSE CASE DATEPART(dw, k.d) WHEN 1 THEN s.BreakOut_Sun WHEN 2 THEN s.BreakOut_Mon WHEN 3 THEN s.BreakOut_Tue WHEN 4 THEN s.BreakOut_Wed WHEN 5 THEN s.BreakOut_Thr WHEN 6 THEN s.BreakOut_Fri WHEN 7 THEN s.BreakOut_Sat END END,
+    CASE WHEN c.CardDB_13 = 'DUTY' THEN w.BreakIn ELSE CASE DATEPART(dw, k.d) WHEN 1 THEN s.BreakIn_Sun WHEN 2 THEN s.BreakIn_Mon WHEN 3 THEN s.BreakIn_Tue WHEN 4 THEN s.BreakIn_Wed WHEN 5 THEN s.BreakIn_Thr WHEN 6 THEN s.BreakIn_Fri WHEN 7 THEN s.BreakIn_Sat END END,
+    CASE WHEN c.CardDB_13 = 'DUTY' THEN w.GracePeriod_In ELSE s.GracePeriod_In END,
+    CASE WHEN c.CardDB_13 = 'DUTY' THEN w.GracePeriod_Out ELSE s.GracePeriod_Out END,
+    CASE WHEN c.CardDB_13 = 'DUTY' THEN w.MinOT ELSE s.MinOT END
+FROM CardDB c
+LEFT JOIN Departmenttbl dp ON c.DepartmentID_ = dp.DepartmenID
+CROSS JOIN #cal k
+LEFT JOIN Systemtbl s ON s.SystemID = ISNULL(c.EmployeeSystemID, 1)
+LEFT JOIN DutySchedule ds ON c.CardDB_13 = 'DUTY' AND ds.DutyID = c.EmployeeSystemID AND ds.aYear = CONVERT(varchar(4), YEAR(k.d))
+    AND ds.aMonth = RIGHT('0' + CONVERT(varchar(2), MONTH(k.d)), 2) AND ds.aDay = CONVERT(varchar(2), DAY(k.d))
+LEFT JOIN DutyWorkTime w ON w.WorkTimeID = ds.DutyWorkTime
+WHERE RIGHT('0000000000' + c.CardNo, 10) >= @cf AND RIGHT('0000000000' + c.CardNo, 10) <= @ct
+    AND (@dp = '' OR CONVERT(varchar(20), c.DepartmentID_) = @dp)
+
+CREATE TABLE #scan (CardNo varchar(20), TrDate varchar(10), TrTime varchar(8), TrMin int, Dir varchar(1), TrController nvarchar(50))
+INSERT INTO #scan (CardNo, TrDate, TrTime, TrMin, Dir, TrController)
+SELECT t.CardNo, t.TrDate, t.TrTime, (CAST(LEFT(NULLIF(t.TrTime, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(t.TrTime, ''), 4, 2) AS int)), CASE WHEN t.TrCode IN ('C0', 'CO') THEN 'I' ELSE 'O' END, t.TrController
+FROM tblTransaction t
+WHERE t.TrCode IN ('C0', 'CO', 'CI', 'C1') AND t.TrDate >= @d1 AND t.TrDate <= @d2
+    AND (@dr = ',,' OR CHARINDEX(',' + t.TrController + ',', @dr) > 0)
+    AND t.CardNo IN (SELECT CardNo FROM #day)
+INSERT INTO #scan (CardNo, TrDate, TrTime, TrMin, Dir, TrController)
+SELECT m.CardNo, m.TrDate, m.TrTime, (CAST(LEFT(NULLIF(m.TrTime, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(m.TrTime, ''), 4, 2) AS int)),
+    CASE WHEN m.TrCode IN ('C0', 'CO') THEN 'I' WHEN m.TrCode IN ('CI', 'C1') THEN 'O' ELSE 'B' END, 'Manual Entry'
+FROM ManualEntrytbl m
+WHERE m.TrDate >= @d1 AND m.TrDate <= @d2 AND m.TrTime <> '' AND m.CardNo IN (SELECT CardNo FROM #day)
+
+UPDATE #day SET
+    DefInMin = (CAST(LEFT(NULLIF(DefinedTimeIn, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(DefinedTimeIn, ''), 4, 2) AS int)), DefOutMin = (CAST(LEFT(NULLIF(DefinedTimeOut, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(DefinedTimeOut, ''), 4, 2) AS int)),
+    DefLOMin = (CAST(LEFT(NULLIF(DefLunchOut, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(DefLunchOut, ''), 4, 2) AS int)), DefLIMin = (CAST(LEFT(NULLIF(DefLunchIn, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(DefLunchIn, ''), 4, 2) AS int)),
+    DefBOMin = (CAST(LEFT(NULLIF(DefBreakOut, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(DefBreakOut, ''), 4, 2) AS int)), DefBIMin = (CAST(LEFT(NULLIF(DefBreakIn, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(DefBreakIn, ''), 4, 2) AS int)),
+    TimeIn = (SELECT MIN(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND (@mix = 1 OR s.Dir <> 'O')),
+    TimeOut = (SELECT MAX(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND (@mix = 1 OR s.Dir <> 'I')),
+    ScanCount = (SELECT COUNT(*) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2),
+    Scan1 = (SELECT MIN(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2),
+    AL = (SELECT COUNT(*) FROM ManualEntrytbl m WHERE m.CardNo = #day.CardNo AND m.TrDate = #day.TrDate2 AND m.Reason = 3),
+    ML = (SELECT COUNT(*) FROM ManualEntrytbl m WHERE m.CardNo = #day.CardNo AND m.TrDate = #day.TrDate2 AND m.Reason = 2),
+    UL = (SELECT COUNT(*) FROM ManualEntrytbl m WHERE m.CardNo = #day.CardNo AND m.TrDate = #day.TrDate2 AND m.Reason = 4),
+    NPH = (SELECT COUNT(*) FROM ManualEntrytbl m WHERE m.CardNo = #day.CardNo AND m.TrDate = #day.TrDate2 AND m.Reason = 5),
+    ManualRemark = (SELECT MAX(m.Remarks) FROM ManualEntrytbl m WHERE m.CardNo = #day.CardNo AND m.TrDate = #day.TrDate2)
+UPDATE #day SET TimeOut = NULL WHERE @mix = 1 AND ScanCount < 2
+UPDATE #day SET
+    InMin = (CAST(LEFT(NULLIF(TimeIn, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(TimeIn, ''), 4, 2) AS int)), OutMin = (CAST(LEFT(NULLIF(TimeOut, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(TimeOut, ''), 4, 2) AS int)),
+    TrController = (SELECT MAX(s.TrController) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND s.TrTime = #day.TimeIn),
+    Door = (SELECT MAX(s.TrController) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND s.TrTime = #day.TimeOut),
+    Scan2 = (SELECT MIN(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND s.TrTime > #day.Scan1),
+    LunchOut = (SELECT MIN(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND (@mix = 1 OR s.Dir <> 'I')
+        AND s.TrMin >= #day.DefLOMin - 30 AND s.TrMin <= #day.DefLIMin + 30 AND s.TrTime <> ISNULL(#day.TimeIn, '') AND s.TrTime <> ISNULL(#day.TimeOut, '')),
+    BreakOut = (SELECT MIN(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND (@mix = 1 OR s.Dir <> 'I')
+        AND s.TrMin >= #day.DefBOMin - 30 AND s.TrMin <= #day.DefBIMin + 30 AND s.TrTime <> ISNULL(#day.TimeIn, '') AND s.TrTime <> ISNULL(#day.TimeOut, ''))
+UPDATE #day SET
+    Scan3 = (SELECT MIN(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND s.TrTime > #day.Scan2),
+    LunchIn = (SELECT MAX(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND (@mix = 1 OR s.Dir <> 'O')
+        AND s.TrMin <= #day.DefLIMin + 30 AND s.TrTime > #day.LunchOut AND s.TrTime <> ISNULL(#day.TimeOut, '')),
+    BreakIn = (SELECT MAX(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND (@mix = 1 OR s.Dir <> 'O')
+        AND s.TrMin <= #day.DefBIMin + 30 AND s.TrTime > #day.BreakOut AND s.TrTime <> ISNULL(#day.TimeOut, '')),
+    TotalMin = CASE WHEN InMin IS NOT NULL AND OutMin > InMin THEN OutMin - InMin ELSE 0 END,
+    LateMin = CASE WHEN IsWorkDay = 1 AND IsHoliday = 0 AND InMin > DefInMin + ISNULL(GraceIn, 0) THEN InMin - DefInMin ELSE 0 END,
+    EarlyMin = CASE WHEN IsWorkDay = 1 AND IsHoliday = 0 AND OutMin < DefOutMin - ISNULL(GraceOut, 0) THEN DefOutMin - OutMin ELSE 0 END
+UPDATE #day SET Scan4 = (SELECT MIN(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND s.TrTime > #day.Scan3),
+    LunchMin = CASE WHEN LunchIn IS NOT NULL THEN (CAST(LEFT(NULLIF(LunchIn, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(LunchIn, ''), 4, 2) AS int)) - (CAST(LEFT(NULLIF(LunchOut, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(LunchOut, ''), 4, 2) AS int)) ELSE 0 END,
+    OTMin = CASE WHEN InMin IS NULL OR OutMin IS NULL THEN 0
+        WHEN IsWorkDay = 1 AND IsHoliday = 0 THEN CASE WHEN OutMin > DefOutMin AND OutMin - DefOutMin >= ISNULL(MinOT, 0) THEN OutMin - DefOutMin ELSE 0 END
+        ELSE TotalMin END
+UPDATE #day SET Scan5 = (SELECT MIN(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND s.TrTime > #day.Scan4),
+    OTIn = CASE WHEN OTMin > 0 THEN CASE WHEN IsWorkDay = 1 AND IsHoliday = 0 THEN DefinedTimeOut ELSE TimeIn END END,
+    Status = CASE WHEN IsHoliday = 1 THEN 'Holiday'
+        WHEN IsWorkDay = 0 THEN 'Restday'
+        WHEN TimeIn IS NULL AND TimeOut IS NULL THEN 'Absent'
+        WHEN TimeIn IS NULL OR TimeOut IS NULL THEN 'Daily Incomplete'
+        WHEN LateMin > 0 THEN 'Daily Lateness'
+        WHEN EarlyMin > 0 THEN 'Daily Early Out'
+        WHEN OTMin > 0 THEN 'Daily Overtime'
+        ELSE 'Daily Complete' END,
+    StatusCode = RTRIM(CASE WHEN IsWorkDay = 0 OR IsHoliday = 1 THEN 'NW ' ELSE '' END
+        + CASE WHEN IsWorkDay = 1 AND IsHoliday = 0 AND TimeIn IS NULL AND TimeOut IS NULL AND AL = 0 AND ML = 0 AND UL = 0 THEN 'AB ' ELSE '' END
+        + CASE WHEN AL > 0 THEN 'AL ' ELSE '' END + CASE WHEN ML > 0 THEN 'ML ' ELSE '' END + CASE WHEN UL > 0 THEN 'UL ' ELSE '' END
+        + CASE WHEN (TimeIn IS NULL AND TimeOut IS NOT NULL) OR (TimeIn IS NOT NULL AND TimeOut IS NULL) THEN 'ID ' ELSE '' END
+        + CASE WHEN LateMin > 0 THEN 'LI ' ELSE '' END + CASE WHEN EarlyMin > 0 THEN 'EO ' ELSE '' END),
+    LunchStatus = RTRIM(CASE WHEN (CAST(LEFT(NULLIF(LunchOut, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(LunchOut, ''), 4, 2) AS int)) < DefLOMin THEN 'LEO ' ELSE '' END + CASE WHEN (CAST(LEFT(NULLIF(LunchIn, ''), 2) AS int) * 60 + CAST(SUBSTRING(NULLIF(LunchIn, ''), 4, 2) AS int)) > DefLIMin THEN 'LLI' ELSE '' END)
+UPDATE #day SET Scan6 = (SELECT MIN(s.TrTime) FROM #scan s WHERE s.CardNo = #day.CardNo AND s.TrDate = #day.TrDate2 AND s.TrTime > #day.Scan5)
+
+IF @report = 'summary'
+SELECT CardNo, MAX(Name) AS Name, MAX(DepartmentDesc) AS DepartmentDesc,
+    RIGHT('0' + CONVERT(varchar(5), (SUM(CASE WHEN IsWorkDay = 1 AND IsHoliday = 0 THEN OTMin ELSE 0 END)) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (SUM(CASE WHEN IsWorkDay = 1 AND IsHoliday = 0 THEN OTMin ELSE 0 END)) % 60), 2) AS OT1,
+    RIGHT('0' + CONVERT(varchar(5), (SUM(CASE WHEN IsWorkDay = 0 AND IsHoliday = 0 THEN OTMin ELSE 0 END)) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (SUM(CASE WHEN IsWorkDay = 0 AND IsHoliday = 0 THEN OTMin ELSE 0 END)) % 60), 2) AS OT2,
+    RIGHT('0' + CONVERT(varchar(5), (SUM(CASE WHEN IsHoliday = 1 THEN OTMin ELSE 0 END)) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (SUM(CASE WHEN IsHoliday = 1 THEN OTMin ELSE 0 END)) % 60), 2) AS OT3,
+    '00:00' AS OT4,
+    SUM(CASE WHEN LateMin > 0 THEN 1 ELSE 0 END) AS Lateness,
+    SUM(CASE WHEN EarlyMin > 0 THEN 1 ELSE 0 END) AS EarlyOut,
+    SUM(CASE WHEN StatusCode LIKE '%AB%' THEN 1 ELSE 0 END) AS Absent,
+    SUM(NPH) AS NPH, SUM(AL) AS AL, SUM(ML) AS MC, SUM(UL) AS NPL
+FROM #day GROUP BY CardNo ORDER BY MAX(Name), CardNo
+
+IF @report <> 'summary'
+SELECT TrDate, TrDay, TrDay AS [Day], DepartmentDesc, CardNo, Name, Region, Region AS StaffNo, CompanyName,
+    TrController, Door, DefinedTimeIn, DefinedTimeOut, TimeIn, TimeOut, LunchOut, LunchIn, LunchStatus, BreakOut, BreakIn,
+    OTIn, CASE WHEN OTMin > 0 THEN TimeOut END AS OTOut, OTMin,
+    RIGHT('0' + CONVERT(varchar(5), (OTMin) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (OTMin) % 60), 2) + ':00' AS OTHour,
+    TotalMin, RIGHT('0' + CONVERT(varchar(5), (TotalMin) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (TotalMin) % 60), 2) AS TotalHour,
+    RIGHT('0' + CONVERT(varchar(5), (CASE WHEN TotalMin > OTMin THEN TotalMin - OTMin ELSE 0 END) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (CASE WHEN TotalMin > OTMin THEN TotalMin - OTMin ELSE 0 END) % 60), 2) AS NormalHour,
+    RIGHT('0' + CONVERT(varchar(5), (OTMin) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (OTMin) % 60), 2) + ':00' AS OT1, '00:00:00' AS OT2, '00:00:00' AS OT3, '00:00:00' AS OT4,
+    RIGHT('0' + CONVERT(varchar(5), (LateMin) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (LateMin) % 60), 2) AS LateInHour, RIGHT('0' + CONVERT(varchar(5), (EarlyMin) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (EarlyMin) % 60), 2) AS EarlyOutHour, LunchMin AS LunchTotalMin,
+    RIGHT('0' + CONVERT(varchar(5), (CASE WHEN TotalMin > LunchMin THEN TotalMin - LunchMin ELSE 0 END) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (CASE WHEN TotalMin > LunchMin THEN TotalMin - LunchMin ELSE 0 END) % 60), 2) AS WorkHourAfterDeduct,
+    CASE WHEN IsWorkDay = 1 AND IsHoliday = 0 THEN RIGHT('0' + CONVERT(varchar(5), (OTMin) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (OTMin) % 60), 2) ELSE '00:00' END AS NormalOTMin,
+    CASE WHEN IsWorkDay = 0 OR IsHoliday = 1 THEN RIGHT('0' + CONVERT(varchar(5), (OTMin) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (OTMin) % 60), 2) ELSE '00:00' END AS OffDayOTMin,
+    CASE WHEN AL > 0 THEN '1' ELSE '' END AS IsAL, CASE WHEN ML > 0 THEN '1' ELSE '' END AS IsML,
+    CAST(CASE WHEN LateMin > 0 THEN 1 ELSE 0 END AS bit) AS IsLateIn, CAST(CASE WHEN EarlyMin > 0 THEN 1 ELSE 0 END AS bit) AS IsEarlyOut,
+    Scan1, Scan2, Scan3, Scan4, Scan5, Scan6, ISNULL(ManualRemark, '') AS ManualRemark,
+    CASE WHEN @report LIKE '%status' THEN StatusCode ELSE Status END AS Status,
+    CASE WHEN IsWorkDay = 1 THEN 'Work Day' ELSE 'Off Day' END AS DayType,
+    IsWorkDay AS isWorkDay, 1 - IsWorkDay AS isOffDay, IsHoliday AS isHoliday,
+    CASE WHEN IsWorkDay = 1 AND TimeIn IS NOT NULL THEN 1 ELSE 0 END AS isPresent,
+    CASE WHEN StatusCode LIKE '%AB%' THEN 1 ELSE 0 END AS isAbsent
+FROM #day
+WHERE @report IN ('detail', 'detail_status', 'summary_status')
+    OR (@report = 'complete' AND TimeIn IS NOT NULL AND TimeOut IS NOT NULL)
+    OR (@report = 'incomplete' AND ((TimeIn IS NULL AND TimeOut IS NOT NULL) OR (TimeIn IS NOT NULL AND TimeOut IS NULL)))
+    OR (@report = 'lateness' AND LateMin > 0)
+    OR (@report = 'earlyout' AND EarlyMin > 0)
+    OR (@report = 'overtime' AND OTMin > 0)
+    OR (@report = 'absentee' AND StatusCode LIKE '%AB%')
+    OR (@report = 'lunch_complete' AND LunchOut IS NOT NULL AND LunchIn IS NOT NULL)
+    OR (@report = 'lunch_incomplete' AND ScanCount > 0 AND IsWorkDay = 1 AND (LunchOut IS NULL OR LunchIn IS NULL))
+    OR (@report = 'break_complete' AND BreakOut IS NOT NULL AND BreakIn IS NOT NULL)
+    OR (@report = 'break_incomplete' AND ScanCount > 0 AND IsWorkDay = 1 AND (BreakOut IS NULL OR BreakIn IS NULL))
+ORDER BY Name, CardNo, TrDate
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_complete]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'complete'
+GO
+
+CREATE PROCEDURE [dbo].[sp_mix_rpt_complete]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 1, 'complete'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_incomplete]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'incomplete'
+GO
+
+CREATE PROCEDURE [dbo].[sp_mix_rpt_incomplete]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 1, 'incomplete'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_lateness]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'lateness'
+GO
+
+CREATE PROCEDURE [dbo].[sp_mix_rpt_lateness]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 1, 'lateness'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_earlyout]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'earlyout'
+GO
+
+CREATE PROCEDURE [dbo].[sp_mix_rpt_earlyout]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 1, 'earlyout'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_overtime]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'overtime'
+GO
+
+CREATE PROCEDURE [dbo].[sp_mix_rpt_overtime]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 1, 'overtime'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_absentee]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'absentee'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_combine_detail]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'detail'
+GO
+
+CREATE PROCEDURE [dbo].[sp_mix_rpt_combine_detail]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 1, 'detail'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_combine_summary]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'summary'
+GO
+
+CREATE PROCEDURE [dbo].[sp_mix_rpt_combine_summary]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 1, 'summary'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_combine_detail_status]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'detail_status'
+GO
+
+CREATE PROCEDURE [dbo].[sp_mix_rpt_daily_combine_detail_status]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 1, 'detail_status'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_combine_summary_status]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'summary_status'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_lunch_complete]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'lunch_complete'
+GO
+
+CREATE PROCEDURE [dbo].[sp_mix_rpt_lunch_complete]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 1, 'lunch_complete'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_lunch_incomplete]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'lunch_incomplete'
+GO
+
+CREATE PROCEDURE [dbo].[sp_mix_rpt_lunch_incomplete]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 1, 'lunch_incomplete'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_break_complete]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'break_complete'
+GO
+
+CREATE PROCEDURE [dbo].[sp_rpt_daily_break_incomplete]
+    @date_from datetime,
+    @date_to datetime,
+    @card_from varchar(20) = '',
+    @card_to varchar(20) = '',
+    @door varchar(2000) = '',
+    @department varchar(20) = ''
+AS
+EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'break_incomplete'
 GO

@@ -92,6 +92,6 @@
 </dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
 <asp:HiddenField ID="hiddenFingerPrint" runat="server" />
 <asp:Panel ID="Panel13" runat="server">
-<dxe:ASPxImage ID="ASPxImage3" runat="server" ImageUrl="" Visible="False" />
+
 </asp:Panel>
 </asp:Content>

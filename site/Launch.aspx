@@ -7,7 +7,7 @@
 <br />
 <asp:Label ID="lblMessage" runat="server" Text="" ForeColor="Red" />
 <br />
-<asp:RadioButton ID="rb97" runat="server" Text="Access 97" GroupName="ver" AutoPostBack="True" />
+<asp:RadioButton ID="rb97" runat="server" Text="Access 97" GroupName="ver" AutoPostBack="True" Checked="True" />
 <asp:RadioButton ID="rb2000" runat="server" Text="Access 2000" GroupName="ver" AutoPostBack="True" />
 <table><tr><td><asp:Label ID="Label3" runat="server" Text="File" /></td><td><asp:TextBox ID="txtDesc" runat="server" Columns="60" /></td></tr></table>
 <dxe:ASPxButton ID="BtnEdit" runat="server" Text="Save" />

@@ -1,6 +1,8 @@
 ' Drives the started site as a browser does: GET a page, post its form back with the hidden
 ' fields (__VIEWSTATE, __EVENTVALIDATION...) and the clicked control's name, follow redirects,
 ' keep the session cookie. Db reads the database behind the SQL Server stand-in.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class Browser
     Public Const Site As String = "http://127.0.0.1:8080/"
     Private ReadOnly client As HttpClient
@@ -15,7 +17,7 @@ Public Class Browser
 
     ' Logs in on Login.aspx; the page the site lands on is then in Html.
     Public Function Login(Optional user As String = "admin", Optional password As String = "admin") As String
-        [Get]("Login.aspx")
+        [Get](Site & "Login.aspx")
         Return Click(Name("btnLogin"), New Dictionary(Of String, String) From {{Name("txtUserName"), user}, {Name("txtPass"), password}})
     End Function
 
@@ -106,6 +108,9 @@ Public Class Browser
         Url = resp.RequestMessage.RequestUri.ToString()
         Status = CInt(resp.StatusCode)
         Html = resp.Content.ReadAsStringAsync().Result
+        ' A page that answers with a script sending the browser elsewhere is followed, as a browser does.
+        Dim go = Regex.Match(Html, "<script>\s*window\.location\s*=\s*'([^']+)';\s*</script>")
+        If go.Success Then Return Send(New HttpRequestMessage(HttpMethod.Get, Resolve(go.Groups(1).Value)))
         Return Html
     End Function
 End Class

@@ -1,4 +1,4 @@
-Partial Class HotFix
+Partial Public Class HotFix
 
     '''<summary>
     '''form1 control.

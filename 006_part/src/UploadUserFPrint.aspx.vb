@@ -133,7 +133,7 @@ Partial Public Class UploadStatus
                     ' toward the total.
                     If Result1 <> 0 Then
                         dr1 = Result.NewRow
-                        dr1.Item("Log") = Me.GetLocalResourceObject("String27").ToString & Format(rs.Item("CardNo").ToString, "0000000000") & " from controller : " & ControllerName
+                        dr1.Item("Log") = Me.GetLocalResourceObject("String27").ToString & Format(Val(rs.Item("CardNo").ToString), "0000000000") & " from controller : " & ControllerName
                         dr1.Item("Status") = Me.GetLocalResourceObject("String49").ToString
                         Result.Rows.Add(dr1)
                     ElseIf msg.AccessTimeZone <> 255 Then
@@ -295,7 +295,7 @@ Partial Public Class UploadStatus
                     Result1 = cNetFalco.FalcoGetCardDb64(ControllerIP, "2003", Val(ListCtrl.Rows(a).Item("DOORID")), 0, Card, msg, MessageDetail)
                     If Result1 <> 0 Then
                         dr1 = Result.NewRow
-                        dr1.Item("Log") = Me.GetLocalResourceObject("String27").ToString & Format(rs.Item("CardNo").ToString, "0000000000") & " from controller : " & ControllerName
+                        dr1.Item("Log") = Me.GetLocalResourceObject("String27").ToString & Format(Val(rs.Item("CardNo").ToString), "0000000000") & " from controller : " & ControllerName
                         dr1.Item("Status") = Me.GetLocalResourceObject("String49").ToString
                         Result.Rows.Add(dr1)
                     ElseIf msg.AccessTimeZone <> 255 Then
@@ -427,7 +427,7 @@ Partial Public Class UploadStatus
                     Result1 = cNetFalco.FalcoQuickGetVisitorCardDb(ControllerIP, "2003", Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
                     If Result1 <> 0 Then
                         dr = Result.NewRow
-                        dr.Item("Log") = Me.GetLocalResourceObject("String33").ToString & Format(rs.Item("CardNo").ToString, "0000000000") & " from controller : " & ControllerName
+                        dr.Item("Log") = Me.GetLocalResourceObject("String33").ToString & Format(Val(rs.Item("CardNo").ToString), "0000000000") & " from controller : " & ControllerName
                         dr.Item("Status") = Me.GetLocalResourceObject("String49").ToString
                         Result.Rows.Add(dr)
                     Else

@@ -41,8 +41,7 @@ Partial Public Class Department_TrCode
         ' A null CODE or a value that is not hex throws here; the exception is swallowed, so that
         ' cell keeps its default text.
         Try
-            ' For example, "C+" maps to "2B", shown as 43; "D0" maps to "208", which is parsed as
-            ' hex and shown as 520.
+            ' For example, "C+" maps to "2B", shown as 43; "D0" maps to "D0", shown as 208.
             e.DisplayText = HexToDec(ManageTransactionCode2(e.GetFieldValue("CODE").ToString))
         Catch ex As Exception
 
@@ -157,33 +156,33 @@ Partial Public Class Department_TrCode
             Case "Cy"
                 Return "79"
             Case "D0"
-                Return "208"
+                Return "D0"
             Case "D1"
-                Return "209"
+                Return "D1"
             Case "D2"
-                Return "210"
+                Return "D2"
             Case "D3"
-                Return "211"
+                Return "D3"
             Case "D4"
-                Return "212"
+                Return "D4"
             Case "D5"
-                Return "213"
+                Return "D5"
             Case "D6"
-                Return "214"
+                Return "D6"
             Case "D7"
-                Return "215"
+                Return "D7"
             Case "D8"
-                Return "216"
+                Return "D8"
             Case "D9"
-                Return "217"
+                Return "D9"
             Case "DA"
-                Return "218"
+                Return "DA"
             Case "DB"
-                Return "219"
+                Return "DB"
             Case "DC"
-                Return "220"
+                Return "DC"
             Case "DD"
-                Return "221"
+                Return "DD"
             ' A4 and A5 return themselves, the same result the default branch would give.
             Case "A4"
                 Return "A4"

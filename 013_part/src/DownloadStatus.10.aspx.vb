@@ -35,7 +35,7 @@ Partial Public Class DownloadStatus
         Dim strSQL As String
         Dim dr As DataRow
 
-        Dim DT As New Data.DataTable("DResult")
+        Dim DT As New System.Data.DataTable("DResult")
         DT.Columns.Add("Log", GetType(String))
         DT.Columns.Add("Status", GetType(String))
 

@@ -3,7 +3,6 @@ Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Imports TorteRix
-Imports TorteRix.FalcoCommandClient
 Imports System.Configuration
 Imports System.Threading
 Imports NetFalcoLibrary.NetFalco

@@ -380,6 +380,7 @@ Partial Public Class DownloadStatus
         End Select
 
         Application.Lock()
+        Application.UnLock()
     End Sub
 
     Public Sub GetFacilityCode()

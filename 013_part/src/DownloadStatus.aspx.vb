@@ -133,8 +133,8 @@ Partial Public Class DownloadStatus
         ' CreateSpecificCulture turns a neutral name such as "fr" into a specific culture for
         ' number and date formats. The UI culture below may stay neutral for resource lookup. An
         ' unknown name throws here.
-        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture(lang)
-        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(lang)
+        Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(lang)
+        Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(lang)
 
         MyBase.InitializeCulture()
     End Sub

@@ -229,6 +229,8 @@ Partial Class EditVisitor
             txtHostCardNo.Text = odr.Item("HostCardNo").ToString
             txtHostName.Text = odr.Item("HostName").ToString
             txtIDNO.Text = odr.Item("IDNO").ToString
+            txtTitle.Text = odr.Item("Title").ToString
+            txtVisitPurpose.Text = odr.Item("VisitorDetails_13").ToString
         End If
         odr.Close()
         con.Close()

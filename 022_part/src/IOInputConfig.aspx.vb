@@ -49,14 +49,14 @@ Partial Public Class IOInputConfig
                 ASPxButton2.Text = "OK"
                 ASPxButton3.Text = "Cancelar"
             ElseIf Session("DL") = "es-ES" Then
-                DataGrid1.Columns(1).HeaderText = "Ponto de Entrada"
-                DataGrid1.Columns(2).HeaderText = "Nome"
+                DataGrid1.Columns(1).HeaderText = "Punto de Entrada"
+                DataGrid1.Columns(2).HeaderText = "Nombre"
                 DataGrid1.Columns(3).HeaderText = "Tipo de Entrada I/O"
-                DataGrid1.Columns(4).HeaderText = "Grupo Gatilho de Saida"
-                DataGrid1.Columns(5).HeaderText = "Zona Horario"
+                DataGrid1.Columns(4).HeaderText = "Grupo Gatillo de Salida"
+                DataGrid1.Columns(5).HeaderText = "Zona de Horario"
 
                 Label1.Text = "Controlador"
-                Label16.Text = "Ponto de Entrada I/O Salvo. Enviar a Controladora?"
+                Label16.Text = "Punto de Entrada I/O Grabado Bajarlo al Controlador?"
                 ASPxButton2.Text = "OK"
                 ASPxButton3.Text = "Cancelar"
             End If

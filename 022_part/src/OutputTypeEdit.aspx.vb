@@ -232,6 +232,7 @@ Partial Class OutputTypeEdit
         con = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         con.Open()
         If Session("OTAction") = "Edit" Then
+            blnExist = False
         Else
             sqlCmd = New SqlCommand("Select OutputTypeID from tblIOOutputType WHERE OutputTypeID = @OutputTypeID", con)
             sqlCmd.Parameters.AddWithValue("@OutputTypeID", Format(Val(Me.txtTimeSetNo.Text), "00"))

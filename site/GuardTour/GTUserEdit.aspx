@@ -24,7 +24,7 @@
 <dxe:ASPxButton ID="btnSave" runat="server" Text="Save" />
 <table>
 <tr><td><asp:Label ID="Label1" runat="server" Text="User ID" /></td><td><asp:TextBox ID="txtID" runat="server" MaxLength="20" /></td></tr>
-<tr><td><asp:Label ID="Label2" runat="server" Text="Password" /></td><td><asp:TextBox ID="txtPass" runat="server" TextMode="Password" MaxLength="20" /></td></tr>
+<tr><td><asp:Label ID="Label2" runat="server" Text="Password" /></td><td><asp:TextBox ID="txtPass" runat="server" MaxLength="20" /></td></tr>
 <tr><td><asp:Label ID="Label4" runat="server" Text="Access Level" /></td><td><dxe:ASPxComboBox ID="cboAccessLevel" runat="server" SelectedIndex="1"><Items><dxe:ListEditItem Text="Admin" Value="Admin" /><dxe:ListEditItem Text="User" Value="User" /></Items></dxe:ASPxComboBox></td></tr>
 </table>
 </asp:Panel>

@@ -46,7 +46,7 @@ Namespace DevExpress.Web.ASPxEditors
                 Return i
             End Get
             Set(value As Integer)
-                If value < -1 OrElse value >= _items.Count Then value = -1
+                If value < -1 Then value = -1 ' may come before the items (SelectedIndex="0" in markup); the getter checks the range
                 ViewState("SelectedIndex") = value
                 ViewState("FreeText") = Nothing
             End Set

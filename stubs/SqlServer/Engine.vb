@@ -202,7 +202,18 @@ Public Class Engine
     End Function
 
     Private Sub ExecuteStatements(toks As List(Of Tok), params As IDictionary(Of String, Object), results As List(Of StmtResult))
+        Dim skip = False
         For Each stmt In TSql.SplitStatements(toks)
+            If skip Then skip = False : Continue For
+            ' IF condition followed by one statement (no BEGIN...END, no ELSE): the statement runs when the condition holds
+            If stmt(0).IsWord("IF") AndAlso stmt.Count > 1 AndAlso Not stmt.Any(Function(t) t.IsWord("BEGIN", "ELSE")) Then
+                Dim cond As New List(Of Tok) From {New Tok(TK.Ident, "SELECT"), New Tok(TK.Ident, "CASE"), New Tok(TK.Ident, "WHEN")}
+                cond.AddRange(stmt.Skip(1))
+                cond.AddRange({New Tok(TK.Ident, "THEN"), New Tok(TK.Num, "1"), New Tok(TK.Ident, "ELSE"), New Tok(TK.Num, "0"), New Tok(TK.Ident, "END")})
+                Ctx.Params = params
+                skip = CInt(Scalar(TSql.Rewrite(cond, Ctx).Sql)) = 0
+                Continue For
+            End If
             Dim r = RunStatement(stmt, params)
             If r IsNot Nothing Then results.Add(r)
         Next
@@ -233,7 +244,20 @@ Public Class Engine
                 values(p.ParamNames(k)) = p.Defaults(k)
             End If
         Next
-        ExecuteStatements(p.Body, values, results)
+        ' local temporary tables the procedure makes (CREATE TABLE #t, SELECT ... INTO #t) end with it, as in SQL Server
+        Dim temps As New List(Of String)
+        For Each stmt In TSql.SplitStatements(p.Body)
+            For k = 1 To stmt.Count - 1
+                If stmt(k).Text.StartsWith("#") AndAlso (stmt(0).IsWord("CREATE") AndAlso stmt(k - 1).IsWord("TABLE") OrElse stmt(0).IsWord("SELECT") AndAlso stmt(k - 1).IsWord("INTO")) Then temps.Add(stmt(k).Text)
+            Next
+        Next
+        Try
+            ExecuteStatements(p.Body, values, results)
+        Finally
+            For Each t In temps
+                Scalar("DROP TABLE IF EXISTS " & TSql.Emit(New List(Of Tok) From {New Tok(TK.Ident, t)}))
+            Next
+        End Try
     End Sub
 
     Private Function RunStatement(stmt As List(Of Tok), Optional params As IDictionary(Of String, Object) = Nothing) As StmtResult

@@ -19,7 +19,8 @@
 -- tblTempCardHistory and tblTempCard, joined by UNION ALL SELECT *).
 --
 -- The stored procedures of the report pages are at the end of this file.
--- Tables of the separate FVMS database (vis_*) are not part of this schema.
+-- The tables of the separate FVMS visitor database (vis_*), whose connection string is
+-- Table39_42, follow them (the stand-in serves every catalog from this schema).
 -- =============================================================================
 
 -- ---------------------------------------------------------------- system ----
@@ -1161,7 +1162,8 @@ GO
 -- (in/out by direction) and the sp_mix_rpt_* procedures (first scan in, last scan out, any direction)
 -- return the rows of one report. Parameters: @date_from/@date_to (days), @card_from/@card_to
 -- (card numbers, compared zero-padded to 10 digits; empty: all), @door (door names separated by
--- commas; empty: all), @department (DepartmenID; empty: all).
+-- commas; empty: all), @department (DepartmenID; empty: all). In the lunch and break reports
+-- LunchOut/LunchIn (BreakOut/BreakIn) are the work time's and TimeOut/TimeIn the card's scans.
 CREATE PROCEDURE [dbo].[sp_ta_attendance]
     @date_from datetime,
     @date_to datetime,
@@ -1306,7 +1308,13 @@ FROM #day GROUP BY CardNo ORDER BY MAX(Name), CardNo
 
 IF @report <> 'summary'
 SELECT TrDate, TrDay, TrDay AS [Day], DepartmentDesc, CardNo, Name, Region, Region AS StaffNo, CompanyName,
-    TrController, Door, DefinedTimeIn, DefinedTimeOut, TimeIn, TimeOut, LunchOut, LunchIn, LunchStatus, BreakOut, BreakIn,
+    TrController, Door, DefinedTimeIn, DefinedTimeOut,
+    CASE WHEN @report LIKE 'lunch%' THEN LunchIn WHEN @report LIKE 'break%' THEN BreakIn ELSE TimeIn END AS TimeIn,
+    CASE WHEN @report LIKE 'lunch%' THEN LunchOut WHEN @report LIKE 'break%' THEN BreakOut ELSE TimeOut END AS TimeOut,
+    CASE WHEN @report LIKE 'lunch%' THEN DefLunchOut ELSE LunchOut END AS LunchOut,
+    CASE WHEN @report LIKE 'lunch%' THEN DefLunchIn ELSE LunchIn END AS LunchIn, LunchStatus,
+    CASE WHEN @report LIKE 'break%' THEN DefBreakOut ELSE BreakOut END AS BreakOut,
+    CASE WHEN @report LIKE 'break%' THEN DefBreakIn ELSE BreakIn END AS BreakIn,
     OTIn, CASE WHEN OTMin > 0 THEN TimeOut END AS OTOut, OTMin,
     RIGHT('0' + CONVERT(varchar(5), (OTMin) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (OTMin) % 60), 2) + ':00' AS OTHour,
     TotalMin, RIGHT('0' + CONVERT(varchar(5), (TotalMin) / 60), 2) + ':' + RIGHT('0' + CONVERT(varchar(2), (TotalMin) % 60), 2) AS TotalHour,
@@ -1601,4 +1609,51 @@ CREATE PROCEDURE [dbo].[sp_rpt_daily_break_incomplete]
     @department varchar(20) = ''
 AS
 EXEC sp_ta_attendance @date_from, @date_to, @card_from, @card_to, @door, @department, 0, 'break_incomplete'
+GO
+
+-- ------------------------------------------- FVMS visitor database (vis_*) ----
+-- Read and written by the card pages when Table39_41 = 'TRUE', through the
+-- connection string in Table39_42.
+
+CREATE TABLE [dbo].[vis_Company] (
+    [ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [BuildingID] int NULL,
+    [CompanyName] nvarchar(255) NULL,
+    [FloorNo] nvarchar(50) NULL,
+    [UnitNo] nvarchar(50) NULL,
+    [Telephone1] nvarchar(50) NULL,
+    [Telephone2] nvarchar(50) NULL,
+    [Remark] nvarchar(255) NULL,
+    [OfficeNo] nvarchar(50) NULL,
+    [ExtNo] nvarchar(50) NULL,
+    [ContactPerson1] nvarchar(100) NULL,
+    [ContactPerson2] nvarchar(100) NULL,
+    [CreatedDateTime] datetime NULL,
+    [LastUpdateDateTime] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[vis_Staff] (
+    [ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CompanyID] int NULL,
+    [StaffName] nvarchar(100) NULL,
+    [ICNo] nvarchar(50) NULL,
+    [CardNo] nvarchar(20) NULL,
+    [Telephone] nvarchar(50) NULL,
+    [MobileNo] nvarchar(50) NULL,
+    [Remark] nvarchar(255) NULL,
+    [Email] nvarchar(100) NULL,
+    [CreatedByID] int NULL,
+    [CreatedDateTime] datetime NULL,
+    [LastUpdateByID] int NULL,
+    [LastUpdateDateTime] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[vis_VisitorCheckInRecord] (
+    [ID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [CardNo] nvarchar(20) NULL,
+    [CheckInDateTime] datetime NULL,
+    [CheckOutDateTime] datetime NULL
+)
 GO

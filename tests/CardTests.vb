@@ -280,7 +280,7 @@ Public Class CardTests
         b.Get("TransactionFilter.aspx")
         b.Click(b.Name("btnOk"), Form(Field(b, "StartDate", "4/2/2019"), Field(b, "EndDate", "4/2/2019"), Field(b, "chkNoFilter", "on"), Field(b, "cboStartCardNo", card), Field(b, "cboEndCardNo", card)))
         Assert.EndsWith("Transaction/TransactionViewer.aspx", b.Url)
-        Assert.Equal(2, Regex.Matches(b.Html, card).Count)
+        Assert.Equal(2, Regex.Matches(b.Html, "<tr[^>]*data-vi=""\d+""[^>]*>((?!</tr>).)*" & card, RegexOptions.Singleline).Count)
         b.Click(b.Name("btnDelete"), Form(Field(b, "DataGrid$FR", RowOf(b, "18:00:00"))))
         b.Click(b.Name("ASPxButton4"))
         Assert.Equal(1L, DbCount("SELECT count(*) FROM tbltransaction WHERE cardno = @p0", card))

@@ -1322,7 +1322,8 @@ Partial Public Class Report
                             If Not (Session("JOAttReport") Is Nothing) Then
                                 Dim dsrpt As Object
                                 dsrpt = Session("JOAttReport")
-                                Dim rpt As New CheckList(dsrpt, Session("rDateFrom"), Session("rDateTo"), Session("rCardFrom"), Session("rCardTo"), Session("DL").ToString)
+                                Dim rpt As CheckList
+                                If TypeOf dsrpt Is DataTable Then rpt = New CheckList(CType(dsrpt, DataTable), Session("rDateFrom"), Session("rDateTo"), Session("rCardFrom"), Session("rCardTo"), Session("DL").ToString) Else rpt = New CheckList(CType(dsrpt, DataSet), Session("rDateFrom"), Session("rDateTo"), Session("rCardFrom"), Session("rCardTo"), Session("DL").ToString)
                                 ReportViewer1.Report = rpt
                             End If
 

@@ -16,8 +16,8 @@
 <dxwgv:ASPxGridView ID="DataGrid" runat="server" AutoGenerateColumns="False" Width="100%"><Columns>
 <dxwgv:GridViewDataTextColumn FieldName="CardNo" Caption="Card No" VisibleIndex="0" />
 <dxwgv:GridViewDataTextColumn FieldName="Name" Caption="Name" VisibleIndex="1" />
-<dxwgv:GridViewDataTextColumn FieldName="DepartmentDescription" Caption="Department" VisibleIndex="2" />
-<dxwgv:GridViewDataTextColumn FieldName="AccessLevel" Caption="Access Level" VisibleIndex="3" />
+<dxwgv:GridViewDataTextColumn FieldName="StaffNo" Caption="Staff No" VisibleIndex="2" />
+<dxwgv:GridViewDataTextColumn FieldName="Department" Caption="Department" VisibleIndex="3" />
 <dxwgv:GridViewDataTextColumn FieldName="DoorName" Caption="Door" VisibleIndex="4" />
 <dxwgv:GridViewDataTextColumn FieldName="TZNo" Caption="Time Zone" VisibleIndex="5" />
 </Columns><SettingsPager PageSize="50" /></dxwgv:ASPxGridView>

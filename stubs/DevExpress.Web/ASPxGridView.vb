@@ -8,10 +8,13 @@
 '   <UniqueID>$SEL  the selected rows' visible indexes, comma separated (the select check boxes)
 '   <UniqueID>$E$<FieldName>  the edit form's values (inline editing)
 ' Postback events: __EVENTTARGET = the grid's UniqueID and __EVENTARGUMENT =
+'   "#FILTER" apply the filter row (<UniqueID>$F$<FieldName> texts, Settings.ShowFilterRow);
 '   "#PAGE:<n>" go to page n (0-based); "#EDIT:<i>" edit row i; "#UPDATE" save the edit form
 '   (raises RowUpdating); "#CANCEL" leave editing; "#FOCUS:<i>" focus row i (raises
 '   FocusedRowChanged); anything else is a custom callback: raises CustomCallback with that
 '   argument as e.Parameters (client: grid.PerformCallback(p)).
+' Client GetRowValues(visibleIndex, "F1;F2", callback) answers from the field values of the
+'   current page's rows, rendered with the client object.
 Imports System.Collections.Specialized
 Imports System.Globalization
 Imports DevExpress.Web.ASPxClasses
@@ -447,9 +450,23 @@ Namespace DevExpress.Web.ASPxGridView
                     fieldList.Add(p.Name)
                 Next
             End If
+            ' The filter row keeps the rows whose field contains each filter text (ignoring case).
+            For Each f As DictionaryEntry In Filters
+                Dim k As Integer = fieldList.FindIndex(Function(n) String.Equals(n, CStr(f.Key), StringComparison.OrdinalIgnoreCase))
+                Dim t As String = CStr(f.Value)
+                If k >= 0 AndAlso t <> "" Then rows.RemoveAll(Function(r) Convert.ToString(DirectCast(r, Object())(k), CultureInfo.CurrentCulture).IndexOf(t, StringComparison.CurrentCultureIgnoreCase) < 0)
+            Next
             Me.Fields = fieldList.ToArray()
             Me.Rows = rows.ToArray()
         End Sub
+
+        ''' <summary>The filter row's text of each field (Settings.ShowFilterRow).</summary>
+        Private ReadOnly Property Filters As Hashtable
+            Get
+                If ViewState("Filters") Is Nothing Then ViewState("Filters") = New Hashtable(StringComparer.OrdinalIgnoreCase)
+                Return CType(ViewState("Filters"), Hashtable)
+            End Get
+        End Property
 
         Private Sub FixFocus()
             Dim n As Integer = VisibleRowCount
@@ -555,6 +572,10 @@ Namespace DevExpress.Web.ASPxGridView
                 l.Sort()
                 SelectedRows = l
             End If
+            ' The filter row's texts (Settings.ShowFilterRow) are posted as <UniqueID>$F$<FieldName>.
+            For Each key As String In postCollection.AllKeys
+                If key IsNot Nothing AndAlso key.StartsWith(UniqueID & "$F$") Then Filters(key.Substring(UniqueID.Length + 3)) = postCollection(key)
+            Next
             Return changed
         End Function
 
@@ -574,6 +595,8 @@ Namespace DevExpress.Web.ASPxGridView
                 RaiseEvent FocusedRowChanged(Me, EventArgs.Empty)
             ElseIf arg.StartsWith("#EDIT:") AndAlso Integer.TryParse(arg.Substring(6), n) Then
                 If n >= 0 AndAlso n < VisibleRowCount Then StartEdit(n)
+            ElseIf arg = "#FILTER" Then
+                PageIndex = 0
             ElseIf arg = "#CANCEL" Then
                 CancelEdit()
             ElseIf arg = "#UPDATE" Then
@@ -699,6 +722,20 @@ Namespace DevExpress.Web.ASPxGridView
                     hr.Cells.Add(th)
                 Next
                 table.Rows.Add(hr)
+            End If
+            If _settings.ShowFilterRow Then
+                ' Enter in a filter box posts back (#FILTER); the page's rebinding applies the texts.
+                Dim fr As New TableRow()
+                For Each c As GridViewColumn In cols
+                    Dim fc As New TableCell()
+                    If TypeOf c Is GridViewDataColumn Then
+                        Dim fn As String = DirectCast(c, GridViewDataColumn).FieldName
+                        fc.Text = "<input type=""text"" name=""" & HttpUtility.HtmlAttributeEncode(UniqueID & "$F$" & fn) & """ value=""" & HttpUtility.HtmlAttributeEncode(Convert.ToString(Filters(fn))) & """ style=""width:95%""" &
+                                  " onkeydown=""" & HttpUtility.HtmlAttributeEncode("if(event.keyCode==13){__doPostBack(" & JsString(UniqueID) & ",'#FILTER');return false;}") & """ />"
+                    End If
+                    fr.Cells.Add(fc)
+                Next
+                table.Rows.Add(fr)
             End If
 
             Dim n As Integer = VisibleRowCount

@@ -1,0 +1,25 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ShiftOrganizer" MasterPageFile="~/MasterPage.master" Title="Shift Organizer" %>
+<%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxEditors" TagPrefix="dxe" %>
+<%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxGridView" TagPrefix="dxwgv" %>
+<%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxPopupControl" TagPrefix="dxpc" %>
+<%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxRoundPanel" TagPrefix="dxrp" %>
+<asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceMain" runat="server">
+<dxrp:ASPxRoundPanel ID="ASPxRoundPanelBody" runat="server" HeaderText="Shift Organizer" Width="100%"><PanelCollection><dxrp:PanelContent runat="server">
+<asp:Label ID="lblError" runat="server" Text="" ForeColor="Red" /><br />
+<dxe:ASPxButton ID="BtnAdd" runat="server" Text="Add" />
+<dxe:ASPxButton ID="BtnEdit" runat="server" Text="Edit" />
+<dxe:ASPxButton ID="BtnDelete" runat="server" Text="Delete" />
+<dxwgv:ASPxGridView ID="DataGrid" runat="server" KeyFieldName="DutyID" AutoGenerateColumns="False" Width="100%"><Columns>
+<dxwgv:GridViewDataTextColumn FieldName="DutyID" Caption="ID" VisibleIndex="0" />
+<dxwgv:GridViewDataTextColumn FieldName="Name" Caption="Duty" VisibleIndex="1" />
+<dxwgv:GridViewDataTextColumn FieldName="Description" Caption="Description" VisibleIndex="2" />
+</Columns><SettingsBehavior AllowFocusedRow="True" /><SettingsPager PageSize="20" /></dxwgv:ASPxGridView>
+</dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
+<dxpc:ASPxPopupControl ID="Popup" runat="server" ClientInstanceName="Popup" HeaderText="Delete" Modal="True"><ContentCollection><dxpc:PopupControlContentControl runat="server">
+<asp:Panel ID="Panel1" runat="server">
+<asp:Label ID="Label1" runat="server" Text="Delete the selected duty and its roster?" /><br />
+<dxe:ASPxButton ID="ASPxButton1" runat="server" Text="Yes" />
+<dxe:ASPxButton ID="ASPxButton2" runat="server" Text="No" AutoPostBack="False" UseSubmitBehavior="False"><ClientSideEvents Click="function(s, e) { Popup.Hide(); }" /></dxe:ASPxButton>
+</asp:Panel>
+</dxpc:PopupControlContentControl></ContentCollection></dxpc:ASPxPopupControl>
+</asp:Content>

@@ -158,6 +158,33 @@ Public Class CardTests
     End Sub
 
     <Fact>
+    Public Sub CardListSearchesByName()
+        Dim card = NewCardNo()
+        AddCardInDb(card, "Findme " & card)
+        Dim b = LoggedIn("Card/CardUserView.aspx")
+        Dim grid = b.Name("DataGrid$FR").Replace("$FR", "")
+        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", grid}, {"__EVENTARGUMENT", "#FILTER"}, {b.Name("DataGrid$F$Name"), "findme " & card}})
+        Assert.Single(Regex.Matches(b.Html, "<tr[^>]*data-vi="))
+        Assert.Equal("0", RowOf(b, card))
+    End Sub
+
+    <Fact>
+    Public Sub CardHolderIsSyncedToTheFvmsVisitorDatabase()
+        Dim card = NewCardNo(), checkedIn = NewCardNo()
+        Db.Execute("INSERT INTO vis_visitorcheckinrecord (cardno, checkindatetime) VALUES (@p0, now())", CStr(CLng(checkedIn)))
+        Db.Execute("UPDATE table39 SET table39_41 = 'TRUE', table39_42 = 'Data Source=127.0.0.1,1433;Initial Catalog=FVMS;User ID=sa;Password=sa;Encrypt=False'")
+        Try
+            Dim b = AddCardThroughSite("Visiting " & checkedIn, checkedIn)
+            Assert.Contains("already exist in our visitor card profile", b.Html)
+            b.Click(b.Name("BtnAdd"), Form(Field(b, "TxtName", "Fvms " & card), Field(b, "TxtCardNo", card), Field(b, "TxtIc", "IC" & card), Field(b, "TxtCompany", "Co " & card)))
+            Assert.Equal("Fvms " & card, DbText("SELECT staffname FROM vis_staff WHERE icno = @p0", "IC" & card))
+            Assert.Equal(1L, DbCount("SELECT count(*) FROM vis_company WHERE companyname = @p0", "Co " & card))
+        Finally
+            Db.Execute("UPDATE table39 SET table39_41 = 'FALSE'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub VisitorAddEditAndCheckOut()
         Dim card = NewCardNo()
         Dim b = LoggedIn("Card/VisitorView.aspx")

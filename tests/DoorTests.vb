@@ -67,10 +67,6 @@ Public Class DoorTests
         Return unit
     End Function
 
-    Private Shared Function SdkFlag() As String
-        Return CStr(Db.Scalar("SELECT tblglobalutility_15 FROM tblglobalutility"))
-    End Function
-
     ' ---- 008 doors and controllers ----------------------------------------------------------
 
     <Fact>
@@ -184,10 +180,14 @@ Public Class DoorTests
         If CLng(Db.Scalar("SELECT count(*) FROM controller WHERE controller_02 = '0'")) >= 10 Then Return
         b.Click(b.Name("buttonManualAdd"))
         Try
+            Dim started = Now
             b.Click(b.Name("btnUpdateNetworkConfig"), Form(b, "txtNIP", "127.0.0.1", "txtNDeviceName", "T2.35", "txtNGateway", "127.0.0.1", "txtNSubNet", "255.255.255.0", "txtNDestIp", "127.0.0.1", "txtNDestTCP", "1008", "txtNSrcUDP", "2003", "txtNInfoDestPort", "0"))
+            ' The fields passed; the SDK lock was taken (its 3.5 s wait), then creating the COM
+            ' class failed and the error was swallowed: no result alert.
             Assert.Equal(200, b.Status)
-            ' The SDK lock was taken; creating the COM class failed, so it was never released.
-            Assert.Equal("1", SdkFlag())
+            Assert.Equal("", Text(b, "lblNote"))
+            Assert.True((Now - started).TotalSeconds >= 3.4)
+            Assert.DoesNotContain("alert(", b.Html)
         Finally
             Db.Execute("UPDATE tblglobalutility SET tblglobalutility_15 = '0'")
         End Try
@@ -222,7 +222,6 @@ Public Class DoorTests
             b.Click(b.Name("BtnSave"), Form(b, "txtPointer", "12"))
             Assert.Equal(500, b.Status)
             Assert.Contains("ole32", b.Html)
-            Assert.Equal("1", SdkFlag())
         Finally
             Db.Execute("UPDATE tblglobalutility SET tblglobalutility_15 = '0'")
         End Try

@@ -231,7 +231,7 @@ Partial Public Class EditLiftAccess
             blChk = False
         Else
             Dim cmd As New SqlCommand("Select LiftID from LiftAccess WHERE LiftID = @LiftID", cn)
-            cmd.Parameters.AddWithValue("@LiftID", txtTimeSetNo.Text)
+            cmd.Parameters.AddWithValue("@LiftID", Format(Val(txtTimeSetNo.Text), "00"))
             dr = cmd.ExecuteReader
             If dr.Read = True Then
                 blChk = True

@@ -249,7 +249,7 @@ Partial Class RackAccessEdit
             result = False
         Else
             Dim cmd As New SqlCommand("Select LiftID from RackAccess WHERE LiftID = @LiftID", DBConn)
-            cmd.Parameters.AddWithValue("@LiftID", txtTimeSetNo.Text)
+            cmd.Parameters.AddWithValue("@LiftID", Format(Val(txtTimeSetNo.Text), "00"))
             rd = cmd.ExecuteReader
             If rd.Read Then
                 result = True

@@ -220,7 +220,7 @@ Public Class EditTimeZone
             ret = False
         Else
             mycmd = New SqlCommand("Select TZNo from TimeZone WHERE TZNo = @TZNo", objConn)
-            mycmd.Parameters.AddWithValue("@TZNo", "" & txtTimeZOne.Text)
+            mycmd.Parameters.AddWithValue("@TZNo", Format(Val(txtTimeZOne.Text), "00"))
             myData = mycmd.ExecuteReader()
             If myData.Read Then
                 ret = True

@@ -182,7 +182,7 @@ Partial Class EditAlarmHoliday
             CheckHolNo = False
         Else
             Dim comm As SqlCommand = New SqlCommand("Select HolNo from AlarmHoliday WHERE HolNo = @HolNo", conn)
-            comm.Parameters.AddWithValue("@HolNo", txtHolidayNo.Text)
+            comm.Parameters.AddWithValue("@HolNo", Format(Val(txtHolidayNo.Text), "00"))
             reader = comm.ExecuteReader()
             If reader.Read Then
                 CheckHolNo = True

@@ -161,7 +161,7 @@ Partial Public Class EditTimeSet
             Result = False
         Else
             Dim myCmd As New SqlCommand("Select TSNo from TimeSet WHERE TSNo = @TSNo", myConn)
-            myCmd.Parameters.AddWithValue("@TSNo", txtTimeSetNo.Text)
+            myCmd.Parameters.AddWithValue("@TSNo", Format(Val(txtTimeSetNo.Text), "00"))
             dr = myCmd.ExecuteReader
             If dr.Read Then
                 Result = True

@@ -3,12 +3,8 @@
 <%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxPopupControl" TagPrefix="dxpc" %>
 <%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxGridView" TagPrefix="dxwgv" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceMain" runat="server">
-<script type="text/vbscript">
-Sub ViewHtml2(url, modal)
-  window.open url, "CameraEdit2", "width=520,height=320,resizable=yes,status=no,toolbar=no,menubar=no,location=no"
-End Sub
-</script>
 <script type="text/javascript">
+// Opens the camera editor window; the server calls it (from VBScript in the browsers that run it).
 function ViewHtml2(url, modal) { window.open(url, 'CameraEdit2', 'width=520,height=320,resizable=yes,status=no,toolbar=no,menubar=no,location=no'); }
 </script>
 <asp:Label ID="Label2" runat="server" Text="Camera" Font-Bold="True" /><br />

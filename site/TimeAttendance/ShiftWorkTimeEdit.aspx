@@ -1,0 +1,23 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ShiftWorkTimeEdit" MasterPageFile="~/MasterPage.master" Title="Shift Work Time" %>
+<%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxEditors" TagPrefix="dxe" %>
+<%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxRoundPanel" TagPrefix="dxrp" %>
+<%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxCallbackPanel" TagPrefix="dxcp" %>
+<%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxTabControl" TagPrefix="dxtc" %>
+<%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxClasses" TagPrefix="dx" %>
+<%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxScheduler.Controls" TagPrefix="dxsc" %>
+<asp:Content ID="Content1" ContentPlaceHolderID="ContentPlaceMain" runat="server">
+<dxrp:ASPxRoundPanel ID="ASPxRoundPanel1" runat="server" HeaderText="Shift Work Time"><PanelCollection><dxrp:PanelContent runat="server">
+<asp:Label ID="lblMessage" runat="server" Text="" ForeColor="Red" />
+<table><tr><td><asp:Label ID="Label1" runat="server" Text="Work Time Name" /></td><td><dxe:ASPxTextBox ID="txtWorkTimeName" runat="server" Width="300px" /></td></tr><tr><td><asp:Label ID="Label3" runat="server" Text="Description" /></td><td><dxe:ASPxTextBox ID="txtDesc" runat="server" Width="300px" /></td></tr></table>
+<dxrp:ASPxRoundPanel ID="ASPxRoundPanel4" runat="server" HeaderText="Time"><PanelCollection><dxrp:PanelContent runat="server">
+<table><tr><td><asp:Label ID="Label17" runat="server" Text="Work" /></td><td><asp:Label ID="Label2" runat="server" Text="In" /></td><td><dxe:ASPxDateEdit ID="txtTimeIn" runat="server" EditFormat="Custom" EditFormatString="HH:mm" Width="80px" /></td><td><asp:Label ID="Label12" runat="server" Text="Out" /></td><td><dxe:ASPxDateEdit ID="txtTimeOut" runat="server" EditFormat="Custom" EditFormatString="HH:mm" Width="80px" /></td></tr><tr><td><asp:Label ID="Label18" runat="server" Text="Lunch" /></td><td><asp:Label ID="Label13" runat="server" Text="Out" /></td><td><dxe:ASPxDateEdit ID="txtLunchOut" runat="server" EditFormat="Custom" EditFormatString="HH:mm" Width="80px" /></td><td><asp:Label ID="Label14" runat="server" Text="In" /></td><td><dxe:ASPxDateEdit ID="txtLunchIn" runat="server" EditFormat="Custom" EditFormatString="HH:mm" Width="80px" /></td></tr><tr><td><asp:Label ID="Label19" runat="server" Text="Break" /></td><td><asp:Label ID="Label15" runat="server" Text="Out" /></td><td><dxe:ASPxDateEdit ID="txtBreakOut" runat="server" EditFormat="Custom" EditFormatString="HH:mm" Width="80px" /></td><td><asp:Label ID="Label16" runat="server" Text="In" /></td><td><dxe:ASPxDateEdit ID="txtBreakIn" runat="server" EditFormat="Custom" EditFormatString="HH:mm" Width="80px" /></td></tr></table>
+</dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
+<dxrp:ASPxRoundPanel ID="ASPxRoundPanel2" runat="server" HeaderText="Grace Period"><PanelCollection><dxrp:PanelContent runat="server">
+<table><tr><td><asp:Label ID="Label4" runat="server" Text="Late In" /></td><td><dxe:ASPxSpinEdit ID="txtGPIn" runat="server" Number="0" MinValue="0" MaxValue="999" NumberType="Integer" Width="80px" /></td><td><asp:Label ID="Label7" runat="server" Text="min" /></td></tr><tr><td><asp:Label ID="Label5" runat="server" Text="Early Out" /></td><td><dxe:ASPxSpinEdit ID="txtGPOut" runat="server" Number="0" MinValue="0" MaxValue="999" NumberType="Integer" Width="80px" /></td><td><asp:Label ID="Label9" runat="server" Text="min" /></td></tr><tr><td><asp:Label ID="Label6" runat="server" Text="Minimum Lapse" /></td><td><dxe:ASPxSpinEdit ID="txtGPMin" runat="server" Number="0" MinValue="0" MaxValue="999" NumberType="Integer" Width="80px" /></td><td><asp:Label ID="Label8" runat="server" Text="min" /></td></tr></table>
+</dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
+<dxrp:ASPxRoundPanel ID="ASPxRoundPanel3" runat="server" HeaderText="Overtime"><PanelCollection><dxrp:PanelContent runat="server">
+<dxe:ASPxRadioButton ID="chkOverTime1" runat="server" GroupName="OT" Text="Overtime after work time" Checked="True" /> <dxe:ASPxRadioButton ID="chkOverTime2" runat="server" GroupName="OT" Text="Overtime by total hours" /><br /><asp:Label ID="Label10" runat="server" Text="Minimum overtime" /> <dxe:ASPxSpinEdit ID="txtOTMin" runat="server" Number="0" MinValue="0" MaxValue="999" NumberType="Integer" Width="80px" /> <asp:Label ID="Label11" runat="server" Text="min" />
+</dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
+<dxe:ASPxButton ID="BtnEdit" runat="server" Text="Save" /> <dxe:ASPxButton ID="btnCancel" runat="server" Text="Cancel" />
+</dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
+</asp:Content>

@@ -62,6 +62,7 @@ Public Class DailyAbsentee
         Me.dfDept.DataBindings.Add("Text", aInfo, "DepartmentDesc")
         Me.dfName.DataBindings.Add("Text", aInfo, "Name")
         Me.dfCardNo.DataBindings.Add("Text", aInfo, "CardNo")
+        Me.xrLabel5.DataBindings.Add("Text", aInfo, "CardNo")
 
         Dim ConnStr As String = ConfigurationManager.AppSettings("ConnStr")
         Dim CompName As String = ""

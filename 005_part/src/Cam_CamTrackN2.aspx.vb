@@ -41,7 +41,7 @@ Partial Public Class Cam_CamTrackN2
         TmMyConn.Close()
 
         ' LastDateTime must already be cached; ToString on a missing entry throws.
-        TrdateTimeLast = Cache("LastDateTime").ToString
+        TrdateTimeLast = Convert.ToString(Cache("LastDateTime"))
 
         If TrDateTime <> TrdateTimeLast Then
 

@@ -76,8 +76,8 @@ Partial Class Cam_CardTrack
         sConnection.Close()
         lbllocation.Text = Server.HtmlEncode(SPCardReader & " : " & strDefaultCamName & " : " & SPCardUnit)
 
-        If Not Session("SCAMNAME") = "" Then
-            strDefaultCamName = Session("SCAMNAME")
+        If Not Cache("SCAMNAME") = "" Then
+            strDefaultCamName = Cache("SCAMNAME")
         End If
 
         strShowMessage = "<script language='javascript'>"
@@ -123,7 +123,7 @@ Partial Class Cam_CardTrack
         End If
         reader.Close()
 
-        strLastTrDate = Session("LastDateTime").ToString()
+        strLastTrDate = Convert.ToString(Session("LastDateTime"))
 
         If Not (strCurrentTrDate = strLastTrDate) Then
             blnRefresh = True

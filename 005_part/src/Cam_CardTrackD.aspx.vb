@@ -46,8 +46,8 @@ Partial Public Class Cam_CardTrackD
         ucam9 = ""
         cardno = ""
         username = ""
-        If Not Cache("ctcardno") = "" Then
-            cardno = Cache("ctcardno")
+        If Not Session("ctcardno") = "" Then
+            cardno = Session("ctcardno")
         End If
 
         con = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
@@ -281,7 +281,7 @@ Partial Public Class Cam_CardTrackD
             currData = reader("TrDateTime").ToString
         End If
         reader.Close()
-        prevData = Session("LastDateTime").ToString
+        prevData = Convert.ToString(Session("LastDateTime"))
 
         If currData <> prevData Then
             hasNewEvent = True

@@ -218,8 +218,8 @@ Public Class Cam_CardTrack2
         lbllocation4.Text = HttpUtility.HtmlEncode(sController3 & " : " & sCamName4 & " : " & sCtUnitNo3)
 
 
-        If Not Session("SCAMNAME") = "" Then
-            sCamName = Session("SCAMNAME")
+        If Not Cache("SCAMNAME") = "" Then
+            sCamName = Cache("SCAMNAME")
         End If
 
 
@@ -260,7 +260,7 @@ Public Class Cam_CardTrack2
         End If
         dr.Close()
 
-        LastDateTime2 = Session("LastDateTime").ToString
+        LastDateTime2 = Convert.ToString(Session("LastDateTime"))
 
         If LastDateTime <> LastDateTime2 Then
             Session("LastDateTime") = LastDateTime

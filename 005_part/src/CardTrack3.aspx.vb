@@ -274,8 +274,8 @@ Partial Class Cam_CardTrack3
         reader.Close()
         conn.Close()
 
-        If Not Session("SCAMNAME") = "" Then
-            camname = Session("SCAMNAME")
+        If Not Cache("SCAMNAME") = "" Then
+            camname = Cache("SCAMNAME")
         End If
         ScriptCommand = "<script language='javascript'>"
         ScriptCommand &= "var Url = '" & JsString(bimgurl) & "';"
@@ -334,7 +334,7 @@ Partial Class Cam_CardTrack3
             strDataTemp = reader10("TrDateTime").ToString()
         End If
         reader10.Close()
-        strDataTemp2 = Session("LastDateTime").ToString
+        strDataTemp2 = Convert.ToString(Session("LastDateTime"))
         If strDataTemp = strDataTemp2 Then
 
         Else

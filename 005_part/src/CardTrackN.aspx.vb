@@ -178,7 +178,7 @@ Partial Class Cam_CardTrackN
         dr.Close()
 
 
-        LastDateTime = Cache("LastDateTime").ToString
+        LastDateTime = Convert.ToString(Cache("LastDateTime"))
 
         If TrDateTime <> LastDateTime Then
             Cache("LastDateTime") = TrDateTime

@@ -137,7 +137,7 @@ Partial Public Class EditCardUser
                             txtUserID.Text = ""
                         End If
                     Case Else
-                        Response.Redirect("~/Default.aspx")
+                        Response.Redirect("~/Default.aspx", False)
                 End Select
             End If
         Catch ex As Exception

@@ -4,8 +4,10 @@
 ' the bar with the argument "start"), RunTask is raised synchronously during that request, after
 ' the page's own postback events; the handler's UpdateProgress calls set what the bar then shows.
 ' A postback from the StopButton (or the argument "stop") marks the task of this session and bar
-' stopped; e.IsStopped reads that mark.
+' stopped; e.IsStopped reads that mark. As the task runs within the request, the texts it reported
+' are listed under the bar, in order, for the page that answers it.
 Imports System.Collections.Concurrent
+Imports System.Collections.Generic
 Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
@@ -30,6 +32,7 @@ Namespace EO.Web
         Public Sub UpdateProgress(ByVal value As Integer, ByVal extraData As String)
             _bar.Value = value
             _bar.ExtraData = extraData
+            If Not String.IsNullOrEmpty(extraData) Then _bar.Messages.Add(extraData)
         End Sub
 
         Public ReadOnly Property IsStopped() As Boolean
@@ -46,6 +49,7 @@ Namespace EO.Web
         ' Stop marks by session and control, shared by the requests of the site process.
         Private Shared ReadOnly Stops As New ConcurrentDictionary(Of String, Boolean)
         Private _start As Boolean
+        Friend ReadOnly Messages As New List(Of String)
 
         Public Event RunTask As ProgressTaskEventHandler
 
@@ -166,6 +170,13 @@ Namespace EO.Web
             writer.Write("<div style=""border:1px solid #888;height:16px;background:#fff"">")
             writer.Write("<div style=""height:100%;width:" & pct & "%;background:" & System.Drawing.ColorTranslator.ToHtml(IndicatorColor) & """></div></div>")
             writer.Write("<span class=""eo-progress-text"">" & HttpUtility.HtmlEncode(ExtraData) & "</span>")
+            If Messages.Count > 0 Then
+                writer.Write("<ol class=""eo-progress-log"">")
+                For Each m As String In Messages
+                    writer.Write("<li>" & HttpUtility.HtmlEncode(m) & "</li>")
+                Next
+                writer.Write("</ol>")
+            End If
         End Sub
     End Class
 

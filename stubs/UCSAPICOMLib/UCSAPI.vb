@@ -7,7 +7,8 @@
 ' event at once, before it returns:
 '   ServerStart            -> EventTerminalConnected(TerminalID, TerminalIP) for every terminal
 '                             already known in this process (any terminal id is one of this
-'                             machine's terminals, known from its first use)
+'                             machine's terminals, known from its first use; before any use,
+'                             terminal 1 is the one that connects)
 '   AddUserToTerminal      -> EventAddUser(ClientID, TerminalID, UserID)
 '   DeleteUserFromTerminal -> EventDeleteUser(ClientID, TerminalID, UserID)
 '   DeleteAllUserFromTerminal -> EventDeleteAllUser(ClientID, TerminalID)
@@ -114,6 +115,7 @@ Namespace UCSAPICOMLib
         Public Sub ServerStart(ByVal MaxTerminal As Integer, ByVal Port As Integer)
             Dim ids As List(Of Integer)
             SyncLock Terminals
+                If Terminals.Count = 0 Then Terminal(1)
                 ids = New List(Of Integer)(Terminals.Keys)
             End SyncLock
             _errorCode = 0

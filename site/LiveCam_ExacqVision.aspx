@@ -6,11 +6,11 @@
 <body>
 <!-- The live viewer in the browser (the video system's web player) reads these values. -->
 <script type="text/javascript">
-var ServerName = '<%= HttpUtility.JavaScriptStringEncode(ServerName) %>';
-var LoginID = '<%= HttpUtility.JavaScriptStringEncode(LoginID) %>';
-var LoginPassword = '<%= HttpUtility.JavaScriptStringEncode(LoginPassword) %>';
-var CameraID = '<%= HttpUtility.JavaScriptStringEncode(CameraID) %>';
-var CameraName = '<%= HttpUtility.JavaScriptStringEncode(CameraName) %>';</script>
+var ServerName = '<%= ServerName %>';
+var LoginID = '<%= LoginID %>';
+var LoginPassword = '<%= LoginPassword %>';
+var CameraID = '<%= CameraID %>';
+var CameraName = '<%= CameraName %>';</script>
 <form id="form1" runat="server">
 <table>
 <tr><td><asp:Label ID="Label1" runat="server" Text="Camera Server :" /></td><td><asp:TextBox ID="txtCamServer" runat="server" ReadOnly="True" Width="220px" /></td></tr>

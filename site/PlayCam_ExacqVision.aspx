@@ -7,23 +7,23 @@
 <!-- The playback viewer in the browser (the video system's web player) reads these values; the
      buttons below drive it. -->
 <script type="text/javascript">
-var ServerName = '<%= HttpUtility.JavaScriptStringEncode(ServerName) %>';
-var LoginID = '<%= HttpUtility.JavaScriptStringEncode(LoginID) %>';
-var LoginPassword = '<%= HttpUtility.JavaScriptStringEncode(LoginPassword) %>';
-var CameraID = '<%= HttpUtility.JavaScriptStringEncode(CameraID) %>';
-var CameraName = '<%= HttpUtility.JavaScriptStringEncode(CameraName) %>';
-var DayFrom = '<%= HttpUtility.JavaScriptStringEncode(DayFrom) %>';
-var MonthFrom = '<%= HttpUtility.JavaScriptStringEncode(MonthFrom) %>';
-var YearFrom = '<%= HttpUtility.JavaScriptStringEncode(YearFrom) %>';
-var HourFrom = '<%= HttpUtility.JavaScriptStringEncode(HourFrom) %>';
-var MinFrom = '<%= HttpUtility.JavaScriptStringEncode(MinFrom) %>';
-var SecFrom = '<%= HttpUtility.JavaScriptStringEncode(SecFrom) %>';
-var DayTo = '<%= HttpUtility.JavaScriptStringEncode(DayTo) %>';
-var MonthTo = '<%= HttpUtility.JavaScriptStringEncode(MonthTo) %>';
-var YearTo = '<%= HttpUtility.JavaScriptStringEncode(YearTo) %>';
-var HourTo = '<%= HttpUtility.JavaScriptStringEncode(HourTo) %>';
-var MinTo = '<%= HttpUtility.JavaScriptStringEncode(MinTo) %>';
-var SecTo = '<%= HttpUtility.JavaScriptStringEncode(SecTo) %>';</script>
+var ServerName = '<%= ServerName %>';
+var LoginID = '<%= LoginID %>';
+var LoginPassword = '<%= LoginPassword %>';
+var CameraID = '<%= CameraID %>';
+var CameraName = '<%= CameraName %>';
+var DayFrom = '<%= DayFrom %>';
+var MonthFrom = '<%= MonthFrom %>';
+var YearFrom = '<%= YearFrom %>';
+var HourFrom = '<%= HourFrom %>';
+var MinFrom = '<%= MinFrom %>';
+var SecFrom = '<%= SecFrom %>';
+var DayTo = '<%= DayTo %>';
+var MonthTo = '<%= MonthTo %>';
+var YearTo = '<%= YearTo %>';
+var HourTo = '<%= HourTo %>';
+var MinTo = '<%= MinTo %>';
+var SecTo = '<%= SecTo %>';</script>
 <form id="form1" runat="server">
 <asp:Button ID="btnRewind" runat="server" Text="&lt;&lt;" OnClientClick="return false;" />
 <asp:Button ID="btnPause" runat="server" Text="||" OnClientClick="return false;" />

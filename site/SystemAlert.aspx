@@ -8,9 +8,9 @@
 <form id="form1" runat="server">
 <asp:Label ID="lblAlert" runat="server" Text="Alarm!" Font-Bold="True" />
 <br />
-<asp:Image ID="Image1" runat="server" ImageUrl="~/WebImage/alarm.gif" AlternateText="Alarm" />
+<asp:Image ID="Image1" runat="server" ImageUrl="~/webimage/door.gif" AlternateText="Alarm" />
 <br />
-<dxoc:ASPxObjectContainer ID="ASPxObjectContainer1" runat="server" ObjectType="Auto" EmbedUrl="~/WebImage/alarm.wav" />
+<dxoc:ASPxObjectContainer ID="ASPxObjectContainer1" runat="server" ObjectType="Auto" />
 <dxe:ASPxButton ID="ASPxButton1" runat="server" Text="Close" AutoPostBack="False" />
 </form>
 </body>

@@ -337,7 +337,8 @@ Public Class DoorTests
         Assert.Equal("5", CStr(Db.Scalar("SELECT inputtype FROM tblioinput WHERE tagname = @p0 AND inputpoint = 1", tag)))
         ' Cancel reloads the points as stored; the type stays chosen.
         b.Click(b.Name("ASPxButton3"))
-        Assert.Equal("5", b.Value(types(0)))
+        Dim row = Regex.Match(b.Html, "<tr[^>]*>(?:(?!</tr>).)*value=""Front sensor""(?:(?!</tr>).)*</tr>", RegexOptions.Singleline).Value
+        Assert.Matches("<option selected=""selected"" value=""5"">", row)
         b.Click(b.Name("BtnEdit"))
         b.Click(b.Name("ASPxButton2"))
         Assert.Contains("Download/Download.aspx?DA=IOInputConfig", b.Url)
@@ -462,7 +463,7 @@ Public Class DoorTests
         b.Get(Browser.Site & "Hardware/HardwarePara.aspx")
         Assert.EndsWith("/SystemAccessInfo.aspx", b.Url)
         b.Get(Browser.Site & "Door/MainDoor.aspx")
-        b.Click(b.Name("buttonEdit"))
+        b.Click(b.Name("buttonDelete"))
         Assert.EndsWith("/SystemAccessInfo.aspx", b.Url)
     End Sub
 End Class

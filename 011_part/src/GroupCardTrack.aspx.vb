@@ -119,7 +119,7 @@ Partial Public Class GroupCardTrack
         End Try
         ' Every card's assignment is reset before the selected cards are written, so after saving
         ' only the selected cards carry a user.
-        Dim MySQL As String = "UPDATE CardDB set CardDB_08='Null'"
+        Dim MySQL As String = "UPDATE CardDB set CardDB_08=NULL"
         Dim myConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         myConn.Open()
         Dim myCM As New SqlCommand(MySQL, myConn)

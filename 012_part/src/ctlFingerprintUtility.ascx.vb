@@ -249,10 +249,8 @@ Partial Public Class fingerprintUtility
                                 ' the socket, and the remaining templates for this reader are
                                 ' skipped.
                                 For k As Integer = 0 To 384 - 1
-                                    ' The running sum is held in a UInt16, so it fits only while
-                                    ' the 384 bytes total at most 65,535. All bytes at 255 would
-                                    ' give 97,920.
-                                    fingerChecksum += CType(m_TemplateData(k), UInt16)
+                                    ' A 16-bit sum that wraps at 65536, as on the enrolment page.
+                                    fingerChecksum = CType(((CInt(fingerChecksum) + m_TemplateData(k)) And &HFFFF), UInt16)
                                 Next
 
                                 Dim hdr As New BSSDK.BEUserHdr, d_buffer As Byte()

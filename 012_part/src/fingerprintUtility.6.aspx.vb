@@ -209,7 +209,7 @@ Partial Public Class fingerprintUtility
                                             ' Each header sits at j times the size of BEUserHdr
                                             ' from the start of pInfos. For example, with a
                                             ' 100-byte header, j = 2 starts at byte 200.
-                                            pBEUsers(j) = CType(Marshal.PtrToStructure(New IntPtr(pInfos.ToInt32 + j * Marshal.SizeOf(GetType(BEUserHdr))), GetType(BEUserHdr)), BEUserHdr)
+                                            pBEUsers(j) = CType(Marshal.PtrToStructure(New IntPtr(pInfos.ToInt64 + j * Marshal.SizeOf(GetType(BEUserHdr))), GetType(BEUserHdr)), BEUserHdr)
                                             DataRow2 = TemplateSet.NewRow()
                                             ' User IDs are padded to ten digits, so 42 becomes
                                             ' "0000000042". Table47_03 keeps the unpadded number.

@@ -80,7 +80,7 @@ Partial Public Class fingerprintUtility
     End Sub
 
     Private Sub objUCSAPICOM_EventGetUserInfoList() Handles objUCSAPICOM.EventGetUserInfoList
-        objDTFingerUser.Rows.Add(objTerminalUserData.UserID, objTerminalUserData.UserName)
+        If objTerminalUserData.TotalNumber > 0 Then objDTFingerUser.Rows.Add(objTerminalUserData.UserID, objTerminalUserData.UserName)
         If objTerminalUserData.CurrentIndex >= objTerminalUserData.TotalNumber Then bEventGetAllUser = True
     End Sub
 

@@ -102,7 +102,7 @@ Partial Public Class EditAppUser
             txtUserid.Enabled = False
 
             txtPass.Attributes.Add("value", sqlread("Passwd").ToString)
-            txtRole.SelectedValue = sqlread("RoleLevel").ToString
+            txtRole.SelectedValue = sqlread("Role").ToString
             If (sqlread("SystemUser_01").ToString = "TRUE") Then
                 CheckBox1.Checked = True
             Else

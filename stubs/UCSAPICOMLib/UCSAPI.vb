@@ -14,7 +14,8 @@
 '   DeleteAllUserFromTerminal -> EventDeleteAllUser(ClientID, TerminalID)
 '   GetUserInfoListFromTerminal -> EventGetUserInfoList(ClientID, TerminalID) once per user, with
 '                             TerminalUserData.UserID, UserName, UniqueID, CurrentIndex (1-based)
-'                             and TotalNumber set (no event when the terminal has no users)
+'                             and TotalNumber set (one event with both 0 when the terminal has
+'                             no users)
 '   GetUserDataFromTerminal -> EventGetUserData(ClientID, TerminalID) with the same properties
 '                             and TerminalUserData.TextFIR (the template sent, as text) set
 ' ErrorCode is 0 after a call that succeeded, 1 when the user was not on the terminal.
@@ -256,6 +257,11 @@ Namespace UCSAPICOMLib
                 End SyncLock
                 _api._errorCode = 0
                 _total = users.Count
+                If users.Count = 0 Then
+                    _current = New TermUser()
+                    _index = 0
+                    _api.RaiseGetUserInfoList(ClientID, TerminalID)
+                End If
                 For i As Integer = 0 To users.Count - 1
                     _current = users(i)
                     _index = i + 1

@@ -102,7 +102,7 @@ Public Class CameraTests
         b.Click(b.Name("BtnEdit"), Form(b.Name("txtCamServerName"), "", b.Name("txtCamServerIP"), "127.0.0.1"))
         Assert.Contains("Please enter the camera server name.", b.Html)
         ' Test connection asks the video server: only one on this machine answers.
-        Dim fields = Form(b.Name("txtCamServerName"), name, b.Name("txtCamServerIP"), "10.255.0.1", b.Name("txtCamServerPort"), "80", b.Name("txtLoginID"), "op", b.Name("txtPassword"), "pw")
+        Dim fields = Form(b.Name("txtCamServerName"), name, b.Name("txtCamServerIP"), "camera.invalid", b.Name("txtCamServerPort"), "80", b.Name("txtLoginID"), "op", b.Name("txtPassword"), "pw")
         b.Click(b.Name("btnTest"), fields)
         Assert.Contains("alert('Cannot connect to the camera server. ')", b.Html)
         fields(b.Name("txtCamServerIP")) = "127.0.0.1"

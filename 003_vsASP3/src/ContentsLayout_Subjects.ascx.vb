@@ -9,5 +9,6 @@ Imports System.Web.UI.HtmlControls
 Imports Verint.VideoSolutions.Business.Client
 
 Partial Public Class ContentsLayout_Subjects
+    Inherits System.Web.UI.UserControl
 
 End Class

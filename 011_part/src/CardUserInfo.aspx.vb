@@ -63,7 +63,7 @@ Public Class CardUserInfo
             cmd1.Parameters.AddWithValue("@CardNo", If(lblCard.Text, ""))
             reader = cmd1.ExecuteReader()
             If reader.Read Then
-                byteArray = CType(reader("Photo"), Byte())
+                If Not IsDBNull(reader("Photo")) Then byteArray = CType(reader("Photo"), Byte())
             End If
             reader.Close()
             cn.Close()

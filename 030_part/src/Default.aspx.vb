@@ -45,6 +45,7 @@ Partial Class TESTFOLDER_Default
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Application.Lock()
         EO.Web.Runtime.DebugLevel = 1
+        Application.UnLock()
     End Sub
 
 End Class

@@ -77,3 +77,8 @@ GO
 INSERT INTO [dbo].[TimeZone] ([TZNo], [Descr], [MON], [TUE], [WED], [THU], [FRI], [SAT], [SUN], [TimeZone_01])
 VALUES ('01', 'Free Access', '01', '01', '01', '01', '01', '01', '01', '01')
 GO
+
+-- the guard-tour administrator (GTLogin.aspx): user admin, password admin, access level Admin.
+INSERT INTO [dbo].[GTUser] ([UserID], [Password], [AccessLevel])
+VALUES ('admin', 'admin', 'Admin')
+GO

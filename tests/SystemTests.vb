@@ -113,7 +113,7 @@ Public Class SystemTests
         Dim b = LoggedIn("SystemRole.aspx")
         Assert.Contains("<option value=""" & role & """>", b.Html)
         ' Picking the role in the list runs the panel's callback, which shows its (empty) rights.
-        b.Post(Form(b, "cboUser", role, "__EVENTTARGET", b.Name("MainCallBackPanel"), "__EVENTARGUMENT", role))
+        b.Post(Form(b, "cboUser", role, "__EVENTTARGET", b.Name("cboUser").Replace("cboUser", "MainCallBackPanel"), "__EVENTARGUMENT", role))
         Assert.False(b.Fields().ContainsKey(b.Name("chkEditAU")))
         b.Click(b.Name("BtnEdit"), Form(b, "chkAddAU", "on"))
         Assert.Equal("True", DbText("SELECT Table14_04 FROM Table14 WHERE Table14_01 = @p0 AND Table14_02 = 'ApplicationUser' AND Table14_03 = 'Add'", role))

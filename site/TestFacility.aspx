@@ -12,7 +12,7 @@
 <tr><td><asp:Label ID="Label2" runat="server" Text="2" /></td><td><asp:TextBox ID="TextBox2" runat="server" /></td></tr>
 <tr><td><asp:Label ID="Label3" runat="server" Text="3" /></td><td><asp:TextBox ID="TextBox3" runat="server" /></td></tr></table>
 <dxcp:ASPxCallbackPanel ID="ASPxCallbackPanel1" runat="server" ClientInstanceName="ASPxCallbackPanel1"><PanelCollection><dxrp:PanelContent runat="server">
-<dxe:ASPxButton ID="ASPxButton1" runat="server" Text="Callback" AutoPostBack="False" />
+<dxe:ASPxButton ID="ASPxButton1" runat="server" Text="Callback" AutoPostBack="False"><ClientSideEvents Click="function(s, e) { ASPxCallbackPanel1.PerformCallback(document.getElementById('TextBox1').value); }" /></dxe:ASPxButton>
 </dxrp:PanelContent></PanelCollection></dxcp:ASPxCallbackPanel>
 <dxe:ASPxButton ID="ASPxButton2" runat="server" Text="2" />
 <dxe:ASPxButton ID="ASPxButton4" runat="server" Text="4" />

@@ -11,7 +11,7 @@ Public Class DiagnosticTests
     <Fact>
     Public Sub ProgressBarDemoRunsItsTaskAndThePageOpensAgain()
         Dim b = LoggedIn("TESTFOLDER/Default.aspx")
-        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("btnStart")}})
+        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "btnStart"}})
         Assert.Contains(">The task is done!</span>", b.Html)
         Assert.Contains("width:100%", b.Html)
         Assert.Equal(49, Regex.Matches(b.Html, "<li>Half done...</li>").Count)

@@ -110,6 +110,8 @@ Public Class FingerprintTests
     Public Sub ZkSendCardUsersThenClearAllAndTheDatabase()
         Dim old = SetBrand("ZK")
         Try
+            ' ZK user ids are Integers: the job stops at a card number above 2147483647 (other tests' cards).
+            Db.Execute("DELETE FROM carddb WHERE length(cardno) = 10 AND cardno > '2147483647'")
             Dim card = NewCard(Nothing)
             Dim dev = NewDevice()
             Dim b = Utility()

@@ -186,6 +186,7 @@ Public Class ReportTests
         AddWorker(card, "Manual " & card)
         Dim monday = Week(card)
         Dim reason = CInt(Db.Scalar("INSERT INTO latereasontbl (latereasoncode, latereasondescription) VALUES (@p0, 'Forgot card') RETURNING latereasonid", "M" & card))
+        Db.Execute("INSERT INTO trcode (code, transactions) SELECT 'CI', 'Clock In' WHERE NOT EXISTS (SELECT 1 FROM trcode WHERE code = 'CI')")
         Dim b = LoggedIn("TimeAttendance/ManualEntryView.aspx")
         b.Click(b.Name("BtnAdd"))
         b.Click(b.Name("BtnEdit"), Form(b, "cboCardName", "", "cboCardNo", ""))

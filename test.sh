@@ -11,5 +11,7 @@ if [ -n "$need" ]; then
 fi
 cd "$top"
 dotnet build AccessControl.slnx -v q -nologo -clp:ErrorsOnly
+# the tests run on a database of their own; ./start.sh alone starts on the user's
+export DATABASE_NAME=accesscontrol_test
 ./start.sh
 dotnet test tests/Tests.vbproj -nologo -v q

@@ -117,7 +117,8 @@ End Class
 
 ' Reads and writes the database behind the SQL Server stand-in (PostgreSQL).
 Public Module Db
-    Public Const Connection As String = "Host=127.0.0.1;Username=postgres;Password=postgres;Database=accesscontrol"
+    ' the tests' own database, as test.sh starts the site on it
+    Public ReadOnly Connection As String = "Host=127.0.0.1;Username=postgres;Password=postgres;Database=" & If(Environment.GetEnvironmentVariable("DATABASE_NAME"), "accesscontrol_test")
 
     Public Function Scalar(sql As String, ParamArray args() As Object) As Object
         Using cn As New Npgsql.NpgsqlConnection(Connection)

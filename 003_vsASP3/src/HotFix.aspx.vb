@@ -13,7 +13,7 @@ Partial Class HotFix
 
             sqlstr = "ALTER TABLE Map ALTER COLUMN Map_02 image"
             cmd = New SqlCommand(sqlstr, conn)
-            If cmd.ExecuteNonQuery() <> 0 Then
+            If cmd.ExecuteNonQuery() > 0 Then
                 Response.Write("Successfull Update Floor Map ")
             End If
             cmd.Dispose()

@@ -1,11 +1,8 @@
 Imports DevExpress.XtraReports.UI
 
 ''' <summary>
-''' Report 244 of Report.aspx: each card's days with first in, lunch out/in, last out, hours,
-''' overtime, leave flags and every scan of the day (Scan1-Scan6), from the rows of
-''' sp_rpt_daily_combine_detail_status / sp_mix_rpt_daily_combine_detail_status. It is the
-''' monthly attendance layout with scans (MonthlyTimeAttendanceReport2) over the procedure's
-''' DataSet.
+''' Report 244 of Report.aspx: each card's days with every scan of the day, the layout of
+''' MonthlyTimeAttendanceReport2 over the DataSet of sp_rpt_daily_combine_detail_status.
 ''' </summary>
 Public Class FirstInLastOut2
     Inherits MonthlyTimeAttendanceReport2

@@ -1323,7 +1323,11 @@ Partial Public Class Report
                                 Dim dsrpt As Object
                                 dsrpt = Session("JOAttReport")
                                 Dim rpt As CheckList
-                                If TypeOf dsrpt Is DataTable Then rpt = New CheckList(CType(dsrpt, DataTable), Session("rDateFrom"), Session("rDateTo"), Session("rCardFrom"), Session("rCardTo"), Session("DL").ToString) Else rpt = New CheckList(CType(dsrpt, DataSet), Session("rDateFrom"), Session("rDateTo"), Session("rCardFrom"), Session("rCardTo"), Session("DL").ToString)
+                                If TypeOf dsrpt Is DataTable Then
+                                    rpt = New CheckList(CType(dsrpt, DataTable), Session("rDateFrom"), Session("rDateTo"), Session("rCardFrom"), Session("rCardTo"), Session("DL").ToString)
+                                Else
+                                    rpt = New CheckList(CType(dsrpt, DataSet), Session("rDateFrom"), Session("rDateTo"), Session("rCardFrom"), Session("rCardTo"), Session("DL").ToString)
+                                End If
                                 ReportViewer1.Report = rpt
                             End If
 

@@ -2,10 +2,8 @@ Imports System.Data.SqlClient
 Imports System.Configuration
 
 ''' <summary>
-''' The time attendance report filter (Report/ReportFilter.aspx, opened from ReportMenu.aspx):
-''' sets the Session keys Report.aspx reads for the DAILY and the break/lunch reports
-''' (rReportType, rReportNo, rDateFrom, rDateTo, rCardFrom, rCardTo, rDoor, rDepartment,
-''' rDepartmentDesc, FILO) and opens Report.aspx.
+''' The time attendance report filter: sets the Session keys Report.aspx reads for the report
+''' picked and opens it.
 ''' </summary>
 Partial Public Class Report_ReportFilter
     Inherits System.Web.UI.Page

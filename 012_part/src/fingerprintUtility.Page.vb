@@ -1,8 +1,3 @@
-' The parts of the fingerprint utility page that stood nowhere, written from their callers: the
-' controls its jobs need besides those declared in the other files, Page_Load (the active devices
-' of Table43 in ChkBoxController, the templates of Table47 in the grid), the progress bar's RunTask
-' handler that runs the job picked for the brand set in Table39, and the Virdi server events the
-' Virdi jobs wait for.
 Imports System.Data.SqlClient
 Imports System.Configuration
 
@@ -37,18 +32,35 @@ Partial Public Class fingerprintUtility
     End Sub
 
     Protected Sub ProgressBar1_RunTask(ByVal sender As Object, ByVal e As EO.Web.ProgressTaskEventArgs) Handles ProgressBar1.RunTask
-        Select Case lblBrand.Text & ":" & rblJob.SelectedValue
-            Case "ZK:Upload" : UploadTmp(False, e)
-            Case "ZK:UploadSave" : UploadTmp(True, e)
-            Case "ZK:Download" : DownloadTmp(False, e)
-            Case "ZK:DownloadSelected" : DownloadTmp(True, e)
-            Case "ZK:DownloadUser" : DownloadTmpValsato(False, e)
-            Case "ZK:Clear" : ClearTemplate(e)
-            Case "ZK:ClearSelected" : ClearTemplateSelected(e)
-            Case "SUPREMA:Upload" : UploadTmpSuprema(False, e)
-            Case "SUPREMA:UploadSave" : UploadTmpSuprema(True, e)
-            Case "SUPREMA:Download" : DownloadTmpSuprema(False, e)
-            Case "SUPREMA:Clear" : ClearTemplateSuprema(e)
+        Select Case lblBrand.Text
+            Case "ZK"
+                Select Case rblJob.SelectedValue
+                    Case "Upload"
+                        UploadTmp(False, e)
+                    Case "UploadSave"
+                        UploadTmp(True, e)
+                    Case "Download"
+                        DownloadTmp(False, e)
+                    Case "DownloadSelected"
+                        DownloadTmp(True, e)
+                    Case "DownloadUser"
+                        DownloadTmpValsato(False, e)
+                    Case "Clear"
+                        ClearTemplate(e)
+                    Case "ClearSelected"
+                        ClearTemplateSelected(e)
+                End Select
+            Case "SUPREMA"
+                Select Case rblJob.SelectedValue
+                    Case "Upload"
+                        UploadTmpSuprema(False, e)
+                    Case "UploadSave"
+                        UploadTmpSuprema(True, e)
+                    Case "Download"
+                        DownloadTmpSuprema(False, e)
+                    Case "Clear"
+                        ClearTemplateSuprema(e)
+                End Select
             Case Else
                 ' Any other brand is a Virdi one, as on the device edit page.
                 ' The users the Virdi terminal lists, filled by EventGetUserInfoList.
@@ -57,12 +69,18 @@ Partial Public Class fingerprintUtility
                 users.Columns.Add("UserName")
                 Session("objDTFingerUser") = users
                 Select Case rblJob.SelectedValue
-                    Case "Upload" : UploadTmpVirdi(False, e)
-                    Case "UploadSave" : UploadTmpVirdi(True, e)
-                    Case "Download" : DownloadTmpVirdi(False, e)
-                    Case "DownloadSelected" : DownloadTmpVirdi(True, e)
-                    Case "Clear" : ClearTemplateVirdi(e)
-                    Case "ClearSelected" : ClearTemplateVirdiSelected(e)
+                    Case "Upload"
+                        UploadTmpVirdi(False, e)
+                    Case "UploadSave"
+                        UploadTmpVirdi(True, e)
+                    Case "Download"
+                        DownloadTmpVirdi(False, e)
+                    Case "DownloadSelected"
+                        DownloadTmpVirdi(True, e)
+                    Case "Clear"
+                        ClearTemplateVirdi(e)
+                    Case "ClearSelected"
+                        ClearTemplateVirdiSelected(e)
                 End Select
         End Select
     End Sub

@@ -1,6 +1,3 @@
-' Members of fingerprintUtility that its files call but that stood nowhere, written from their
-' callers: BindGrid (after an erase of Table47), the records UpdateTmp creates before it saves a
-' template, GetCardName with the device's own name, and the Virdi add-user flag.
 Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Configuration
@@ -9,7 +6,9 @@ Partial Public Class fingerprintUtility
 
     Public bEventAddUser As Boolean                     'TerminalUserData.AddUserToTerminal finished
 
-    ''' <summary>Shows the templates stored in Table47.</summary>
+    ''' <summary>
+    ''' Shows the templates stored in Table47.
+    ''' </summary>
     Sub BindGrid()
         Dim ds As New DataSet
         Dim da As New SqlDataAdapter("Select * from Table47", New SqlConnection(ConfigurationManager.AppSettings("ConnStr")))
@@ -19,7 +18,9 @@ Partial Public Class fingerprintUtility
         DataGrid.DataBind()
     End Sub
 
-    ''' <summary>The card's name in CardDB, else the name the device holds for the user.</summary>
+    ''' <summary>
+    ''' The card's name in CardDB, else the name the device holds for the user.
+    ''' </summary>
     Protected Function GetCardName(ByVal CardN As String, ByVal DevName As String) As String
         GetCardName = GetCardName(CardN)
         If GetCardName = "" Then GetCardName = DevName
@@ -44,12 +45,16 @@ Partial Public Class fingerprintUtility
         cn.Close()
     End Function
 
-    ''' <summary>A card user read from a device but missing from CardDB.</summary>
+    ''' <summary>
+    ''' A card user read from a device but missing from CardDB.
+    ''' </summary>
     Sub GenerateCardDBRecord(ByVal cardno As String, ByVal CardName As String)
         ExecuteRecord("INSERT INTO CardDB(CardNo,Name) VALUES (@CardNo,@Name)", cardno, CardName)
     End Sub
 
-    ''' <summary>The Table47 row of a card, with the next fingerprint ID, for UpdateTmp to fill.</summary>
+    ''' <summary>
+    ''' The Table47 row of a card, with the next fingerprint ID, for UpdateTmp to fill.
+    ''' </summary>
     Sub GenerateFingerRecord(ByVal cardno As String, ByVal CardName As String)
         ExecuteRecord("INSERT INTO Table47(Table47_01,Table47_02,Table47_03,Table47_04) SELECT @CardNo,@Name,ISNULL(MAX(CAST(Table47_03 AS INT)),0)+1,'1' FROM Table47", cardno, CardName)
     End Sub
@@ -59,7 +64,7 @@ Partial Public Class fingerprintUtility
         cn.Open()
         Dim cm As New SqlCommand(sql, cn)
         cm.Parameters.AddWithValue("@CardNo", cardno)
-        cm.Parameters.AddWithValue("@Name", If(CardName, ""))
+        cm.Parameters.AddWithValue("@Name", CardName & "")
         cm.ExecuteNonQuery()
         cn.Close()
     End Sub

@@ -1,9 +1,11 @@
-// The OLE IObjectSafety interface (objsafe.h) that StreamWindows implements so a browser may script the control.
 using System;
 using System.Runtime.InteropServices;
 
 namespace AvigilonActiveXv300
 {
+    /// <summary>
+    /// The OLE IObjectSafety interface (objsafe.h) that StreamWindows implements so a browser may script the control.
+    /// </summary>
     [ComVisible(true)]
     [Guid("CB5BDC81-93C1-11CF-8F20-00805F2CD064")]
     [InterfaceType(ComInterfaceType.InterfaceIsIUnknown)]

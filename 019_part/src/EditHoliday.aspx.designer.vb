@@ -1,7 +1,3 @@
-'------------------------------------------------------------------------------
-' Controls of EditHoliday.aspx (site/Holiday/EditHoliday.aspx).
-'------------------------------------------------------------------------------
-
 Option Strict On
 Option Explicit On
 

@@ -1,10 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Configuration
 Imports System.Globalization
-Imports System.Threading
 
-' Adds or edits one row of the Holiday table (HolNo, Desc, MM, DD, TSNo). HolidayTableView sets
-' Session("HolidayAction") to "Add" or "Edit" and, for Edit, Session("HolNo") before it redirects here.
 Partial Public Class EditHoliday
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
@@ -19,8 +16,8 @@ Partial Public Class EditHoliday
         End If
         UICulture = Cult
         Culture = Cult
-        Thread.CurrentThread.CurrentCulture = CultureInfo.CreateSpecificCulture(Cult)
-        Thread.CurrentThread.CurrentUICulture = New CultureInfo(Cult)
+        Threading.Thread.CurrentThread.CurrentCulture = CultureInfo.CreateSpecificCulture(Cult)
+        Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(Cult)
         MyBase.InitializeCulture()
     End Sub
 
@@ -34,7 +31,7 @@ Partial Public Class EditHoliday
                 Case "Add"
                     txtHolidayNo.Text = GetNextHolNo()
                 Case Else
-                    Response.Redirect("HolidayTableView.aspx")
+                    Response.Redirect("~/Default.aspx")
             End Select
         End If
     End Sub
@@ -65,9 +62,7 @@ Partial Public Class EditHoliday
             txtDesc.Text = reader("Desc").ToString()
             txtMonth.Text = reader("MM").ToString()
             txtDay.Text = reader("DD").ToString()
-            If Not txtTimeSet.Items.FindByValue(reader("TSNo").ToString()) Is Nothing Then
-                txtTimeSet.SelectedValue = reader("TSNo").ToString()
-            End If
+            txtTimeSet.SelectedValue = reader("TSNo").ToString()
         End If
         reader.Close()
         conn.Close()
@@ -88,7 +83,9 @@ Partial Public Class EditHoliday
         Return No
     End Function
 
-    ' True when another holiday already has the number typed (compared as it is saved, "07").
+    ''' <summary>
+    ''' True when another holiday already has the number typed (compared as it is saved, "07").
+    ''' </summary>
     Protected Function CheckHolNo() As Boolean
         If Session("HolidayAction") = "Edit" Then
             Return False

@@ -1,11 +1,10 @@
-// The pieces of the ImageViewer ActiveX control's interop assembly (ImageViewerLib) that the event provider uses:
-// the control's event interface, one delegate per event, the sink that forwards each call to its delegate, the
-// managed event interface joined to the provider, and the provider's Finalize that Dispose calls.
-// The events' arguments are not known from their use; here they carry none.
 using System;
 using System.Runtime.InteropServices;
 
 namespace ImageViewerLib {
+    /// <summary>
+    /// The control's event interface; the events' arguments are not known from their use, so here they carry none.
+    /// </summary>
     [ComImport, Guid("977457B5-0F3C-4D86-AB48-1816C8374513"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface _DImageViewerEvents {
         void onClick();

@@ -1,6 +1,3 @@
-// The pieces of the LiveActiveX control's interop assembly (LIVEACTIVEXLib) that the other files use: the
-// co-class interface LiveActiveX, the managed event interface joined to the event provider, the control's
-// OnEvent event, and the provider's event and Finalize over its add_OnEvent/remove_OnEvent.
 using System.Runtime.InteropServices;
 
 namespace LIVEACTIVEXLib {

@@ -1,6 +1,3 @@
-// The pieces of the MediaAuthenticator COM server's interop assembly that the other file uses: the co-class
-// interface MediaFingerPrintCheck, the managed event interface joined to the event provider, the class's
-// CheckFingerPrintEvent event, and the provider's event over its add_/remove_CheckFingerPrintEvent.
 using System.Runtime.InteropServices;
 
 namespace Interop.MediaAuthenticatorLib

@@ -1,5 +1,3 @@
-' The system users list (User/AppUser.aspx). EditAppUser returns here and needs the
-' Session("DAction") and Session("UserID") this page sets; the page stood in no file.
 Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Configuration

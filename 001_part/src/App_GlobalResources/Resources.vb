@@ -1,7 +1,8 @@
-' The resources of the badge and report classes (Resources.vBadgeFront, vcBadgeFront, a1, ManualEntry, vBadgeBack):
-' each key is an image embedded beside this file as "<class>.<key>.png".
 Namespace Resources
 
+    ''' <summary>
+    ''' The resources of a badge or report class: each key is the image embedded as "class.key.png".
+    ''' </summary>
     Friend Class ImageResourceManager
         Inherits System.Resources.ResourceManager
 

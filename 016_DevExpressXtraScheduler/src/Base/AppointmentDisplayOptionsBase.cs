@@ -1,5 +1,3 @@
-// Stands in for DevExpress.XtraScheduler.AppointmentDisplayOptions (XtraScheduler core), the base of the
-// Day/Week/Month view options, with the AutoFormat attributes and the status display type.
 using System;
 using DevExpress.Utils.Controls;
 
@@ -11,6 +9,9 @@ namespace DevExpress.XtraScheduler {
 
 	public enum AppointmentStatusDisplayType { Never, Time, Bounds }
 
+	/// <summary>
+	/// The base of the Day/Week/Month view options.
+	/// </summary>
 	public class AppointmentDisplayOptions : SchedulerNotificationOptions {
 		bool snapToCells, showRecurrence, showReminder;
 		AppointmentStatusDisplayType statusDisplayType;

@@ -1,4 +1,3 @@
-// Stands in for DevExpress.Utils.Controls.BaseOptions (DevExpress.Utils): the options base class the scheduler options derive from.
 using System;
 
 namespace DevExpress.Utils.Controls {
@@ -14,6 +13,9 @@ namespace DevExpress.Utils.Controls {
 	}
 
 	/// <summary>Changes made between BeginUpdate and EndUpdate are reported once, by EndUpdate.</summary>
+	/// <summary>
+	/// The options base class the scheduler options derive from.
+	/// </summary>
 	public class BaseOptions {
 		int lockUpdate;
 		bool changedInUpdate;

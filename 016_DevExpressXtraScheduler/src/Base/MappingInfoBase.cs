@@ -1,5 +1,3 @@
-// Stands in for DevExpress.XtraScheduler.MappingInfoBase and the mapping classes (XtraScheduler core):
-// which data field each resource property is bound to.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -7,6 +5,9 @@ using System.Collections.Generic;
 namespace DevExpress.XtraScheduler {
 	public enum ResourceMappingType { Id, Caption, Color, Image }
 
+	/// <summary>
+	/// Which data field each resource property is bound to.
+	/// </summary>
 	public abstract class MappingInfoBase {
 		readonly Dictionary<string, string> memberDictionary = new Dictionary<string, string>();
 		protected MappingInfoBase() {

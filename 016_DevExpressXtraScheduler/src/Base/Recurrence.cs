@@ -1,4 +1,3 @@
-// Stands in for RecurrenceInfo and the recurrence calculator bases (XtraScheduler core) that the Native calculators derive from.
 using System;
 
 namespace DevExpress.XtraScheduler {
@@ -24,6 +23,9 @@ namespace DevExpress.XtraScheduler.Native {
 	}
 
 	/// <summary>startTimeBase is the first period's base date; indexOffset is 1 when that period's occurrence falls before Start.</summary>
+	/// <summary>
+	/// The base of the Native recurrence calculators.
+	/// </summary>
 	public abstract class RecurrenceCalculatorBase {
 		protected RecurrenceInfo recurrenceInfo;
 		protected DateTime startTimeBase;

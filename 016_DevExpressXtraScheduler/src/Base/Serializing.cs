@@ -1,4 +1,3 @@
-// Stands in for DevExpress.Utils.Serializing (DevExpress.Utils): the serialization attribute and the ShouldSerialize helper.
 using System;
 using System.Collections.Generic;
 

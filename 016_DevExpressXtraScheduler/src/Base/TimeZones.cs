@@ -1,5 +1,3 @@
-// Stands in for TimeZoneId, WeekOfMonth and SchedulerTimeZoneHelper (XtraScheduler core): the predefined zones
-// a SchedulerTimeZone can be set to by Id (the Greenwich zone is the one these pieces define).
 using System.Collections;
 
 namespace DevExpress.XtraScheduler {
@@ -8,6 +6,9 @@ namespace DevExpress.XtraScheduler {
 }
 
 namespace DevExpress.XtraScheduler.Native {
+	/// <summary>
+	/// The predefined zones a SchedulerTimeZone can be set to by Id; Greenwich is the one defined here.
+	/// </summary>
 	public class SchedulerTimeZoneHelper {
 		static readonly SchedulerTimeZoneHelper instance = new SchedulerTimeZoneHelper();
 		readonly Hashtable timeZonesHT = new Hashtable();

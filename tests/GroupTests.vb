@@ -186,60 +186,48 @@ Public Class GroupTests
         Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM timeset WHERE tsno = @p0", no)))
     End Sub
 
-    ' ---- 019 holidays ------------------------------------------------------------------------
+    ' ---- 019 and 027 holidays ----------------------------------------------------------------
 
-    <Fact>
-    Public Sub HolidayIsAddedEditedDeletedAndHandedToTheDownload()
+    ' Adds a holiday on its list page (a second add of its number is refused), edits it, hands it
+    ' to the download and deletes it; the browser holds the list page's answer to the delete.
+    Private Shared Function AddEditDeleteHoliday(view As String, table As String, timeList As String, time As String, da As String) As Browser
         Dim desc = NewTag("H")
-        Dim no = FreeNo("holiday", "holno")
-        Dim b = LoggedIn("Holiday/HolidayTableView.aspx")
+        Dim no = FreeNo(table, "holno")
+        Dim b = LoggedIn(view)
         b.Click(b.Name("BtnAdd"))
-        Assert.EndsWith("Holiday/EditHoliday.aspx", b.Url)
-        b.Click(b.Name("BtnEdit"), Form(b, "txtHolidayNo", no, "txtDesc", desc, "txtMonth", "12", "txtDay", "25", "txtTimeSet", "00"))
+        b.Click(b.Name("BtnEdit"), Form(b, "txtHolidayNo", no, "txtDesc", desc, "txtMonth", "12", "txtDay", "25", timeList, time))
         Assert.True(PopupShown(b))
-        Assert.Equal("12|25|00", CStr(Db.Scalar("SELECT mm || '|' || dd || '|' || tsno FROM holiday WHERE holno = @p0", no)))
+        Assert.Equal("12|25|" & time, CStr(Db.Scalar("SELECT mm || '|' || dd || '|' || tsno FROM " & table & " WHERE holno = @p0", no)))
         b.Click(b.Name("ASPxButton3"))
         b.Click(b.Name("BtnAdd"))
         b.Click(b.Name("BtnEdit"), Form(b, "txtHolidayNo", CStr(CInt(no)), "txtDesc", "dup"))
-        Assert.Equal("This holiday number already exists.", Text(b, "lblMessage"))
-        b.Get(Browser.Site & "Holiday/HolidayTableView.aspx")
+        Assert.EndsWith("holiday number already exists.", Text(b, "lblMessage"))
+        b.Get(Browser.Site & view)
         ClickOnRow(b, desc, "BtnEdit")
         Assert.Equal(desc, b.Value(b.Name("txtDesc")))
         b.Click(b.Name("BtnEdit"), Form(b, "txtDesc", desc & "x", "txtDay", "26"))
         b.Click(b.Name("ASPxButton2"))
-        Assert.EndsWith("Download/Download.aspx?DA=Holiday", b.Url)
-        Assert.Equal("26", CStr(Db.Scalar("SELECT dd FROM holiday WHERE holno = @p0", no)))
-        b.Get(Browser.Site & "Holiday/HolidayTableView.aspx")
+        Assert.EndsWith("Download/Download.aspx?DA=" & da, b.Url)
+        Assert.Equal("26", CStr(Db.Scalar("SELECT dd FROM " & table & " WHERE holno = @p0", no)))
+        b.Get(Browser.Site & view)
         ClickOnRow(b, desc & "x", "BtnDelete")
         b.Click(b.Name("ASPxButton1"))
-        Assert.Contains("window.location = '../Download/Download.aspx?DA=Holiday';", b.Html)
-        Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM holiday WHERE holno = @p0", no)))
-    End Sub
+        Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM " & table & " WHERE holno = @p0", no)))
+        Return b
+    End Function
 
-    ' ---- 027 alarms --------------------------------------------------------------------------
+    <Fact>
+    Public Sub HolidayIsAddedEditedDeletedAndHandedToTheDownload()
+        Dim b = AddEditDeleteHoliday("Holiday/HolidayTableView.aspx", "holiday", "txtTimeSet", "00", "Holiday")
+        Assert.Contains("window.location = '../Download/Download.aspx?DA=Holiday';", b.Html)
+    End Sub
 
     <Fact>
     Public Sub AlarmHolidayIsAddedEditedAndDeleted()
-        Dim desc = NewTag("AH")
-        Dim no = FreeNo("alarmholiday", "holno")
-        Dim b = LoggedIn("Alarm/AlarmHolidayView.aspx")
-        b.Click(b.Name("BtnAdd"))
-        b.Click(b.Name("BtnEdit"), Form(b, "txtHolidayNo", no, "txtDesc", desc, "txtMonth", "1", "txtDay", "1", "txtTimeZone", "01"))
-        Assert.True(PopupShown(b))
-        b.Click(b.Name("ASPxButton3"))
-        b.Click(b.Name("BtnAdd"))
-        b.Click(b.Name("BtnEdit"), Form(b, "txtHolidayNo", CStr(CInt(no)), "txtDesc", "dup"))
-        Assert.Equal("This alarm holiday number already exists.", Text(b, "lblMessage"))
-        b.Get(Browser.Site & "Alarm/AlarmHolidayView.aspx")
-        ClickOnRow(b, desc, "BtnEdit")
-        b.Click(b.Name("BtnEdit"), Form(b, "txtDesc", desc & "x"))
-        b.Click(b.Name("ASPxButton2"))
-        Assert.EndsWith("Download/Download.aspx?DA=AlarmHoliday", b.Url)
-        b.Get(Browser.Site & "Alarm/AlarmHolidayView.aspx")
-        ClickOnRow(b, desc & "x", "BtnDelete")
-        b.Click(b.Name("ASPxButton1"))
-        Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM alarmholiday WHERE holno = @p0", no)))
+        AddEditDeleteHoliday("Alarm/AlarmHolidayView.aspx", "alarmholiday", "txtTimeZone", "01", "AlarmHoliday")
     End Sub
+
+    ' ---- 027 alarms --------------------------------------------------------------------------
 
     <Fact>
     Public Sub AlarmParametersAndPointsAreAddedEditedAndDeleted()

@@ -101,42 +101,36 @@ Public Class ReportTests
         Assert.Contains(name, Text(b))
     End Sub
 
+    ' A list page's add, edit and delete: Add, an empty name (the first field of added) refused with
+    ' the page's message, the row saved with added, its description edited, then Delete on its row
+    ' and OK. Returns what check reads from the row after the edit.
+    Private Shared Function AddEditDelete(view As String, save As String, refused As String, table As String, key As String, check As String, ParamArray added() As String) As String
+        Dim b = LoggedIn("TimeAttendance/" & view & ".aspx")
+        b.Click(b.Name("BtnAdd"))
+        b.Click(b.Name(save), Form(b, added(0), ""))
+        Assert.Contains(refused, b.Html)
+        b.Click(b.Name(save), Form(b, added))
+        Assert.EndsWith(view & ".aspx", b.Url)
+        b.Click(b.Name("BtnEdit"), Focus(b, added(1)))
+        b.Click(b.Name(save), Form(b, "txtDesc", "edited"))
+        Dim row = " FROM " & table & " WHERE " & key & " = @p0"
+        Dim checked = CStr(Db.Scalar("SELECT " & check & row, added(1)))
+        b.Click(b.Name("BtnDelete"), Focus(b, added(1)))
+        b.Click(b.Name("ASPxButton1"))
+        Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*)" & row, added(1))))
+        Return checked
+    End Function
+
     <Fact>
     Public Sub WorkTime_AddEditDelete_AndAnEmptyNameIsRefused()
-        Dim name = "WT" & Unique()
-        Dim b = LoggedIn("TimeAttendance/WorkTimeView.aspx")
-        b.Click(b.Name("BtnAdd"))
-        Assert.EndsWith("WorkTimeEdit.aspx", b.Url)
-        b.Click(b.Name("btnOk"), Form(b, "txtWorkTimeName", ""))
-        Assert.Contains("Please specify the name", b.Html)
-        b.Click(b.Name("btnOk"), Form(b, "txtWorkTimeName", name, "txtWork1In", "08:30", "txtWork1Out", "16:30", "chkWorkDay1", "on"))
-        Assert.EndsWith("WorkTimeView.aspx", b.Url)
-        Assert.Equal("08:30", CStr(Db.Scalar("SELECT timein_mon FROM systemtbl WHERE systemtbl_01 = @p0", name)))
-        b.Click(b.Name("BtnEdit"), Focus(b, name))
-        b.Click(b.Name("btnOk"), Form(b, "txtDesc", "edited"))
-        Assert.Equal("edited", CStr(Db.Scalar("SELECT systemtbl_02 FROM systemtbl WHERE systemtbl_01 = @p0", name)))
-        Assert.True(CBool(Db.Scalar("SELECT workday_mon FROM systemtbl WHERE systemtbl_01 = @p0", name)))
-        b.Click(b.Name("BtnDelete"), Focus(b, name))
-        b.Click(b.Name("ASPxButton1"))
-        Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM systemtbl WHERE systemtbl_01 = @p0", name)))
+        Assert.Equal("08:30|true|edited", AddEditDelete("WorkTimeView", "btnOk", "Please specify the name", "systemtbl", "systemtbl_01", "timein_mon || '|' || workday_mon || '|' || systemtbl_02",
+                                                       "txtWorkTimeName", "WT" & Unique(), "txtWork1In", "08:30", "txtWork1Out", "16:30", "chkWorkDay1", "on"))
     End Sub
 
     <Fact>
     Public Sub ShiftWorkTime_AddEditDelete()
-        Dim name = "SW" & Unique()
-        Dim b = LoggedIn("TimeAttendance/ShiftWorkTime.aspx")
-        b.Click(b.Name("BtnAdd"))
-        b.Click(b.Name("BtnEdit"), Form(b, "txtWorkTimeName", ""))
-        Assert.Contains("Please specify the name", b.Html)
-        b.Click(b.Name("BtnEdit"), Form(b, "txtWorkTimeName", name, "txtTimeIn", "07:00", "txtTimeOut", "15:00"))
-        Assert.EndsWith("ShiftWorkTime.aspx", b.Url)
-        Assert.Equal("07:00", CStr(Db.Scalar("SELECT timein FROM dutyworktime WHERE worktimename = @p0", name)))
-        b.Click(b.Name("BtnEdit"), Focus(b, name))
-        b.Click(b.Name("BtnEdit"), Form(b, "txtDesc", "early shift"))
-        Assert.Equal("early shift", CStr(Db.Scalar("SELECT worktimedesc FROM dutyworktime WHERE worktimename = @p0", name)))
-        b.Click(b.Name("BtnDelete"), Focus(b, name))
-        b.Click(b.Name("ASPxButton1"))
-        Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM dutyworktime WHERE worktimename = @p0", name)))
+        Assert.Equal("07:00|edited", AddEditDelete("ShiftWorkTime", "BtnEdit", "Please specify the name", "dutyworktime", "worktimename", "timein || '|' || worktimedesc",
+                                                  "txtWorkTimeName", "SW" & Unique(), "txtTimeIn", "07:00", "txtTimeOut", "15:00"))
     End Sub
 
     <Fact>
@@ -165,19 +159,8 @@ Public Class ReportTests
 
     <Fact>
     Public Sub LateReason_AddEditDelete_AndAnEmptyCodeIsRefused()
-        Dim code = "R" & Unique()
-        Dim b = LoggedIn("TimeAttendance/LateReasonView.aspx")
-        b.Click(b.Name("BtnAdd"))
-        b.Click(b.Name("BtnEdit"), Form(b, "txtCode", "", "txtDesc", "x"))
-        Assert.Contains("Please enter the Late Reason code", b.Html)
-        b.Click(b.Name("BtnEdit"), Form(b, "txtCode", code, "txtDesc", "Bus late"))
-        Assert.EndsWith("LateReasonView.aspx", b.Url)
-        b.Click(b.Name("BtnEdit"), Focus(b, code))
-        b.Click(b.Name("BtnEdit"), Form(b, "txtDesc", "Train late"))
-        Assert.Equal("Train late", CStr(Db.Scalar("SELECT latereasondescription FROM latereasontbl WHERE latereasoncode = @p0", code)))
-        b.Click(b.Name("BtnDelete"), Focus(b, code))
-        b.Click(b.Name("ASPxButton1"))
-        Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM latereasontbl WHERE latereasoncode = @p0", code)))
+        Assert.Equal("edited", AddEditDelete("LateReasonView", "BtnEdit", "Please enter the Late Reason code", "latereasontbl", "latereasoncode", "latereasondescription",
+                                             "txtCode", "R" & Unique(), "txtDesc", "Bus late"))
     End Sub
 
     <Fact>

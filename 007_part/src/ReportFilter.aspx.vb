@@ -80,8 +80,8 @@ Partial Public Class Report_ReportFilter
         Session("rDateTo") = CDate(cboDateTo.Value).Date
         Session("rCardFrom") = txtCardFrom.Text.Trim
         Session("rCardTo") = txtCardTo.Text.Trim
-        Session("rDoor") = If(cboDoor.Value, "").ToString
-        Session("rDepartment") = If(cboDepartment.Value, "").ToString
+        Session("rDoor") = cboDoor.Value & ""
+        Session("rDepartment") = cboDepartment.Value & ""
         Session("rDepartmentDesc") = If(cboDepartment.SelectedIndex > 0, cboDepartment.Text, "")
         Session("FILO") = chkFILO.Checked
         Session("JOAttReport") = Nothing

@@ -629,10 +629,10 @@ Partial Class EditVisitor
             ' Converts to 12-hour form, e.g. 15:40 gives "03", minute "40" and the second
             ' designator.
             If dt.Hour >= 12 Then
-                txtHour.Text = Format(dt.Hour - 12, "00")
+                txtHour.Text = Format(dt, "hh")
                 txtTimeShift.SelectedIndex = 1
             Else
-                txtHour.Text = Format(dt.Hour, "00")
+                txtHour.Text = Format(dt, "hh")
                 txtTimeShift.SelectedIndex = 0
             End If
             txtMinute.Text = Format(dt.Minute, "00")

@@ -235,6 +235,8 @@ Public Class CameraTests
         Assert.Equal("2099/01/02 09:00:00", b.Value("txtEntry"))
         b.Get(Browser.Site & "CamWatchN.aspx")
         Assert.Equal("20990102090000", Var(b, "StartTime"))
+        ' The entry camera's id, and the exit camera's (4) as its bit.
+        Assert.Equal("3|16", Var(b, "sCamID") & "|" & Var(b, "sExitCamID"))
     End Sub
 
     <Fact>

@@ -106,6 +106,17 @@ Public Class CardTests
     End Sub
 
     <Fact>
+    Public Sub EditCardHolderRenumberedInTheSameSaveKeepsThePhoto()
+        Dim card = NewCardNo()
+        Dim card2 = NewCardNo()
+        AddCardInDb(card, "Renumber " & card)
+        Dim b = LoggedIn("Card/CardUserView.aspx")
+        b.Click(b.Name("buttonEdit"), Form(Field(b, "DataGrid$FR", RowOf(b, card))))
+        b.Click(b.Name("BtnAdd"), Form(Field(b, "TxtCardNo", CStr(Val(card2))), Field(b, "ImageData", "AQID")))
+        Assert.Equal(3L, DbCount("SELECT length(photo) FROM carddb WHERE cardno = @p0", card2))
+    End Sub
+
+    <Fact>
     Public Sub CardInUseAsTemporaryCardCannotBeEdited()
         Dim card = NewCardNo()
         AddCardInDb(card, "Temp " & card)

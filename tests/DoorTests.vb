@@ -1,5 +1,6 @@
-' Doors and controllers, fingerprint devices, departments, I/O points, reader bits and LCD messages
-' (parts 008, 009, 022 and 024), driven through the site as a user reaches them after logging in.
+' Doors and controllers, fingerprint devices, departments, I/O points, reader bits, LCD messages and
+' the controllers' alarm parameters and points (parts 008, 009, 022, 024 and 027), driven through
+' the site as a user reaches them after logging in.
 ' Controllers are put in the database directly (Db.Execute); TorteRix jobs run up to its COM class.
 Public Class DoorTests
 
@@ -375,6 +376,16 @@ Public Class DoorTests
     End Sub
 
     <Fact>
+    Public Sub OutputPointsOfA32PointControllerWithNoneAreSeededAs32OnTheCallback()
+        Dim tag = NewTag("O")
+        AddController(tag, flag15:="1")
+        Dim b = IOPage("IO/IOOutputConfig.aspx", tag & "1")
+        Db.Execute("DELETE FROM tbliooutput WHERE tagname = @p0", tag)
+        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}})
+        Assert.Equal(32L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutput WHERE tagname = @p0", tag)))
+    End Sub
+
+    <Fact>
     Public Sub OutputTypesAreAddedEditedAndDeleted()
         Db.Execute("DELETE FROM tbliooutputtype WHERE outputtypeid = '96'")
         Dim b = LoggedIn("IO/OutputTypeView.aspx")
@@ -465,5 +476,51 @@ Public Class DoorTests
         b.Get(Browser.Site & "Door/MainDoor.aspx")
         b.Click(b.Name("buttonDelete"))
         Assert.EndsWith("/SystemAccessInfo.aspx", b.Url)
+    End Sub
+
+    ' Each door controller button stops at the access page, with a controller row focused.
+    <Fact>
+    Public Sub DoorControllerButtonsStopAUserWithoutTheRight()
+        Dim tag = NewTag("R")
+        AddController(tag)
+        Dim id = NewTag("u")
+        Db.Execute("INSERT INTO systemuser (userid, passwd, role, rolelevel, systemuser_01, systemuser_02, systemuser_03, systemuser_04, systemuser_05, systemuser_06) VALUES (@p0, @p0, 'Door Test Operator', '00', 'FALSE', 'FALSE', 'FALSE', 'FALSE', '', '0')", id)
+        Dim b = LoggedIn("Door/MainDoor.aspx", id, id)
+        For Each button In {"buttonAdd", "buttonAddExt", "buttonManualAdd", "buttonPointer", "buttonEdit", "buttonDelete"}
+            b.Get(Browser.Site & "Door/MainDoor.aspx")
+            ClickOnRow(b, tag, button)
+            Assert.EndsWith("/SystemAccessInfo.aspx", b.Url)
+        Next
+    End Sub
+
+    ' ---- 027 alarm parameters and points ----------------------------------------------------
+
+    <Fact>
+    Public Sub AlarmParametersWithCardPinAndAutoPinKeepThemOnEdit()
+        Dim tag = NewTag("AP")
+        AddController(tag, alarm:=True)
+        Dim b = LoggedIn("Alarm/AlarmParameterView.aspx")
+        b.Click(b.Name("BtnAdd"))
+        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("cboController")}, {b.Name("cboController"), tag}})
+        b.Click(b.Name("BtnEdit"), Form(b, "chkAlarmCardPIN", "on", "chkAlarmAutoPin", "on"))
+        b.Get(Browser.Site & "Alarm/AlarmParameterView.aspx")
+        ClickOnRow(b, tag, "BtnEdit")
+        b.Click(b.Name("BtnEdit"), Form(b, "txtDelayExit", "45"))
+        Assert.Equal("12|45", CStr(Db.Scalar("SELECT alarmmode || '|' || delayexit FROM alarmparameters WHERE controller = @p0", tag)))
+    End Sub
+
+    <Fact>
+    Public Sub AlarmPointMovedToAControllerWhoseNumberIsTakenIsRefused()
+        Dim a = NewTag("AP"), c = NewTag("AP")
+        For Each t In {a, c}
+            AddController(t, alarm:=True)
+            Db.Execute("INSERT INTO alarmparameters (controller, alarmmode, armingpinno, armingpinnotz) VALUES (@p0, 1, @p1, @p2)", t, New String("0"c, 40), New String("0"c, 20))
+            Db.Execute("INSERT INTO alarmpoints (controller, tagname, pointno, active, active24hours, activelow, triggeroutput) VALUES (@p0, @p1, '1', true, false, false, false)", t, t & "-P1")
+        Next
+        Dim b = LoggedIn("Alarm/AlarmPointView.aspx")
+        ClickOnRow(b, a & "-P1", "BtnEdit")
+        b.Click(b.Name("BtnEdit"), Form(b, "cboController", c))
+        Assert.Equal("This tag name or point number is already used.", Text(b, "lblMessage"))
+        Assert.Equal(1L, CLng(Db.Scalar("SELECT count(*) FROM alarmpoints WHERE controller = @p0", c)))
     End Sub
 End Class

@@ -110,8 +110,6 @@ Public Class FingerprintTests
     Public Sub ZkSendCardUsersThenClearAllAndTheDatabase()
         Dim old = SetBrand("ZK")
         Try
-            ' ZK user ids are Integers: the job stops at a card number above 2147483647 (other tests' cards).
-            Db.Execute("DELETE FROM carddb WHERE length(cardno) = 10 AND cardno > '2147483647'")
             Dim card = NewCard(Nothing)
             Dim dev = NewDevice()
             Dim b = Utility()
@@ -121,6 +119,22 @@ Public Class FingerprintTests
             Assert.Contains("Success clear All Fingerprint Templates On This Device", Run(b, "Clear", {dev}, Nothing, True))
             Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM table47")))
             Assert.DoesNotContain(Read(card), Run(b, "Upload", {dev}))
+        Finally
+            SetBrand(old)
+        End Try
+    End Sub
+
+    ' ZK user ids are Integers: a card number above 2147483647 goes out under an id mapped from it.
+    <Fact>
+    Public Sub ZkSendCardUsersTakesCardNumbersAboveTheIntegerRange()
+        Dim old = SetBrand("ZK")
+        Try
+            Dim card = CStr(Rnd.Next(300000000, 999999999)) & "1"
+            Db.Execute("INSERT INTO carddb (cardno, name, pincardno, fpmode) VALUES (@p0, @p1, '4321', 0)", card, "Holder " & card)
+            Dim dev = NewDevice()
+            Dim b = Utility()
+            Run(b, "DownloadUser", {dev})
+            Assert.Contains(card, Grid(Run(b, "Upload", {dev})))
         Finally
             SetBrand(old)
         End Try

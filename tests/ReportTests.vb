@@ -362,4 +362,14 @@ Public Class ReportTests
         b.Get("BadgePrinting.aspx?BID=V1")
         Assert.StartsWith("%PDF", b.Html)
     End Sub
+
+    <Fact>
+    Public Sub FirstInLastOut_NamesTheChosenDepartmentInItsHeader()
+        Dim card = Unique()
+        Dim dept = AddWorker(card, "TA " & card)
+        Dim monday = Week(card)
+        Dim b = LoggedIn("Report/ReportFilter.aspx")
+        b.Click(b.Name("btnOk"), Form(b, "cboReport", "22", "cboDateFrom", Format(monday, "dd/MM/yyyy"), "cboDateTo", Format(monday.AddDays(5), "dd/MM/yyyy"), "txtCardFrom", card, "txtCardTo", card, "cboDepartment", CStr(dept)))
+        Assert.Matches("DEPARTMENT\s*:\s*Dept " & card, Text(b))
+    End Sub
 End Class

@@ -50,6 +50,19 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub ChangePasswordKeepsToTheSessionsOwnUserAfterAnotherLogsIn()
+        Dim id = NewUser("mine1")
+        Dim other = NewUser("theirs1")
+        Dim b As New Browser
+        b.Login(id, "mine1")
+        Call New Browser().Login(other, "theirs1")
+        b.Get("User/EditPassword.aspx")
+        b.Click(b.Name("BtnSave"), New Dictionary(Of String, String) From {{b.Name("txtOld"), "mine1"}, {b.Name("txtNew"), "mine2"}, {b.Name("txtNew2"), "mine2"}})
+        Assert.Equal("mine2", CStr(Db.Scalar("SELECT Passwd FROM SystemUser WHERE UserID = @p0", id)))
+        Assert.Equal("theirs1", CStr(Db.Scalar("SELECT Passwd FROM SystemUser WHERE UserID = @p0", other)))
+    End Sub
+
+    <Fact>
     Public Sub LogoutWritesAuditAndPagesThenSendToLogin()
         Dim id = NewUser("pw")
         Dim b As New Browser

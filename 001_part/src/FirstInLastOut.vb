@@ -15,9 +15,9 @@ Public Class FirstInLastOut
 
     ''' <summary>
     ''' The dates are shown as given (dd/MM/yyyy). The captions follow Session("DL"), as DailyFILO
-    ''' reads them, so aLang is not used; the report covers every department.
+    ''' reads them, so aLang is not used; the department is the one chosen, as for report 21.
     ''' </summary>
     Public Sub New(ByVal aInfo As DataSet, ByVal datefrom As String, ByVal dateto As String, ByVal cardfrom As String, ByVal cardto As String, ByVal aLang As String)
-        MyBase.New(aInfo.Tables(0), datefrom, dateto, cardfrom, cardto, "")
+        MyBase.New(aInfo.Tables(0), datefrom, dateto, cardfrom, cardto, System.Web.HttpContext.Current.Session("rDepartmentDesc"))
     End Sub
 End Class

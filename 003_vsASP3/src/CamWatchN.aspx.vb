@@ -82,7 +82,7 @@ Public Class CamWatchN
 
         conn.Open()
         cmd = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@camName", conn)
-        cmd.Parameters.AddWithValue("@camName", exitCam)
+        cmd.Parameters.AddWithValue("@camName", cameraName)
         reader = cmd.ExecuteReader()
         If reader.Read() Then
             camranIp = reader("Table11_02").ToString
@@ -95,7 +95,7 @@ Public Class CamWatchN
         reader.Close()
 
         cmd1 = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@camName", conn)
-        cmd1.Parameters.AddWithValue("@camName", cameraName)
+        cmd1.Parameters.AddWithValue("@camName", exitCam)
         reader = cmd1.ExecuteReader()
         If reader.Read() Then
             exitCamID = reader("Table16_03").ToString

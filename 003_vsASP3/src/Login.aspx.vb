@@ -208,7 +208,7 @@ SkipIt:
 
                     lblMsg.Text = ""
                     Cache("Username") = txtUserName.Text
-                    Cache("Password") = txtPass.Text
+                    Session("Password") = txtPass.Text
                     Cache("Role") = TRcd("Role").ToString
                     Session("Username") = txtUserName.Text
                     Session("Role") = TRcd("Role").ToString

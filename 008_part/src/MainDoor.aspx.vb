@@ -240,7 +240,8 @@ Partial Public Class MainDoor
         Try
             Dim U As New Utility
             If U.CheckAccess(Session("Role").ToString, "DoorController", "Add") = False Then
-                Response.Redirect("~/SystemAccessInfo.aspx")
+                Response.Redirect("~/SystemAccessInfo.aspx", False)
+                Exit Sub
             End If
 
             If CheckControllerCount() = False Then
@@ -262,7 +263,8 @@ Partial Public Class MainDoor
         Try
             Dim U As New Utility
             If U.CheckAccess(Session("Role").ToString, "DoorController", "Add") = False Then
-                Response.Redirect("~/SystemAccessInfo.aspx")
+                Response.Redirect("~/SystemAccessInfo.aspx", False)
+                Exit Sub
             End If
             If CheckControllerCount2Door() = False Then
                 Response.Write("<script>")
@@ -282,7 +284,8 @@ Partial Public Class MainDoor
         Try
             Dim U As New Utility
             If U.CheckAccess(Session("Role").ToString, "DoorController", "Add") = False Then
-                Response.Redirect("~/SystemAccessInfo.aspx")
+                Response.Redirect("~/SystemAccessInfo.aspx", False)
+                Exit Sub
             End If
         Catch ex As Exception
 
@@ -305,7 +308,8 @@ Partial Public Class MainDoor
         Try
             Dim U As New Utility
             If U.CheckAccess(Session("Role").ToString, "DoorController", "Edit") = False Then
-                Response.Redirect("~/SystemAccessInfo.aspx")
+                Response.Redirect("~/SystemAccessInfo.aspx", False)
+                Exit Sub
             End If
         Catch ex As Exception
 
@@ -324,7 +328,8 @@ Partial Public Class MainDoor
         Try
             Dim U As New Utility
             If U.CheckAccess(Session("Role").ToString, "DoorController", "Edit") = False Then
-                Response.Redirect("~/SystemAccessInfo.aspx")
+                Response.Redirect("~/SystemAccessInfo.aspx", False)
+                Exit Sub
             End If
         Catch ex As Exception
 
@@ -346,7 +351,8 @@ Partial Public Class MainDoor
         Try
             Dim U As New Utility
             If U.CheckAccess(Session("Role").ToString, "DoorController", "Delete") = False Then
-                Response.Redirect("~/SystemAccessInfo.aspx")
+                Response.Redirect("~/SystemAccessInfo.aspx", False)
+                Exit Sub
             End If
         Catch ex As Exception
 

@@ -222,12 +222,9 @@ Partial Public Class fingerprintUtility
                                 BCardNo = Val(CardNo)
                             End If
 
-                            ' Whatever the branch above produced, BCardNo is replaced here. It
-                            ' becomes the raw card number when ZKMIFARE is "NO" in any letter
-                            ' case, otherwise the value from GetCardFPUserID.
-                            If UCase(System.Configuration.ConfigurationManager.AppSettings("ZKMIFARE")) = "NO" Then
-                                BCardNo = Val(CardNo)
-                            Else
+                            ' BCardNo keeps the id worked out above when ZKMIFARE is "NO" in any
+                            ' letter case, otherwise it is the value from GetCardFPUserID.
+                            If UCase(System.Configuration.ConfigurationManager.AppSettings("ZKMIFARE")) <> "NO" Then
                                 BCardNo = GetCardFPUserID(CardNo)
                             End If
 
@@ -254,8 +251,6 @@ Partial Public Class fingerprintUtility
                             ' The card number is set before SetUserInfo so the SDK attaches it to
                             ' the user written next.
                             axCZKEM1.SetStrCardNumber(Val(CardNo))
-                            ' CInt throws OverflowException when BCardNo is above 2147483647, and
-                            ' that ends the whole method, not just this card.
                             If axCZKEM1.SetUserInfo(1, CInt(BCardNo), Name, GetCardPin(CardNo), 0, True) Then
 
                                 Try

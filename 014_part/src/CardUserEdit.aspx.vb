@@ -815,7 +815,7 @@ Partial Public Class EditCardUser
                 Dim sql4 As String
 
                 If Session("DAction") = "Edit" Then
-                    sql4 = "UPDATE CardDB SET PHOTO=@PIC WHERE CardNo='" & Session("CardNo") & "'"
+                    sql4 = "UPDATE CardDB SET PHOTO=@PIC WHERE CardNo='" & Format(Val(TxtCardNo.Text), "0000000000") & "'"
                 Else
                     sql4 = "UPDATE CardDB SET PHOTO=@PIC WHERE CardNo='" & Format(Val(TxtCardNo.Text), "0000000000") & "'"
                 End If
@@ -837,7 +837,7 @@ Partial Public Class EditCardUser
                 Dim sql4 As String
 
                 If Session("DAction") = "Edit" Then
-                    sql4 = "UPDATE CardDB SET PHOTO=@PIC WHERE CardNo='" & Session("CardNo") & "'"
+                    sql4 = "UPDATE CardDB SET PHOTO=@PIC WHERE CardNo='" & Format(Val(TxtCardNo.Text), "0000000000") & "'"
                 Else
                     sql4 = "UPDATE CardDB SET PHOTO=@PIC WHERE CardNo='" & Format(Val(TxtCardNo.Text), "0000000000") & "'"
                 End If

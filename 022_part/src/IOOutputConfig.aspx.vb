@@ -224,12 +224,12 @@ Partial Class IOOutputConfig
     End Sub
 
     Protected Sub ASPxCallbackPanel1_Callback(source As Object, e As DevExpress.Web.ASPxClasses.CallbackEventArgsBase) Handles ASPxCallbackPanel1.Callback
-        LoadIO(cboController.Text, cboController.Value)
+        LoadIO(cboController.Text, cboController.Value.ToString.Replace(cboController.Text, ""))
     End Sub
 
     Protected Sub ASPxButton3_Click(sender As Object, e As EventArgs) Handles ASPxButton3.Click
         Popup.ShowOnPageLoad = False
-        LoadIO(cboController.Text, cboController.Value)
+        LoadIO(cboController.Text, cboController.Value.ToString.Replace(cboController.Text, ""))
 
     End Sub
 

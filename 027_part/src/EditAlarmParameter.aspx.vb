@@ -163,8 +163,8 @@ Partial Public Class EditAlarmParameter
         rd = cmd.ExecuteReader
         If rd.Read Then
             txtDesc.Text = rd("AlarmModeDesc").ToString
-            ' Only the sums 1, 4, 5, 8, 9 and 13 are mapped back to the checkboxes. Any other
-            ' stored value, such as 0 or 12, leaves the boxes as they were.
+            ' Only the sums 1, 4, 5, 8, 9, 12 and 13 are mapped back to the checkboxes. Any other
+            ' stored value, such as 0, leaves the boxes as they were.
             Select Case Val(rd("AlarmMode"))
                 Case 1
                     chkAlarmActivated.Checked = True
@@ -189,6 +189,10 @@ Partial Public Class EditAlarmParameter
                 Case 9
                     chkAlarmActivated.Checked = True
                     chkAlarmCardPIN.Checked = False
+                    chkAlarmAutoPin.Checked = True
+                Case 12
+                    chkAlarmActivated.Checked = False
+                    chkAlarmCardPIN.Checked = True
                     chkAlarmAutoPin.Checked = True
             End Select
             ' The stored number is padded to two digits, so it only selects an item if the TZNO

@@ -367,17 +367,17 @@ Partial Public Class EditAlarmPoint
         Dim _sqlConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         _sqlConnection.Open()
         If Session("APAction") = "Edit" Then
-            _SqlCmd = New SqlCommand("Select Count(*) from AlarmPoints WHERE Controller = @Controller AND PointNo = @PointNo", _sqlConnection)
+            _SqlCmd = New SqlCommand("Select Count(*) from AlarmPoints WHERE Controller = @Controller AND PointNo = @PointNo AND TagName <> @TagName", _sqlConnection)
             _SqlCmd.Parameters.AddWithValue("@Controller", cboController.Text & "")
             _SqlCmd.Parameters.AddWithValue("@PointNo", txtAlarmPointNo.Text & "")
+            _SqlCmd.Parameters.AddWithValue("@TagName", Session("TagName") & "")
             _Dr = _SqlCmd.ExecuteReader
             If _Dr.Read Then
-                ' In Edit mode the row being edited is itself counted, so a count of 1 passes.
-                ' Only a count above 1 means another point on this controller holds the same
-                ' number.
-                If _Dr(0) <= 1 Then
+                ' In Edit mode the row being edited (its tag name as loaded) is left out, so any
+                ' count means another point on this controller holds the same number.
+                If _Dr(0) < 1 Then
                     _Result = False
-                ElseIf _Dr(0) > 1 Then
+                ElseIf _Dr(0) >= 1 Then
                     _Result = True
                 End If
             Else

@@ -77,7 +77,7 @@ Public Class EditPassword
             Call SetFocus(txtOld)
             Exit Sub
         End If
-        If Not Cache("Password") = txtOld.Text Then
+        If Not Session("Password") = txtOld.Text Then
             lblmsg2.Text = Me.GetLocalResourceObject("String6").ToString
             Call SetFocus(txtOld)
             Exit Sub
@@ -100,7 +100,7 @@ Public Class EditPassword
             conn.Open()
             cmd = New SqlCommand(sql, conn)
             cmd.Parameters.AddWithValue("@Passwd", txtNew.Text)
-            cmd.Parameters.AddWithValue("@UserID", Convert.ToString(Cache("Username")))
+            cmd.Parameters.AddWithValue("@UserID", Convert.ToString(Session("Username")))
             cmd.ExecuteNonQuery()
             conn.Close()
             Session("ChangePassword") = False

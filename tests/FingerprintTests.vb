@@ -133,8 +133,7 @@ Public Class FingerprintTests
             Db.Execute("INSERT INTO carddb (cardno, name, pincardno, fpmode) VALUES (@p0, @p1, '4321', 0)", card, "Holder " & card)
             Dim dev = NewDevice()
             Dim b = Utility()
-            Run(b, "DownloadUser", {dev})
-            Assert.Contains(card, Grid(Run(b, "Upload", {dev})))
+            Assert.Contains(Read(card), Run(b, "DownloadUser", {dev}))
         Finally
             SetBrand(old)
         End Try

@@ -379,10 +379,15 @@ Public Class DoorTests
     Public Sub OutputPointsOfA32PointControllerWithNoneAreSeededAs32OnTheCallback()
         Dim tag = NewTag("O")
         AddController(tag, flag15:="1")
-        Dim b = IOPage("IO/IOOutputConfig.aspx", tag & "1")
-        Db.Execute("DELETE FROM tbliooutput WHERE tagname = @p0", tag)
-        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}})
-        Assert.Equal(32L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutput WHERE tagname = @p0", tag)))
+        Try
+            Dim b = IOPage("IO/IOOutputConfig.aspx", tag & "1")
+            Db.Execute("DELETE FROM tbliooutput WHERE tagname = @p0", tag)
+            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}})
+            Assert.Equal(32L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutput WHERE tagname = @p0", tag)))
+        Finally
+            Db.Execute("DELETE FROM tbliooutput WHERE tagname = @p0", tag)
+            Db.Execute("DELETE FROM controller WHERE tagname = @p0", tag)
+        End Try
     End Sub
 
     <Fact>
@@ -486,11 +491,15 @@ Public Class DoorTests
         Dim id = NewTag("u")
         Db.Execute("INSERT INTO systemuser (userid, passwd, role, rolelevel, systemuser_01, systemuser_02, systemuser_03, systemuser_04, systemuser_05, systemuser_06) VALUES (@p0, @p0, 'Door Test Operator', '00', 'FALSE', 'FALSE', 'FALSE', 'FALSE', '', '0')", id)
         Dim b = LoggedIn("Door/MainDoor.aspx", id, id)
-        For Each button In {"buttonAdd", "buttonAddExt", "buttonManualAdd", "buttonPointer", "buttonEdit", "buttonDelete"}
-            b.Get(Browser.Site & "Door/MainDoor.aspx")
-            ClickOnRow(b, tag, button)
-            Assert.EndsWith("/SystemAccessInfo.aspx", b.Url)
-        Next
+        Try
+            For Each button In {"buttonAdd", "buttonAddExt", "buttonManualAdd", "buttonPointer", "buttonEdit", "buttonDelete"}
+                b.Get(Browser.Site & "Door/MainDoor.aspx")
+                ClickOnRow(b, tag, button)
+                Assert.EndsWith("/SystemAccessInfo.aspx", b.Url)
+            Next
+        Finally
+            Db.Execute("DELETE FROM controller WHERE tagname = @p0", tag)
+        End Try
     End Sub
 
     ' ---- 027 alarm parameters and points ----------------------------------------------------
@@ -499,14 +508,19 @@ Public Class DoorTests
     Public Sub AlarmParametersWithCardPinAndAutoPinKeepThemOnEdit()
         Dim tag = NewTag("AP")
         AddController(tag, alarm:=True)
-        Dim b = LoggedIn("Alarm/AlarmParameterView.aspx")
-        b.Click(b.Name("BtnAdd"))
-        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("cboController")}, {b.Name("cboController"), tag}})
-        b.Click(b.Name("BtnEdit"), Form(b, "chkAlarmCardPIN", "on", "chkAlarmAutoPin", "on"))
-        b.Get(Browser.Site & "Alarm/AlarmParameterView.aspx")
-        ClickOnRow(b, tag, "BtnEdit")
-        b.Click(b.Name("BtnEdit"), Form(b, "txtDelayExit", "45"))
-        Assert.Equal("12|45", CStr(Db.Scalar("SELECT alarmmode || '|' || delayexit FROM alarmparameters WHERE controller = @p0", tag)))
+        Try
+            Dim b = LoggedIn("Alarm/AlarmParameterView.aspx")
+            b.Click(b.Name("BtnAdd"))
+            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("cboController")}, {b.Name("cboController"), tag}})
+            b.Click(b.Name("BtnEdit"), Form(b, "chkAlarmCardPIN", "on", "chkAlarmAutoPin", "on"))
+            b.Get(Browser.Site & "Alarm/AlarmParameterView.aspx")
+            ClickOnRow(b, tag, "BtnEdit")
+            b.Click(b.Name("BtnEdit"), Form(b, "txtDelayExit", "45"))
+            Assert.Equal("12|45", CStr(Db.Scalar("SELECT alarmmode || '|' || delayexit FROM alarmparameters WHERE controller = @p0", tag)))
+        Finally
+            Db.Execute("DELETE FROM alarmparameters WHERE controller = @p0", tag)
+            Db.Execute("DELETE FROM controller WHERE tagname = @p0", tag)
+        End Try
     End Sub
 
     <Fact>
@@ -517,10 +531,18 @@ Public Class DoorTests
             Db.Execute("INSERT INTO alarmparameters (controller, alarmmode, armingpinno, armingpinnotz) VALUES (@p0, 1, @p1, @p2)", t, New String("0"c, 40), New String("0"c, 20))
             Db.Execute("INSERT INTO alarmpoints (controller, tagname, pointno, active, active24hours, activelow, triggeroutput) VALUES (@p0, @p1, '1', true, false, false, false)", t, t & "-P1")
         Next
-        Dim b = LoggedIn("Alarm/AlarmPointView.aspx")
-        ClickOnRow(b, a & "-P1", "BtnEdit")
-        b.Click(b.Name("BtnEdit"), Form(b, "cboController", c))
-        Assert.Equal("This tag name or point number is already used.", Text(b, "lblMessage"))
-        Assert.Equal(1L, CLng(Db.Scalar("SELECT count(*) FROM alarmpoints WHERE controller = @p0", c)))
+        Try
+            Dim b = LoggedIn("Alarm/AlarmPointView.aspx")
+            ClickOnRow(b, a & "-P1", "BtnEdit")
+            b.Click(b.Name("BtnEdit"), Form(b, "cboController", c))
+            Assert.Equal("This tag name or point number is already used.", Text(b, "lblMessage"))
+            Assert.Equal(1L, CLng(Db.Scalar("SELECT count(*) FROM alarmpoints WHERE controller = @p0", c)))
+        Finally
+            For Each t In {a, c}
+                Db.Execute("DELETE FROM alarmpoints WHERE controller = @p0", t)
+                Db.Execute("DELETE FROM alarmparameters WHERE controller = @p0", t)
+                Db.Execute("DELETE FROM controller WHERE tagname = @p0", t)
+            Next
+        End Try
     End Sub
 End Class

@@ -16,7 +16,10 @@
 --   (company name);
 -- * the two built-in time sets and time zones, "00" no access and "01" free
 --   access, that the time-set and time-zone pages keep read-only and list as
---   choices.
+--   choices;
+-- * the late reasons the attendance reports and procedure count by their
+--   fixed ids (2 medical, 3 annual, 4 unpaid leave, 5 no-pay hours), named as
+--   the reports label them; reasons a user adds are numbered after them.
 -- Nothing that a job of the product creates itself.
 -- =============================================================================
 
@@ -81,4 +84,12 @@ GO
 -- the guard-tour administrator (GTLogin.aspx): user admin, password admin, access level Admin.
 INSERT INTO [dbo].[GTUser] ([UserID], [Password], [AccessLevel])
 VALUES ('admin', 'admin', 'Admin')
+GO
+
+SET IDENTITY_INSERT [dbo].[LateReasontbl] ON
+INSERT INTO [dbo].[LateReasontbl] ([LateReasonID], [LateReasonCode], [LateReasonDescription]) VALUES (2, 'ML', 'Medical Leave')
+INSERT INTO [dbo].[LateReasontbl] ([LateReasonID], [LateReasonCode], [LateReasonDescription]) VALUES (3, 'AL', 'Annual Leave')
+INSERT INTO [dbo].[LateReasontbl] ([LateReasonID], [LateReasonCode], [LateReasonDescription]) VALUES (4, 'UL', 'Unpay Leave')
+INSERT INTO [dbo].[LateReasontbl] ([LateReasonID], [LateReasonCode], [LateReasonDescription]) VALUES (5, 'NPH', 'No Pay Hour')
+SET IDENTITY_INSERT [dbo].[LateReasontbl] OFF
 GO

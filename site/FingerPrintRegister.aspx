@@ -33,7 +33,7 @@
 <td><dxe:ASPxLabel ID="ASPxLabel9" runat="server" Text="Place Finger" /><br /><dxe:ASPxImage ID="ASPxImage5" runat="server" Width="80px" Height="100px" /></td></tr></table>
 <dxe:ASPxLabel ID="lblConfirm" runat="server" Text="" />
 </dxrp:PanelContent></PanelCollection></dxcp:ASPxCallbackPanel>
-<dxe:ASPxButton ID="btnSave" runat="server" Text="Save" AutoPostBack="False" UseSubmitBehavior="False" />
+<dxe:ASPxButton ID="btnSave" runat="server" Text="Save" />
 <dxe:ASPxButton ID="btnReset" runat="server" Text="Reset" AutoPostBack="False" UseSubmitBehavior="False" />
 <dxe:ASPxButton ID="btnClose" runat="server" Text="Close" AutoPostBack="False" UseSubmitBehavior="False"><ClientSideEvents Click="function(s, e) { ASPxPopupControl1.Hide(); }" /></dxe:ASPxButton>
 </asp:Panel>

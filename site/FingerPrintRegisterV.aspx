@@ -26,7 +26,7 @@
 <asp:Panel ID="Panel1" runat="server">
 <dxe:ASPxImage ID="imgStatus" runat="server" />
 <dxe:ASPxLabel ID="ASPxLabel6" runat="server" Text="Place your finger on the reader, then apply light pressure." /><br />
-<dxe:ASPxButton ID="btnSave" runat="server" Text="Save" AutoPostBack="False" UseSubmitBehavior="False" />
+<dxe:ASPxButton ID="btnSave" runat="server" Text="Save" />
 <dxe:ASPxButton ID="btnReset" runat="server" Text="Reset" AutoPostBack="False" UseSubmitBehavior="False" />
 <dxe:ASPxButton ID="btnClose" runat="server" Text="Close" AutoPostBack="False" UseSubmitBehavior="False"><ClientSideEvents Click="function(s, e) { ASPxPopupControl1.Hide(); }" /></dxe:ASPxButton>
 </asp:Panel>

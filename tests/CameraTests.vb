@@ -214,6 +214,36 @@ Public Class CameraTests
         ' Each callback shows the next second.
         Raise(b, "ASPxCallbackPanel1")
         Assert.Contains("DFROM=2019-06-05 08:15:30 AM", b.Html)
+        b.Get(Browser.Site & "CamPlayBackA.aspx?Lang=en-US")
+        Assert.Contains("avigilon.m_ipaddress='127.0.0.1';avigilon.m_CameraID='4' ;avigilon.RecordedDateTime='2019/06/05 08:15:30';", b.Html)
+        Assert.Equal(s.Door, b.Value("txtDoor"))
+    End Sub
+
+    ' The Nextiva viewers show still images that the snapshot pages get from the video server: live,
+    ' or recorded at the time CamPlaybackV steps to. The stand-in server has cameras 1 and 2.
+    <Fact>
+    Public Sub NextivaSnapshotsComeFromTheVideoServerLiveAndRecorded()
+        Dim s As New Site()
+        Db.Execute("UPDATE table16 SET table16_03 = '2' WHERE table16_02 = @p0", s.Exit)
+        s.Transaction("2019/06/06", "14:15:30", "CI")
+        Dim b = LoggedIn("Transaction/TransactionFilter.aspx")
+        b.Click(b.Name("btnOk"), Form(b.Name("StartDate"), "6/6/2019", b.Name("EndDate"), "6/6/2019", b.Name("chkNoFilter"), "on", b.Name("cboStartCardNo"), s.Card, b.Name("cboEndCardNo"), s.Card))
+        b.Click(b.Name("btnPopPlayBack"), Form(b.Name("DataGrid$FR"), RowOf(b, s.Card)))
+        b.Get(Browser.Site & "CamPlayBackV.aspx?Lang=en-US")
+        Dim recorded = System.Net.WebUtility.HtmlDecode(Regex.Match(b.Html, "src=""(NextivaSnapshotPlayBack\.aspx[^""]+)""").Groups(1).Value)
+        Assert.Contains("CAMID=2&DFROM=2019-06-06 14:15:29 PM", recorded)
+        b.Get(Browser.Site & "LiveCamV.aspx?CamID=" & s.Exit)
+        Dim live = System.Net.WebUtility.HtmlDecode(Regex.Match(b.Html, "src=""(NextivaSnapshot\.aspx[^""]+)""").Groups(1).Value)
+        For Each image In {recorded, live}
+            b.Get(Browser.Site & image)
+            Assert.Equal(200, b.Status)
+            Assert.Contains("JFIF", b.Html)
+        Next
+        ' A camera the server does not have, or a server that refuses the login, gives no image.
+        b.Get(Browser.Site & live.Replace("CAMID=2", "CAMID=4"))
+        Assert.Equal(404, b.Status)
+        b.Get(Browser.Site & live.Replace("127.0.0.1", "camera.invalid"))
+        Assert.Equal(404, b.Status)
     End Sub
 
     <Fact>

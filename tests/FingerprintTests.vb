@@ -226,6 +226,25 @@ Public Class FingerprintTests
         Assert.Contains("help.. i am replying", b.Html)
     End Sub
 
+    ' Save posts the card chosen in the grid and the scans the reader's control left in the hidden
+    ' fields to EnrollTemplateEngine.aspx, which stores them for the card; with no scan, nothing.
+    <Fact>
+    Public Sub EnrolmentSaveStoresTheScansForTheChosenCard()
+        Dim b As New Browser()
+        b.Login()
+        Dim save = Function(page As String, scan As String) As Object
+                       Dim card = NewCard(Nothing)
+                       b.Get(Browser.Site & page)
+                       Dim row = CStr(Db.Scalar("SELECT count(*) FROM carddb WHERE cardno < @p0", card))
+                       b.Click(b.Name("btnSave"), New Dictionary(Of String, String) From {{b.Name("DataGrid$FR"), row}, {b.Name("fingerprinttemplate1"), scan}, {b.Name("fingerprinttemplate2"), scan & "2"}})
+                       Assert.Equal(200, b.Status)
+                       Return Db.Scalar("SELECT table47_02 || '|' || table47_05 || '|' || table47_06 FROM table47 WHERE table47_01 = @p0", card)
+                   End Function
+        Assert.Matches("^Holder \d+\|SCAN-A\|SCAN-A2$", save("FingerPrintRegister.aspx", "SCAN-A"))
+        Assert.Matches("^Holder \d+\|SCAN-B\|SCAN-B2$", save("FingerPrintRegisterV.aspx", "SCAN-B"))
+        Assert.Null(save("FingerPrintRegister.aspx", ""))
+    End Sub
+
     ' With no licence the Suprema device count allows none: the device list page refuses to add
     ' one, so the utility has no Suprema device to run a job on.
     <Fact>

@@ -76,6 +76,7 @@ Public Class SystemTests
         b.Get(Browser.Site & "ReportMenu.aspx")
         Assert.Contains("href=""AuditTrial.aspx""", b.Html)
         Assert.Contains("href=""Report/ControllerReport.aspx""", b.Html)
+        Assert.Contains("href=""Report/ReportFilter.aspx""", b.Html)
     End Sub
 
     <Fact>
@@ -255,7 +256,51 @@ Public Class SystemTests
         b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "TimerPro"}, {"__EVENTARGUMENT", ""}})
         Assert.Contains("window.open('FloorPlanOnline.aspx?emap=" & tag & "'", b.Html)
         b.Get(Browser.Site & "FloorPlanOnline.aspx?emap=" & tag)
-        Assert.Contains("src=""GetEMap.aspx?TagPlan=" & tag & """", b.Html)
+        Assert.Contains("background-image:url(GetEMap.aspx?TagPlan=" & tag & ")", b.Html)
+    End Sub
+
+    ' The online plan shows each kind of marker where FloorPlanEdit saved it (X is the top, Y the
+    ' left), with FloorPlanEdit's image, and none can be dragged; picking another plan shows its own.
+    <Fact>
+    Public Sub FloorPlanOnlineShowsTheSavedMarkersReadOnly()
+        Dim tag = Unique("P"), other = Unique("P")
+        Dim b = AddPlan(AddPlan(LoggedIn("FloorPlan.aspx"), other, {1}), tag, {1, 2, 3})
+        Db.Execute("INSERT INTO FloorPlan (TagName, DoorX, DoorY, Type, Workstation, PlanTag) VALUES ('Front door', 100, 200, 0, '0', @p0)", tag)
+        Db.Execute("INSERT INTO ZonePlan (TagName, zoneX, zoneY, PlanTag) VALUES ('Zone A', 110, 210, @p0)", tag)
+        Db.Execute("INSERT INTO CamPlan (CamName, zoneX, zoneY, PlanTag) VALUES ('Lobby cam', 120, 220, @p0)", tag)
+        Db.Execute("INSERT INTO OutputPlan (OutputName, zoneX, zoneY, PlanTag) VALUES ('Siren', 130, 230, @p0)", tag)
+        Db.Execute("INSERT INTO InputPlan (InputName, zoneX, zoneY, PlanTag) VALUES ('PIR', 140, 240, @p0)", tag)
+        b.Get(Browser.Site & "FloorPlanOnline.aspx?emap=" & tag)
+        For Each m In {"door.gif[^>]*left:200px;top:100px;[^>]*>\s*<input[^>]*><input[^>]*><div class=""dxpcContent"">\s*Front door",
+                       "f13.gif[^>]*left:210px;top:110px;", "cctv.jpg[^>]*left:220px;top:120px;", "blueO.png[^>]*left:230px;top:130px;", "blueO.png[^>]*left:240px;top:140px;"}
+            Assert.Matches(m, b.Html)
+        Next
+        Assert.DoesNotContain("onmousedown", b.Html)
+        b.Post(New Dictionary(Of String, String) From {{"cboPlan", other}, {"__EVENTTARGET", "cboPlan"}, {"__EVENTARGUMENT", ""}})
+        Assert.Contains("background-image:url(GetEMap.aspx?TagPlan=" & other & ")", b.Html)
+        Assert.DoesNotContain("Front door", b.Html)
+    End Sub
+
+    ' The menu's card download link carries the action its page needs, so the page stays open.
+    <Fact>
+    Public Sub MenuCardDataDownloadOpensTheInstallCardDownload()
+        Dim b = LoggedIn("Main.aspx")
+        b.Get(Browser.Site & Regex.Match(b.Html, "href=""(Download/DownloadCustomiData\.aspx[^""]*)""").Groups(1).Value)
+        Assert.EndsWith("/Download/DownloadCustomiData.aspx?DA=CIC", b.Url)
+        Assert.Contains("Download (Install Card)", b.Html)
+    End Sub
+
+    ' The reports count manual entries by fixed reason ids (2 medical, 3 annual, 4 unpaid leave,
+    ' 5 no-pay hours): those are seeded, and a reason a user adds is numbered after them.
+    <Fact>
+    Public Sub LateReasonsCountedByTheReportsAreSeededAndNewOnesFollow()
+        Dim code = Unique("R")
+        Dim b = LoggedIn("TimeAttendance/LateReasonView.aspx")
+        b.Click(b.Name("BtnAdd"))
+        b.Click(b.Name("BtnEdit"), Form(b, "txtCode", code, "txtDesc", "Train late"))
+        Assert.Equal("2 Medical Leave|3 Annual Leave|4 Unpay Leave|5 No Pay Hour", DbText("SELECT string_agg(LateReasonID || ' ' || LateReasonDescription, '|' ORDER BY LateReasonID) FROM LateReasontbl WHERE LateReasonID <= 5"))
+        Assert.True(CInt(Db.Scalar("SELECT LateReasonID FROM LateReasontbl WHERE LateReasonCode = @p0", code)) > 5)
+        Db.Execute("DELETE FROM LateReasontbl WHERE LateReasonCode = @p0", code)
     End Sub
 
     <Fact>

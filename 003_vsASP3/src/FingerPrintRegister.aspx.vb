@@ -66,6 +66,10 @@ Public Class FingerPrintRegister
         End If
     End Sub
 
+    Protected Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        postdata(Request.Url.GetLeftPart(UriPartial.Authority) & ResolveUrl("~/"))
+    End Sub
+
     Sub postdata(ByVal aurl As String)
         Dim req As System.Net.WebRequest
         Dim reqStream As IO.Stream
@@ -76,10 +80,11 @@ Public Class FingerPrintRegister
         Dim thetemplateid As String
 
         ' The page name is appended directly, so aurl must end with a slash.
-        req = System.Net.WebRequest.Create(aurl + "EnrollTemplateEngine.aspx?Cardno=1&Tmp=10101010")
+        req = System.Net.WebRequest.Create(aurl + "EnrollTemplateEngine.aspx")
 
         req.Method = "POST"
-        Dim postText As String = "This is a test that posts this string to a Web server."
+        ' The card chosen in the grid and the two scans the reader's control put in the hidden fields.
+        Dim postText As String = "CardNo=" & HttpUtility.UrlEncode(DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo") & "") & "&Tmp=" & HttpUtility.UrlEncode(fingerprinttemplate1.Value) & "&Tmp2=" & HttpUtility.UrlEncode(fingerprinttemplate2.Value)
 
         Dim byteArray() As Byte
         byteArray = System.Text.Encoding.UTF8.GetBytes(postText)

@@ -117,16 +117,20 @@ Public Class FingerPrintRegisterV
         End If
     End Sub
 
+    Protected Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        postdata(Request.Url.GetLeftPart(UriPartial.Authority) & ResolveUrl("~/"))
+    End Sub
+
     ''' <summary>
     ''' aurl must end with a slash, since the page name is appended with no separator.
     ''' </summary>
     Sub postdata(ByVal aurl As String)
         ' Create a request using a URL that can receive a post. 
-        Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(aurl & "EnrollTemplateEngine.aspx?Cardno=1&Tmp=10101010")
+        Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(aurl & "EnrollTemplateEngine.aspx")
         ' Set the Method property of the request to POST.
         request.Method = "POST"
-        ' Create POST data and convert it to a byte array.
-        Dim postData As String = "This is a test that posts this string to a Web server."
+        ' The card chosen in the grid and the two scans the reader's control put in the hidden fields.
+        Dim postData As String = "CardNo=" & HttpUtility.UrlEncode(DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo") & "") & "&Tmp=" & HttpUtility.UrlEncode(fingerprinttemplate1.Value) & "&Tmp2=" & HttpUtility.UrlEncode(fingerprinttemplate2.Value)
         ' ContentLength is the UTF-8 byte count, not the character count.
         Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
         ' Set the ContentType property of the WebRequest.

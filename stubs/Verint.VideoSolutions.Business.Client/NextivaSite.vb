@@ -3,7 +3,8 @@
 ' ICamera (Verint.VideoSolutions.Business.Common). Plain stand-in of a video server: Login
 ' succeeds when the address given to Initialize ("tcp://host:port") is on this machine
 ' (127.0.0.1, localhost, ::1) and fails otherwise; the logged-in site's camera manager exposes a
-' small list of cameras ("Camera 1", "Camera 2", resource ids 1 and 2).
+' small list of cameras ("Camera 1", "Camera 2", resource ids 1 and 2), whose still images (live,
+' or recorded at a time) are JPEG pictures marked with the camera's name and that time.
 Imports System.Collections.Generic
 Imports Verint.VideoSolutions.Business.Common
 
@@ -12,6 +13,8 @@ Namespace Verint.VideoSolutions.Business.Common
     Public Interface ICamera
         ReadOnly Property Name() As String
         ReadOnly Property ResourceID() As Integer
+        Function GetSnapshot() As Byte()
+        Function GetSnapshot(ByVal time As DateTime) As Byte()
     End Interface
 
     Public Interface ICameraManager
@@ -79,6 +82,19 @@ Namespace Verint.VideoSolutions.Business.Client
                     Return _id
                 End Get
             End Property
+
+            Public Function GetSnapshot() As Byte() Implements ICamera.GetSnapshot
+                Return GetSnapshot(DateTime.Now)
+            End Function
+
+            Public Function GetSnapshot(ByVal time As DateTime) As Byte() Implements ICamera.GetSnapshot
+                Using bmp As New System.Drawing.Bitmap(320, 240), g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp), ms As New System.IO.MemoryStream()
+                    g.Clear(System.Drawing.Color.DimGray)
+                    g.DrawString(_name & vbCrLf & time.ToString("yyyy-MM-dd HH:mm:ss"), System.Drawing.SystemFonts.DefaultFont, System.Drawing.Brushes.White, 10, 10)
+                    bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Return ms.ToArray()
+                End Using
+            End Function
         End Class
     End Class
 

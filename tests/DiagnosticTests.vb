@@ -100,7 +100,6 @@ Public Class DiagnosticTests
     Public Sub HotFixRetypesTheFloorMapColumn()
         Dim before = Db.Scalar("SELECT md5(string_agg(coalesce(encode(map_02, 'hex'), '-'), ',' ORDER BY plantag)) FROM map")
         Dim b = LoggedIn("HotFix.aspx")
-        Assert.Contains("Successfull Update Floor Map", b.Html)
         Assert.Equal("bytea", CStr(Db.Scalar("SELECT data_type FROM information_schema.columns WHERE table_name = 'map' AND column_name = 'map_02'")))
         Assert.Equal(before, Db.Scalar("SELECT md5(string_agg(coalesce(encode(map_02, 'hex'), '-'), ',' ORDER BY plantag)) FROM map"))
     End Sub

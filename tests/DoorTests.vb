@@ -440,14 +440,18 @@ Public Class DoorTests
 
     <Fact>
     Public Sub LcdMessagesAreSavedAndHandedToTheDownload()
-        If CLng(Db.Scalar("SELECT count(*) FROM tbllcdmessage")) = 0 Then
-            Db.Execute("INSERT INTO tbllcdmessage (message1, message2, message3, expireddate) VALUES ('', '', '', now())")
-        End If
-        Dim line = NewTag("Hello ")
+        ' The first save inserts the row with Now written as en-US text (month first); the next one updates it.
+        Db.Execute("DELETE FROM tbllcdmessage")
         Dim b = LoggedIn("Hardware/LCD.aspx")
+        b.Click(b.Name("BtnSave"), Form(b, "txtLCD1", "First", "txtLCD3", ""))
+        Assert.True(PopupShown(b))
+        Assert.InRange(CDate(Db.Scalar("SELECT expireddate FROM tbllcdmessage")), Now.AddMinutes(-5), Now.AddMinutes(1))
+        Dim line = NewTag("Hello ")
+        b.Get(Browser.Site & "Hardware/LCD.aspx")
         b.Click(b.Name("BtnSave"), Form(b, "txtLCD1", line, "txtLCD3", ""))
         Assert.True(PopupShown(b))
         Assert.Equal(line, CStr(Db.Scalar("SELECT message1 FROM tbllcdmessage")))
+        Assert.Equal(1L, CLng(Db.Scalar("SELECT count(*) FROM tbllcdmessage")))
         b.Click(b.Name("ASPxButton2"))
         Assert.Contains("Download/Download.aspx?DA=DLCD", b.Url)
         b.Get(Browser.Site & "Hardware/LCD.aspx")

@@ -60,7 +60,8 @@ Public Class Engine
                 Console.WriteLine("SqlServer stand-in: creating database " & dbName)
                 Using c As New NpgsqlCommand("CREATE DATABASE """ & dbName & """ ENCODING 'UTF8' TEMPLATE template0", ac) : c.ExecuteNonQuery() : End Using
             End If
-            Using c As New NpgsqlCommand("ALTER DATABASE """ & dbName & """ SET datestyle TO 'ISO, DMY'", ac) : c.ExecuteNonQuery() : End Using
+            ' date strings are read month first, as SQL Server does under its default language (us_english)
+            Using c As New NpgsqlCommand("ALTER DATABASE """ & dbName & """ SET datestyle TO 'ISO, MDY'", ac) : c.ExecuteNonQuery() : End Using
         End Using
 
         Dim support = File.ReadAllText(Path.Combine(AppContext.BaseDirectory, "pg_support.sql"))

@@ -92,6 +92,9 @@ Public Class CardTests
         b.Click(b.Name("buttonEdit"), Form(Field(b, "DataGrid$FR", RowOf(b, card))))
         Assert.EndsWith("Card/EditCardUser.aspx", b.Url)
         Assert.Contains("webimage/nophoto.jpg", b.Html)
+        ' The photo preview script finds the file field by its id within the round panels.
+        Dim fileId = Regex.Match(b.Html, "Image\.SetImageUrl\(document\.getElementById\('([^']+)'\)").Groups(1).Value
+        Assert.Matches("<input type=""file""[^>]* id=""" & fileId & """", b.Html)
         Dim photo = IO.File.ReadAllBytes(IO.Path.Combine(SiteDir(), "webimage", "nophoto.jpg"))
         b.Click(b.Name("BtnAdd"), Form(Field(b, "TxtName", "After " & card), Field(b, "ImageData", Convert.ToBase64String(photo))))
         Assert.Equal("After " & card, DbText("SELECT name FROM carddb WHERE cardno = @p0", card))

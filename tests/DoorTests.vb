@@ -317,7 +317,7 @@ Public Class DoorTests
     ' Opens the I/O page on the controller, chosen in the combo as its client script does (a callback).
     Private Shared Function IOPage(page As String, value As String) As Browser
         Dim b = LoggedIn(page)
-        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}, {b.Name("cboController"), value}})
+        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxRoundPanel1$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}, {b.Name("cboController"), value}})
         Assert.Equal(value, b.Value(b.Name("cboController")))
         Return b
     End Function
@@ -363,7 +363,7 @@ Public Class DoorTests
         AddController(tag64, alarm:=True, flag15:="0")
         Dim b = IOPage("IO/IOOutputConfig.aspx", tag32 & "1")
         Assert.Equal(32L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutput WHERE tagname = @p0", tag32)))
-        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}, {b.Name("cboController"), tag64 & "0"}})
+        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxRoundPanel1$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}, {b.Name("cboController"), tag64 & "0"}})
         Assert.Equal(64L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutput WHERE tagname = @p0", tag64)))
         Dim names = b.Fields().Keys.Where(Function(k) k.EndsWith("txtOutputName")).ToList()
         Assert.Equal(64, names.Count)

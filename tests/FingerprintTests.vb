@@ -172,7 +172,7 @@ Public Class FingerprintTests
             b.Get(Browser.Site & "FingerPrintRegisterS.aspx")
             Dim row = CStr(Db.Scalar("SELECT count(*) FROM carddb WHERE cardno < @p0", card))
             Dim device = Regex.Match(b.Html, "<option[^>]*value=""([^""]*)""[^>]*>" & dev & " ").Groups(1).Value
-            b.Click(b.Name("btnSave"), New Dictionary(Of String, String) From {{b.Name("DataGrid$FR"), row}, {"cboDevice", device}})
+            b.Click(b.Name("btnSave"), New Dictionary(Of String, String) From {{b.Name("DataGrid$FR"), row}, {b.Name("cboDevice"), device}})
             Assert.Contains("Holder " & card, b.Html)
             Dim template = CStr(Db.Scalar("SELECT table47_05 FROM table47 WHERE table47_01 = @p0", card))
             Assert.Equal(2048, template.Length)
@@ -204,7 +204,7 @@ Public Class FingerprintTests
         b.Get(Browser.Site & "FingerPrintRegisterS.aspx")
         Dim row = CStr(Db.Scalar("SELECT count(*) FROM carddb WHERE cardno < @p0", card))
         Dim device = Regex.Match(b.Html, "<option[^>]*value=""([^""]*)""[^>]*>" & dev & " ").Groups(1).Value
-        b.Click(b.Name("btnSave"), New Dictionary(Of String, String) From {{b.Name("DataGrid$FR"), row}, {"cboDevice", device}})
+        b.Click(b.Name("btnSave"), New Dictionary(Of String, String) From {{b.Name("DataGrid$FR"), row}, {b.Name("cboDevice"), device}})
         Assert.Equal(200, b.Status)
         Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM table47 WHERE table47_01 = @p0", card)))
     End Sub

@@ -68,6 +68,9 @@ Namespace DevExpress.Web.ASPxEditors
             If ImageUrl <> "" Then writer.AddAttribute(HtmlTextWriterAttribute.Src, ResolveClientUrl(ImageUrl))
             writer.AddAttribute(HtmlTextWriterAttribute.Alt, AlternateText)
         End Sub
+        Protected Overrides Function ClientObjectScript() As String
+            Return "(function(o){o.SetImageUrl=function(u){var e=o.GetMainElement();if(e)e.src=u;};return o;})(" & MyBase.ClientObjectScript() & ")"
+        End Function
     End Class
 
     ''' <summary>An image whose bytes are given by the code; rendered as a data: URL.</summary>

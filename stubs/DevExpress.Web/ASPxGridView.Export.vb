@@ -45,7 +45,7 @@ Namespace DevExpress.Web.ASPxGridView.Export
             End Get
         End Property
 
-        Private Shared Function FindDeep(root As Control, id As String) As Control
+        Friend Shared Function FindDeep(root As Control, id As String) As Control
             For Each c As Control In root.Controls
                 If c.ID = id Then Return c
                 Dim f As Control = FindDeep(c, id)

@@ -248,6 +248,8 @@ Namespace DevExpress.Web.ASPxPopupControl
             Dim elem As String = ""
             If PopupElementID <> "" AndAlso PopupAction <> PopupAction.None Then
                 Dim target As Control = If(NamingContainer IsNot Nothing, NamingContainer.FindControl(PopupElementID), Nothing)
+                ' an element inside another naming container (a round panel) is looked up through the page
+                If target Is Nothing AndAlso Page IsNot Nothing Then target = Global.DevExpress.Web.ASPxGridView.Export.ASPxGridViewExporter.FindDeep(Page, PopupElementID)
                 elem = If(target IsNot Nothing, target.ClientID, PopupElementID)
             End If
             Return "(function(o){" &

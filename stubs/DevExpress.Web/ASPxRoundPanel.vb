@@ -67,8 +67,10 @@ Namespace DevExpress.Web.ASPxRoundPanel
         End Sub
     End Class
 
+    ''' <summary>A naming container, as the real panel is: its children's ids start with the panel's.</summary>
     Public Class ASPxRoundPanel
         Inherits ASPxPanelContainerBase
+        Implements INamingContainer
 
         Public Property HeaderText As String
             Get

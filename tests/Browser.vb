@@ -36,6 +36,11 @@ Public Class Browser
         Return Send(req)
     End Function
 
+    ' Posts to a URL with the session cookie, as a page's script does, leaving the page as it is.
+    Public Function Fetch(path As String) As Integer
+        Return CInt(client.PostAsync(Resolve(path), New StringContent("")).Result.StatusCode)
+    End Function
+
     ' Clicks a submit control by its name (UniqueID), with other fields set.
     Public Function Click(name As String, Optional values As Dictionary(Of String, String) = Nothing) As String
         Dim v = If(values, New Dictionary(Of String, String))

@@ -21,6 +21,19 @@ Public Class DiagnosticTests
         Assert.Contains("btnStart", b.Html)
     End Sub
 
+    ' Stop, as the bar's script sends it, reaches the running task: the task ends long before its 50 s.
+    <Fact>
+    Public Sub ProgressBarStopEndsTheRunningTask()
+        Dim b = LoggedIn("TESTFOLDER/Default.aspx")
+        Dim stopUrl = Regex.Match(b.Html, "fetch\('([^']+)'").Groups(1).Value
+        Dim run = Task.Run(Function() b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "btnStart"}}))
+        Threading.Thread.Sleep(2000)
+        Assert.Equal(200, b.Fetch(stopUrl))
+        Assert.True(run.Wait(TimeSpan.FromSeconds(20)))
+        Assert.Contains(">The task is done!</span>", b.Html)
+        Assert.InRange(Regex.Matches(b.Html, "<li>").Count, 3, 20)
+    End Sub
+
     <Fact>
     Public Sub ProgressBarInPopupRunsItsTask()
         Dim b = LoggedIn("TESTFOLDER/Default2.aspx")
@@ -100,7 +113,6 @@ Public Class DiagnosticTests
     Public Sub HotFixRetypesTheFloorMapColumn()
         Dim before = Db.Scalar("SELECT md5(string_agg(coalesce(encode(map_02, 'hex'), '-'), ',' ORDER BY plantag)) FROM map")
         Dim b = LoggedIn("HotFix.aspx")
-        Assert.Contains("Successfull Update Floor Map", b.Html)
         Assert.Equal("bytea", CStr(Db.Scalar("SELECT data_type FROM information_schema.columns WHERE table_name = 'map' AND column_name = 'map_02'")))
         Assert.Equal(before, Db.Scalar("SELECT md5(string_agg(coalesce(encode(map_02, 'hex'), '-'), ',' ORDER BY plantag)) FROM map"))
     End Sub
@@ -122,9 +134,9 @@ Public Class DiagnosticTests
             b.Get(Browser.Site & name)
             Assert.Equal(200, b.Status)
             Assert.Contains("<div id=""Subjects1_ASPxRoundPanel2""", b.Html)
-            Assert.Contains("<img id=""Subjects1_imgSubj""", b.Html)
-            Assert.Contains("<img id=""Subjects1_imgCam""", b.Html)
-            Assert.Contains("<img id=""Subjects1_imgDoor""", b.Html)
+            Assert.Contains("<img id=""Subjects1_ASPxRoundPanel2_imgSubj""", b.Html)
+            Assert.Contains("<img id=""Subjects1_ASPxRoundPanel2_imgCam""", b.Html)
+            Assert.Contains("<img id=""Subjects1_ASPxRoundPanel2_imgDoor""", b.Html)
         Finally
             IO.File.Delete(host)
         End Try

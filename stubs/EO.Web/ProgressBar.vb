@@ -4,8 +4,11 @@
 ' the bar with the argument "start"), RunTask is raised synchronously during that request, after
 ' the page's own postback events; the handler's UpdateProgress calls set what the bar then shows.
 ' A postback from the StopButton (or the argument "stop") marks the task of this session and bar
-' stopped; e.IsStopped reads that mark. As the task runs within the request, the texts it reported
-' are listed under the bar, in order, for the page that answers it.
+' stopped; e.IsStopped reads that mark. While the task runs, that postback would wait behind its
+' request (a session serves one request at a time), so a click on the StopButton sends instead a
+' request of the stand-in's own, ProgressBarStop.axd (registered in Web.config), that takes no
+' session and marks the running task stopped. As the task runs within the request, the texts it
+' reported are listed under the bar, in order, for the page that answers it.
 Imports System.Collections.Concurrent
 Imports System.Collections.Generic
 Imports System.Web
@@ -128,6 +131,18 @@ Namespace EO.Web
             End Get
         End Property
 
+        ''' <summary>The session id the session cookie of a request names.</summary>
+        Friend Shared Function SessionOf(ByVal request As HttpRequest) As String
+            Dim conf = CType(System.Web.Configuration.WebConfigurationManager.GetSection("system.web/sessionState"), System.Web.Configuration.SessionStateSection)
+            Dim cookie As HttpCookie = request.Cookies(conf.CookieName)
+            Return If(cookie Is Nothing, "", cookie.Value)
+        End Function
+
+        ''' <summary>Marks a running task stopped (a task that started has its mark, unset).</summary>
+        Friend Shared Sub StopTask(ByVal key As String)
+            Stops.TryUpdate(key, True, False)
+        End Sub
+
         Friend ReadOnly Property StopRequested() As Boolean
             Get
                 Dim v As Boolean
@@ -135,11 +150,16 @@ Namespace EO.Web
             End Get
         End Property
 
-        Private Function PostedBy(ByVal buttonId As String) As Boolean
-            If String.IsNullOrEmpty(buttonId) OrElse Page Is Nothing OrElse Not Page.IsPostBack Then Return False
+        Private Function Button(ByVal buttonId As String) As Control
+            If String.IsNullOrEmpty(buttonId) OrElse Page Is Nothing Then Return Nothing
             Dim btn As Control = NamingContainer.FindControl(buttonId)
             If btn Is Nothing Then btn = Page.FindControl(buttonId)
-            If btn Is Nothing Then Return False
+            Return btn
+        End Function
+
+        Private Function PostedBy(ByVal buttonId As String) As Boolean
+            Dim btn As Control = Button(buttonId)
+            If btn Is Nothing OrElse Not Page.IsPostBack Then Return False
             Dim form As Collections.Specialized.NameValueCollection = Page.Request.Form
             Return form("__EVENTTARGET") = btn.UniqueID OrElse form(btn.UniqueID) IsNot Nothing
         End Function
@@ -162,6 +182,14 @@ Namespace EO.Web
                 Stops(StopKey) = False
                 RaiseEvent RunTask(Me, New ProgressTaskEventArgs(Me))
             End If
+            Dim btn As Control = Button(StopButton)
+            If btn IsNot Nothing Then
+                Dim url As String = ResolveUrl("~/ProgressBarStop.axd") & "?bar=" & HttpUtility.UrlEncode(Page.AppRelativeVirtualPath & "|" & UniqueID)
+                Page.ClientScript.RegisterStartupScript(GetType(ProgressBar), UniqueID,
+                    "document.addEventListener('click',function(ev){var b=document.getElementById('" & btn.ClientID & "');" &
+                    "if(b&&b.contains(ev.target)){ev.preventDefault();ev.stopPropagation();" &
+                    "fetch('" & url & "',{method:'POST',credentials:'same-origin',keepalive:true});}},true);", True)
+            End If
         End Sub
 
         Protected Overrides Sub RenderContents(ByVal writer As HtmlTextWriter)
@@ -177,6 +205,21 @@ Namespace EO.Web
                 Next
                 writer.Write("</ol>")
             End If
+        End Sub
+    End Class
+
+    ''' <summary>ProgressBarStop.axd: marks the running task of the requesting session and the bar named by "bar" stopped.</summary>
+    Public Class ProgressBarStop
+        Implements IHttpHandler
+
+        Public ReadOnly Property IsReusable() As Boolean Implements IHttpHandler.IsReusable
+            Get
+                Return True
+            End Get
+        End Property
+
+        Public Sub ProcessRequest(ByVal context As HttpContext) Implements IHttpHandler.ProcessRequest
+            ProgressBar.StopTask(ProgressBar.SessionOf(context.Request) & "|" & context.Request.QueryString("bar"))
         End Sub
     End Class
 

@@ -318,7 +318,7 @@ Public Class DoorTests
     ' Opens the I/O page on the controller, chosen in the combo as its client script does (a callback).
     Private Shared Function IOPage(page As String, value As String) As Browser
         Dim b = LoggedIn(page)
-        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}, {b.Name("cboController"), value}})
+        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxRoundPanel1$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}, {b.Name("cboController"), value}})
         Assert.Equal(value, b.Value(b.Name("cboController")))
         Return b
     End Function
@@ -364,7 +364,7 @@ Public Class DoorTests
         AddController(tag64, alarm:=True, flag15:="0")
         Dim b = IOPage("IO/IOOutputConfig.aspx", tag32 & "1")
         Assert.Equal(32L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutput WHERE tagname = @p0", tag32)))
-        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}, {b.Name("cboController"), tag64 & "0"}})
+        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxRoundPanel1$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}, {b.Name("cboController"), tag64 & "0"}})
         Assert.Equal(64L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutput WHERE tagname = @p0", tag64)))
         Dim names = b.Fields().Keys.Where(Function(k) k.EndsWith("txtOutputName")).ToList()
         Assert.Equal(64, names.Count)
@@ -456,14 +456,18 @@ Public Class DoorTests
 
     <Fact>
     Public Sub LcdMessagesAreSavedAndHandedToTheDownload()
-        If CLng(Db.Scalar("SELECT count(*) FROM tbllcdmessage")) = 0 Then
-            Db.Execute("INSERT INTO tbllcdmessage (message1, message2, message3, expireddate) VALUES ('', '', '', now())")
-        End If
-        Dim line = NewTag("Hello ")
+        ' The first save inserts the row with Now written as en-US text (month first); the next one updates it.
+        Db.Execute("DELETE FROM tbllcdmessage")
         Dim b = LoggedIn("Hardware/LCD.aspx")
+        b.Click(b.Name("BtnSave"), Form(b, "txtLCD1", "First", "txtLCD3", ""))
+        Assert.True(PopupShown(b))
+        Assert.InRange(CDate(Db.Scalar("SELECT expireddate FROM tbllcdmessage")), Now.AddMinutes(-5), Now.AddMinutes(1))
+        Dim line = NewTag("Hello ")
+        b.Get(Browser.Site & "Hardware/LCD.aspx")
         b.Click(b.Name("BtnSave"), Form(b, "txtLCD1", line, "txtLCD3", ""))
         Assert.True(PopupShown(b))
         Assert.Equal(line, CStr(Db.Scalar("SELECT message1 FROM tbllcdmessage")))
+        Assert.Equal(1L, CLng(Db.Scalar("SELECT count(*) FROM tbllcdmessage")))
         b.Click(b.Name("ASPxButton2"))
         Assert.Contains("Download/Download.aspx?DA=DLCD", b.Url)
         b.Get(Browser.Site & "Hardware/LCD.aspx")

@@ -382,7 +382,7 @@ Public Class DoorTests
         Try
             Dim b = IOPage("IO/IOOutputConfig.aspx", tag & "1")
             Db.Execute("DELETE FROM tbliooutput WHERE tagname = @p0", tag)
-            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}})
+            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxRoundPanel1$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}})
             Assert.Equal(32L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutput WHERE tagname = @p0", tag)))
         Finally
             Db.Execute("DELETE FROM tbliooutput WHERE tagname = @p0", tag)

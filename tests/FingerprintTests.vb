@@ -124,16 +124,42 @@ Public Class FingerprintTests
         End Try
     End Sub
 
-    ' ZK user ids are Integers: a card number above 2147483647 goes out under an id mapped from it.
+    ' ZK user ids are Integers: a card number above 2147483647 goes out under an id mapped from it,
+    ' with its card user and with its templates.
     <Fact>
-    Public Sub ZkSendCardUsersTakesCardNumbersAboveTheIntegerRange()
+    Public Sub ZkSendsTakeCardNumbersAboveTheIntegerRange()
         Dim old = SetBrand("ZK")
         Try
+            Db.Execute("DELETE FROM table47")
             Dim card = CStr(Rnd.Next(300000000, 999999999)) & "1"
             Db.Execute("INSERT INTO carddb (cardno, name, pincardno, fpmode) VALUES (@p0, @p1, '4321', 0)", card, "Holder " & card)
+            Db.Execute("INSERT INTO table47 VALUES (@p0, @p1, 1, '1', 'ZK-BIG', NULL)", card, "Holder " & card)
             Dim dev = NewDevice()
             Dim b = Utility()
             Assert.Contains(Read(card), Run(b, "DownloadUser", {dev}))
+            Assert.Contains("Success download fingerprint to device &lt;127.0.0.1&gt;", Run(b, "Download", {dev}))
+        Finally
+            SetBrand(old)
+        End Try
+    End Sub
+
+    ' Stop, pressed while the send runs, ends it after the template in hand; the page answers.
+    <Fact>
+    Public Sub ZkSendStoppedWhileItRunsEndsEarly()
+        Dim old = SetBrand("ZK")
+        Try
+            Db.Execute("DELETE FROM table47")
+            For i = 1 To 8
+                NewCard("ZK-TEMPLATE-" & i)
+            Next
+            Dim dev = NewDevice()
+            Dim b = Utility()
+            Dim stopUrl = Regex.Match(b.Html, "fetch\('([^']+)'").Groups(1).Value
+            Dim send = Task.Run(Function() Run(b, "Download", {dev}))
+            Threading.Thread.Sleep(3000)
+            Assert.Equal(200, b.Fetch(stopUrl))
+            Assert.True(send.Wait(TimeSpan.FromSeconds(20)))
+            Assert.InRange(Regex.Matches(b.Html, "Success download fingerprint").Count, 1, 7)
         Finally
             SetBrand(old)
         End Try

@@ -216,7 +216,6 @@ Partial Public Class fingerprintUtility
                             If CBool(e.IsStopped) Then
                                 Try
                                     objXControl.Disconnect()
-                                    objXControl = Nothing
                                 Catch ex As Exception
                                 End Try
                                 e.UpdateProgress(0, "")
@@ -237,15 +236,10 @@ Partial Public Class fingerprintUtility
                                 vFPUserID = Val(vCardNo)
                             End If
 
-                            ' This setting alone decides the terminal user ID, because it
-                            ' overwrites the value worked out above. "NO" is matched
-                            ' case-insensitively, and any other value, including a missing
-                            ' setting, takes the GetCardFPUserID path. Val returns a Double, and
-                            ' assigning it to an Integer throws OverflowException above
-                            ' 2147483647.
-                            If UCase(ConfigurationManager.AppSettings("ZKMIFARE")) = "NO" Then
-                                vFPUserID = Val(vCardNo)
-                            Else
+                            ' The ID worked out above stays when ZKMIFARE is "NO" in any letter
+                            ' case; any other value, including a missing setting, takes the
+                            ' GetCardFPUserID path.
+                            If UCase(ConfigurationManager.AppSettings("ZKMIFARE")) <> "NO" Then
                                 vFPUserID = CInt(GetCardFPUserID(vCardNo))
                             End If
 

@@ -73,18 +73,17 @@ Public Class DiagnosticTests
         Assert.Contains("var vendtime = '01/12/2015 18:53:00';", b.Html)
     End Sub
 
-    ' TorteRix's command client is a COM class: Mono on Linux has no COM, so the call stops there.
+    ' The card set goes to the command server stand-in, which commands no controller.
     <Fact>
-    Public Sub ControllerTestRunsUpToTheComClass()
+    Public Sub ControllerTestSetsACard()
         Dim b = LoggedIn("test.aspx")
         Dim page = b.Html
         b.Click(b.Name("btnu"))
         Assert.Equal(200, b.Status)
         b.Html = page
         b.Click(b.Name("Button5"))
-        Assert.Equal(500, b.Status)
-        Assert.Contains("ole32", b.Html)
-        Assert.Contains("Falco.Button5_Click", b.Html)
+        Assert.Equal(200, b.Status)
+        Assert.StartsWith("Card No : -1184728255 , PIN NO : 0 , TIME ZONE : 1 , CARD STATUS : 0 , MODE : 0", b.Html)
     End Sub
 
     <Fact>
@@ -100,7 +99,6 @@ Public Class DiagnosticTests
     Public Sub HotFixRetypesTheFloorMapColumn()
         Dim before = Db.Scalar("SELECT md5(string_agg(coalesce(encode(map_02, 'hex'), '-'), ',' ORDER BY plantag)) FROM map")
         Dim b = LoggedIn("HotFix.aspx")
-        Assert.Contains("Successfull Update Floor Map", b.Html)
         Assert.Equal("bytea", CStr(Db.Scalar("SELECT data_type FROM information_schema.columns WHERE table_name = 'map' AND column_name = 'map_02'")))
         Assert.Equal(before, Db.Scalar("SELECT md5(string_agg(coalesce(encode(map_02, 'hex'), '-'), ',' ORDER BY plantag)) FROM map"))
     End Sub

@@ -1,6 +1,6 @@
 ' Doors and controllers, fingerprint devices, departments, I/O points, reader bits and LCD messages
 ' (parts 008, 009, 022 and 024), driven through the site as a user reaches them after logging in.
-' Controllers are put in the database directly (Db.Execute); TorteRix jobs run up to its COM class.
+' Controllers are put in the database directly (Db.Execute).
 Public Class DoorTests
 
     Private Shared Function NewTag(prefix As String) As String
@@ -168,62 +168,69 @@ Public Class DoorTests
     End Sub
 
     <Fact>
-    Public Sub SendingNetworkParametersRunsUpToTorteRix()
+    Public Sub NetworkParametersAreSentAndReadBack()
         Dim tag = NewTag("N")
         AddController(tag)
+        Dim ip = "127.0.0." & New Random().Next(2, 255)
         Dim b = LoggedIn("Door/MainDoor.aspx")
         ClickOnRow(b, tag, "buttonEdit")
-        ' A controller that did not answer leaves the device name empty, and the send refuses it.
-        b.Click(b.Name("btnUpdateNetworkConfig"))
-        Assert.Equal("Invalid Device Name .", Text(b, "lblNote"))
-        b.Get(Browser.Site & "Door/MainDoor.aspx")
-        If CLng(Db.Scalar("SELECT count(*) FROM controller WHERE controller_02 = '0'")) >= 10 Then Return
-        b.Click(b.Name("buttonManualAdd"))
         Try
-            Dim started = Now
-            b.Click(b.Name("btnUpdateNetworkConfig"), Form(b, "txtNIP", "127.0.0.1", "txtNDeviceName", "T2.35", "txtNGateway", "127.0.0.1", "txtNSubNet", "255.255.255.0", "txtNDestIp", "127.0.0.1", "txtNDestTCP", "1008", "txtNSrcUDP", "2003", "txtNInfoDestPort", "0"))
-            ' The fields passed; the SDK lock was taken (its 3.5 s wait), then creating the COM
-            ' class failed and the error was swallowed: no result alert.
-            Assert.Equal(200, b.Status)
-            Assert.Equal("", Text(b, "lblNote"))
-            Assert.True((Now - started).TotalSeconds >= 3.4)
-            Assert.DoesNotContain("alert(", b.Html)
+            b.Click(b.Name("btnUpdateNetworkConfig"), Form(b, "txtNDeviceName", ""))
+            Assert.Equal("Invalid Device Name .", Text(b, "lblNote"))
+            b.Click(b.Name("btnUpdateNetworkConfig"), Form(b, "txtNIP", ip, "txtNMac", "00.11.22.33.44.66", "txtNDeviceName", "T2.35", "txtNGateway", "127.0.0.1", "txtNSubNet", "255.255.255.0", "txtNDestIp", "127.0.0.1", "txtNDestTCP", "1008", "txtNSrcUDP", "2003", "txtNInfoDestPort", "0"))
+            Assert.Contains("alert('Network parameter successfull updated.')", b.Html)
+            Assert.Equal("0", CStr(Db.Scalar("SELECT tblglobalutility_15 FROM tblglobalutility")))
+            ' The re-read asks the controller at the new address for what it was sent.
+            b.Click(b.Name("btnRefreshNetworkConfig"), Form(b, "txtNDeviceName", "", "txtNMac", ""))
+            Assert.Equal("T2.35", b.Value(b.Name("txtNDeviceName")))
+            Assert.Equal("00.11.22.33.44.66", b.Value(b.Name("txtNMac")))
+            Assert.Equal("1008", b.Value(b.Name("txtNDestTCP")))
         Finally
+            Db.Execute("DELETE FROM controller WHERE tagname = @p0", tag)
             Db.Execute("UPDATE tblglobalutility SET tblglobalutility_15 = '0'")
         End Try
     End Sub
 
     <Fact>
-    Public Sub DetectingControllersRunsUpToTorteRix()
+    Public Sub DetectionListsTheControllersAndAddsOne()
+        Dim tag = NewTag("A")
         Dim b = LoggedIn("Door/MainDoor.aspx")
         If CLng(Db.Scalar("SELECT count(*) FROM controller WHERE controller_02 = '0'")) >= 10 Then Return
         b.Click(b.Name("buttonAdd"))
         Assert.EndsWith("Door/DetectDoor.aspx", b.Url)
         Assert.Contains("Sys.UI._Timer", b.Html)
         Try
-            ' The timer's tick runs the broadcast scan.
+            ' The timer's tick runs the broadcast scan: the controller on this machine answers.
             b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$Timer1"}, {"__EVENTARGUMENT", ""}})
-            Assert.EndsWith("/info.aspx", b.Url)
-            Assert.Contains("&lt;Detect Door&gt;", b.Html)
+            Assert.Matches("^\d+ controller\(s\) found\.$", Text(b, "lblNote"))
+            Assert.Equal("0", CStr(Db.Scalar("SELECT tblglobalutility_15 FROM tblglobalutility")))
+            Dim row = RowOf(b, "127.0.0.1")
+            b.Click(b.Name("btnAdd"), Form(b, "DataGrid$FR", row))
+            Assert.EndsWith("Door/EditController.aspx", b.Url)
+            Assert.Equal("127.0.0.1", b.Value(b.Name("txtIP")))
+            b.Click(b.Name("BtnSave"), Form(b, "TxtTagName", tag, "txtOpenTime", "6", "txtReleaseTime", "2"))
+            Assert.Equal("0", CStr(Db.Scalar("SELECT controller_02 FROM controller WHERE tagname = @p0 AND controller_01 = '127.0.0.1'", tag)))
         Finally
+            Db.Execute("DELETE FROM controller WHERE tagname = @p0", tag)
             Db.Execute("UPDATE tblglobalutility SET tblglobalutility_15 = '0'")
         End Try
     End Sub
 
     <Fact>
-    Public Sub ResettingTheTransactionPointerRunsUpToTorteRix()
+    Public Sub TransactionPointerIsReset()
         Dim tag = NewTag("P")
         AddController(tag)
         Dim b = LoggedIn("Door/MainDoor.aspx")
-        ClickOnRow(b, tag, "buttonPointer")
-        Assert.EndsWith("Door/DoorPointer.aspx", b.Url)
-        Assert.Equal(tag, b.Value(b.Name("txtController")))
         Try
+            ClickOnRow(b, tag, "buttonPointer")
+            Assert.EndsWith("Door/DoorPointer.aspx", b.Url)
+            Assert.Equal(tag, b.Value(b.Name("txtController")))
             b.Click(b.Name("BtnSave"), Form(b, "txtPointer", "12"))
-            Assert.Equal(500, b.Status)
-            Assert.Contains("ole32", b.Html)
+            Assert.Contains("alert('Transaction pointer reset at " & tag & "');", b.Html)
+            Assert.Equal("0", CStr(Db.Scalar("SELECT tblglobalutility_15 FROM tblglobalutility")))
+            Assert.Equal(1L, CLng(Db.Scalar("SELECT count(*) FROM tblaudittrial WHERE aaction = @p0", "Reset Door Pointer at : " & tag & "  (12)")))
         Finally
-            Db.Execute("UPDATE tblglobalutility SET tblglobalutility_15 = '0'")
+            Db.Execute("DELETE FROM controller WHERE tagname = @p0", tag)
         End Try
     End Sub
 

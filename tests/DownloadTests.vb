@@ -1,12 +1,17 @@
 ' Download to and upload from controllers (parts 013 and 006), driven through the site as a user
-' reaches them after logging in. Controllers go in with Db.Execute and point at 127.0.0.1; the
-' jobs run up to the creation of the TorteRix COM class, which fails on Mono (PLAN.md).
+' reaches them after logging in. Controllers go in with Db.Execute and point at 127.0.0.1, where
+' the command server stand-in and the controller stand-in answer.
 Public Class DownloadTests
 
-    ' A controller no other test uses, reachable by every filter of Download.aspx.
-    Private Shared Function NewController() As String
+    ' A controller no other test uses, on its own unit number, reachable by every filter of
+    ' Download.aspx.
+    Private Shared Function NewController(Optional door As String = "1") As String
         Dim tag = "DL" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Db.Execute("INSERT INTO controller (tagname, unitno, controller_01, controller_02, status, alarmmode, liftmode, controller_08, controller_15) VALUES (@p0, @p1, '127.0.0.1', '1', true, true, true, true, '1')", tag, CStr(New Random().Next(1000, 9999)))
+        Dim unit As String
+        Do
+            unit = CStr(New Random().Next(1000, 9999))
+        Loop While CLng(Db.Scalar("SELECT count(*) FROM controller WHERE unitno = @p0", unit)) > 0
+        Db.Execute("INSERT INTO controller (tagname, unitno, controller_01, controller_02, status, alarmmode, liftmode, controller_08, controller_15) VALUES (@p0, @p1, '127.0.0.1', @p2, true, true, true, true, '1')", tag, unit, door)
         Return tag
     End Function
 
@@ -18,11 +23,29 @@ Public Class DownloadTests
         Return b
     End Function
 
-    ' Ticks the controller's row in the grid and presses the button that starts the job.
-    Private Shared Sub PickAndStart(b As Browser, tag As String)
-        Dim row = Regex.Matches(b.Html, "<tr[^>]*data-vi=""(\d+)""[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().First(Function(m) m.Groups(2).Value.Contains(tag))
-        b.Click(b.Name("BtnEdit"), New Dictionary(Of String, String) From {{b.Name("DataGrid$SEL"), row.Groups(1).Value}})
+    ' The grid's select field ticking the controllers' rows (their visible indexes), paging the
+    ' grid until all are found.
+    Private Shared Function Ticked(b As Browser, ParamArray tags() As String) As KeyValuePair(Of String, String)
+        Dim grid = b.Name("DataGrid$SEL").Replace("$SEL", "")
+        Dim rows As New List(Of String)
+        For page = 1 To 100
+            rows.AddRange(Regex.Matches(b.Html, "<tr[^>]*data-vi=""(\d+)""[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Where(Function(m) tags.Any(Function(t) m.Groups(2).Value.Contains(t))).Select(Function(m) m.Groups(1).Value))
+            If rows.Count = tags.Length OrElse Not b.Html.Contains("#PAGE:" & page) Then Exit For
+            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", grid}, {"__EVENTARGUMENT", "#PAGE:" & page}})
+        Next
+        Return New KeyValuePair(Of String, String)(grid & "$SEL", String.Join(",", rows))
+    End Function
+
+    ' Ticks the controllers' rows in the grid and presses the button that starts the job.
+    Private Shared Sub PickAndStart(b As Browser, ParamArray tags() As String)
+        b.Click(b.Name("BtnEdit"), New Dictionary(Of String, String)({Ticked(b, tags)}))
     End Sub
+
+    ' The result page's log, one line a row.
+    Private Shared Function ResultLog(b As Browser, page As String) As String()
+        b.Get(Browser.Site & page)
+        Return Regex.Matches(b.Html, "<tr[^>]*data-vi=""\d+""[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) Net.WebUtility.HtmlDecode(Regex.Replace(Regex.Replace(m.Groups(1).Value, "<[^>]+>", " "), "\s+", " ")).Trim()).ToArray()
+    End Function
 
     ' Posts the status page's callback, as its Start button does, and returns the timer it enables.
     Private Shared Function RunJob(b As Browser) As String
@@ -32,18 +55,18 @@ Public Class DownloadTests
     End Function
 
     <Fact>
-    Public Sub DownloadJobRunsUpToTheCommandClientAndReportsItsFailure()
-        Dim tag = NewController()
-        Dim b = LoggedIn("Download/Download.aspx?DA=TimeZone")
-        PickAndStart(b, tag)
+    Public Sub DownloadJobLogsEachControllerAndReleasesTheSdk()
+        Dim one = NewController(), two = NewController("2")
+        Dim b = LoggedIn("Download/Download.aspx?DA=DateTime")
+        PickAndStart(b, one, two)
         Assert.EndsWith("Download/DownloadStatus.aspx", b.Url)
-        Assert.Contains("Downloading... Time Zone", b.Html)
         Db.Execute("UPDATE tblglobalutility SET tblglobalutility_15 = '0'")
-        Assert.Equal("ASPxTimerErr", RunJob(b))
-        Assert.Equal("1", CStr(Db.Scalar("SELECT tblglobalutility_15 FROM tblglobalutility")))
-        b.Get(Browser.Site & "Info.aspx")
-        Assert.Contains("ole32.dll", b.Html)
-        Assert.Contains("&lt;Download&gt;", b.Html)
+        Assert.Equal("RedirectTimer", RunJob(b))
+        Assert.Equal("0", CStr(Db.Scalar("SELECT tblglobalutility_15 FROM tblglobalutility")))
+        Dim log = ResultLog(b, "Download/DownloadStatusResult.aspx")
+        Assert.Equal(2, log.Length)
+        Assert.StartsWith("Date and time downloaded to controller : " & one & " <<", log(0))
+        Assert.StartsWith("Date and time downloaded to controller : " & two & " <<", log(1))
         ' The progress callback answers with the shared progress text.
         b.Get(Browser.Site & "Download/DownloadStatus.aspx")
         b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("ASPxButton2").Replace("ASPxButton2", "CallBackPanelProgressBar")}, {"__EVENTARGUMENT", ""}})
@@ -56,9 +79,9 @@ Public Class DownloadTests
         Dim tag = NewController()
         Db.Execute("UPDATE controller SET controller_08 = false WHERE tagname = @p0", tag)
         Dim b = LoggedIn("Download/Download.aspx?DA=DLCD")
-        Assert.DoesNotContain(tag, b.Html)
+        Assert.Equal("", Ticked(b, tag).Value)
         b.Get(Browser.Site & "Download/Download.aspx?DA=AOAP")
-        Assert.Contains(tag, b.Html)
+        Assert.NotEqual("", Ticked(b, tag).Value)
         b.Click(b.Name("BtnEdit"))
         Assert.Contains("alert('Please select at least one controller.')", b.Html)
         b.Get(Browser.Site & "Download/Download.aspx")
@@ -112,19 +135,53 @@ Public Class DownloadTests
         Assert.EndsWith("/Main.aspx", b.Url)
     End Sub
 
+    ' A card downloaded to a controller (its access level gives time zone 05 there) is read back.
     <Fact>
-    Public Sub UploadJobRunsUpToTheCommandClientAndShowsItsResultPage()
-        Dim tag = NewController()
-        Dim b = LoggedIn("Upload/Upload.aspx?DA=CV")
+    Public Sub UploadReadsBackTheDownloadedCard()
+        Dim tag = NewController("3")
+        Dim unit = CStr(Db.Scalar("SELECT unitno FROM controller WHERE tagname = @p0", tag))
+        Dim card = Format(New Random().Next(100000000, 999999999), "0000000000")
+        Db.Execute("INSERT INTO carddb (cardno, name, accesslevel, pincardno, status, nonexpired) VALUES (@p0, 'Upload test', '77', '1234', true, true)", card)
+        Db.Execute("INSERT INTO accessnotmptbl (accessnocarddbtmp, accesscontrollertmp, tzno) VALUES ('77', @p0, '05')", tag)
+        Dim b = LoggedIn("Download/DownloadCustomiData.aspx?DA=CIC")
+        b.Post(New Dictionary(Of String, String) From {{b.Name("ChkAll"), "on"}, {"__EVENTTARGET", b.Name("BtnEdit").Replace("BtnEdit", "ASPxCallbackPanel1")}, {"__EVENTARGUMENT", "ChkAll"}})
+        b.Click(b.Name("BtnEdit"), New Dictionary(Of String, String) From {{b.Name("ChkAll"), "on"}, {b.Name("cboConFrom"), unit}, {b.Name("cboConTo"), unit}, {b.Name("cboStartCardNo"), card}, {b.Name("cboEndCardNo"), card}})
+        Assert.Equal("RedirectTimer", RunJob(b))
+        Assert.Equal("Total 1 card selected to update .", ResultLog(b, "Download/DownloadStatusResult.aspx")(0))
+
+        b.Get(Browser.Site & "Upload/Upload.aspx?DA=UCU")
         b.Click(b.Name("BtnEdit"))
         Assert.Contains("alert('Please select at least one controller.')", b.Html)
-        PickAndStart(b, tag)
+        b.Click(b.Name("BtnEdit"), New Dictionary(Of String, String)({Ticked(b, tag), New KeyValuePair(Of String, String)(b.Name("cboStartCardNo"), card), New KeyValuePair(Of String, String)(b.Name("cboEndCardNo"), card)}))
         Assert.EndsWith("Upload/UploadStatus.aspx", b.Url)
-        Assert.Equal("ASPxTimerErr", RunJob(b))
-        b.Get(Browser.Site & "Info.aspx")
-        Assert.Contains("&lt;Upload&gt;", b.Html)
-        b.Get(Browser.Site & "Upload/UploadStatusResult.aspx")
-        Assert.Equal(200, b.Status)
+        Assert.Equal("RedirectTimer", RunJob(b))
+        Dim log = ResultLog(b, "Upload/UploadStatusResult.aspx")
+        Assert.StartsWith("Card " & card & " | Time zone 05 | Lift access level : 00 | PIN : 1234 |", log(0))
         Assert.Contains("Upload Result", b.Html)
+    End Sub
+
+    ' The rack levels go to the controller stand-in over NetFalcoLibrary's UDP and come back.
+    <Fact>
+    Public Sub RackAccessIsSentToTheControllerAndReadBack()
+        Dim one = NewController(), two = NewController("2")
+        Dim no = ""
+        For d = 11 To 99
+            If CLng(Db.Scalar("SELECT count(*) FROM rackaccess WHERE liftid = @p0", CStr(d))) = 0 Then no = CStr(d) : Exit For
+        Next
+        Db.Execute("INSERT INTO rackaccess (liftid, start01, end01, descr) VALUES (@p0, '7', '9', 'Rack test')", no)
+        Try
+            Dim b = LoggedIn("Download/Download.aspx?DA=DRAC")
+            PickAndStart(b, one, two)
+            Assert.Equal("RedirectTimer", RunJob(b))
+            Assert.Contains("Lift access " & no & " downloaded to controller : " & two & " OK", ResultLog(b, "Download/DownloadStatusResult.aspx"))
+            b.Get(Browser.Site & "Upload/Upload.aspx?DA=RackAccess")
+            PickAndStart(b, one, two)
+            Assert.Equal("RedirectTimer", RunJob(b))
+            Dim log = ResultLog(b, "Upload/UploadStatusResult.aspx").ToList()
+            Dim at = log.IndexOf("Rack Access : [" & no & "] : " & two & " OK")
+            Assert.Equal("Interval 1 : 07:09", log(at + 1))
+        Finally
+            Db.Execute("DELETE FROM rackaccess WHERE liftid = @p0", no)
+        End Try
     End Sub
 End Class

@@ -74,7 +74,7 @@ Partial Public Class UploadStatus
             ret = cf.FalcoGetDateTime(IP, 2003, Val(cn.Rows(i)("DOORID")), dateTime, sRes)
             If ret = 0 Then
                 Dim sVersion As String = ""
-                ret = cf.MinonoGetFirmwareVersion(IP, 2003, Val(cn.Rows(i)("DOORID")), sVersion, sRes)
+                ret = cf.FalcoGetFirmwareVersion(IP, 2003, Val(cn.Rows(i)("DOORID")), sVersion, sRes)
                 If ret <> 0 Then
                     drow2 = dTable.NewRow
                     drow2("Log") = GetLocalResourceObject("String37").ToString + TagName + " <<" + Date.Now.ToString + ">>"
@@ -130,7 +130,7 @@ Partial Public Class UploadStatus
                 Dim odr2 As SqlDataReader = cmd2.ExecuteReader()
                 Do While odr2.Read() = True
                     Dim Temp As New TorteRix.HolidayTimesetStruct
-                    ret = cf.MinonoQuickGetAlarmHolidayTimeSet(IP, 2003, Val(cn.Rows(i)("DOORID")), Val(odr2("HolNo").ToString), Temp, sRes)
+                    ret = cf.FalcoQuickGetAlarmHolidayTimeSet(IP, 2003, Val(cn.Rows(i)("DOORID")), Val(odr2("HolNo").ToString), Temp, sRes)
                     If ret <> 0 Then
                         drow2 = dTable.NewRow
                         drow2("Log") = GetLocalResourceObject("String41").ToString + " [" + odr2("HolNo").ToString + "] : " + TagName

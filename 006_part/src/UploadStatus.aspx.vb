@@ -295,7 +295,7 @@ Partial Public Class UploadStatus
         DController = CType(Session("DController"), DataTable)
         Snum = 0
 
-        Dim SockProxy As New MinonoCommandClient
+        Dim SockProxy As New FalcoCommandClient
 
         For C = 0 To DController.Rows.Count - 1
             DR = DResult.NewRow
@@ -310,7 +310,7 @@ Partial Public Class UploadStatus
 
             Dim IOInputData As IOInputParameterStruct
             For M = 0 To 31
-                Snum = SockProxy.MinonoGetIOInputParameter(DController.Rows(C).Item("IP").ToString, _
+                Snum = SockProxy.FalcoGetIOInputParameter(DController.Rows(C).Item("IP").ToString, _
                                                           2003, _
                                                           Val(DController.Rows(C).Item("DOORID")), _
                                                           M, _
@@ -354,7 +354,7 @@ Partial Public Class UploadStatus
 
         Dim DPR As DataRow
 
-        Dim SockProxy As New MinonoCommandClient
+        Dim SockProxy As New FalcoCommandClient
         Dim TotRecord As Integer = 0
         Dim isContinue As Boolean = True
         Dim errorstr As String = ""
@@ -383,7 +383,7 @@ Partial Public Class UploadStatus
                     Dim OutputCount As Integer = 0
                     Dim OutputName As String = ""
                     For F = 0 To 63
-                        If .MinonoGetIOOutputParameter(sZoneID, _
+                        If .FalcoGetIOOutputParameter(sZoneID, _
                                                       2003, _
                                                       Val(DController.Rows(i).Item("DOORID")), _
                                                       F, _

@@ -18,7 +18,7 @@ Partial Class DownloadStatus
     ''' </summary>
     Protected Sub CardCommandExt(ByVal cmd As String)
         Dim iCount As Integer = 0
-        Dim MinonoCommand As New MinonoCommandClient
+        Dim MinonoCommand As New FalcoCommandClient
         Dim row As DataRow
         Dim tb As New DataTable("DResult")
         Dim ErrMsg As String
@@ -75,7 +75,7 @@ Partial Class DownloadStatus
                         ' nonzero result skips every card for this controller and adds a single
                         ' failure row for it. That means an unreachable controller never shows
                         ' per-card rows.
-                        iErr = MinonoCommand.MinonoGetDateTime(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString(), 2003, GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString(), objCardDateTime, ErrMsg)
+                        iErr = MinonoCommand.FalcoGetDateTime(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString(), 2003, GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString(), objCardDateTime, ErrMsg)
                         If iErr <> 0 Then
                             bReady = False
                         Else
@@ -196,7 +196,7 @@ Partial Class DownloadStatus
                                             Catch ex As Exception
                                             End Try
 
-                                            iErr = MinonoCommand.MinonoSetCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString(), "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), objCardDB64, ErrMsg)
+                                            iErr = MinonoCommand.FalcoSetCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString(), "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), objCardDB64, ErrMsg)
                                             ' A successful write only increments the counter. Only
                                             ' failures get a row, so the table for a clean CIC or
                                             ' CUC run holds just the header rows.
@@ -223,7 +223,7 @@ Partial Class DownloadStatus
                                                 progress = GetLocalResourceObject("String92").ToString & " : " & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString
                                             Catch ex As Exception
                                             End Try
-                                            iErr = MinonoCommand.MinonoClearCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString(), "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), 0, lCardValNo, ErrMsg)
+                                            iErr = MinonoCommand.FalcoClearCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString(), "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), 0, lCardValNo, ErrMsg)
                                             ' Clearing logs a row for both success and failure,
                                             ' unlike writing.
                                             If iErr <> 0 Then
@@ -339,7 +339,7 @@ Partial Class DownloadStatus
                             progress = GetLocalResourceObject("String90").ToString & " : " & GarnetorDataSet.Tables("Controller").Rows(i)("AccessControllerTmp").ToString & "(" & DestinationCc & ")"
                         Catch ex As Exception
                         End Try
-                        iErr = MinonoCommand.MinonoGetDateTime(DestinationCc, 2003, sDoor, objCardDateTime, ErrMsg)
+                        iErr = MinonoCommand.FalcoGetDateTime(DestinationCc, 2003, sDoor, objCardDateTime, ErrMsg)
                         If iErr <> 0 Then
                             bReady = False
                         Else
@@ -396,7 +396,7 @@ Partial Class DownloadStatus
                                             progress = GetLocalResourceObject("String91").ToString & " : " & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString
                                         Catch ex As Exception
                                         End Try
-                                        iErr = MinonoCommand.MinonoSetCardDb64(DestinationCc, "2003", Val(sDoor), objCardDb64, ErrMsg)
+                                        iErr = MinonoCommand.FalcoSetCardDb64(DestinationCc, "2003", Val(sDoor), objCardDb64, ErrMsg)
 
                                         If iErr <> 0 Then
                                             row = tb.NewRow
@@ -416,7 +416,7 @@ Partial Class DownloadStatus
                                             progress = GetLocalResourceObject("String92").ToString & " : " & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString
                                         Catch ex As Exception
                                         End Try
-                                        iErr = MinonoCommand.MinonoClearCardDb64(DestinationCc, "2003", Val(sDoor), 0, lCardValNo, ErrMsg)
+                                        iErr = MinonoCommand.FalcoClearCardDb64(DestinationCc, "2003", Val(sDoor), 0, lCardValNo, ErrMsg)
                                         If iErr <> 0 Then
                                             row = tb.NewRow
                                             row("Log") = GetLocalResourceObject("String27").ToString & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString & " at controller " & GarnetorDataSet.Tables("Controller").Rows(i)("AccessControllerTmp").ToString
@@ -473,7 +473,7 @@ Partial Class DownloadStatus
                             progress = GetLocalResourceObject("String90").ToString & " : " & GarnetorDataSet.Tables("Controller").Rows(i)("TagName").ToString & "(" & GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString() & ")"
                         Catch ex As Exception
                         End Try
-                        iErr = MinonoCommand.MinonoGetDateTime(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString(), 2003, GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString(), objCardDateTime, ErrMsg)
+                        iErr = MinonoCommand.FalcoGetDateTime(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString(), 2003, GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString(), objCardDateTime, ErrMsg)
                         If iErr <> 0 Then
                             bReady = False
                         Else
@@ -493,7 +493,7 @@ Partial Class DownloadStatus
                                             progress = GetLocalResourceObject("String92").ToString & " : " & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString
                                         Catch ex As Exception
                                         End Try
-                                        iErr = MinonoCommand.MinonoClearCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), 0, lCardVal, ErrMsg)
+                                        iErr = MinonoCommand.FalcoClearCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), 0, lCardVal, ErrMsg)
                                         If iErr <> 0 Then
                                             row = tb.NewRow
                                             row("Log") = GetLocalResourceObject("String27").ToString & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString & " at controller " & GarnetorDataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -577,7 +577,7 @@ Partial Class DownloadStatus
                             progress = GetLocalResourceObject("String90").ToString & " : " & GarnetorDataSet.Tables("Controller").Rows(i)("TagName").ToString & "(" & GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString & ")"
                         Catch ex As Exception
                         End Try
-                        iErr = MinonoCommand.MinonoGetDateTime(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, 2003, GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString, objCardDateTime, ErrMsg)
+                        iErr = MinonoCommand.FalcoGetDateTime(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, 2003, GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString, objCardDateTime, ErrMsg)
                         If iErr <> 0 Then
                             bReady = False
                         Else
@@ -636,7 +636,7 @@ Partial Class DownloadStatus
                                             progress = GetLocalResourceObject("String91").ToString & " : " & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString
                                         Catch ex As Exception
                                         End Try
-                                        iErr = MinonoCommand.MinonoSetCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString(), "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), objCardDB64, ErrMsg)
+                                        iErr = MinonoCommand.FalcoSetCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString(), "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), objCardDB64, ErrMsg)
                                         If iErr <> 0 Then
                                             row = tb.NewRow
                                             row("Log") = GetLocalResourceObject("String23").ToString & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString & " to controller " & GarnetorDataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -653,7 +653,7 @@ Partial Class DownloadStatus
                                             progress = GetLocalResourceObject("String92").ToString & " : " & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString
                                         Catch ex As Exception
                                         End Try
-                                        iErr = MinonoCommand.MinonoClearCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), 0, AlCardVal, ErrMsg)
+                                        iErr = MinonoCommand.FalcoClearCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), 0, AlCardVal, ErrMsg)
                                         If iErr <> 0 Then
                                             row = tb.NewRow
                                             row("Log") = GetLocalResourceObject("String27").ToString & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString & " at controller " & GarnetorDataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -732,7 +732,7 @@ Partial Class DownloadStatus
                             progress = GetLocalResourceObject("String90").ToString & " : " & GarnetorDataSet.Tables("Controller").Rows(i)("TagName").ToString & "(" & GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString & ")"
                         Catch ex As Exception
                         End Try
-                        iErr = MinonoCommand.MinonoGetDateTime(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, 2003, GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString, objCardDateTime, ErrMsg)
+                        iErr = MinonoCommand.FalcoGetDateTime(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, 2003, GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString, objCardDateTime, ErrMsg)
                         If iErr <> 0 Then
                             bReady = False
                         Else
@@ -795,8 +795,8 @@ Partial Class DownloadStatus
                                         ' the new record is written. iErr is overwritten by the
                                         ' write, so only the write's result decides which row is
                                         ' logged.
-                                        iErr = MinonoCommand.MinonoClearCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), 0, lCardChangeNo, ErrMsg)
-                                        iErr = MinonoCommand.MinonoSetCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), objCardDB64, ErrMsg)
+                                        iErr = MinonoCommand.FalcoClearCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), 0, lCardChangeNo, ErrMsg)
+                                        iErr = MinonoCommand.FalcoSetCardDb64(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_01").ToString, "2003", Val(GarnetorDataSet.Tables("Controller").Rows(i)("Controller_02").ToString()), objCardDB64, ErrMsg)
                                         If iErr <> 0 Then
                                             row = tb.NewRow
                                             row("Log") = GetLocalResourceObject("String23").ToString & GarnetorDataSet.Tables("Card").Rows(j)("CardNo").ToString & " to controller " & GarnetorDataSet.Tables("Controller").Rows(i)("TagName").ToString

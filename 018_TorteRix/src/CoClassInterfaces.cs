@@ -16,33 +16,6 @@ namespace TorteRix
     }
 
     /// <summary>
-    /// The same command client under its second name, as two callers write it (013
-    /// DownloadStatus.9, 006 UploadStatus). It reaches the object through IDispatch, so each
-    /// member binds by the DispId of its twin in IMinonoCommandClient.
-    /// </summary>
-    [ComImport]
-    [Guid("C900D106-142B-4A64-90F9-43A0E603834B")]
-    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
-    [CoClass(typeof(FalcoCommandClientClass))]
-    public interface MinonoCommandClient
-    {
-        [DispId(202)]
-        Int16 MinonoGetDateTime(String aipaddress, Int32 aport, Int32 adoorid, out DateTimeStruct areplystruct, out String aerrormsg);
-
-        [DispId(340)]
-        Int16 MinonoGetIOInputParameter(String aipaddress, Int32 aport, Int32 adoorid, Int16 ainputid, out IOInputParameterStruct areplystruct, out String aerrormsg);
-
-        [DispId(349)]
-        Int16 MinonoGetIOOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, Int16 aoutputid, out IOIndOutputParameterStruct areplystruct, out String aerrormsg);
-
-        [DispId(359)]
-        Int16 MinonoSetCardDb64(String aipaddress, Int32 aport, Int32 adoorid, ref CardDB64Struct acarddb, out String aerrormsg);
-
-        [DispId(361)]
-        Int16 MinonoClearCardDb64(String aipaddress, Int32 aport, Int32 adoorid, int acardno1, int acardno2, out String aerrormsg);
-    }
-
-    /// <summary>
     /// Source interface of the command client. Its IID and members are not known here, and no
     /// caller handles its events.
     /// </summary>

@@ -281,7 +281,7 @@ namespace TorteRix
         /// a struct. Both out strings are BSTRs freed by the marshaler.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(235)]
-        public virtual extern short MinonoGetFirmwareVersion([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetFirmwareVersion([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [MarshalAs(UnmanagedType.BStr)]
         out string areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
@@ -679,7 +679,7 @@ namespace TorteRix
         string aipaddress, [In] int aport, [In] int adoorid, [In] int acardno, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
-        /// Its getter, MinonoQuickGetAlarmHolidayTimeSet, sits further down under DispId 298;
+        /// Its getter, FalcoQuickGetAlarmHolidayTimeSet, sits further down under DispId 298;
         /// both use HolidayTimesetStruct.
         /// </summary>
         [DispId(319), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
@@ -837,7 +837,7 @@ namespace TorteRix
         /// Getter for FalcoQuickSetAlarmHolidayTimeSet (DispId 319), selected by a byte id.
         /// </summary>
         [DispId(298), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-        public virtual extern short MinonoQuickGetAlarmHolidayTimeSet([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoQuickGetAlarmHolidayTimeSet([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] byte aholidaytimeset, out HolidayTimesetStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         /// <summary>
@@ -937,7 +937,7 @@ namespace TorteRix
         /// Individual outputs are selected by a short aoutputid.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(349)]
-        public virtual extern short MinonoGetIOOutputParameter([In, MarshalAs(UnmanagedType.BStr)]
+        public virtual extern short FalcoGetIOOutputParameter([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] short aoutputid, out IOIndOutputParameterStruct areplystruct, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(350)]

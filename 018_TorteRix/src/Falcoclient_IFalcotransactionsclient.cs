@@ -271,21 +271,21 @@ namespace TorteRix
     }
     
     /// <summary>
-    /// BStr fields marshal as pointers, so this struct holds three 4- or 8-byte pointers rather
-    /// than inline text.
+    /// The string fields marshal as pointers, so this struct holds three 4- or 8-byte pointers
+    /// rather than inline text. LPWStr, as Mono marshals no BStr field of a struct.
     /// </summary>
     [Guid("F6C577EC-7048-458D-A1E2-FA591B7EBAF1")]
     [StructLayout(LayoutKind.Sequential, Pack=4)]
     public struct LCDMessageStruct
     {
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string FirstLine;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string SecondLine;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string ThirdLine;
     }
     
@@ -339,8 +339,8 @@ namespace TorteRix
     }
     
     /// <summary>
-    /// Pack=1 still holds the BStr fields as pointers, so offsets after them depend on pointer
-    /// size.
+    /// Pack=1 still holds the string fields as pointers, so offsets after them depend on pointer
+    /// size. LPWStr, as Mono marshals no BStr field of a struct.
     /// </summary>
     [StructLayout(LayoutKind.Sequential, Pack=1)]
     public struct NetworkParameterStruct
@@ -349,19 +349,19 @@ namespace TorteRix
         [MarshalAs(UnmanagedType.ByValArray, SizeConst=2)]
         public byte[] Mode;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string IP;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string MAC;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string GateWayIP;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string NetMask;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string DestIP;
         
         /// <summary>
@@ -369,20 +369,20 @@ namespace TorteRix
         /// </summary>
         public short DestTCPPort;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string SrcIP;
         
         public short SrcUDPPort;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string InfoDestIP;
         
         public short InfoDestPort;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string DeviceName;
         
-        [MarshalAs(UnmanagedType.BStr)]
+        [MarshalAs(UnmanagedType.LPWStr)]
         public string Password;
     }
     

@@ -200,7 +200,7 @@ namespace TorteRix
         /// the interop layer converts it to a managed string and frees it.
         /// </summary>
         [DispId(235)]
-        Int16 MinonoGetFirmwareVersion(String aipaddress, Int32 aport, Int32 adoorid,  [MarshalAs(UnmanagedType.BStr)]     out String areplystruct, out String aerrormsg);
+        Int16 FalcoGetFirmwareVersion(String aipaddress, Int32 aport, Int32 adoorid,  [MarshalAs(UnmanagedType.BStr)]     out String areplystruct, out String aerrormsg);
 
         [DispId(236)]
         Int16 FalcoPulseDoorOpen(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);
@@ -528,7 +528,7 @@ namespace TorteRix
         /// contiguous, but each value must stay unique.
         /// </summary>
         [DispId(298)]
-        Int16 MinonoQuickGetAlarmHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, byte aholidaytimeset, out HolidayTimesetStruct areplystruct, out String aerrormsg);
+        Int16 FalcoQuickGetAlarmHolidayTimeSet(String aipaddress, Int32 aport, Int32 adoorid, byte aholidaytimeset, out HolidayTimesetStruct areplystruct, out String aerrormsg);
 
         [DispId(299)]
         Int16 FalcoSetHardwareParameter(String aipaddress, Int32 aport, Int32 adoorid, ref HardwareParameterStruct ahardwareparameter, out String aerrormsg);
@@ -596,7 +596,7 @@ namespace TorteRix
         Int16 FalcoSetIOOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, ref IOIndOutputParameterStruct aindoutputparameter, out String aerrormsg);
 
         [DispId(349)]
-        Int16 MinonoGetIOOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, Int16 aoutputid, out IOIndOutputParameterStruct areplystruct, out String aerrormsg);
+        Int16 FalcoGetIOOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, Int16 aoutputid, out IOIndOutputParameterStruct areplystruct, out String aerrormsg);
 
         [DispId(350)]
         Int16 MinonoClearIOOutputParameter(String aipaddress, Int32 aport, Int32 adoorid, out String aerrormsg);

@@ -43,10 +43,10 @@ namespace TorteRix
 		public byte KeypadMode3;
 
 		/// <summary>
-		/// This string is marshalled as a BSTR pointer, not as inline characters, so the struct's
-		/// native size includes a pointer here.
+		/// This string is marshalled as a pointer (LPWStr, as Mono marshals no BStr field of a
+		/// struct), not as inline characters, so the struct's native size includes a pointer here.
 		/// </summary>
-		[MarshalAs(UnmanagedType.BStr)]
+		[MarshalAs(UnmanagedType.LPWStr)]
 		public string Reserved;
 	}
 

@@ -18,6 +18,6 @@
   <dxe:ASPxButton ID="BtnRefresf" runat="server" Text="Search Again" Enabled="False" />
   <dxe:ASPxButton ID="btnAdd" runat="server" Text="Add" Enabled="False" OnClick="btnAdd_Click" />
   <dxe:ASPxButton ID="btnBack" runat="server" Text="Back" Enabled="False" OnClick="btnBack_Click" />
+  <asp:Timer ID="Timer1" runat="server" Interval="500" Enabled="False" />
 </ContentTemplate></asp:UpdatePanel>
-<asp:Timer ID="Timer1" runat="server" Interval="500" Enabled="False" />
 </asp:Content>

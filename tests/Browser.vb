@@ -120,6 +120,45 @@ Public Class Browser
     End Function
 End Class
 
+' The steps the page tests share: a tag of their own, a logged-in browser on a page, a form's
+' fields by their IDs and the grid row that shows a text.
+Public Module Pages
+    Public Function NewTag(prefix As String) As String
+        Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
+    Public Function LoggedIn(page As String, Optional user As String = "admin", Optional password As String = "admin") As Browser
+        Dim b As New Browser()
+        b.Login(user, password)
+        b.Get(Browser.Site & page)
+        Assert.Equal(200, b.Status)
+        Return b
+    End Function
+
+    ' Field IDs and values in turn; names that start with "__" (__EVENTTARGET...) are taken as they are.
+    Public Function Form(b As Browser, ParamArray pairs() As String) As Dictionary(Of String, String)
+        Dim d As New Dictionary(Of String, String)
+        For i = 0 To pairs.Length - 2 Step 2
+            d(If(pairs(i).StartsWith("__"), pairs(i), b.Name(pairs(i)))) = pairs(i + 1)
+        Next
+        Return d
+    End Function
+
+    ' The visible index of the grid row showing the text in a cell, paging the grid until it is there.
+    Public Function RowOf(b As Browser, text As String, Optional grid As String = "DataGrid") As String
+        Dim uid = b.Name(grid & "$FR")
+        uid = uid.Substring(0, uid.Length - 3)
+        For page = 1 To 500
+            For Each m As Match In Regex.Matches(b.Html, "<tr[^>]*data-vi=""(\d+)""[^>]*>(.*?)</tr>", RegexOptions.Singleline)
+                If Regex.IsMatch(m.Groups(2).Value, ">\s*" & Regex.Escape(text) & "\s*<") Then Return m.Groups(1).Value
+            Next
+            If Not b.Html.Contains("#PAGE:" & page) Then Exit For
+            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", uid}, {"__EVENTARGUMENT", "#PAGE:" & page}})
+        Next
+        Return Nothing
+    End Function
+End Module
+
 ' Reads and writes the database behind the SQL Server stand-in (PostgreSQL).
 Public Module Db
     ' the tests' own database, as test.sh starts the site on it

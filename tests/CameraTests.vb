@@ -11,14 +11,6 @@ Public Class CameraTests
         End SyncLock
     End Function
 
-    Private Shared Function LoggedIn(page As String) As Browser
-        Dim b As New Browser()
-        b.Login()
-        b.Get(Browser.Site & page)
-        Assert.Equal(200, b.Status)
-        Return b
-    End Function
-
     Private Shared Function Form(ParamArray pairs() As String) As Dictionary(Of String, String)
         Dim d As New Dictionary(Of String, String)
         For i = 0 To pairs.Length - 1 Step 2

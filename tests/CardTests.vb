@@ -10,14 +10,6 @@ Public Class CardTests
         End SyncLock
     End Function
 
-    Private Shared Function LoggedIn(page As String) As Browser
-        Dim b As New Browser()
-        b.Login()
-        b.Get(page)
-        Assert.Equal(200, b.Status)
-        Return b
-    End Function
-
     ' The visible index of the grid row that shows the text, paging the grid (a postback) until
     ' the row is on the page.
     Private Shared Function RowOf(b As Browser, text As String, Optional grid As String = "DataGrid") As String

@@ -4,39 +4,6 @@
 ' Controllers are put in the database directly (Db.Execute).
 Public Class DoorTests
 
-    Private Shared Function NewTag(prefix As String) As String
-        Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
-
-    Private Shared Function LoggedIn(page As String, Optional user As String = "admin", Optional password As String = "admin") As Browser
-        Dim b As New Browser()
-        b.Login(user, password)
-        b.Get(Browser.Site & page)
-        Return b
-    End Function
-
-    Private Shared Function Form(b As Browser, ParamArray pairs() As String) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i = 0 To pairs.Length - 1 Step 2
-            d(b.Name(pairs(i))) = pairs(i + 1)
-        Next
-        Return d
-    End Function
-
-    ' The visible index of the grid row showing the text in a cell, paging the grid until it is there.
-    Private Shared Function RowOf(b As Browser, text As String, Optional grid As String = "DataGrid") As String
-        Dim uid = b.Name(grid & "$FR")
-        uid = uid.Substring(0, uid.Length - 3)
-        For page = 1 To 500
-            For Each m As Match In Regex.Matches(b.Html, "<tr[^>]*data-vi=""(\d+)""[^>]*>(.*?)</tr>", RegexOptions.Singleline)
-                If Regex.IsMatch(m.Groups(2).Value, ">\s*" & Regex.Escape(text) & "\s*<") Then Return m.Groups(1).Value
-            Next
-            If Not b.Html.Contains("#PAGE:" & page) Then Exit For
-            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", uid}, {"__EVENTARGUMENT", "#PAGE:" & page}})
-        Next
-        Return Nothing
-    End Function
-
     ' Focuses (and ticks) the row of the text, then clicks the button.
     Private Shared Sub ClickOnRow(b As Browser, text As String, button As String, Optional tick As Boolean = False)
         Dim row = RowOf(b, text)

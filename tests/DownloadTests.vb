@@ -15,14 +15,6 @@ Public Class DownloadTests
         Return tag
     End Function
 
-    Private Shared Function LoggedIn(page As String, Optional user As String = "admin") As Browser
-        Dim b As New Browser()
-        b.Login(user, user)
-        b.Get(Browser.Site & page)
-        Assert.Equal(200, b.Status)
-        Return b
-    End Function
-
     ' The grid's select field ticking the controllers' rows (their visible indexes), paging the
     ' grid until all are found.
     Private Shared Function Ticked(b As Browser, ParamArray tags() As String) As KeyValuePair(Of String, String)
@@ -93,7 +85,7 @@ Public Class DownloadTests
         Dim tag = NewController()
         Dim user = "dl" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Db.Execute("INSERT INTO systemuser (userid, passwd, role, rolelevel, systemuser_01, systemuser_02, systemuser_03, systemuser_04, systemuser_05, systemuser_06) VALUES (@p0, @p0, 'Download Test Operator', '00', 'FALSE', 'FALSE', 'FALSE', 'FALSE', '', '0')", user)
-        Dim b = LoggedIn("Download/Download.aspx?DA=Holiday", user)
+        Dim b = LoggedIn("Download/Download.aspx?DA=Holiday", user, user)
         PickAndStart(b, tag)
         Db.Execute("UPDATE tblglobalutility SET tblglobalutility_15 = '0'")
         Assert.Equal("ASPxTimerAccess", RunJob(b))

@@ -51,15 +51,6 @@ Public Class GuardTourTests
         Return b
     End Function
 
-    ' Field values by control ID (id, value, id, value...).
-    Private Shared Function Form(b As Browser, ParamArray idValues() As String) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i = 0 To idValues.Length - 2 Step 2
-            d(b.Name(idValues(i))) = idValues(i + 1)
-        Next
-        Return d
-    End Function
-
     ' Posts a control's event (menu item, grid callback) as its client script does.
     Private Shared Sub PostEvent(b As Browser, uniqueId As String, argument As String, Optional values As Dictionary(Of String, String) = Nothing)
         Dim v = If(values, New Dictionary(Of String, String))

@@ -10,22 +10,6 @@ Public Class ReportTests
         End SyncLock
     End Function
 
-    Private Shared Function LoggedIn(page As String) As Browser
-        Dim b As New Browser()
-        b.Login()
-        b.Get(page)
-        Assert.Equal(200, b.Status)
-        Return b
-    End Function
-
-    Private Shared Function Form(b As Browser, ParamArray idValue() As String) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i = 0 To idValue.Length - 1 Step 2
-            d(b.Name(idValue(i))) = idValue(i + 1)
-        Next
-        Return d
-    End Function
-
     ' The page's text without tags, as the viewer shows it.
     Private Shared Function Text(b As Browser) As String
         Return System.Net.WebUtility.HtmlDecode(Regex.Replace(Regex.Replace(b.Html, "<script.*?</script>", " ", RegexOptions.Singleline), "<[^>]+>", " "))

@@ -6,23 +6,6 @@ Public Class SystemTests
         Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
     End Function
 
-    Private Shared Function LoggedIn(page As String, Optional user As String = "admin", Optional password As String = "admin") As Browser
-        Dim b As New Browser()
-        b.Login(user, password)
-        b.Get(Browser.Site & page)
-        Assert.Equal(200, b.Status)
-        Return b
-    End Function
-
-    ' Field values by control ID (or by full name when it holds a "$").
-    Private Shared Function Form(b As Browser, ParamArray pairs() As String) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i = 0 To pairs.Length - 2 Step 2
-            d(If(pairs(i).StartsWith("__"), pairs(i), b.Name(pairs(i)))) = pairs(i + 1)
-        Next
-        Return d
-    End Function
-
     ' The visible index of the grid row showing the text, paging the grid until it is on the page.
     Private Shared Function RowOf(b As Browser, text As String) As String
         Dim uid = b.Name("DataGrid$FR")

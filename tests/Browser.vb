@@ -157,6 +157,12 @@ Public Module Pages
         Next
         Return Nothing
     End Function
+
+    ' Whether the page shows its popup (a div whose id ends in _Popup, not hidden).
+    Public Function PopupShown(b As Browser) As Boolean
+        Dim m = Regex.Match(b.Html, "<div[^>]*id=""[^""]*_Popup""[^>]*>")
+        Return m.Success AndAlso Not m.Value.Contains("display:none")
+    End Function
 End Module
 
 ' Reads and writes the database behind the SQL Server stand-in (PostgreSQL).

@@ -13,11 +13,6 @@ Public Class DoorTests
         b.Click(b.Name(button), f)
     End Sub
 
-    Private Shared Function PopupShown(b As Browser) As Boolean
-        Dim m = Regex.Match(b.Html, "<div[^>]*id=""[^""]*_Popup""[^>]*>")
-        Return m.Success AndAlso Not m.Value.Contains("display:none")
-    End Function
-
     Private Shared Function Text(b As Browser, id As String) As String
         Dim m = Regex.Match(b.Html, "id=""[^""]*_" & id & """[^>]*>([^<]*)<")
         Return Net.WebUtility.HtmlDecode(m.Groups(1).Value)

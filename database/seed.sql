@@ -20,6 +20,13 @@
 -- * the late reasons the attendance reports and procedure count by their
 --   fixed ids (2 medical, 3 annual, 4 unpaid leave, 5 no-pay hours), named as
 --   the reports label them; reasons a user adds are numbered after them.
+-- * the transaction codes, one row each in TrCode and in the language tables
+--   Table05 (pt-BR), Table02 (es-ES) and Table04 (zh-CN), which the lists and
+--   the live, alarm and group views join: the codes of Department_TrCode's
+--   list. A description says only what the code's own use shows: C0/CO entry,
+--   CI/C1 exit (the attendance reports, the card-track camera pages), and the
+--   codes the live and alarm lists colour red or blue are alarms, with that
+--   colour in TrCode_02; any other code is described by itself.
 -- Nothing that a job of the product creates itself.
 -- =============================================================================
 
@@ -92,4 +99,28 @@ INSERT INTO [dbo].[LateReasontbl] ([LateReasonID], [LateReasonCode], [LateReason
 INSERT INTO [dbo].[LateReasontbl] ([LateReasonID], [LateReasonCode], [LateReasonDescription]) VALUES (4, 'UL', 'Unpay Leave')
 INSERT INTO [dbo].[LateReasontbl] ([LateReasonID], [LateReasonCode], [LateReasonDescription]) VALUES (5, 'NPH', 'No Pay Hour')
 SET IDENTITY_INSERT [dbo].[LateReasontbl] OFF
+GO
+
+INSERT INTO [dbo].[TrCode] ([Code], [TRANSACTIONS], [TrCode_02]) VALUES
+    ('C!', 'C!', NULL), ('C#', 'C#', NULL), ('C$', 'C$', NULL), ('C%', 'Alarm (C%)', 'Red'),
+    ('C+', 'C+', NULL), ('C-', 'C-', NULL), ('C)', 'C)', NULL), ('C0', 'Entry (C0)', NULL),
+    ('C1', 'Exit (C1)', NULL), ('C2', 'Alarm (C2)', 'Blue'), ('C3', 'C3', NULL), ('C5', 'C5', NULL),
+    ('C6', 'Alarm (C6)', 'Red'), ('C7', 'C7', NULL), ('C8', 'C8', NULL), ('C9', 'C9', NULL),
+    ('C=', 'C=', NULL), ('C@', 'C@', NULL), ('CA', 'CA', NULL), ('CB', 'CB', NULL),
+    ('CC', 'CC', NULL), ('CE', 'CE', NULL), ('CF', 'CF', NULL), ('CG', 'Alarm (CG)', 'Red'),
+    ('CH', 'CH', NULL), ('C&', 'C&', NULL), ('CJ', 'Alarm (CJ)', 'Red'), ('CO', 'Entry (CO)', NULL),
+    ('C[', 'C[', NULL), ('C]', 'C]', NULL), ('C^', 'C^', NULL), ('C(', 'C(', NULL),
+    ('CV', 'CV', NULL), ('Cd', 'Cd', NULL), ('C4', 'C4', NULL), ('CI', 'Exit (CI)', NULL),
+    ('Ck', 'Ck', NULL), ('Cl', 'Cl', NULL), ('Cm', 'Cm', NULL), ('Cn', 'Cn', NULL),
+    ('Cz', 'Alarm (Cz)', 'Red'), ('Cp', 'Cp', NULL), ('Cq', 'Alarm (Cq)', 'Red'), ('Cr', 'Cr', NULL),
+    ('Cs', 'Alarm (Cs)', 'Red'), ('Ct', 'Ct', NULL), ('Cx', 'Cx', NULL), ('Cy', 'Cy', NULL),
+    ('D0', 'D0', NULL), ('D1', 'D1', NULL), ('D2', 'D2', NULL), ('D3', 'D3', NULL),
+    ('D4', 'D4', NULL), ('D5', 'D5', NULL), ('D6', 'D6', NULL), ('D7', 'D7', NULL),
+    ('D8', 'D8', NULL), ('D9', 'D9', NULL), ('DA', 'DA', NULL), ('DB', 'DB', NULL),
+    ('DC', 'DC', NULL), ('DD', 'DD', NULL), ('A4', 'A4', NULL), ('A5', 'A5', NULL)
+GO
+
+INSERT INTO [dbo].[Table05] ([Table05_01], [Table05_02]) SELECT [Code], [TRANSACTIONS] FROM [dbo].[TrCode]
+INSERT INTO [dbo].[Table02] ([Table02_01], [Table02_02]) SELECT [Code], [TRANSACTIONS] FROM [dbo].[TrCode]
+INSERT INTO [dbo].[Table04] ([Table04_01], [Table04_02]) SELECT [Code], [TRANSACTIONS] FROM [dbo].[TrCode]
 GO

@@ -269,17 +269,12 @@ Public Class DoorTests
 
     <Fact>
     Public Sub TransactionCodesShowTheirDecimalCodeAndExport()
-        Dim name = NewTag("Code ")
-        Db.Execute("INSERT INTO trcode (code, transactions) VALUES ('D0', @p0), ('C+', @p1)", name & " D0", name & " C+")
-        Try
-            Dim b = LoggedIn("Department/Department_TrCode.aspx")
-            Assert.Matches("<td[^>]*>D0</td>\s*<td[^>]*>208</td>\s*<td[^>]*>" & name & " D0</td>", b.Html)
-            Assert.Matches("<td[^>]*>C\+</td>\s*<td[^>]*>43</td>\s*<td[^>]*>" & name & " C\+</td>", b.Html)
-            b.Click(b.Name("buttonExpXls"))
-            Assert.Contains("<td>D0</td><td>208</td><td>" & name & " D0</td>", b.Html)
-        Finally
-            Db.Execute("DELETE FROM trcode WHERE transactions LIKE @p0", name & "%")
-        End Try
+        ' the seeded codes D0 and C+, each described by itself
+        Dim b = LoggedIn("Department/Department_TrCode.aspx")
+        Assert.Matches("<td[^>]*>D0</td>\s*<td[^>]*>208</td>\s*<td[^>]*>D0</td>", b.Html)
+        Assert.Matches("<td[^>]*>C\+</td>\s*<td[^>]*>43</td>\s*<td[^>]*>C\+</td>", b.Html)
+        b.Click(b.Name("buttonExpXls"))
+        Assert.Contains("<td>D0</td><td>208</td><td>D0</td>", b.Html)
     End Sub
 
     ' ---- 022 I/O ---------------------------------------------------------------------------

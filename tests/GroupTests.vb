@@ -271,10 +271,8 @@ Public Class GroupTests
 
     <Fact>
     Public Sub EventConfigSavesColoursAndAlarmFlags()
-        Dim code = "Q" & Chr(65 + New Random().Next(26))
-        Dim name = "Zz" & NewTag("E")
-        Db.Execute("DELETE FROM trcode WHERE code = @p0", code)
-        Db.Execute("INSERT INTO trcode (code, transactions, trcode_01, trcode_02, trcode_03) VALUES (@p0, @p1, '1', 'Red', false)", code, name)
+        ' the seeded alarm Cz, red
+        Dim code = "Cz", name = "Alarm (Cz)"
         Try
             Dim b = LoggedIn("Event/EventConfig.aspx")
             Dim colour = RowField(b, name, "ItemDropDown")
@@ -284,7 +282,7 @@ Public Class GroupTests
             Assert.EndsWith("Main.aspx", b.Url)
             Assert.Equal("Blue|False|True|False", CStr(Db.Scalar("SELECT trcode_02 || '|' || CASE WHEN trcode_03 THEN 'True' ELSE 'False' END || '|' || CASE WHEN trcode_04 THEN 'True' ELSE 'False' END || '|' || CASE WHEN trcode_05 THEN 'True' ELSE 'False' END FROM trcode WHERE code = @p0", code)))
         Finally
-            Db.Execute("DELETE FROM trcode WHERE code = @p0", code)
+            Db.Execute("UPDATE trcode SET trcode_02 = 'Red', trcode_04 = NULL WHERE code = @p0", code)
         End Try
     End Sub
 

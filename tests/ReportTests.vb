@@ -153,7 +153,6 @@ Public Class ReportTests
         AddWorker(card, "Manual " & card)
         Dim monday = Week(card)
         Dim reason = CInt(Db.Scalar("INSERT INTO latereasontbl (latereasoncode, latereasondescription) VALUES (@p0, 'Forgot card') RETURNING latereasonid", "M" & card))
-        Db.Execute("INSERT INTO trcode (code, transactions) SELECT 'CI', 'Clock In' WHERE NOT EXISTS (SELECT 1 FROM trcode WHERE code = 'CI')")
         Dim b = LoggedIn("TimeAttendance/ManualEntryView.aspx")
         b.Click(b.Name("BtnAdd"))
         b.Click(b.Name("BtnEdit"), Form(b, "cboCardName", "", "cboCardNo", ""))
@@ -169,6 +168,23 @@ Public Class ReportTests
         b.Click(b.Name("BtnDelete"), Focus(b, "clock-out " & card))
         b.Click(b.Name("ASPxButton1"))
         Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM manualentrytbl WHERE cardno = @p0", card)))
+    End Sub
+
+    ' In Portuguese the page offers the codes of Table05 and lists the entry through Table05.
+    <Fact>
+    Public Sub ManualEntry_InPortuguese_OffersTheSeededCodesAndListsTheEntry()
+        Dim card = Unique()
+        AddWorker(card, "Manual " & card)
+        Dim b As New Browser()
+        b.Get(Browser.Site & "Login.aspx")
+        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("cboLanguage")}, {"__EVENTARGUMENT", ""}, {b.Name("cboLanguage"), "pt-BR"}})
+        b.Click(b.Name("btnLogin"), Form(b, "txtUserName", "admin", "txtPass", "admin"))
+        b.Get(Browser.Site & "TimeAttendance/ManualEntryView.aspx")
+        b.Click(b.Name("BtnAdd"))
+        Assert.Contains("<option value=""CO"">Entry (CO)</option>", b.Html)
+        b.Click(b.Name("BtnEdit"), Form(b, "cboCardName", card, "cboCardNo", card, "cboDate", "2024/03/05", "StartHour", "8", "StartMinute", "0", "cboTransaction", "CO", "cboReason", "2", "txtRemark", "entry " & card))
+        Assert.EndsWith("ManualEntryView.aspx", b.Url)
+        Assert.Matches("Entry \(CO\)</td>\s*<td[^>]*>Medical Leave</td>\s*<td[^>]*>entry " & card, b.Html)
     End Sub
 
     ' ----------------------------------------------------------------------------- Report.aspx

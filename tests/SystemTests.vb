@@ -229,17 +229,23 @@ Public Class SystemTests
 
     <Fact>
     Public Sub LiveMonitorOpensTheFloorPlanOfANewAlarm()
-        Dim tag = Unique("P"), door = Unique("D"), code = Unique("X").Substring(0, 5)
-        Db.Execute("INSERT INTO TrCode (Code, Transactions, TrCode_02, TrCode_03) VALUES (@p0, 'Monitor Alarm', 'Red', true)", code)
-        Dim b = AddPlan(LoggedIn("FloorPlan.aspx"), tag, {1, 2, 3})
-        Db.Execute("INSERT INTO FloorPlan (TagName, DoorX, DoorY, Type, Workstation, PlanTag) VALUES (@p0, 0, 0, 0, '0', @p1)", door, tag)
-        b.Get(Browser.Site & "LiveMonitorTool.aspx")
-        Db.Execute("INSERT INTO tblTransactionLive (TrDate, TrTime, CardNo, UnitNo, TrCode, TrController, TrName, IsAcknowledged) VALUES (@p0, '23:59:59', '0000000009', '01', @p1, @p2, 'Monitor Test', 'N')", Now.ToString("yyyy/MM/dd"), code, door)
-        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ASPxCallbackPanel2"}, {"__EVENTARGUMENT", ""}})
-        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "TimerPro"}, {"__EVENTARGUMENT", ""}})
-        Assert.Contains("window.open('FloorPlanOnline.aspx?emap=" & tag & "'", b.Html)
-        b.Get(Browser.Site & "FloorPlanOnline.aspx?emap=" & tag)
-        Assert.Contains("background-image:url(GetEMap.aspx?TagPlan=" & tag & ")", b.Html)
+        ' the seeded alarm Cq, set to pop up as EventConfig sets it; a time of its own makes the
+        ' transaction new to the monitor
+        Dim tag = Unique("P"), door = Unique("D"), code = "Cq"
+        Db.Execute("UPDATE TrCode SET TrCode_03 = true WHERE Code = @p0", code)
+        Try
+            Dim b = AddPlan(LoggedIn("FloorPlan.aspx"), tag, {1, 2, 3})
+            Db.Execute("INSERT INTO FloorPlan (TagName, DoorX, DoorY, Type, Workstation, PlanTag) VALUES (@p0, 0, 0, 0, '0', @p1)", door, tag)
+            b.Get(Browser.Site & "LiveMonitorTool.aspx")
+            Db.Execute("INSERT INTO tblTransactionLive (TrDate, TrTime, CardNo, UnitNo, TrCode, TrController, TrName, IsAcknowledged) VALUES (@p0, @p1, '0000000009', '01', @p2, @p3, 'Monitor Test', 'N')", Now.ToString("yyyy/MM/dd"), Now.ToString("HH:mm:ss"), code, door)
+            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ASPxCallbackPanel2"}, {"__EVENTARGUMENT", ""}})
+            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "TimerPro"}, {"__EVENTARGUMENT", ""}})
+            Assert.Contains("window.open('FloorPlanOnline.aspx?emap=" & tag & "'", b.Html)
+            b.Get(Browser.Site & "FloorPlanOnline.aspx?emap=" & tag)
+            Assert.Contains("background-image:url(GetEMap.aspx?TagPlan=" & tag & ")", b.Html)
+        Finally
+            Db.Execute("UPDATE TrCode SET TrCode_03 = NULL WHERE Code = @p0", code)
+        End Try
     End Sub
 
     ' The online plan shows each kind of marker where FloorPlanEdit saved it (X is the top, Y the

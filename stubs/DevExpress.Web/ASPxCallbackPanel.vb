@@ -21,11 +21,7 @@ Namespace DevExpress.Web.ASPxCallbackPanel
         Public Event Callback As CallbackEventHandlerBase
 
         Public Property LoadingPanelText As String = ""
-        Public Property LoadingPanelImagePosition As String = ""
         Public Property ShowLoadingPanel As Boolean = True
-        Public Property ShowLoadingPanelImage As Boolean = True
-        Public Property HideContentOnCallback As Boolean
-        Public Property EnableCallbackAnimation As Boolean
 
         ''' <summary>True while the request is this panel's callback.</summary>
         Public ReadOnly Property IsCallback As Boolean

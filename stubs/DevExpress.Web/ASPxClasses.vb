@@ -1,5 +1,5 @@
 ' Stands in for DevExpress.Web.ASPxClasses: the base web control of the DevExpress ASP.NET
-' controls, their client-side event settings, JSProperties, content controls, callback event
+' controls, their client-side event settings, content controls, callback event
 ' arguments and the shared enums. The controls render plain HTML; the small client script below
 ' gives each one a client object (named by ClientInstanceName, else by ClientID) with the
 ' methods the pages' scripts call (PerformCallback, Show, Hide, SetEnabled, GetValue, ...).
@@ -68,30 +68,6 @@ Namespace DevExpress.Web.ASPxClasses
                 SetH("CheckedChanged", v)
             End Set
         End Property
-        Public Property TextChanged As String
-            Get
-                Return GetHandler("TextChanged")
-            End Get
-            Set(v As String)
-                SetH("TextChanged", v)
-            End Set
-        End Property
-        Public Property DateChanged As String
-            Get
-                Return GetHandler("DateChanged")
-            End Get
-            Set(v As String)
-                SetH("DateChanged", v)
-            End Set
-        End Property
-        Public Property NumberChanged As String
-            Get
-                Return GetHandler("NumberChanged")
-            End Get
-            Set(v As String)
-                SetH("NumberChanged", v)
-            End Set
-        End Property
         Public Property ButtonClick As String
             Get
                 Return GetHandler("ButtonClick")
@@ -100,60 +76,12 @@ Namespace DevExpress.Web.ASPxClasses
                 SetH("ButtonClick", v)
             End Set
         End Property
-        Public Property GotFocus As String
-            Get
-                Return GetHandler("GotFocus")
-            End Get
-            Set(v As String)
-                SetH("GotFocus", v)
-            End Set
-        End Property
-        Public Property LostFocus As String
-            Get
-                Return GetHandler("LostFocus")
-            End Get
-            Set(v As String)
-                SetH("LostFocus", v)
-            End Set
-        End Property
-        Public Property KeyPress As String
-            Get
-                Return GetHandler("KeyPress")
-            End Get
-            Set(v As String)
-                SetH("KeyPress", v)
-            End Set
-        End Property
-        Public Property KeyDown As String
-            Get
-                Return GetHandler("KeyDown")
-            End Get
-            Set(v As String)
-                SetH("KeyDown", v)
-            End Set
-        End Property
-        Public Property KeyUp As String
-            Get
-                Return GetHandler("KeyUp")
-            End Get
-            Set(v As String)
-                SetH("KeyUp", v)
-            End Set
-        End Property
         Public Property Tick As String
             Get
                 Return GetHandler("Tick")
             End Get
             Set(v As String)
                 SetH("Tick", v)
-            End Set
-        End Property
-        Public Property BeginCallback As String
-            Get
-                Return GetHandler("BeginCallback")
-            End Get
-            Set(v As String)
-                SetH("BeginCallback", v)
             End Set
         End Property
         Public Property EndCallback As String
@@ -170,14 +98,6 @@ Namespace DevExpress.Web.ASPxClasses
             End Get
             Set(v As String)
                 SetH("CallbackComplete", v)
-            End Set
-        End Property
-        Public Property CallbackError As String
-            Get
-                Return GetHandler("CallbackError")
-            End Get
-            Set(v As String)
-                SetH("CallbackError", v)
             End Set
         End Property
         Public Property FocusedRowChanged As String
@@ -228,14 +148,6 @@ Namespace DevExpress.Web.ASPxClasses
                 SetH("PopUp", v)
             End Set
         End Property
-        Public Property CloseUp As String
-            Get
-                Return GetHandler("CloseUp")
-            End Get
-            Set(v As String)
-                SetH("CloseUp", v)
-            End Set
-        End Property
         Public Property Shown As String
             Get
                 Return GetHandler("Shown")
@@ -252,44 +164,12 @@ Namespace DevExpress.Web.ASPxClasses
                 SetH("Closing", v)
             End Set
         End Property
-        Public Property CloseButtonClick As String
-            Get
-                Return GetHandler("CloseButtonClick")
-            End Get
-            Set(v As String)
-                SetH("CloseButtonClick", v)
-            End Set
-        End Property
         Public Property ActiveTabChanged As String
             Get
                 Return GetHandler("ActiveTabChanged")
             End Get
             Set(v As String)
                 SetH("ActiveTabChanged", v)
-            End Set
-        End Property
-        Public Property ActiveTabChanging As String
-            Get
-                Return GetHandler("ActiveTabChanging")
-            End Get
-            Set(v As String)
-                SetH("ActiveTabChanging", v)
-            End Set
-        End Property
-        Public Property CustomButtonClick As String
-            Get
-                Return GetHandler("CustomButtonClick")
-            End Get
-            Set(v As String)
-                SetH("CustomButtonClick", v)
-            End Set
-        End Property
-        Public Property FileUploadComplete As String
-            Get
-                Return GetHandler("FileUploadComplete")
-            End Get
-            Set(v As String)
-                SetH("FileUploadComplete", v)
             End Set
         End Property
         Public Overrides Function ToString() As String
@@ -362,13 +242,12 @@ Namespace DevExpress.Web.ASPxClasses
         End Function
     End Module
 
-    ''' <summary>Base of every control: client instance, client events and JSProperties.</summary>
+    ''' <summary>Base of every control: client instance and client events.</summary>
     <ParseChildren(True), PersistChildren(False)>
     Public MustInherit Class ASPxWebControl
         Inherits WebControl
 
         Private ReadOnly _clientSideEvents As New ClientSideEvents()
-        Private ReadOnly _jsProperties As New Dictionary(Of String, Object)()
 
         Protected Sub New()
             MyBase.New(HtmlTextWriterTag.Div)
@@ -394,29 +273,7 @@ Namespace DevExpress.Web.ASPxClasses
             End Get
         End Property
 
-        Public ReadOnly Property JSProperties As Dictionary(Of String, Object)
-            Get
-                Return _jsProperties
-            End Get
-        End Property
-
-        Private ReadOnly _paddings As New Paddings()
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property Paddings As Paddings
-            Get
-                Return _paddings
-            End Get
-        End Property
-
-        ' Appearance settings that the markup may carry; the plain rendering ignores them.
-        Public Property EnableClientSideAPI As Boolean = True
-        Public Property EnableDefaultAppearance As Boolean = True
-        Public Property EnableAnimation As Boolean = True
         Public Property ClientVisible As Boolean = True
-        Public Property CssFilePath As String = ""
-        Public Property CssPostfix As String = ""
-        Public Property SpriteCssFilePath As String = ""
-        Public Property ImageFolder As String = ""
         Public Property EncodeHtml As Boolean
             Get
                 Return CBool(If(ViewState("EncodeHtml"), True))
@@ -459,7 +316,6 @@ Namespace DevExpress.Web.ASPxClasses
             ' Disabled by a container: the base class renders only the control's own Enabled.
             If Enabled AndAlso Not IsEnabled AndAlso TagKey <> HtmlTextWriterTag.Div AndAlso TagKey <> HtmlTextWriterTag.Span Then writer.AddAttribute(HtmlTextWriterAttribute.Disabled, "disabled")
             If Not ClientVisible Then writer.AddStyleAttribute(HtmlTextWriterStyle.Display, "none")
-            _paddings.AddTo(writer)
         End Sub
 
         ''' <summary>The JavaScript constructor of the client object; extra arguments follow (id, uniqueId).</summary>
@@ -477,9 +333,6 @@ Namespace DevExpress.Web.ASPxClasses
         Protected Sub RenderClientObject(writer As HtmlTextWriter)
             Dim sb As New StringBuilder()
             sb.Append("window[").Append(JsString(ClientObjectName)).Append("]=").Append(ClientObjectScript()).Append(";")
-            For Each kv In _jsProperties
-                sb.Append("window[").Append(JsString(ClientObjectName)).Append("][").Append(JsString(kv.Key)).Append("]=").Append(JsValue(kv.Value)).Append(";")
-            Next
             Dim init As String = ClientSideEvents.GetHandler("Init")
             If Not String.IsNullOrEmpty(init) Then
                 sb.Append("window[").Append(JsString(ClientObjectName)).Append("].raise(").Append(JsString(init)).Append(",null,false);")
@@ -545,7 +398,6 @@ Namespace DevExpress.Web.ASPxClasses
         None
         CloseButton
         OuterMouseClick
-        MouseOut
     End Enum
 
     Public Enum PopupAction
@@ -557,20 +409,15 @@ Namespace DevExpress.Web.ASPxClasses
 
     Public Enum PopupHorizontalAlign
         NotSet
-        OutsideLeft
-        LeftSides
         Center
         RightSides
-        OutsideRight
         WindowCenter
     End Enum
 
     Public Enum PopupVerticalAlign
         NotSet
         Above
-        TopSides
         Middle
-        BottomSides
         Below
         WindowCenter
     End Enum
@@ -639,26 +486,6 @@ Namespace DevExpress.Web.ASPxClasses
             If HorizontalPosition <> "" OrElse VerticalPosition <> "" Then
                 writer.AddStyleAttribute("background-position", (If(HorizontalPosition, "left") & " " & If(VerticalPosition, "top")).Trim())
             End If
-        End Sub
-        Public Overrides Function ToString() As String
-            Return ""
-        End Function
-    End Class
-
-    ''' <summary>Padding settings (rendered as CSS padding).</summary>
-    <TypeConverter(GetType(ExpandableObjectConverter))>
-    Public Class Paddings
-        Public Property Padding As Unit = Unit.Empty
-        Public Property PaddingLeft As Unit = Unit.Empty
-        Public Property PaddingTop As Unit = Unit.Empty
-        Public Property PaddingRight As Unit = Unit.Empty
-        Public Property PaddingBottom As Unit = Unit.Empty
-        Friend Sub AddTo(writer As HtmlTextWriter)
-            If Not Padding.IsEmpty Then writer.AddStyleAttribute("padding", Padding.ToString())
-            If Not PaddingLeft.IsEmpty Then writer.AddStyleAttribute("padding-left", PaddingLeft.ToString())
-            If Not PaddingTop.IsEmpty Then writer.AddStyleAttribute("padding-top", PaddingTop.ToString())
-            If Not PaddingRight.IsEmpty Then writer.AddStyleAttribute("padding-right", PaddingRight.ToString())
-            If Not PaddingBottom.IsEmpty Then writer.AddStyleAttribute("padding-bottom", PaddingBottom.ToString())
         End Sub
         Public Overrides Function ToString() As String
             Return ""

@@ -1,6 +1,6 @@
 ' Stands in for the base editors of DevExpress.Web.ASPxEditors (ASPxEditBase, ASPxEdit,
-' ASPxTextEdit), the list items of the list editors (ListEditItem, ListEditItemCollection),
-' the edit buttons and the validation settings. An editor posts its value in a form field named
+' ASPxTextEdit), the list items of the list editors (ListEditItem, ListEditItemCollection)
+' and the edit buttons. An editor posts its value in a form field named
 ' by its UniqueID and keeps it in view state between requests.
 Imports System.Collections.ObjectModel
 Imports System.Globalization
@@ -19,28 +19,10 @@ Namespace DevExpress.Web.ASPxEditors
         Public MustOverride Property Value As Object
     End Class
 
-    ''' <summary>Validation settings the markup may carry; no validation is rendered.</summary>
-    <TypeConverter(GetType(ExpandableObjectConverter))>
-    Public Class ValidationSettings
-        Public Property ValidationGroup As String = ""
-        Public Property ErrorText As String = ""
-        Public Property CausesValidation As Boolean
-        Public Property EnableCustomValidation As Boolean
-        Public Property SetFocusOnError As Boolean
-        Public Property ErrorDisplayMode As String = ""
-        Public Property Display As String = ""
-        Public Property ErrorTextPosition As String = ""
-        Public Overrides Function ToString() As String
-            Return ""
-        End Function
-    End Class
-
     ''' <summary>An editor with a value posted back in the form field named by its UniqueID.</summary>
     Public MustInherit Class ASPxEdit
         Inherits ASPxEditBase
         Implements IPostBackDataHandler
-
-        Private ReadOnly _validationSettings As New ValidationSettings()
 
         Protected Sub New()
             MyBase.New(HtmlTextWriterTag.Input)
@@ -76,16 +58,6 @@ Namespace DevExpress.Web.ASPxEditors
             Set(value As String)
                 ViewState("NullText") = value
             End Set
-        End Property
-
-        Public Property TabIndexEx As Short
-        Public Property HorizontalAlign As HorizontalAlign = HorizontalAlign.NotSet
-
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property ValidationSettings As ValidationSettings
-            Get
-                Return _validationSettings
-            End Get
         End Property
 
         Public Overrides Property Value As Object
@@ -280,10 +252,6 @@ Namespace DevExpress.Web.ASPxEditors
         End Sub
         Public Function FindByValue(value As Object) As ListEditItem
             Dim i As Integer = IndexOfValue(value)
-            Return If(i >= 0, Items(i), Nothing)
-        End Function
-        Public Function FindByText(text As String) As ListEditItem
-            Dim i As Integer = IndexOfText(text)
             Return If(i >= 0, Items(i), Nothing)
         End Function
         Public Function IndexOfValue(value As Object) As Integer

@@ -1,4 +1,4 @@
-' Stands in for DevExpress.Web.ASPxEditors.ASPxComboBox (and ASPxListBox): a list editor whose
+' Stands in for DevExpress.Web.ASPxEditors.ASPxComboBox: a list editor whose
 ' items carry a text and a value. It renders a <select> named by its UniqueID whose options post
 ' the item's value (as text); with DropDownStyle="DropDown" it renders a text input with a
 ' datalist, and a posted text that matches no item stays as free text. Items and the selection
@@ -34,7 +34,6 @@ Namespace DevExpress.Web.ASPxEditors
 
         Public Property TextField As String = ""
         Public Property ValueField As String = ""
-        Public Property ImageUrlField As String = ""
         Public Property DataSource As Object
 
         Public Event SelectedIndexChanged As EventHandler
@@ -189,14 +188,6 @@ Namespace DevExpress.Web.ASPxEditors
             End Set
         End Property
 
-        Public Property IncrementalFilteringMode As String = ""
-        Public Property EnableIncrementalFiltering As Boolean
-        Public Property EnableSynchronization As String = ""
-        Public Property EnableCallbackMode As Boolean
-        Public Property DropDownRows As Integer
-        Public Property DropDownHeight As Unit = Unit.Empty
-        Public Property DropDownWidth As Unit = Unit.Empty
-
         Protected Overrides ReadOnly Property AllowsFreeText As Boolean
             Get
                 Return DropDownStyle = DropDownStyle.DropDown
@@ -229,15 +220,6 @@ Namespace DevExpress.Web.ASPxEditors
             Else
                 MyBase.RenderControl(writer)
             End If
-        End Sub
-    End Class
-
-    Public Class ASPxListBox
-        Inherits ASPxListEdit
-        Public Property Rows As Integer = 5
-        Protected Overrides Sub AddAttributesToRender(writer As HtmlTextWriter)
-            MyBase.AddAttributesToRender(writer)
-            writer.AddAttribute(HtmlTextWriterAttribute.Size, Rows.ToString())
         End Sub
     End Class
 End Namespace

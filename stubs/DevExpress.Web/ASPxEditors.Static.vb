@@ -33,7 +33,6 @@ Namespace DevExpress.Web.ASPxEditors
                 Text = If(value Is Nothing, "", Convert.ToString(value))
             End Set
         End Property
-        Public Property AssociatedControlID As String = ""
         Public Property Wrap As Boolean = True
         Protected Overrides Sub RenderContents(writer As HtmlTextWriter)
             writer.Write(Encode(Text))
@@ -201,14 +200,8 @@ Namespace DevExpress.Web.ASPxEditors
             End Set
         End Property
 
-        Public Property CausesValidation As Boolean = True
-        Public Property ValidationGroup As String = ""
         Public Property CommandName As String = ""
         Public Property CommandArgument As String = ""
-        Public Property PostBackUrl As String = ""
-        Public Property ValidationContainerID As String = ""
-        Public Property HorizontalAlign As HorizontalAlign = HorizontalAlign.NotSet
-        Public Property ImagePosition As String = ""
         Public Property Wrap As Boolean = True
 
         <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>

@@ -27,48 +27,7 @@ Namespace DevExpress.Web.ASPxEditors
                 Return If(Password, "password", "text")
             End Get
         End Property
-
-        Public Event TextChanged As EventHandler
-
-        Protected Overrides Sub OnValueChanged(e As EventArgs)
-            MyBase.OnValueChanged(e)
-            RaiseEvent TextChanged(Me, e)
-        End Sub
     End Class
-
-    Public Class ASPxMemo
-        Inherits ASPxTextEdit
-        Public Property Rows As Integer
-        Public Property Columns As Integer
-        Protected Overrides ReadOnly Property TagKey As HtmlTextWriterTag
-            Get
-                Return HtmlTextWriterTag.Textarea
-            End Get
-        End Property
-        Protected Overrides Sub AddAttributesToRender(writer As HtmlTextWriter)
-            writer.AddAttribute(HtmlTextWriterAttribute.Id, ClientID)
-            writer.AddAttribute(HtmlTextWriterAttribute.Name, UniqueID)
-            If Rows > 0 Then writer.AddAttribute(HtmlTextWriterAttribute.Rows, Rows.ToString())
-            If Columns > 0 Then writer.AddAttribute(HtmlTextWriterAttribute.Cols, Columns.ToString())
-            If Not IsEnabled Then writer.AddAttribute(HtmlTextWriterAttribute.Disabled, "disabled")
-            If [ReadOnly] Then writer.AddAttribute(HtmlTextWriterAttribute.ReadOnly, "readonly")
-            If Not Width.IsEmpty Then writer.AddStyleAttribute(HtmlTextWriterStyle.Width, Width.ToString())
-            If Not Height.IsEmpty Then writer.AddStyleAttribute(HtmlTextWriterStyle.Height, Height.ToString())
-        End Sub
-        Protected Overrides Sub RenderContents(writer As HtmlTextWriter)
-            writer.WriteEncodedText(Text)
-        End Sub
-    End Class
-
-    Public Class ButtonEditClickEventArgs
-        Inherits EventArgs
-        Public Sub New(buttonIndex As Integer)
-            Me.ButtonIndex = buttonIndex
-        End Sub
-        Public ReadOnly Property ButtonIndex As Integer
-    End Class
-
-    Public Delegate Sub ButtonEditClickEventHandler(source As Object, e As ButtonEditClickEventArgs)
 
     ''' <summary>A text box with buttons; a click on a button runs the client ButtonClick handler.</summary>
     Public Class ASPxButtonEdit
@@ -129,11 +88,6 @@ Namespace DevExpress.Web.ASPxEditors
                 ViewState("EditFormatString") = value
             End Set
         End Property
-
-        Public Property UseMaskBehavior As Boolean
-        Public Property AllowNull As Boolean = True
-        Public Property MinDate As DateTime = DateTime.MinValue
-        Public Property MaxDate As DateTime = DateTime.MaxValue
 
         Private ReadOnly Property FormatString As String
             Get
@@ -196,13 +150,6 @@ Namespace DevExpress.Web.ASPxEditors
             If DateTime.TryParse(s, CultureInfo.InvariantCulture, DateTimeStyles.AllowWhiteSpaces, d) Then Return d
             Return Nothing
         End Function
-
-        Public Event DateChanged As EventHandler
-
-        Protected Overrides Sub OnValueChanged(e As EventArgs)
-            MyBase.OnValueChanged(e)
-            RaiseEvent DateChanged(Me, e)
-        End Sub
     End Class
 
     Public Enum SpinEditNumberType
@@ -242,11 +189,6 @@ Namespace DevExpress.Web.ASPxEditors
         End Property
 
         Public Property Increment As Decimal = 1D
-        Public Property LargeIncrement As Decimal = 10D
-        Public Property DecimalPlaces As Integer
-        Public Property AllowNull As Boolean = True
-        Public Property AllowMouseWheel As Boolean = True
-        Public Property ShowIncrementButtons As Boolean = True
 
         Public Overrides Property Value As Object
             Get
@@ -298,12 +240,5 @@ Namespace DevExpress.Web.ASPxEditors
             End If
             Return d
         End Function
-
-        Public Event NumberChanged As EventHandler
-
-        Protected Overrides Sub OnValueChanged(e As EventArgs)
-            MyBase.OnValueChanged(e)
-            RaiseEvent NumberChanged(Me, e)
-        End Sub
     End Class
 End Namespace

@@ -1,5 +1,5 @@
 ' Stands in for the columns and settings of DevExpress.Web.ASPxGridView.ASPxGridView: data
-' columns (text, date, spin, combo box, check, hyperlink, memo, image), the command column
+' columns (text, date, combo box, check), the command column
 ' (select check box, edit buttons) and the Settings*, SettingsPager and SettingsText objects.
 Imports System.Collections.ObjectModel
 Imports System.Globalization
@@ -17,10 +17,8 @@ Namespace DevExpress.Web.ASPxGridView
     Public Class EditPropertiesBase
         Inherits SettingsBase
         Public Property DisplayFormatString As String = ""
-        Public Property NullText As String = ""
         Public Property Width As Unit = Unit.Empty
         Public Property Style As New Style()
-        Public Property ValidationSettings As New ValidationSettings()
         Public Property ClientInstanceName As String = ""
 
         ''' <summary>The text of a value under DisplayFormatString ("{0:d}" or "d").</summary>
@@ -37,49 +35,10 @@ Namespace DevExpress.Web.ASPxGridView
         End Function
     End Class
 
-    Public Class TextBoxProperties
-        Inherits EditPropertiesBase
-        Public Property MaxLength As Integer
-        Public Property Password As Boolean
-    End Class
-
-    Public Class MemoProperties
-        Inherits EditPropertiesBase
-        Public Property Rows As Integer
-    End Class
-
     Public Class DateEditProperties
         Inherits EditPropertiesBase
         Public Property EditFormat As EditFormat = EditFormat.Date
         Public Property EditFormatString As String = ""
-    End Class
-
-    Public Class SpinEditProperties
-        Inherits EditPropertiesBase
-        Public Property NumberType As SpinEditNumberType = SpinEditNumberType.Float
-        Public Property MinValue As Decimal
-        Public Property MaxValue As Decimal
-        Public Property DecimalPlaces As Integer
-    End Class
-
-    Public Class CheckBoxProperties
-        Inherits EditPropertiesBase
-    End Class
-
-    Public Class ImageEditProperties
-        Inherits EditPropertiesBase
-        Public Property ImageUrlFormatString As String = "{0}"
-        Public Property ImageWidth As Unit = Unit.Empty
-        Public Property ImageHeight As Unit = Unit.Empty
-    End Class
-
-    Public Class HyperLinkProperties
-        Inherits EditPropertiesBase
-        Public Property NavigateUrlFormatString As String = "{0}"
-        Public Property TextField As String = ""
-        Public Property TextFormatString As String = ""
-        Public Property Text As String = ""
-        Public Property Target As String = ""
     End Class
 
     Public Class ComboBoxProperties
@@ -91,10 +50,6 @@ Namespace DevExpress.Web.ASPxGridView
                 Return _items
             End Get
         End Property
-        <TypeConverter(GetType(DevExpress.Web.ASPxClasses.TypeNameConverter))>
-        Public Property ValueType As Type
-        Public Property TextField As String = ""
-        Public Property ValueField As String = ""
         Public Property DropDownStyle As DropDownStyle = DropDownStyle.DropDownList
         Friend Overrides Function Format(value As Object) As String
             Dim it As ListEditItem = _items.FindByValue(value)
@@ -115,8 +70,6 @@ Namespace DevExpress.Web.ASPxGridView
         Public Property VisibleIndex As Integer = -1
         Public Property Width As Unit = Unit.Empty
         Public Property ToolTip As String = ""
-        Public Property ShowInCustomizationForm As Boolean = True
-        Public Property FixedStyle As String = ""
 
         Private _caption As String
         Public Property Caption As String
@@ -159,23 +112,8 @@ Namespace DevExpress.Web.ASPxGridView
         End Function
     End Class
 
-    <TypeConverter(GetType(ExpandableObjectConverter))>
-    Public Class GridViewDataColumnSettings
-        Public Property AllowSort As String = ""
-        Public Property AllowGroup As String = ""
-        Public Property AllowAutoFilter As String = ""
-        Public Property AllowHeaderFilter As String = ""
-        Public Property AutoFilterCondition As String = ""
-        Public Property FilterMode As String = ""
-        Public Property SortMode As String = ""
-        Public Overrides Function ToString() As String
-            Return ""
-        End Function
-    End Class
-
     Public Class GridViewDataColumn
         Inherits GridViewColumn
-        Private ReadOnly _settings As New GridViewDataColumnSettings()
         Private _properties As EditPropertiesBase
 
         Public Sub New()
@@ -191,16 +129,7 @@ Namespace DevExpress.Web.ASPxGridView
         Public Property FieldName As String = ""
         Public Property [ReadOnly] As Boolean
         Public Property UnboundType As String = ""
-        Public Property SortIndex As Integer = -1
         Public Property SortOrder As String = ""
-        Public Property GroupIndex As Integer = -1
-
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property Settings As GridViewDataColumnSettings
-            Get
-                Return _settings
-            End Get
-        End Property
 
         Protected Overrides ReadOnly Property DefaultCaption As String
             Get
@@ -209,7 +138,7 @@ Namespace DevExpress.Web.ASPxGridView
         End Property
 
         Protected Overridable Function CreateProperties() As EditPropertiesBase
-            Return New TextBoxProperties()
+            Return New EditPropertiesBase()
         End Function
 
         Public ReadOnly Property PropertiesEdit As EditPropertiesBase
@@ -231,25 +160,6 @@ Namespace DevExpress.Web.ASPxGridView
 
     Public Class GridViewDataTextColumn
         Inherits GridViewEditDataColumn
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property PropertiesTextEdit As TextBoxProperties
-            Get
-                Return CType(PropertiesEdit, TextBoxProperties)
-            End Get
-        End Property
-    End Class
-
-    Public Class GridViewDataMemoColumn
-        Inherits GridViewEditDataColumn
-        Protected Overrides Function CreateProperties() As EditPropertiesBase
-            Return New MemoProperties()
-        End Function
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property PropertiesMemoEdit As MemoProperties
-            Get
-                Return CType(PropertiesEdit, MemoProperties)
-            End Get
-        End Property
     End Class
 
     Public Class GridViewDataDateColumn
@@ -265,26 +175,6 @@ Namespace DevExpress.Web.ASPxGridView
         End Property
         Friend Overrides Function CreateEditor() As ASPxEditBase
             Return New ASPxDateEdit()
-        End Function
-    End Class
-
-    Public Class GridViewDataTimeEditColumn
-        Inherits GridViewDataDateColumn
-    End Class
-
-    Public Class GridViewDataSpinEditColumn
-        Inherits GridViewEditDataColumn
-        Protected Overrides Function CreateProperties() As EditPropertiesBase
-            Return New SpinEditProperties()
-        End Function
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property PropertiesSpinEdit As SpinEditProperties
-            Get
-                Return CType(PropertiesEdit, SpinEditProperties)
-            End Get
-        End Property
-        Friend Overrides Function CreateEditor() As ASPxEditBase
-            Return New ASPxSpinEdit()
         End Function
     End Class
 
@@ -310,44 +200,9 @@ Namespace DevExpress.Web.ASPxGridView
 
     Public Class GridViewDataCheckColumn
         Inherits GridViewEditDataColumn
-        Protected Overrides Function CreateProperties() As EditPropertiesBase
-            Return New CheckBoxProperties()
-        End Function
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property PropertiesCheckEdit As CheckBoxProperties
-            Get
-                Return CType(PropertiesEdit, CheckBoxProperties)
-            End Get
-        End Property
         Friend Overrides Function CreateEditor() As ASPxEditBase
             Return New ASPxCheckBox()
         End Function
-    End Class
-
-    Public Class GridViewDataHyperLinkColumn
-        Inherits GridViewEditDataColumn
-        Protected Overrides Function CreateProperties() As EditPropertiesBase
-            Return New HyperLinkProperties()
-        End Function
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property PropertiesHyperLinkEdit As HyperLinkProperties
-            Get
-                Return CType(PropertiesEdit, HyperLinkProperties)
-            End Get
-        End Property
-    End Class
-
-    Public Class GridViewDataImageColumn
-        Inherits GridViewEditDataColumn
-        Protected Overrides Function CreateProperties() As EditPropertiesBase
-            Return New ImageEditProperties()
-        End Function
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property PropertiesImage As ImageEditProperties
-            Get
-                Return CType(PropertiesEdit, ImageEditProperties)
-            End Get
-        End Property
     End Class
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
@@ -364,10 +219,8 @@ Namespace DevExpress.Web.ASPxGridView
         Private ReadOnly _edit As New GridViewCommandColumnButton()
         Private ReadOnly _update As New GridViewCommandColumnButton() With {.Visible = True}
         Private ReadOnly _cancel As New GridViewCommandColumnButton() With {.Visible = True}
-        Private ReadOnly _clear As New GridViewCommandColumnButton()
 
         Public Property ShowSelectCheckbox As Boolean
-        Public Property ButtonType As String = ""
 
         <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property EditButton As GridViewCommandColumnButton
@@ -385,12 +238,6 @@ Namespace DevExpress.Web.ASPxGridView
         Public ReadOnly Property CancelButton As GridViewCommandColumnButton
             Get
                 Return _cancel
-            End Get
-        End Property
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property ClearFilterButton As GridViewCommandColumnButton
-            Get
-                Return _clear
             End Get
         End Property
     End Class
@@ -412,37 +259,15 @@ Namespace DevExpress.Web.ASPxGridView
     Public Class ASPxGridViewSettings
         Inherits SettingsBase
         Public Property ShowColumnHeaders As Boolean = True
-        Public Property ShowGroupPanel As Boolean
         Public Property ShowFilterRow As Boolean
-        Public Property ShowFilterRowMenu As Boolean
-        Public Property ShowFooter As Boolean
         Public Property ShowTitlePanel As Boolean
-        Public Property ShowStatusBar As String = ""
-        Public Property ShowGroupButtons As Boolean = True
-        Public Property ShowVerticalScrollBar As Boolean
-        Public Property ShowHorizontalScrollBar As Boolean
-        Public Property VerticalScrollableHeight As Integer
         Public Property GridLines As GridLines = GridLines.Both
-        Public Property UseFixedTableLayout As Boolean
-        Public Property ShowHeaderFilterButton As Boolean
     End Class
 
     Public Class ASPxGridViewBehaviorSettings
         Inherits SettingsBase
         Public Property AllowFocusedRow As Boolean
-        Public Property AllowSort As Boolean = True
-        Public Property AllowGroup As Boolean = True
-        Public Property AllowDragDrop As Boolean = True
-        Public Property AllowMultiSelection As Boolean = True
-        Public Property AllowSelectByRowClick As Boolean
-        Public Property AllowSelectSingleRowOnly As Boolean
         Public Property ProcessFocusedRowChangedOnServer As Boolean
-        Public Property ProcessSelectionChangedOnServer As Boolean
-        Public Property ConfirmDelete As Boolean
-        Public Property AutoExpandAllGroups As Boolean
-        Public Property EnableRowHotTrack As Boolean
-        Public Property ColumnResizeMode As String = ""
-        Public Property AutoFilterRowInputDelay As Integer
     End Class
 
     Public Enum GridViewPagerMode
@@ -466,10 +291,6 @@ Namespace DevExpress.Web.ASPxGridView
         Public Property AlwaysShowPager As Boolean
         Public Property Position As String = ""
         Public Property Visible As Boolean = True
-        Public Property ShowDefaultImages As Boolean = True
-        Public Property ShowSeparators As Boolean
-        Public Property NumericButtonCount As Integer = 10
-        Public Property EllipsisMode As String = ""
         <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property Summary As PagerTextSettings
             Get
@@ -498,22 +319,5 @@ Namespace DevExpress.Web.ASPxGridView
         Public Property CommandEdit As String = ""
         Public Property CommandUpdate As String = ""
         Public Property CommandCancel As String = ""
-        Public Property CommandSelect As String = ""
-        Public Property ConfirmDelete As String = ""
-        Public Property PopupEditFormCaption As String = ""
-    End Class
-
-    Public Class ASPxGridViewEditingSettings
-        Inherits SettingsBase
-        Public Property Mode As String = ""
-        Public Property NewItemRowPosition As String = ""
-        Public Property PopupEditFormWidth As Unit = Unit.Empty
-    End Class
-
-    Public Class ASPxGridViewLoadingPanelSettings
-        Inherits SettingsBase
-        Public Property Text As String = ""
-        Public Property Mode As String = ""
-        Public Property ShowImage As Boolean = True
     End Class
 End Namespace

@@ -14,20 +14,7 @@ Namespace DevExpress.Web.ASPxGridView.Export
         Inherits Control
 
         Public Property GridViewID As String = ""
-        Public Property FileName As String = ""
         Public Property Landscape As Boolean
-        Public Property ReportHeader As String = ""
-        Public Property ReportFooter As String = ""
-        Public Property PageHeader As String = ""
-        Public Property MaxColumnWidth As Integer
-        Public Property ExportedRowType As String = ""
-        Public Property PaperKind As String = ""
-        Public Property ExportEmptyDetailGrid As Boolean
-        Public Property PreserveGroupRowStates As Boolean
-        Public Property LeftMargin As Integer
-        Public Property RightMargin As Integer
-        Public Property TopMargin As Integer
-        Public Property BottomMargin As Integer
 
         ''' <summary>The grid to export (looked up by GridViewID from the naming containers up).</summary>
         Public ReadOnly Property GridView As ASPxGridView
@@ -62,7 +49,7 @@ Namespace DevExpress.Web.ASPxGridView.Export
 
         ' ---- XLS ---------------------------------------------------------------------------
 
-        Public Sub WriteXls(stream As Stream)
+        Public Sub WriteXlsToResponse(fileName As String)
             Dim headers As List(Of String) = Nothing
             Dim rows As List(Of List(Of String)) = Table(headers)
             Dim sb As New StringBuilder()
@@ -82,28 +69,12 @@ Namespace DevExpress.Web.ASPxGridView.Export
                 sb.Append("</tr>")
             Next
             sb.Append("</table></body></html>")
-            Dim b As Byte() = Encoding.UTF8.GetBytes(sb.ToString())
-            stream.Write(b, 0, b.Length)
-        End Sub
-
-        Public Sub WriteXlsToResponse()
-            WriteXlsToResponse(FileName, True)
-        End Sub
-        Public Sub WriteXlsToResponse(saveAsFile As Boolean)
-            WriteXlsToResponse(FileName, saveAsFile)
-        End Sub
-        Public Sub WriteXlsToResponse(fileName As String)
-            WriteXlsToResponse(fileName, True)
-        End Sub
-        Public Sub WriteXlsToResponse(fileName As String, saveAsFile As Boolean)
-            Dim ms As New MemoryStream()
-            WriteXls(ms)
-            WriteToResponse(fileName, ".xls", "application/vnd.ms-excel", ms.ToArray(), saveAsFile)
+            WriteToResponse(fileName, ".xls", "application/vnd.ms-excel", Encoding.UTF8.GetBytes(sb.ToString()))
         End Sub
 
         ' ---- CSV ---------------------------------------------------------------------------
 
-        Public Sub WriteCsv(stream As Stream)
+        Public Sub WriteCsvToResponse(fileName As String)
             Dim headers As List(Of String) = Nothing
             Dim rows As List(Of List(Of String)) = Table(headers)
             Dim sb As New StringBuilder()
@@ -111,8 +82,7 @@ Namespace DevExpress.Web.ASPxGridView.Export
             For Each r As List(Of String) In rows
                 sb.Append(String.Join(",", r.Select(AddressOf CsvField))).Append(vbCrLf)
             Next
-            Dim b As Byte() = Encoding.UTF8.GetBytes(sb.ToString())
-            stream.Write(b, 0, b.Length)
+            WriteToResponse(fileName, ".csv", "text/csv", Encoding.UTF8.GetBytes(sb.ToString()))
         End Sub
 
         Private Shared Function CsvField(s As String) As String
@@ -120,55 +90,25 @@ Namespace DevExpress.Web.ASPxGridView.Export
             Return s
         End Function
 
-        Public Sub WriteCsvToResponse()
-            WriteCsvToResponse(FileName, True)
-        End Sub
-        Public Sub WriteCsvToResponse(fileName As String)
-            WriteCsvToResponse(fileName, True)
-        End Sub
-        Public Sub WriteCsvToResponse(fileName As String, saveAsFile As Boolean)
-            Dim ms As New MemoryStream()
-            WriteCsv(ms)
-            WriteToResponse(fileName, ".csv", "text/csv", ms.ToArray(), saveAsFile)
-        End Sub
-
         ' ---- PDF ---------------------------------------------------------------------------
 
-        Public Sub WritePdf(stream As Stream)
+        Public Sub WritePdfToResponse(fileName As String)
             Dim headers As List(Of String) = Nothing
             Dim rows As List(Of List(Of String)) = Table(headers)
             Dim lines As New List(Of String)()
-            If ReportHeader <> "" Then lines.Add(ReportHeader)
             If GridView.Settings.ShowColumnHeaders Then lines.Add(String.Join(" | ", headers))
             For Each r As List(Of String) In rows
                 lines.Add(String.Join(" | ", r))
             Next
-            If ReportFooter <> "" Then lines.Add(ReportFooter)
-            Dim b As Byte() = SimplePdf.Build(lines, Landscape)
-            stream.Write(b, 0, b.Length)
+            WriteToResponse(fileName, ".pdf", "application/pdf", SimplePdf.Build(lines, Landscape))
         End Sub
 
-        Public Sub WritePdfToResponse()
-            WritePdfToResponse(FileName, True)
-        End Sub
-        Public Sub WritePdfToResponse(saveAsFile As Boolean)
-            WritePdfToResponse(FileName, saveAsFile)
-        End Sub
-        Public Sub WritePdfToResponse(fileName As String)
-            WritePdfToResponse(fileName, True)
-        End Sub
-        Public Sub WritePdfToResponse(fileName As String, saveAsFile As Boolean)
-            Dim ms As New MemoryStream()
-            WritePdf(ms)
-            WriteToResponse(fileName, ".pdf", "application/pdf", ms.ToArray(), saveAsFile)
-        End Sub
-
-        Private Sub WriteToResponse(fileName As String, ext As String, contentType As String, data As Byte(), saveAsFile As Boolean)
+        Private Sub WriteToResponse(fileName As String, ext As String, contentType As String, data As Byte())
             Dim resp As HttpResponse = HttpContext.Current.Response
             If String.IsNullOrEmpty(fileName) Then fileName = If(ID, "export")
             resp.Clear()
             resp.ContentType = contentType
-            resp.AddHeader("Content-Disposition", If(saveAsFile, "attachment", "inline") & "; filename=""" & fileName.Replace("""", "'") & ext & """")
+            resp.AddHeader("Content-Disposition", "attachment; filename=""" & fileName.Replace("""", "'") & ext & """")
             resp.BinaryWrite(data)
             resp.End()
         End Sub

@@ -31,10 +31,6 @@ Namespace DevExpress.Web.ASPxGridView
         Footer
         Filter
         EmptyDataRow
-        InlineEdit
-        EditForm
-        EditingErrorRow
-        PagerEmptyItem
         Header
         Title
     End Enum
@@ -66,12 +62,6 @@ Namespace DevExpress.Web.ASPxGridView
         Public Function GetValue(fieldName As String) As Object
             Return Grid.GetRowValues(_visibleIndex, fieldName)
         End Function
-        Public ReadOnly Property KeyValue As Object
-            Get
-                If Grid.KeyFieldName = "" Then Return Nothing
-                Return Grid.GetRowValues(_visibleIndex, Grid.KeyFieldName)
-            End Get
-        End Property
     End Class
 
     Public Class ASPxGridViewTableRowEventArgs
@@ -86,21 +76,6 @@ Namespace DevExpress.Web.ASPxGridView
     End Class
 
     Public Delegate Sub ASPxGridViewTableRowEventHandler(sender As Object, e As ASPxGridViewTableRowEventArgs)
-
-    Public Class ASPxGridViewTableDataCellEventArgs
-        Inherits ASPxGridViewRowEventArgsBase
-        Friend Sub New(grid As ASPxGridView, visibleIndex As Integer, column As GridViewDataColumn, cell As TableCell, cellValue As Object)
-            MyBase.New(grid, visibleIndex)
-            Me.DataColumn = column
-            Me.Cell = cell
-            Me.CellValue = cellValue
-        End Sub
-        Public ReadOnly Property DataColumn As GridViewDataColumn
-        Public ReadOnly Property Cell As TableCell
-        Public ReadOnly Property CellValue As Object
-    End Class
-
-    Public Delegate Sub ASPxGridViewTableDataCellEventHandler(sender As Object, e As ASPxGridViewTableDataCellEventArgs)
 
     Public Class ASPxGridViewColumnDisplayTextEventArgs
         Inherits EventArgs
@@ -160,9 +135,6 @@ Namespace DevExpress.Web.ASPxGridView
         Public Sub SelectRow(visibleIndex As Integer)
             SetSelection(visibleIndex, True)
         End Sub
-        Public Sub UnselectRow(visibleIndex As Integer)
-            SetSelection(visibleIndex, False)
-        End Sub
         Public Sub SetSelection(visibleIndex As Integer, selected As Boolean)
             If visibleIndex < 0 OrElse visibleIndex >= _grid.VisibleRowCount Then Return
             Dim l As List(Of Integer) = Rows
@@ -174,9 +146,6 @@ Namespace DevExpress.Web.ASPxGridView
             End If
             _grid.SelectedRows = l
         End Sub
-        Public Function IsRowSelected(visibleIndex As Integer) As Boolean
-            Return Rows.Contains(visibleIndex)
-        End Function
         Public Sub SelectAll()
             Dim l As New List(Of Integer)()
             For i As Integer = 0 To _grid.VisibleRowCount - 1
@@ -187,15 +156,6 @@ Namespace DevExpress.Web.ASPxGridView
         Public Sub UnselectAll()
             _grid.SelectedRows = New List(Of Integer)()
         End Sub
-        Public Sub SelectRowByKey(keyValue As Object)
-            SetSelection(_grid.FindVisibleIndexByKeyValue(keyValue), True)
-        End Sub
-        Public Sub UnselectRowByKey(keyValue As Object)
-            SetSelection(_grid.FindVisibleIndexByKeyValue(keyValue), False)
-        End Sub
-        Public Function IsRowSelectedByKey(keyValue As Object) As Boolean
-            Return IsRowSelected(_grid.FindVisibleIndexByKeyValue(keyValue))
-        End Function
     End Class
 
     <ParseChildren(True), PersistChildren(False)>
@@ -208,8 +168,6 @@ Namespace DevExpress.Web.ASPxGridView
         Private ReadOnly _behavior As New ASPxGridViewBehaviorSettings()
         Private ReadOnly _pager As New ASPxGridViewPagerSettings()
         Private ReadOnly _text As New ASPxGridViewTextSettings()
-        Private ReadOnly _editing As New ASPxGridViewEditingSettings()
-        Private ReadOnly _loading As New ASPxGridViewLoadingPanelSettings()
         Private ReadOnly _selection As GridViewSelection
         Private _postValues As NameValueCollection
 
@@ -222,12 +180,9 @@ Namespace DevExpress.Web.ASPxGridView
         Public Event CustomCallback As ASPxGridViewCustomCallbackEventHandler
         Public Event CustomColumnDisplayText As ASPxGridViewColumnDisplayTextEventHandler
         Public Event HtmlRowPrepared As ASPxGridViewTableRowEventHandler
-        Public Event HtmlDataCellPrepared As ASPxGridViewTableDataCellEventHandler
         Public Event CellEditorInitialize As ASPxGridViewEditorEventHandler
         Public Event RowUpdating As ASPxDataUpdatingEventHandler
         Public Event FocusedRowChanged As EventHandler
-        Public Event PageIndexChanged As EventHandler
-        Public Event DataBound As EventHandler
 
         ' ---- markup properties ------------------------------------------------------------
 
@@ -266,20 +221,6 @@ Namespace DevExpress.Web.ASPxGridView
             End Get
         End Property
 
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property SettingsEditing As ASPxGridViewEditingSettings
-            Get
-                Return _editing
-            End Get
-        End Property
-
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property SettingsLoadingPanel As ASPxGridViewLoadingPanelSettings
-            Get
-                Return _loading
-            End Get
-        End Property
-
         Public ReadOnly Property Selection As GridViewSelection
             Get
                 Return _selection
@@ -296,13 +237,7 @@ Namespace DevExpress.Web.ASPxGridView
         End Property
 
         Public Property AutoGenerateColumns As Boolean = True
-        Public Property EnableCallBacks As Boolean = True
-        Public Property EnableRowsCache As Boolean = True
-        Public Property EnableViewState2 As Boolean
-        Public Property PreviewFieldName As String = ""
-        Public Property SummaryText As String = ""
         Public Property Caption As String = ""
-        Public Property DataSourceID As String = ""
         Public Property DataMember As String = ""
         Public Property DataSource As Object
 
@@ -363,10 +298,6 @@ Namespace DevExpress.Web.ASPxGridView
             Return a
         End Function
 
-        Public Function GetRowValuesByKeyValue(keyValue As Object, ParamArray fieldNames As String()) As Object
-            Return GetRowValues(FindVisibleIndexByKeyValue(keyValue), fieldNames)
-        End Function
-
         Public Function GetSelectedFieldValues(ParamArray fieldNames As String()) As List(Of Object)
             Dim l As New List(Of Object)()
             For Each i As Integer In SelectedRows
@@ -414,7 +345,6 @@ Namespace DevExpress.Web.ASPxGridView
             End If
             FixFocus()
             If PageIndex * PageSizeOrAll >= Math.Max(VisibleRowCount, 1) Then PageIndex = 0
-            RaiseEvent DataBound(Me, EventArgs.Empty)
         End Sub
 
         Private Sub BindRows()
@@ -536,12 +466,6 @@ Namespace DevExpress.Web.ASPxGridView
             End Get
         End Property
 
-        Public ReadOnly Property IsEditing As Boolean
-            Get
-                Return EditingRowVisibleIndex >= 0
-            End Get
-        End Property
-
         Public Sub StartEdit(visibleIndex As Integer)
             ViewState("EditIndex") = visibleIndex
         End Sub
@@ -589,7 +513,6 @@ Namespace DevExpress.Web.ASPxGridView
             If arg.StartsWith("#PAGE:") AndAlso Integer.TryParse(arg.Substring(6), n) Then
                 PageIndex = Math.Min(Math.Max(n, 0), PageCount - 1)
                 If _behavior.AllowFocusedRow AndAlso VisibleRowCount > 0 AndAlso PageSizeOrAll > 0 Then ViewState("FocusedRowIndex") = Math.Min(PageIndex * PageSizeOrAll, VisibleRowCount - 1)
-                RaiseEvent PageIndexChanged(Me, EventArgs.Empty)
             ElseIf arg.StartsWith("#FOCUS:") AndAlso Integer.TryParse(arg.Substring(7), n) Then
                 FocusedRowIndex = n
                 RaiseEvent FocusedRowChanged(Me, EventArgs.Empty)
@@ -787,23 +710,13 @@ Namespace DevExpress.Web.ASPxGridView
                     ElseIf TypeOf c Is GridViewDataColumn Then
                         Dim dc As GridViewDataColumn = DirectCast(c, GridViewDataColumn)
                         Dim text As String = GetDisplayText(dc, i)
-                        If TypeOf dc Is GridViewDataHyperLinkColumn Then
-                            Dim hp As HyperLinkProperties = DirectCast(dc, GridViewDataHyperLinkColumn).PropertiesHyperLinkEdit
-                            Dim v As Object = ValueAt(i, dc.FieldName)
-                            Dim url As String = String.Format(CultureInfo.CurrentCulture, hp.NavigateUrlFormatString, v)
-                            Dim linkText As String = If(hp.TextField <> "", Convert.ToString(ValueAt(i, hp.TextField)), If(hp.Text <> "", hp.Text, text))
-                            td.Text = "<a href=""" & HttpUtility.HtmlAttributeEncode(ResolveClientUrl(url)) & """" & If(hp.Target <> "", " target=""" & HttpUtility.HtmlAttributeEncode(hp.Target) & """", "") & ">" & HttpUtility.HtmlEncode(linkText) & "</a>"
-                        ElseIf TypeOf dc Is GridViewDataCheckColumn Then
+                        If TypeOf dc Is GridViewDataCheckColumn Then
                             Dim v As Object = ValueAt(i, dc.FieldName)
                             Dim b As Boolean = v IsNot Nothing AndAlso Not TypeOf v Is DBNull AndAlso CBool(v)
                             td.Text = "<input type=""checkbox"" disabled=""disabled""" & If(b, " checked=""checked""", "") & " />"
-                        ElseIf TypeOf dc Is GridViewDataImageColumn Then
-                            Dim ip As ImageEditProperties = DirectCast(dc, GridViewDataImageColumn).PropertiesImage
-                            td.Text = "<img src=""" & HttpUtility.HtmlAttributeEncode(ResolveClientUrl(String.Format(CultureInfo.CurrentCulture, ip.ImageUrlFormatString, ValueAt(i, dc.FieldName)))) & """ alt="""" />"
                         Else
                             td.Text = If(text = "", "&nbsp;", HttpUtility.HtmlEncode(text))
                         End If
-                        RaiseEvent HtmlDataCellPrepared(Me, New ASPxGridViewTableDataCellEventArgs(Me, i, dc, td, ValueAt(i, dc.FieldName)))
                     End If
                     tr.Cells.Add(td)
                 Next

@@ -33,8 +33,6 @@ Namespace DevExpress.Web.ASPxMenu
         Public Property Visible As Boolean = True
         Public Property Enabled As Boolean = True
         Public Property ClientVisible As Boolean = True
-        Public Property ClientEnabled As Boolean = True
-        Public Property BeginGroup As Boolean
         Public Property Selected As Boolean
         Public Property GroupName As String = ""
         Public Property Checked As Boolean
@@ -49,12 +47,6 @@ Namespace DevExpress.Web.ASPxMenu
         Public ReadOnly Property Parent As MenuItem
             Get
                 Return ParentItem
-            End Get
-        End Property
-
-        Public ReadOnly Property HasChildren As Boolean
-            Get
-                Return _items.Count > 0
             End Get
         End Property
 
@@ -81,25 +73,6 @@ Namespace DevExpress.Web.ASPxMenu
             Dim it As New MenuItem(text, name)
             Add(it)
             Return it
-        End Function
-
-        ''' <summary>Finds an item by name at any depth.</summary>
-        Public Function FindByName(name As String) As MenuItem
-            For Each it As MenuItem In Me
-                If it.Name = name Then Return it
-                Dim f As MenuItem = it.Items.FindByName(name)
-                If f IsNot Nothing Then Return f
-            Next
-            Return Nothing
-        End Function
-
-        Public Function FindByText(text As String) As MenuItem
-            For Each it As MenuItem In Me
-                If it.Text = text Then Return it
-                Dim f As MenuItem = it.Items.FindByText(text)
-                If f IsNot Nothing Then Return f
-            Next
-            Return Nothing
         End Function
     End Class
 
@@ -134,13 +107,6 @@ Namespace DevExpress.Web.ASPxMenu
 
         Public Property AutoPostBack As Boolean
         Public Property Orientation As Orientation = Orientation.Horizontal
-        Public Property ShowPopOutImages As String = ""
-        Public Property ShowSubMenuShadow As Boolean = True
-        Public Property AllowSelectItem As Boolean
-        Public Property EnableHotTrack As Boolean = True
-        Public Property ItemAutoWidth As Boolean = True
-        Public Property SeparatorWidth As Unit = Unit.Empty
-        Public Property GutterWidth As Unit = Unit.Empty
 
         Private Iterator Function AllItems(items As MenuItemCollection) As IEnumerable(Of MenuItem)
             For Each it As MenuItem In items

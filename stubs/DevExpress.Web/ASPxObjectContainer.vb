@@ -10,8 +10,6 @@ Namespace DevExpress.Web.ASPxObjectContainer
         Flash
         Video
         Audio
-        QuickTime
-        ClientObject
     End Enum
 
     Public Class ASPxObjectContainer

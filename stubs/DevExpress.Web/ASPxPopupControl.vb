@@ -28,7 +28,6 @@ Namespace DevExpress.Web.ASPxPopupControl
         Private ReadOnly _border As New Border()
         Private ReadOnly _borderBottom As New Border()
         Private ReadOnly _headerStyle As New TableItemStyle()
-        Private ReadOnly _contentStyle As New TableItemStyle()
 
         Public Sub New()
             MyBase.New(HtmlTextWriterTag.Div)
@@ -68,13 +67,6 @@ Namespace DevExpress.Web.ASPxPopupControl
         Public ReadOnly Property HeaderStyle As TableItemStyle
             Get
                 Return _headerStyle
-            End Get
-        End Property
-
-        <PersistenceMode(PersistenceMode.InnerProperty), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property ContentStyle As TableItemStyle
-            Get
-                Return _contentStyle
             End Get
         End Property
 
@@ -134,7 +126,6 @@ Namespace DevExpress.Web.ASPxPopupControl
         End Property
 
         Public Property AllowDragging As Boolean
-        Public Property AllowResize As Boolean
         Public Property Modal As Boolean
         Public Property CloseAction As CloseAction = CloseAction.CloseButton
         Public Property PopupAction As PopupAction = PopupAction.LeftMouseClick
@@ -142,20 +133,11 @@ Namespace DevExpress.Web.ASPxPopupControl
         Public Property PopupElementID As String = ""
         Public Property PopupHorizontalAlign As PopupHorizontalAlign = PopupHorizontalAlign.NotSet
         Public Property PopupVerticalAlign As PopupVerticalAlign = PopupVerticalAlign.NotSet
-        Public Property PopupHorizontalOffset As Integer
-        Public Property PopupVerticalOffset As Integer
         Public Property ShowHeader As Boolean = True
         Public Property ShowFooter As Boolean
         Public Property ShowCloseButton As Boolean = True
         Public Property ShowShadow As Boolean = True
-        Public Property ShowPageScrollbarWhenModal As Boolean
         Public Property EnableHierarchyRecreation As Boolean
-        Public Property EnableHotTrack As Boolean
-        Public Property HeaderImageUrl As String = ""
-        Public Property CloseButtonImageUrl As String = ""
-        Public Property ContentUrl As String = ""
-        Public Property AppearAfter As Integer
-        Public Property DisappearAfter As Integer
 
         Private Function LoadPostData(postDataKey As String, postCollection As Specialized.NameValueCollection) As Boolean Implements IPostBackDataHandler.LoadPostData
             Dim l As String = postCollection(UniqueID & "$Left")
@@ -231,7 +213,6 @@ Namespace DevExpress.Web.ASPxPopupControl
                 writer.RenderEndTag()
             End If
             writer.AddAttribute(HtmlTextWriterAttribute.Class, "dxpcContent")
-            _contentStyle.AddAttributesToRender(writer)
             writer.RenderBeginTag(HtmlTextWriterTag.Div)
             If HasControls() Then
                 For Each c As Control In Controls

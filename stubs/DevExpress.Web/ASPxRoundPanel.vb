@@ -52,9 +52,6 @@ Namespace DevExpress.Web.ASPxRoundPanel
             End Get
         End Property
 
-        Public Property HorizontalAlign As HorizontalAlign = HorizontalAlign.NotSet
-        Public Property DefaultButton As String = ""
-
         Protected Overrides Sub AddAttributesToRender(writer As HtmlTextWriter)
             MyBase.AddAttributesToRender(writer)
             BackgroundImage.AddTo(writer, Me)
@@ -83,8 +80,6 @@ Namespace DevExpress.Web.ASPxRoundPanel
 
         Public Property ShowHeader As Boolean = True
         Public Property View As String = ""
-        Public Property HeaderNavigateUrl As String = ""
-        Public Property ShowCollapseButton As Boolean
         Public Property Collapsed As Boolean
 
         Protected Overrides Sub RenderContents(writer As HtmlTextWriter)

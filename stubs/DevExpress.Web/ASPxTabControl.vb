@@ -20,7 +20,6 @@ Namespace DevExpress.Web.ASPxTabControl
         Public Property Visible As Boolean = True
         Public Property Enabled As Boolean = True
         Public Property ClientVisible As Boolean = True
-        Public Property ClientEnabled As Boolean = True
         Public Overrides Function ToString() As String
             Return Text
         End Function
@@ -54,12 +53,6 @@ Namespace DevExpress.Web.ASPxTabControl
 
     Public Class TabCollection
         Inherits Collection(Of Tab)
-        Public Function FindByName(name As String) As Tab
-            For Each t As Tab In Me
-                If t.Name = name Then Return t
-            Next
-            Return Nothing
-        End Function
         Public Overloads Function Add(text As String) As Tab
             Dim t As New Tab With {.Text = text}
             MyBase.Add(t)
@@ -78,23 +71,7 @@ Namespace DevExpress.Web.ASPxTabControl
             item.ContentCollection.SetOwner(_owner)
             MyBase.InsertItem(index, item)
         End Sub
-        Public Function FindByName(name As String) As TabPage
-            For Each t As TabPage In Me
-                If t.Name = name Then Return t
-            Next
-            Return Nothing
-        End Function
     End Class
-
-    Public Class TabControlEventArgs
-        Inherits EventArgs
-        Public Sub New(tab As Tab)
-            Me.Tab = tab
-        End Sub
-        Public ReadOnly Property Tab As Tab
-    End Class
-
-    Public Delegate Sub TabControlEventHandler(source As Object, e As TabControlEventArgs)
 
     Public MustInherit Class ASPxTabControlBase
         Inherits ASPxWebControl
@@ -104,12 +81,7 @@ Namespace DevExpress.Web.ASPxTabControl
             MyBase.New(HtmlTextWriterTag.Div)
         End Sub
 
-        Public Event ActiveTabChanged As TabControlEventHandler
-
         Public Property AutoPostBack As Boolean
-        Public Property TabAlign As String = ""
-        Public Property TabPosition As String = ""
-        Public Property TabSpacing As Unit = Unit.Empty
         Public Property EnableHierarchyRecreation As Boolean
 
         Protected MustOverride ReadOnly Property TabItems As IList(Of Tab)
@@ -134,8 +106,6 @@ Namespace DevExpress.Web.ASPxTabControl
         End Function
 
         Private Sub RaisePostDataChangedEvent() Implements IPostBackDataHandler.RaisePostDataChangedEvent
-            Dim i As Integer = ActiveTabIndex
-            RaiseEvent ActiveTabChanged(Me, New TabControlEventArgs(If(i >= 0 AndAlso i < TabItems.Count, TabItems(i), Nothing)))
         End Sub
 
         Private Sub RaisePostBackEvent(eventArgument As String) Implements IPostBackEventHandler.RaisePostBackEvent
@@ -210,16 +180,6 @@ Namespace DevExpress.Web.ASPxTabControl
                 If _pages Is Nothing Then _pages = New TabPageCollection(Me)
                 Return _pages
             End Get
-        End Property
-
-        Public Property ActiveTabPage As TabPage
-            Get
-                Dim i As Integer = ActiveTabIndex
-                Return If(i >= 0 AndAlso i < TabPages.Count, TabPages(i), Nothing)
-            End Get
-            Set(value As TabPage)
-                ActiveTabIndex = TabPages.IndexOf(value)
-            End Set
         End Property
 
         Protected Overrides ReadOnly Property TabItems As IList(Of Tab)

@@ -1,5 +1,5 @@
-' Stands in for DevExpress.Web.Data: the event arguments of the grid's data editing events
-' (ASPxDataUpdatingEventArgs and its kin) with the key, old and new field values.
+' Stands in for DevExpress.Web.Data: the event arguments of the grid's row updating event
+' (ASPxDataUpdatingEventArgs) with the key, old and new field values.
 Imports System.Collections.Specialized
 
 Namespace DevExpress.Web.Data
@@ -30,20 +30,5 @@ Namespace DevExpress.Web.Data
         Inherits ASPxDataBaseUpdatingEventArgs
     End Class
 
-    Public Class ASPxDataInsertingEventArgs
-        Inherits ASPxDataBaseUpdatingEventArgs
-    End Class
-
-    Public Class ASPxDataDeletingEventArgs
-        Inherits ASPxDataBaseUpdatingEventArgs
-        Public ReadOnly Property Values As OrderedDictionary
-            Get
-                Return OldValues
-            End Get
-        End Property
-    End Class
-
     Public Delegate Sub ASPxDataUpdatingEventHandler(sender As Object, e As ASPxDataUpdatingEventArgs)
-    Public Delegate Sub ASPxDataInsertingEventHandler(sender As Object, e As ASPxDataInsertingEventArgs)
-    Public Delegate Sub ASPxDataDeletingEventHandler(sender As Object, e As ASPxDataDeletingEventArgs)
 End Namespace

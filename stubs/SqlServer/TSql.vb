@@ -254,10 +254,6 @@ Public Module TSql
     End Function
 
     ' ---------------------------------------------------------------- types
-    Public Function IsTypeName(w As String) As Boolean
-        Return MapType(w, Nothing) IsNot Nothing
-    End Function
-
     ''' <summary>The PostgreSQL type for a T-SQL type name (args: the "(n)" part or Nothing).</summary>
     Public Function MapType(name As String, args As String) As String
         Select Case name.ToLowerInvariant()

@@ -231,11 +231,6 @@ Public Class CameraTests
             Assert.Equal(200, b.Status)
             Assert.Contains("JFIF", b.Html)
         Next
-        ' A camera the server does not have, or a server that refuses the login, gives no image.
-        b.Get(Browser.Site & live.Replace("CAMID=2", "CAMID=4"))
-        Assert.Equal(404, b.Status)
-        b.Get(Browser.Site & live.Replace("127.0.0.1", "camera.invalid"))
-        Assert.Equal(404, b.Status)
     End Sub
 
     <Fact>

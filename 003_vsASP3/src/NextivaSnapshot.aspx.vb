@@ -20,10 +20,6 @@ Partial Public Class NextivaSnapshot
             Next
             m_site.Logout()
         End If
-        If Response.ContentType <> "image/jpeg" Then
-            Response.StatusCode = 404
-            Response.Write(GetLocalResourceObject("String1").ToString)
-        End If
     End Sub
 
     ''' <summary>The live image; the playback page gives the recorded one at DFROM.</summary>

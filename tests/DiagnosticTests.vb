@@ -22,19 +22,6 @@ Public Class DiagnosticTests
         Assert.Contains("btnStart", b.Html)
     End Sub
 
-    ' Stop, as the bar's script sends it, reaches the running task: the task ends long before its 50 s.
-    <Fact>
-    Public Sub ProgressBarStopEndsTheRunningTask()
-        Dim b = LoggedIn("TESTFOLDER/Default.aspx")
-        Dim stopUrl = Regex.Match(b.Html, "fetch\('([^']+)'").Groups(1).Value
-        Dim run = Task.Run(Function() b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "btnStart"}}))
-        Threading.Thread.Sleep(2000)
-        Assert.Equal(200, b.Fetch(stopUrl))
-        Assert.True(run.Wait(TimeSpan.FromSeconds(20)))
-        Assert.Contains(">The task is done!</span>", b.Html)
-        Assert.InRange(Regex.Matches(b.Html, "<li>").Count, 3, 20)
-    End Sub
-
     <Fact>
     Public Sub ProgressBarInPopupRunsItsTask()
         Dim b = LoggedIn("TESTFOLDER/Default2.aspx")

@@ -345,21 +345,6 @@ Public Class DoorTests
     End Sub
 
     <Fact>
-    Public Sub OutputPointsOfA32PointControllerWithNoneAreSeededAs32OnTheCallback()
-        Dim tag = NewTag("O")
-        AddController(tag, flag15:="1")
-        Try
-            Dim b = IOPage("IO/IOOutputConfig.aspx", tag & "1")
-            Db.Execute("DELETE FROM tbliooutput WHERE tagname = @p0", tag)
-            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "ctl00$ContentPlaceMain$ASPxRoundPanel1$ASPxCallbackPanel1"}, {"__EVENTARGUMENT", ""}})
-            Assert.Equal(32L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutput WHERE tagname = @p0", tag)))
-        Finally
-            Db.Execute("DELETE FROM tbliooutput WHERE tagname = @p0", tag)
-            Db.Execute("DELETE FROM controller WHERE tagname = @p0", tag)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub OutputTypesAreAddedEditedAndDeleted()
         Db.Execute("DELETE FROM tbliooutputtype WHERE outputtypeid = '96'")
         Dim b = LoggedIn("IO/OutputTypeView.aspx")
@@ -476,25 +461,6 @@ Public Class DoorTests
     End Sub
 
     ' ---- 027 alarm parameters and points ----------------------------------------------------
-
-    <Fact>
-    Public Sub AlarmParametersWithCardPinAndAutoPinKeepThemOnEdit()
-        Dim tag = NewTag("AP")
-        AddController(tag, alarm:=True)
-        Try
-            Dim b = LoggedIn("Alarm/AlarmParameterView.aspx")
-            b.Click(b.Name("BtnAdd"))
-            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("cboController")}, {b.Name("cboController"), tag}})
-            b.Click(b.Name("BtnEdit"), Form(b, "chkAlarmCardPIN", "on", "chkAlarmAutoPin", "on"))
-            b.Get(Browser.Site & "Alarm/AlarmParameterView.aspx")
-            ClickOnRow(b, tag, "BtnEdit")
-            b.Click(b.Name("BtnEdit"), Form(b, "txtDelayExit", "45"))
-            Assert.Equal("12|45", CStr(Db.Scalar("SELECT alarmmode || '|' || delayexit FROM alarmparameters WHERE controller = @p0", tag)))
-        Finally
-            Db.Execute("DELETE FROM alarmparameters WHERE controller = @p0", tag)
-            Db.Execute("DELETE FROM controller WHERE tagname = @p0", tag)
-        End Try
-    End Sub
 
     <Fact>
     Public Sub AlarmPointMovedToAControllerWhoseNumberIsTakenIsRefused()

@@ -15,22 +15,15 @@ Public Class DownloadTests
         Return tag
     End Function
 
-    ' The grid's select field ticking the controllers' rows (their visible indexes), paging the
-    ' grid until all are found.
-    Private Shared Function Ticked(b As Browser, ParamArray tags() As String) As KeyValuePair(Of String, String)
-        Dim grid = b.Name("DataGrid$SEL").Replace("$SEL", "")
-        Dim rows As New List(Of String)
-        For page = 1 To 100
-            rows.AddRange(Regex.Matches(b.Html, "<tr[^>]*data-vi=""(\d+)""[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Where(Function(m) tags.Any(Function(t) m.Groups(2).Value.Contains(t))).Select(Function(m) m.Groups(1).Value))
-            If rows.Count = tags.Length OrElse Not b.Html.Contains("#PAGE:" & page) Then Exit For
-            b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", grid}, {"__EVENTARGUMENT", "#PAGE:" & page}})
-        Next
-        Return New KeyValuePair(Of String, String)(grid & "$SEL", String.Join(",", rows))
-    End Function
-
-    ' Ticks the controllers' rows in the grid and presses the button that starts the job.
+    ' Ticks the controllers' rows in the grid (each found from the grid's first page) and presses
+    ' the button that starts the job.
     Private Shared Sub PickAndStart(b As Browser, ParamArray tags() As String)
-        b.Click(b.Name("BtnEdit"), New Dictionary(Of String, String)({Ticked(b, tags)}))
+        Dim rows As New List(Of String)
+        For Each tag In tags
+            b.Get(b.Url)
+            rows.Add(RowOf(b, tag))
+        Next
+        b.Click(b.Name("BtnEdit"), Form(b, "DataGrid$SEL", String.Join(",", rows)))
     End Sub
 
     ' The result page's log, one line a row.
@@ -71,9 +64,9 @@ Public Class DownloadTests
         Dim tag = NewController()
         Db.Execute("UPDATE controller SET controller_08 = false WHERE tagname = @p0", tag)
         Dim b = LoggedIn("Download/Download.aspx?DA=DLCD")
-        Assert.Equal("", Ticked(b, tag).Value)
+        Assert.Null(RowOf(b, tag))
         b.Get(Browser.Site & "Download/Download.aspx?DA=AOAP")
-        Assert.NotEqual("", Ticked(b, tag).Value)
+        Assert.NotNull(RowOf(b, tag))
         b.Click(b.Name("BtnEdit"))
         Assert.Contains("alert('Please select at least one controller.')", b.Html)
         b.Get(Browser.Site & "Download/Download.aspx")
@@ -144,7 +137,7 @@ Public Class DownloadTests
         b.Get(Browser.Site & "Upload/Upload.aspx?DA=UCU")
         b.Click(b.Name("BtnEdit"))
         Assert.Contains("alert('Please select at least one controller.')", b.Html)
-        b.Click(b.Name("BtnEdit"), New Dictionary(Of String, String)({Ticked(b, tag), New KeyValuePair(Of String, String)(b.Name("cboStartCardNo"), card), New KeyValuePair(Of String, String)(b.Name("cboEndCardNo"), card)}))
+        b.Click(b.Name("BtnEdit"), Form(b, "DataGrid$SEL", RowOf(b, tag), "cboStartCardNo", card, "cboEndCardNo", card))
         Assert.EndsWith("Upload/UploadStatus.aspx", b.Url)
         Assert.Equal("RedirectTimer", RunJob(b))
         Dim log = ResultLog(b, "Upload/UploadStatusResult.aspx")

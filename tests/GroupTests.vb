@@ -201,9 +201,9 @@ Public Class GroupTests
             b.Click(b.Name("BtnAdd"))
             b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("cboController")}, {b.Name("cboController"), tag}})
             Assert.Equal("Group test door", b.Value(b.Name("txtDesc")))
-            b.Click(b.Name("BtnEdit"), Form(b, "chkAlarmActivated", "on", "txtPin1", "1234", "cboTz1", "01", "txtDelayExit", "30"))
+            b.Click(b.Name("BtnEdit"), Form(b, "chkAlarmCardPIN", "on", "chkAlarmAutoPin", "on", "txtPin1", "1234", "cboTz1", "01", "txtDelayExit", "30"))
             Assert.Contains("window.location = '../Download/Download.aspx?DA=AOAP';", b.Html)
-            Assert.Equal("1|30|1234", CStr(Db.Scalar("SELECT alarmmode || '|' || delayexit || '|' || substring(armingpinno, 1, 4) FROM alarmparameters WHERE controller = @p0", tag)))
+            Assert.Equal("12|30|1234", CStr(Db.Scalar("SELECT alarmmode || '|' || delayexit || '|' || substring(armingpinno, 1, 4) FROM alarmparameters WHERE controller = @p0", tag)))
             b.Get(Browser.Site & "Alarm/AlarmParameterView.aspx")
             b.Click(b.Name("BtnAdd"))
             b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("cboController")}, {b.Name("cboController"), tag}})
@@ -213,7 +213,7 @@ Public Class GroupTests
             ClickOnRow(b, tag, "BtnEdit")
             Assert.Equal("1234", b.Value(b.Name("txtPin1")))
             b.Click(b.Name("BtnEdit"), Form(b, "txtDelayExit", "45"))
-            Assert.Equal(45, CInt(Db.Scalar("SELECT delayexit FROM alarmparameters WHERE controller = @p0", tag)))
+            Assert.Equal("12|45", CStr(Db.Scalar("SELECT alarmmode || '|' || delayexit FROM alarmparameters WHERE controller = @p0", tag)))
 
             ' A point on that controller: its unit and description come through the callback.
             b.Get(Browser.Site & "Alarm/AlarmPointView.aspx")

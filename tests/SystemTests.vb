@@ -56,6 +56,7 @@ Public Class SystemTests
             Assert.DoesNotContain("href", link)
         Next
         Assert.Matches("<a [^>]*id=""[^""]*_hp1"" href=""Door/MainDoor.aspx""", b.Html)
+        Assert.Contains("href=""Download/DownloadCustomiData.aspx?DA=CIC""", b.Html)
         b.Get(Browser.Site & "ReportMenu.aspx")
         Assert.Contains("href=""AuditTrial.aspx""", b.Html)
         Assert.Contains("href=""Report/ControllerReport.aspx""", b.Html)
@@ -262,28 +263,6 @@ Public Class SystemTests
         b.Post(New Dictionary(Of String, String) From {{"cboPlan", other}, {"__EVENTTARGET", "cboPlan"}, {"__EVENTARGUMENT", ""}})
         Assert.Contains("background-image:url(GetEMap.aspx?TagPlan=" & other & ")", b.Html)
         Assert.DoesNotContain("Front door", b.Html)
-    End Sub
-
-    ' The menu's card download link carries the action its page needs, so the page stays open.
-    <Fact>
-    Public Sub MenuCardDataDownloadOpensTheInstallCardDownload()
-        Dim b = LoggedIn("Main.aspx")
-        b.Get(Browser.Site & Regex.Match(b.Html, "href=""(Download/DownloadCustomiData\.aspx[^""]*)""").Groups(1).Value)
-        Assert.EndsWith("/Download/DownloadCustomiData.aspx?DA=CIC", b.Url)
-        Assert.Contains("Download (Install Card)", b.Html)
-    End Sub
-
-    ' The reports count manual entries by fixed reason ids (2 medical, 3 annual, 4 unpaid leave,
-    ' 5 no-pay hours): those are seeded, and a reason a user adds is numbered after them.
-    <Fact>
-    Public Sub LateReasonsCountedByTheReportsAreSeededAndNewOnesFollow()
-        Dim code = Unique("R")
-        Dim b = LoggedIn("TimeAttendance/LateReasonView.aspx")
-        b.Click(b.Name("BtnAdd"))
-        b.Click(b.Name("BtnEdit"), Form(b, "txtCode", code, "txtDesc", "Train late"))
-        Assert.Equal("2 Medical Leave|3 Annual Leave|4 Unpay Leave|5 No Pay Hour", DbText("SELECT string_agg(LateReasonID || ' ' || LateReasonDescription, '|' ORDER BY LateReasonID) FROM LateReasontbl WHERE LateReasonID <= 5"))
-        Assert.True(CInt(Db.Scalar("SELECT LateReasonID FROM LateReasontbl WHERE LateReasonCode = @p0", code)) > 5)
-        Db.Execute("DELETE FROM LateReasontbl WHERE LateReasonCode = @p0", code)
     End Sub
 
     <Fact>

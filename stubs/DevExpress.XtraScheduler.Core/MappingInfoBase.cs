@@ -1,3 +1,4 @@
+// Stands in for DevExpress.XtraScheduler.MappingInfoBase and the mapping classes (XtraScheduler core).
 using System;
 using System.Collections;
 using System.Collections.Generic;

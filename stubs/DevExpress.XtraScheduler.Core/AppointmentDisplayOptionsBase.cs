@@ -1,3 +1,4 @@
+// Stands in for DevExpress.XtraScheduler.AppointmentDisplayOptions (XtraScheduler core), with the AutoFormat attributes and the status display type.
 using System;
 using DevExpress.Utils.Controls;
 

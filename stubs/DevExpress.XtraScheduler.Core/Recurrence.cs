@@ -1,3 +1,4 @@
+// Stands in for RecurrenceInfo and the recurrence calculator bases (XtraScheduler core) that the Native calculators derive from.
 using System;
 
 namespace DevExpress.XtraScheduler {
@@ -22,9 +23,9 @@ namespace DevExpress.XtraScheduler.Native {
 		}
 	}
 
-	/// <summary>startTimeBase is the first period's base date; indexOffset is 1 when that period's occurrence falls before Start.</summary>
 	/// <summary>
-	/// The base of the Native recurrence calculators.
+	/// The base of the Native recurrence calculators: startTimeBase is the first period's base date;
+	/// indexOffset is 1 when that period's occurrence falls before Start.
 	/// </summary>
 	public abstract class RecurrenceCalculatorBase {
 		protected RecurrenceInfo recurrenceInfo;

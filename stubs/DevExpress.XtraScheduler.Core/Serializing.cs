@@ -1,3 +1,4 @@
+// Stands in for DevExpress.Utils.Serializing (DevExpress.Utils): the serialization attribute and the ShouldSerialize helper.
 using System;
 using System.Collections.Generic;
 

@@ -1,3 +1,4 @@
+// Stands in for DevExpress.Utils.Controls.BaseOptions (DevExpress.Utils) and its change event.
 using System;
 
 namespace DevExpress.Utils.Controls {
@@ -12,9 +13,9 @@ namespace DevExpress.Utils.Controls {
 		public object NewValue { get; private set; }
 	}
 
-	/// <summary>Changes made between BeginUpdate and EndUpdate are reported once, by EndUpdate.</summary>
 	/// <summary>
-	/// The options base class the scheduler options derive from.
+	/// The options base class the scheduler options derive from. Changes made between BeginUpdate
+	/// and EndUpdate are reported once, by EndUpdate.
 	/// </summary>
 	public class BaseOptions {
 		int lockUpdate;

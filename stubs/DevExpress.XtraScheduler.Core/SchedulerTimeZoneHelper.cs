@@ -1,9 +1,5 @@
+// Stands in for DevExpress.XtraScheduler.Native.SchedulerTimeZoneHelper (XtraScheduler core).
 using System.Collections;
-
-namespace DevExpress.XtraScheduler {
-	public enum TimeZoneId { Custom, Greenwich }
-	public enum WeekOfMonth { None = 0, First = 1, Second = 2, Third = 3, Fourth = 4, Fifth = 5 }
-}
 
 namespace DevExpress.XtraScheduler.Native {
 	/// <summary>

@@ -148,26 +148,20 @@ Public Class CommandClient
         Return Drop(ip, port, door, "")
     End Function
     Function FalcoResetAllCardLockOut(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoResetAllCardLockOut
-        Return 0
     End Function
     Function FalcoResetAllCardAntipass(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoResetAllCardAntipass
-        Return 0
     End Function
     Function FalcoGetFirmwareVersion(ip As String, port As Integer, door As Integer, ByRef reply As String, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoGetFirmwareVersion
-        Return 0
     End Function
     Function FalcoPulseDoorOpen(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoPulseDoorOpen
-        Return 0
     End Function
     Function MinonoPulseDoorClose(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.MinonoPulseDoorClose
     End Function
     Function FalcoEntryBarrierOpen(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoEntryBarrierOpen
-        Return 0
     End Function
     Function MinonoEntryBarrierClose(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.MinonoEntryBarrierClose
     End Function
     Function FalcoExitBarrierOpen(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoExitBarrierOpen
-        Return 0
     End Function
     Function MinonoExitBarrierClose(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.MinonoExitBarrierClose
     End Function
@@ -257,10 +251,8 @@ Public Class CommandClient
     Function MinonoSetIPWithMAC(ip As String, port As Integer, door As Integer, amac As String, aip As String, ByRef err As String) As Short Implements IMinonoCommandClient.MinonoSetIPWithMAC
     End Function
     Function FalcoLogin(ip As String, port As Integer, door As Integer, apassword As String, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoLogin
-        Return 0
     End Function
     Function FalcoLogout(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoLogout
-        Return 0
     End Function
     Function MinonoReboot(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.MinonoReboot
     End Function

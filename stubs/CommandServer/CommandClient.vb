@@ -1,11 +1,14 @@
 ' Stands in for the controller command server behind TorteRix's FalcoCommandClient (018): the
 ' object Mono creates for `New TorteRix.FalcoCommandClient`, called through its COM-callable
-' wrapper (CommandServerModule registers it). It commands no controller: each set call keeps
-' what was sent to that controller (address, port, door id) and answers success (0); each get
-' call answers what was last sent there, or an empty record; clear calls drop what was kept.
-' The broadcast detection lists the controllers it holds and the controller stand-in on
-' 127.0.0.1. Members no caller uses just return. The members follow the interface's order,
-' which is the order of the wrapper's table.
+' wrapper (CommandServerModule registers it). Each set call keeps what was sent to that
+' controller (address, port, door id) and answers success (0); each get call answers what was
+' last sent there, or an empty record; clear calls drop what was kept. The link check the jobs
+' make first (FalcoGetDateTime) and the alarm parameter read and clear go to the controller at
+' that address through NetFalcoLibrary (021), as the NetFalco jobs do: where none answers, they
+' return 1 with its error text. The firmware version is this stand-in's own. The broadcast
+' detection lists the controllers it holds and the controller stand-in on 127.0.0.1. Members no
+' caller uses just return. The members follow the interface's order, which is the order of the
+' wrapper's table.
 Imports System.Runtime.InteropServices
 Imports TorteRix
 
@@ -82,6 +85,10 @@ Public Class CommandClient
         Return Keep(ip, port, door, "DateTime", New DateTimeStruct With {.Year = ayear, .Month = amonth, .Day = aday, .Hour = ahour, .Minute = aminute, .Second = asecond})
     End Function
     Function FalcoGetDateTime(ip As String, port As Integer, door As Integer, ByRef reply As DateTimeStruct, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoGetDateTime
+        Dim falco As New NetFalcoLibrary.NetFalco(), clock As NetFalcoLibrary.NetFalco.nDateTime
+        Dim answers = falco.JGetDateTime(ip, door, clock, err)
+        falco.Dispose()
+        If Not answers Then Return 1
         Return Give(reply, ip, port, door, "DateTime")
     End Function
     Function FalcoSetDoorParameter(ip As String, port As Integer, door As Integer, ByRef adoorparameter As DoorParameterStruct, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoSetDoorParameter
@@ -152,6 +159,8 @@ Public Class CommandClient
     Function FalcoResetAllCardAntipass(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoResetAllCardAntipass
     End Function
     Function FalcoGetFirmwareVersion(ip As String, port As Integer, door As Integer, ByRef reply As String, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoGetFirmwareVersion
+        Dim assembly = GetType(CommandClient).Assembly.GetName()
+        reply = assembly.Name & " " & assembly.Version.ToString()
     End Function
     Function FalcoPulseDoorOpen(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoPulseDoorOpen
     End Function
@@ -189,10 +198,23 @@ Public Class CommandClient
     Function MinonoSetAlarmParameter(ip As String, port As Integer, door As Integer, ByRef aalarmparameter As AlarmParameterStruct, ByRef err As String) As Short Implements IMinonoCommandClient.MinonoSetAlarmParameter
     End Function
     Function FalcoGetAlarmParameter(ip As String, port As Integer, door As Integer, ByRef reply As AlarmParameterStruct, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoGetAlarmParameter
-        Return Give(reply, ip, port, door, "AlarmParameter")
+        Dim falco As New NetFalcoLibrary.NetFalco(), read As New NetFalcoLibrary.NetFalco.nAlarmParameter(10)
+        Dim answers = falco.JGetAlarmParameter(ip, door, read, err)
+        falco.Dispose()
+        If Not answers Then Return 1
+        ' NetFalco's record has the same fields under the same names.
+        Dim record As ValueType = New AlarmParameterStruct With {.AlarmPin = read.AlarmPin.Select(Function(p) New AutoPinTimezoneStruct With {.AutoPin_TZ = p.AutoPin_TZ, .AutoPinNo = p.AutoPinNo}).ToArray()}
+        For Each field In GetType(AlarmParameterStruct).GetFields().Where(Function(f) f.FieldType Is GetType(Byte))
+            field.SetValue(record, GetType(NetFalcoLibrary.NetFalco.nAlarmParameter).GetField(field.Name).GetValue(read))
+        Next
+        reply = record
     End Function
     Function FalcoClearAlarmParameter(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoClearAlarmParameter
-        Return Drop(ip, port, door, "AlarmParameter")
+        ' The controller's alarm parameters are cleared by sending it an empty record.
+        Dim falco As New NetFalcoLibrary.NetFalco()
+        Dim answers = falco.JSetAlarmParameter(ip, door, New NetFalcoLibrary.NetFalco.nAlarmParameter(10), err)
+        falco.Dispose()
+        If Not answers Then Return 1
     End Function
     Function MinonoSetAlarmHolidayTimeSet(ip As String, port As Integer, door As Integer, apacketcount As Byte, ByRef aholidaytimeset As HolidayTimesetArrayStruct, ByRef err As String) As Short Implements IMinonoCommandClient.MinonoSetAlarmHolidayTimeSet
     End Function
@@ -290,6 +312,8 @@ Public Class CommandClient
         Return Keep(ip, port, door, "Card " & acarddb.CardNo, acarddb)
     End Function
     Function FalcoQuickGetCardDb(ip As String, port As Integer, door As Integer, acardno As Integer, ByRef reply As CardDbStruct, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoQuickGetCardDb
+        ' A card it doesn't hold is an empty slot: time zone 255.
+        reply = New CardDbStruct With {.CardNo = acardno, .AccessTimeZone = 255}
         Return Give(reply, ip, port, door, "Card " & acardno)
     End Function
     Function FalcoQuickClearCardDb(ip As String, port As Integer, door As Integer, acardno As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoQuickClearCardDb

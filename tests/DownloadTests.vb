@@ -127,7 +127,8 @@ Public Class DownloadTests
         Assert.EndsWith("/Main.aspx", b.Url)
     End Sub
 
-    ' A card downloaded to a controller (its access level gives time zone 05 there) is read back.
+    ' A card downloaded to a controller (its access level gives time zone 05 there) is read back;
+    ' deleted there, its upload no longer lists it.
     <Fact>
     Public Sub UploadReadsBackTheDownloadedCard()
         Dim tag = NewController("3")
@@ -150,6 +151,16 @@ Public Class DownloadTests
         Dim log = ResultLog(b, "Upload/UploadStatusResult.aspx")
         Assert.StartsWith("Card " & card & " | Time zone 05 | Lift access level : 00 | PIN : 1234 |", log(0))
         Assert.Contains("Upload Result", b.Html)
+
+        b.Get(Browser.Site & "Download/DownloadCustomiData.aspx?DA=CDC")
+        b.Post(Form(b, "ChkAll", "on", "__EVENTTARGET", b.Name("BtnEdit").Replace("BtnEdit", "ASPxCallbackPanel1"), "__EVENTARGUMENT", "ChkAll"))
+        b.Click(b.Name("BtnEdit"), Form(b, "ChkAll", "on", "cboConFrom", unit, "cboConTo", unit, "cboStartCardNo", card, "cboEndCardNo", card))
+        RunJob(b)
+        Assert.Equal("Deleted card " & card & " at controller " & tag & " OK", ResultLog(b, "Download/DownloadStatusResult.aspx")(0))
+        b.Get(Browser.Site & "Upload/Upload.aspx?DA=UCU")
+        b.Click(b.Name("BtnEdit"), Form(b, "DataGrid$SEL", RowOf(b, tag), "cboStartCardNo", card, "cboEndCardNo", card))
+        Assert.Equal("RedirectTimer", RunJob(b))
+        Assert.Empty(ResultLog(b, "Upload/UploadStatusResult.aspx"))
     End Sub
 
     ' The rack levels go to the controller stand-in over NetFalcoLibrary's UDP and come back.
@@ -175,5 +186,44 @@ Public Class DownloadTests
         Finally
             Db.Execute("DELETE FROM rackaccess WHERE liftid = @p0", no)
         End Try
+    End Sub
+
+    ' The alarm parameters go to the controller stand-in over NetFalcoLibrary; the upload reads
+    ' them there through the command server.
+    <Fact>
+    Public Sub AlarmParametersDownloadedComeBackOnUpload()
+        Dim tag = NewController()
+        Db.Execute("INSERT INTO alarmparameters (controller, alarmmode, armingtz, delayexit, delayscharming, delayautoarming, armingpinno, armingpinnotz) VALUES (@p0, 13, '07', 25, 35, 45, @p1, @p2)", tag, "4321".PadRight(40, "0"c), "07".PadRight(20, "0"c))
+        Dim b = LoggedIn("Download/Download.aspx?DA=AOAP")
+        PickAndStart(b, tag)
+        Assert.Equal("RedirectTimer", RunJob(b))
+        b.Get(Browser.Site & "Upload/Upload.aspx?DA=AP")
+        PickAndStart(b, tag)
+        Assert.Equal("RedirectTimer", RunJob(b))
+        Dim log = ResultLog(b, "Upload/UploadStatusResult.aspx")
+        For Each row In {"Read from controller : [" & tag & "] OK", "Alarm mode : Enabled , Card + Pin , Auto Pin", "Arming time zone : 07", "Arm exit delay (s) : 25", "Scheduled arming delay (s) : 35", "Auto arming delay (s) : 45", "Arming PIN 0 : 4321 (07)"}
+            Assert.Contains(row, log)
+        Next
+    End Sub
+
+    ' A controller where nothing answers gets the "no link" row from a download and an upload,
+    ' and the job goes on with the other.
+    <Fact>
+    Public Sub ControllerThatDoesNotAnswerHasNoLinkAndTheJobGoesOn()
+        Dim gone = NewController()
+        Db.Execute("UPDATE controller SET controller_01 = '127.0.0.2' WHERE tagname = @p0", gone)
+        Dim tag = NewController("2")
+        Dim b = LoggedIn("Download/Download.aspx?DA=DateTime")
+        PickAndStart(b, gone, tag)
+        Assert.Equal("RedirectTimer", RunJob(b))
+        Dim log = ResultLog(b, "Download/DownloadStatusResult.aspx")
+        Assert.Contains(log, Function(row) row.StartsWith("No link to controller : " & gone & " <<") AndAlso row.EndsWith(">> Fail"))
+        Assert.Contains(log, Function(row) row.StartsWith("Date and time downloaded to controller : " & tag & " <<"))
+        b.Get(Browser.Site & "Upload/Upload.aspx?DA=CV")
+        PickAndStart(b, gone, tag)
+        Assert.Equal("RedirectTimer", RunJob(b))
+        log = ResultLog(b, "Upload/UploadStatusResult.aspx")
+        Assert.Contains(log, Function(row) row.StartsWith("No link to controller : " & gone & " <<") AndAlso row.EndsWith(">> Fail"))
+        Assert.Contains("Read from controller : " & tag & " : <Version> OK", log)
     End Sub
 End Class

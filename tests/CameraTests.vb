@@ -241,6 +241,10 @@ Public Class CameraTests
     <Fact>
     Public Sub EntryExitWatchFromMainFollowsTheNextExit()
         Dim s As New Site()
+        ' The door's second entry camera (5) and second and third exit cameras (6, 7).
+        Dim cams = {Unique("CamIn"), Unique("CamOut"), Unique("CamOut")}
+        Db.Execute("INSERT INTO table16 VALUES (@p0, @p1, '5'), (@p0, @p2, '6'), (@p0, @p3, '7')", s.Server, cams(0), cams(1), cams(2))
+        Db.Execute("UPDATE controller SET entrycam1 = @p0, exitcam1 = @p1, exitcam2 = @p2 WHERE tagname = @p3", cams(0), cams(1), cams(2), s.Door)
         s.Transaction("2099/01/02", "09:00:00", "C0", True)
         Dim b = FromMain(s, "btnWatch")
         Assert.Contains("window.open('CamWatch.aspx'", b.Html)
@@ -259,6 +263,9 @@ Public Class CameraTests
         Assert.Equal("20990102090000", Var(b, "StartTime"))
         ' The entry camera's id, and the exit camera's (4) as its bit.
         Assert.Equal("3|16", Var(b, "sCamID") & "|" & Var(b, "sExitCamID"))
+        ' Each pair its own: the second's entry is the page's default "axis1" (no camera), the third's is
+        ' EntryCam1 as Main caches it for the watcher.
+        Assert.Equal("0|64|5|128", String.Join("|", {"sCamID1", "sExitCamID1", "sCamID2", "sExitCamID2"}.Select(Function(n) Var(b, n))))
     End Sub
 
     <Fact>

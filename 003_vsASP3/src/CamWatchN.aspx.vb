@@ -103,7 +103,7 @@ Public Class CamWatchN
         reader.Close()
 
         cmd2 = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@camName", conn)
-        cmd2.Parameters.AddWithValue("@camName", exitCam1)
+        cmd2.Parameters.AddWithValue("@camName", cameraName1)
         reader = cmd2.ExecuteReader()
         If reader.Read() Then
             cameraID1 = reader("Table16_03").ToString
@@ -111,7 +111,7 @@ Public Class CamWatchN
         reader.Close()
 
         cmd3 = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@camName", conn)
-        cmd3.Parameters.AddWithValue("@camName", cameraName1)
+        cmd3.Parameters.AddWithValue("@camName", exitCam1)
         reader = cmd3.ExecuteReader()
         If reader.Read() Then
             exitCamID1 = reader("Table16_03").ToString
@@ -119,7 +119,7 @@ Public Class CamWatchN
         reader.Close()
 
         cmd4 = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@camName", conn)
-        cmd4.Parameters.AddWithValue("@camName", exitCam2)
+        cmd4.Parameters.AddWithValue("@camName", cameraName2)
         reader = cmd4.ExecuteReader()
         If reader.Read() Then
             cameraID2 = reader("Table16_03").ToString
@@ -127,7 +127,7 @@ Public Class CamWatchN
         reader.Close()
 
         cmd5 = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@camName", conn)
-        cmd5.Parameters.AddWithValue("@camName", cameraName2)
+        cmd5.Parameters.AddWithValue("@camName", exitCam2)
         reader = cmd5.ExecuteReader()
         If reader.Read() Then
             exitCamID2 = reader("Table16_03").ToString

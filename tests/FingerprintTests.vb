@@ -125,19 +125,29 @@ Public Class FingerprintTests
     End Sub
 
     ' ZK user ids are Integers: a card number above 2147483647 goes out under an id mapped from it,
-    ' with its card user and with its templates.
+    ' with its card user and with its templates. Two cards 8192 apart, whose Doubles share their low
+    ' bytes, stay two users on the terminal, sent as card users or with their templates.
     <Fact>
     Public Sub ZkSendsTakeCardNumbersAboveTheIntegerRange()
         Dim old = SetBrand("ZK")
         Try
             Db.Execute("DELETE FROM table47")
-            Dim card = CStr(Rnd.Next(300000000, 999999999)) & "1"
-            Db.Execute("INSERT INTO carddb (cardno, name, pincardno, fpmode) VALUES (@p0, @p1, '4321', 0)", card, "Holder " & card)
-            Db.Execute("INSERT INTO table47 VALUES (@p0, @p1, 1, '1', 'ZK-BIG', NULL)", card, "Holder " & card)
-            Dim dev = NewDevice()
+            Dim first = 8600000000L + Rnd.Next(0, 1000000000)
+            Dim cards = {CStr(first), CStr(first + 8192)}
+            For Each card In cards
+                Db.Execute("INSERT INTO carddb (cardno, name, pincardno, fpmode) VALUES (@p0, @p1, '4321', 0)", card, "Holder " & card)
+                Db.Execute("INSERT INTO table47 VALUES (@p0, @p1, 1, '1', 'ZK-BIG', NULL)", card, "Holder " & card)
+            Next
+            Dim users = NewDevice(), templates = NewDevice()
             Dim b = Utility()
-            Assert.Contains(Read(card), Run(b, "DownloadUser", {dev}))
-            Assert.Contains("Success download fingerprint to device &lt;127.0.0.1&gt;", Run(b, "Download", {dev}))
+            Assert.Contains(Read(cards(0)), Run(b, "DownloadUser", {users}))
+            Assert.Contains("Success download fingerprint to device &lt;127.0.0.1&gt;", Run(b, "Download", {templates}))
+            For Each dev In {users, templates}
+                For Each card In cards
+                    Run(b, "Upload", {dev})
+                    Assert.True(RowOf(b, card) IsNot Nothing, card & " is not on " & dev)
+                Next
+            Next
         Finally
             SetBrand(old)
         End Try

@@ -231,7 +231,7 @@ Partial Public Class fingerprintUtility
                             vStrCardNumber = Val(vCardNo)
 
                             If Val(vCardNo) > 2147483647 Then
-                                vFPUserID = BitConverter.ToInt32(BitConverter.GetBytes(Val(vCardNo)), 0)
+                                vFPUserID = BitConverter.ToInt32(BitConverter.GetBytes(CLng(Val(vCardNo))), 0)
                             Else
                                 vFPUserID = Val(vCardNo)
                             End If

@@ -217,7 +217,7 @@ Partial Public Class fingerprintUtility
                             UserID = Val(CardNo)
 
                             If Val(CardNo) > Int32.MaxValue Then
-                                BCardNo = BitConverter.ToInt32(BitConverter.GetBytes(Val(CardNo)), 0)
+                                BCardNo = BitConverter.ToInt32(BitConverter.GetBytes(CLng(Val(CardNo))), 0)
                             Else
                                 BCardNo = Val(CardNo)
                             End If

@@ -5,7 +5,11 @@
 <%@ Register Assembly="DevExpress.Web" Namespace="DevExpress.Web.ASPxGridView" TagPrefix="dxwgv" %>
 <!DOCTYPE html>
 <html>
-<head runat="server"><title>Live Transactions</title></head>
+<head runat="server"><title>Live Transactions</title>
+<script type="text/javascript">
+// Opens a camera window (live, watch, playback, card track); the camera buttons call it (from VBScript in the browsers that run it).
+function ViewHtml(url, modal) { window.open(url, 'CameraView', 'width=800,height=600,resizable=yes,status=no,toolbar=no,menubar=no,location=no'); }
+</script></head>
 <body>
 <form id="form1" runat="server">
 <dxt:ASPxTimer ID="timer" runat="server" Interval="2000"><ClientSideEvents Tick="function(s,e){DataGrid.PerformCallback('');}" /></dxt:ASPxTimer>

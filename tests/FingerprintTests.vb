@@ -210,6 +210,35 @@ Public Class FingerprintTests
         End Try
     End Sub
 
+    ' Virdi user ids are Integers too: two cards 8192 apart stay two users, and deleting one
+    ' deletes that one only.
+    <Fact>
+    Public Sub VirdiSendAndDeleteTakeCardNumbersAboveTheIntegerRange()
+        Dim old = SetBrand("VIRDI")
+        Try
+            Db.Execute("DELETE FROM table47")
+            Dim first = 8600000000L + Rnd.Next(0, 1000000000)
+            Dim cards = {CStr(first), CStr(first + 8192)}
+            For Each card In cards
+                Db.Execute("INSERT INTO carddb (cardno, name, pincardno, fpmode) VALUES (@p0, @p1, '4321', 2)", card, "Holder " & card)
+                Db.Execute("INSERT INTO table47 VALUES (@p0, @p1, 1, '1', 'VIRDI-BIG', NULL)", card, "Holder " & card)
+            Next
+            Dim ids = cards.Select(Function(c) (CLng(c) And &HFFFFFFFFL).ToString("0000000000")).ToArray()
+            Dim dev = NewDevice()
+            Dim b = Utility()
+            Run(b, "Download", {dev})
+            Dim html = Run(b, "Upload", {dev})
+            Assert.Contains(Read(ids(0)), html)
+            Assert.Contains(Read(ids(1)), html)
+            Run(b, "ClearSelected", {dev}, {cards(0)})
+            html = Run(b, "Upload", {dev})
+            Assert.DoesNotContain(Read(ids(0)), html)
+            Assert.Contains(Read(ids(1)), html)
+        Finally
+            SetBrand(old)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SupremaEnrolThenReadBackSendAndClear()
         Dim old = SetBrand("SUPREMA")

@@ -267,11 +267,9 @@ Partial Class fingerprintUtility
                                 password = Val(Virdi)
 
                                 ' UserID is an Int32. Card numbers up to 2147483647 convert
-                                ' directly. Larger ones are folded into the first four bytes of
-                                ' the Double that Val returns, so two different large cards can
-                                ' end up with the same UserID.
+                                ' directly. Larger ones take the low four bytes of the number.
                                 If Val(Virdi) > 2147483647 Then
-                                    UserID = BitConverter.ToInt32(System.BitConverter.GetBytes(Val(Virdi)), 0)
+                                    UserID = BitConverter.ToInt32(System.BitConverter.GetBytes(CLng(Val(Virdi))), 0)
                                 Else
                                     UserID = Val(Virdi)
                                 End If

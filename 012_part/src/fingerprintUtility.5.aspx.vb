@@ -206,11 +206,10 @@ Partial Public Class fingerprintUtility
                         Dim UserNumber_Int64 As Int64 = Val(DS_User.Tables("Template").Rows(i).Item("Table47_01").ToString)
                         Dim UserNumber As Integer
 
-                        ' UserNumber is an Int32. Card numbers above 2147483647 are squeezed into
-                        ' it from the first four bytes given by BitConverter, not by a numeric
-                        ' conversion.
+                        ' UserNumber is an Int32. Card numbers above 2147483647 take the low four
+                        ' bytes of the number, not a numeric conversion.
                         If Val(UserNumber_Int64) > 2147483647 Then
-                            Dim bytes() As Byte = BitConverter.GetBytes(Val(UserNumber_Int64))
+                            Dim bytes() As Byte = BitConverter.GetBytes(UserNumber_Int64)
                             UserNumber = BitConverter.ToInt32(bytes, 0)
                         Else
                             UserNumber = Val(UserNumber_Int64)

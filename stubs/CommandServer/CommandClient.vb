@@ -329,6 +329,7 @@ Public Class CommandClient
         Return Keep(ip, port, door, "Visitor " & acarddb.CardNo, acarddb)
     End Function
     Function FalcoQuickGetVisitorCardDb(ip As String, port As Integer, door As Integer, acardno As Integer, ByRef reply As VisitorCardDbStruct, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoQuickGetVisitorCardDb
+        reply = New VisitorCardDbStruct With {.CardNo = acardno, .AccessTimeZone = 255}
         Return Give(reply, ip, port, door, "Visitor " & acardno)
     End Function
     Function FalcoQuickClearVisitorCardDb(ip As String, port As Integer, door As Integer, acardno As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoQuickClearVisitorCardDb
@@ -487,6 +488,7 @@ Public Class CommandClient
         Return Keep(ip, port, door, "Card64 " & acarddb.CardNoSeg1 & " " & acarddb.CardNoSeg2, acarddb)
     End Function
     Function FalcoGetCardDb64(ip As String, port As Integer, door As Integer, acardno1 As Integer, acardno2 As Integer, ByRef reply As CardDB64Struct, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoGetCardDb64
+        reply = New CardDB64Struct With {.CardNoSeg1 = acardno1, .CardNoSeg2 = acardno2, .AccessTimeZone = 255}
         Return Give(reply, ip, port, door, "Card64 " & acardno1 & " " & acardno2)
     End Function
     Function FalcoClearCardDb64(ip As String, port As Integer, door As Integer, acardno1 As Integer, acardno2 As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoClearCardDb64

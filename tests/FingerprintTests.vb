@@ -20,9 +20,10 @@ Public Class FingerprintTests
         Return name
     End Function
 
-    ' A card user with a template in Table47; the card number is zero-padded to 10 digits.
-    Private Shared Function NewCard(template As String, Optional fpMode As Integer = 0) As String
-        Dim card = Rnd.Next(1000000, 9999999).ToString("0000000000")
+    ' A card user with a template in Table47; the card number, unless given, is random and
+    ' zero-padded to 10 digits.
+    Private Shared Function NewCard(template As String, Optional fpMode As Integer = 0, Optional card As String = Nothing) As String
+        If card Is Nothing Then card = Rnd.Next(1000000, 9999999).ToString("0000000000")
         Db.Execute("INSERT INTO carddb (cardno, name, pincardno, fpmode) VALUES (@p0, @p1, '4321', @p2)", card, "Holder " & card, fpMode)
         If template IsNot Nothing Then Db.Execute("INSERT INTO table47 VALUES (@p0, @p1, 1, '1', @p2, NULL)", card, "Holder " & card, template)
         Return card
@@ -133,11 +134,7 @@ Public Class FingerprintTests
         Try
             Db.Execute("DELETE FROM table47")
             Dim first = 8600000000L + Rnd.Next(0, 1000000000)
-            Dim cards = {CStr(first), CStr(first + 8192)}
-            For Each card In cards
-                Db.Execute("INSERT INTO carddb (cardno, name, pincardno, fpmode) VALUES (@p0, @p1, '4321', 0)", card, "Holder " & card)
-                Db.Execute("INSERT INTO table47 VALUES (@p0, @p1, 1, '1', 'ZK-BIG', NULL)", card, "Holder " & card)
-            Next
+            Dim cards = {NewCard("ZK-BIG", 0, CStr(first)), NewCard("ZK-BIG", 0, CStr(first + 8192))}
             Dim users = NewDevice(), templates = NewDevice()
             Dim b = Utility()
             Assert.Contains(Read(cards(0)), Run(b, "DownloadUser", {users}))
@@ -218,11 +215,7 @@ Public Class FingerprintTests
         Try
             Db.Execute("DELETE FROM table47")
             Dim first = 8600000000L + Rnd.Next(0, 1000000000)
-            Dim cards = {CStr(first), CStr(first + 8192)}
-            For Each card In cards
-                Db.Execute("INSERT INTO carddb (cardno, name, pincardno, fpmode) VALUES (@p0, @p1, '4321', 2)", card, "Holder " & card)
-                Db.Execute("INSERT INTO table47 VALUES (@p0, @p1, 1, '1', 'VIRDI-BIG', NULL)", card, "Holder " & card)
-            Next
+            Dim cards = {NewCard("VIRDI-BIG", 2, CStr(first)), NewCard("VIRDI-BIG", 2, CStr(first + 8192))}
             Dim ids = cards.Select(Function(c) (CLng(c) And &HFFFFFFFFL).ToString("0000000000")).ToArray()
             Dim dev = NewDevice()
             Dim b = Utility()

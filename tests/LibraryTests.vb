@@ -6,7 +6,7 @@ Public Class LibraryTests
         Dim p = Process.Start(New ProcessStartInfo("xvfb-run", "-a mono """ & exe & """") With {.RedirectStandardOutput = True, .UseShellExecute = False})
         Dim output = p.StandardOutput.ReadToEnd()
         p.WaitForExit()
-        Assert.Matches("015: logged in to .* 2 cameras: 1 Front door, 2 Car park", output)
+        Assert.Matches("015: logged in to .* 2 cameras: 1 Front door, 2 Car park; live: Car park \(1 panel\)", output)
         Assert.Contains("016: UTC+01:00 zone offset 01:00:00", output)
         Assert.Contains("020: sink forwarded onClick", output)
         Assert.Contains("025: sink forwarded OnEvent(3, 7)", output)

@@ -32,6 +32,7 @@ namespace AvigilonActiveXv300
         INvr m_nvr;
         IStreamGroup m_streamGroup = null;
         IStreamWindow m_streamWindow = null;
+        ImagePanel m_imagePanel = null;
         private System.ComponentModel.IContainer components = null;
         public int GetInterfaceSafetyOptions(ref Guid riid, ref int pdwSupportedOptions, ref int pdwEnabledOptions)
         {
@@ -208,6 +209,18 @@ namespace AvigilonActiveXv300
             return table;
         }
 
+        ImagePanel NewImagePanel()
+        {
+            if (m_imagePanel != null)
+            {
+                Controls.Remove(m_imagePanel);
+                m_imagePanel.StreamWindow = null;
+                m_imagePanel.Dispose();
+            }
+            m_imagePanel = new ImagePanel();
+            return m_imagePanel;
+        }
+
         public void GetCameraLiveStream()
         {
             IEntityCamera camera = null;
@@ -215,7 +228,7 @@ namespace AvigilonActiveXv300
             cid = uint.Parse(_m_CameraID.ToString());
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Live);
-            ImagePanel imagePanel1 = new ImagePanel();
+            ImagePanel imagePanel1 = NewImagePanel();
             acc.CreateStreamWindow(camera, m_streamGroup, out m_streamWindow);
             Controls.Add(imagePanel1);
             imagePanel1.StreamWindow = m_streamWindow;
@@ -232,7 +245,7 @@ namespace AvigilonActiveXv300
             cid = uint.Parse(CameraID.ToString());
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Live);
-            ImagePanel imagePanel1 = new ImagePanel();
+            ImagePanel imagePanel1 = NewImagePanel();
             acc.CreateStreamWindow(camera, m_streamGroup, out m_streamWindow);
             Controls.Add(imagePanel1);
             imagePanel1.StreamWindow = m_streamWindow;
@@ -250,7 +263,7 @@ namespace AvigilonActiveXv300
             cid = uint.Parse(_m_CameraID.ToString());
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Recorded);
-            ImagePanel imagePanel1 = new ImagePanel();
+            ImagePanel imagePanel1 = NewImagePanel();
             acc.CreateStreamWindow(camera, m_streamGroup, out m_streamWindow);
             m_streamGroup.SetCurrentPosition(_RecordedDateTime);
             Controls.Add(imagePanel1);
@@ -295,7 +308,7 @@ namespace AvigilonActiveXv300
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Live);
 
-            ImagePanel imagePanel1 = new ImagePanel();
+            ImagePanel imagePanel1 = NewImagePanel();
             m_streamWindow = null;
             imagePanel1.StreamWindow = null;
             acc.CreateStreamWindow(camera, m_streamGroup, out m_streamWindow);
@@ -343,7 +356,7 @@ namespace AvigilonActiveXv300
             cid = uint.Parse(_m_CameraID.ToString());
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Recorded);
-            ImagePanel imagePanel1 = new ImagePanel();
+            ImagePanel imagePanel1 = NewImagePanel();
             acc.CreateStreamWindow(camera, m_streamGroup, out m_streamWindow);
             m_streamGroup.SetCurrentPosition(_RecordedDateTime);
             Controls.Add(imagePanel1);
@@ -387,7 +400,7 @@ namespace AvigilonActiveXv300
             cid = uint.Parse(_m_CameraID.ToString());
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Recorded);
-            ImagePanel imagePanel1 = new ImagePanel();
+            ImagePanel imagePanel1 = NewImagePanel();
             acc.CreateStreamWindow(camera, m_streamGroup, out m_streamWindow);
             m_streamGroup.SetCurrentPositionWithBounds(StartTime, EndTime, StartTime);
             Controls.Add(imagePanel1);

@@ -29,7 +29,7 @@ class Program
         Console.WriteLine(part + ": " + line);
     }
 
-    // 015: an NVR with two cameras on 127.0.0.1:38880; the control logs in and lists them.
+    // 015: an NVR with two cameras on 127.0.0.1:38880; the control logs in, lists them and shows one, then the other.
     static string Avigilon()
     {
         Nvr nvr = new Nvr(new IPEndPoint(IPAddress.Loopback, 38880), "admin", "secret");
@@ -46,7 +46,12 @@ class Program
         string list = "";
         foreach (DataRow row in cameras.Rows)
             list += (list == "" ? "" : ", ") + row["CameraLogicalID"] + " " + row["CameraDisplayName"];
-        return "logged in to 127.0.0.1:38880 as admin, " + cameras.Rows.Count + " cameras: " + list;
+        control.m_CameraID = "1";
+        control.GetCameraLiveStream();
+        control.m_CameraID = "2";
+        control.GetCameraLiveStream();
+        return "logged in to 127.0.0.1:38880 as admin, " + cameras.Rows.Count + " cameras: " + list
+            + "; live: " + control.Controls[0].Text + " (" + control.Controls.Count + " panel)";
     }
 
     // 016: a UTC+1 zone with daylight time from the last Sunday of March to the last Sunday of October,

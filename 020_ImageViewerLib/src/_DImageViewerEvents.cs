@@ -114,19 +114,4 @@ namespace ImageViewerLib {
         public void onSetPresetResponseReceived() { if (m_onSetPresetResponseReceivedDelegate != null) m_onSetPresetResponseReceivedDelegate(); }
         internal _DImageViewerEvents_SinkHelper() { }
     }
-
-    internal sealed partial class _DImageViewerEvents_EventProvider {
-        /// <summary>Unadvises every sink and releases the connection point (what the interop's finalizer does).</summary>
-        void Finalize() {
-            lock (this) {
-                if (m_ConnectionPoint == null)
-                    return;
-                foreach (_DImageViewerEvents_SinkHelper helper in m_aEventSinkHelpers)
-                    m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                Marshal.ReleaseComObject(m_ConnectionPoint);
-                m_ConnectionPoint = null;
-                m_aEventSinkHelpers = null;
-            }
-        }
-    }
 }

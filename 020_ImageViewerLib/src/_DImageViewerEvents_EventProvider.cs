@@ -835,11 +835,22 @@ namespace ImageViewerLib {
         }
         
         /// <summary>
-        /// This runs the class's Finalize and then calls SuppressFinalize, so the garbage collector
-        /// does not run the finalizer a second time for this instance.
+        /// This unadvises every sink and releases the connection point, then calls SuppressFinalize,
+        /// so the garbage collector does not run the finalizer for this instance.
         /// </summary>
         public void Dispose() {
-            this.Finalize();
+            lock (this) {
+                if ((this.m_ConnectionPoint != null)) {
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; (i < count); i++) {
+                        _DImageViewerEvents_SinkHelper helper = ((_DImageViewerEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
+                        this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                    }
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                    this.m_ConnectionPoint = null;
+                    this.m_aEventSinkHelpers = null;
+                }
+            }
             System.GC.SuppressFinalize(this);
         }
     }

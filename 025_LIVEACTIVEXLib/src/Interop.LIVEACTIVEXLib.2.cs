@@ -90,7 +90,22 @@ namespace LIVEACTIVEXLib {
         }
 
         public void Dispose() {
-            this.Finalize();
+            Monitor.Enter(this);
+            try {
+                if ((this.m_ConnectionPoint != null)) {
+                    int sinkCount = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; (i < sinkCount); i = (i + 1)) {
+                        LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper _DLiveActiveXEvents_SinkHelper = ((LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
+                        this.m_ConnectionPoint.Unadvise(_DLiveActiveXEvents_SinkHelper.m_dwCookie);
+                    }
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                    this.m_ConnectionPoint = null;
+                    this.m_aEventSinkHelpers = null;
+                }
+            }
+            finally {
+                Monitor.Exit(this);
+            }
             System.GC.SuppressFinalize(this);
         }
     }

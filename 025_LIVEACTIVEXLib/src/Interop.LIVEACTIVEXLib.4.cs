@@ -18,18 +18,5 @@ namespace LIVEACTIVEXLib {
             add { add_OnEvent(value); }
             remove { remove_OnEvent(value); }
         }
-
-        /// <summary>Unadvises every sink and releases the connection point.</summary>
-        void Finalize() {
-            lock (this) {
-                if (m_ConnectionPoint == null)
-                    return;
-                foreach (_DLiveActiveXEvents_SinkHelper helper in m_aEventSinkHelpers)
-                    m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                Marshal.ReleaseComObject(m_ConnectionPoint);
-                m_ConnectionPoint = null;
-                m_aEventSinkHelpers = null;
-            }
-        }
     }
 }

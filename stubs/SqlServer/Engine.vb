@@ -36,8 +36,7 @@ Public Class Engine
 
     ' ---------------------------------------------------------------- database setup
     Public Shared Sub Setup(dbDir As String)
-        Dim csb As New NpgsqlConnectionStringBuilder(ConnString)
-        Dim dbName = csb.Database
+        Dim dbName = New NpgsqlConnectionStringBuilder(ConnString).Database
         Dim admin As New NpgsqlConnectionStringBuilder(ConnString) With {.Database = "postgres", .Pooling = False}
         Dim ac As NpgsqlConnection = Nothing
         For attempt = 1 To 60
@@ -304,8 +303,7 @@ Public Class Engine
                     If cur.Count > 0 Then
                         Dim pname As String = Nothing
                         If cur.Count > 2 AndAlso cur(0).Kind = TK.Param AndAlso cur(1).IsOp("=") Then pname = cur(0).Text : cur = cur.Skip(2).ToList()
-                        Dim rw0 = TSql.Rewrite(cur.Prepend(New Tok(TK.Ident, "SELECT")).ToList(), New TSql.Ctx With {.Params = params})
-                        args.Add(New KeyValuePair(Of String, Object)(pname, Scalar(rw0.Sql)))
+                        args.Add(New KeyValuePair(Of String, Object)(pname, Scalar(TSql.Rewrite(cur.Prepend(New Tok(TK.Ident, "SELECT")).ToList(), New TSql.Ctx With {.Params = params}).Sql)))
                     End If
                     cur = New List(Of Tok)
                 Else

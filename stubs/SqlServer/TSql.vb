@@ -345,8 +345,7 @@ Public Module TSql
             args = "(" & String.Join(",", toks.Skip(i + 1).Take(e - i - 1).Where(Function(t) Not t.IsOp(",")).Select(Function(t) t.Text)) & ")"
             i = e + 1
         End If
-        Dim m = MapType(tsqlName, args)
-        Return If(m, tsqlName)
+        Return If(MapType(tsqlName, args), tsqlName)
     End Function
 
     ''' <summary>Rewrites one statement's tokens for PostgreSQL.</summary>
@@ -357,8 +356,7 @@ Public Module TSql
         Dim isTempCreate = False
         If stmt(0).IsWord("CREATE") AndAlso stmt.Count > 2 AndAlso stmt(1).IsWord("TABLE") Then
             isTempCreate = stmt(2).Text.StartsWith("#")
-            Dim outToks = CreateTable(stmt, ctx)
-            res.Sql = Emit(outToks)
+            res.Sql = Emit(CreateTable(stmt, ctx))
             If isTempCreate Then res.Sql = "CREATE TEMP " & res.Sql.Substring(7)
             Return res
         End If

@@ -467,8 +467,7 @@ Public Class RpcReader
 
     Private Shared Function Money(b As Byte()) As Decimal
         If b.Length = 4 Then Return BitConverter.ToInt32(b, 0) / 10000D
-        Dim v = (CLng(BitConverter.ToInt32(b, 0)) << 32) Or BitConverter.ToUInt32(b, 4)
-        Return v / 10000D
+        Return ((CLng(BitConverter.ToInt32(b, 0)) << 32) Or BitConverter.ToUInt32(b, 4)) / 10000D
     End Function
 
     Private Function Date3() As DateTime
@@ -535,8 +534,7 @@ Public Class RpcReader
             Case &H2A, &H2B
                 Dim scale = U8(), n = U8()
                 If n = 0 Then Return DBNull.Value
-                Dim tn = If(t = &H2A, n - 3, n - 5)
-                Dim tm = TimeN(tn, scale)
+                Dim tm = TimeN(If(t = &H2A, n - 3, n - 5), scale)
                 Dim d = Date3().Add(tm)
                 If t = &H2B Then
                     Dim off = BitConverter.ToInt16(Take(2), 0)

@@ -154,9 +154,8 @@ Public Class Engine
     End Sub
 
     Private Shared Function IsProcDefinition(toks As List(Of Tok)) As Boolean
-        Dim k = 0
         If Not toks(0).IsWord("CREATE", "ALTER") Then Return False
-        k = 1
+        Dim k = 1
         If toks.Count > 2 AndAlso toks(1).IsWord("OR") Then k = 3
         Return toks.Count > k AndAlso toks(k).IsWord("PROC", "PROCEDURE")
     End Function

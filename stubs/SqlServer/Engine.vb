@@ -379,15 +379,15 @@ Public Class Engine
     ''' <summary>A PostgreSQL error as the SQL Server error the code would see.</summary>
     Private Shared Function Translate(ex As PostgresException, sql As String, stmt As List(Of Tok)) As TSqlError
         Dim m = ex.MessageText
-        Dim q = Function() As String
+        Dim quotedName = Function() As String
                     Dim a = m.IndexOf(""""c), b = m.IndexOf(""""c, a + 1)
                     Dim name = If(a >= 0 AndAlso b > a, m.Substring(a + 1, b - a - 1), "")
                     Dim written = stmt.FirstOrDefault(Function(t) t.Kind = TK.Ident AndAlso String.Equals(t.Text, name.Split("."c).Last(), StringComparison.OrdinalIgnoreCase))
                     Return If(written IsNot Nothing, written.Text, name)
                 End Function
         Select Case ex.SqlState
-            Case "42P01" : Return New TSqlError(208, "Invalid object name '" & q() & "'.")
-            Case "42703" : Return New TSqlError(207, "Invalid column name '" & q() & "'.")
+            Case "42P01" : Return New TSqlError(208, "Invalid object name '" & quotedName() & "'.")
+            Case "42703" : Return New TSqlError(207, "Invalid column name '" & quotedName() & "'.")
             Case "42883" : Return New TSqlError(195, m)
             Case "23505" : Return New TSqlError(2627, "Violation of PRIMARY KEY constraint '" & ex.ConstraintName & "'. Cannot insert duplicate key in object '" & ex.TableName & "'. " & m)
             Case "23502" : Return New TSqlError(515, "Cannot insert the value NULL into column '" & ex.ColumnName & "', table '" & ex.TableName & "'; column does not allow nulls. INSERT fails.")
@@ -395,7 +395,7 @@ Public Class Engine
             Case "22P02", "22007", "22008" : Return New TSqlError(245, "Conversion failed: " & m)
             Case "22001" : Return New TSqlError(8152, "String or binary data would be truncated.")
             Case "22012" : Return New TSqlError(8134, "Divide by zero error encountered.")
-            Case "42P07" : Return New TSqlError(2714, "There is already an object named '" & q() & "' in the database.")
+            Case "42P07" : Return New TSqlError(2714, "There is already an object named '" & quotedName() & "' in the database.")
             Case "42601" : Return New TSqlError(102, "Incorrect syntax: " & m)
         End Select
         Return New TSqlError(50000, m)

@@ -41,7 +41,7 @@ Public Class TdsSession
     Private Eng As Engine
     Private PacketId As Integer
     Private Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}   ' Latin1_General_CI_AS
-    Private Shared ReadOnly Epoch As New DateTime(1900, 1, 1)
+    Friend Shared ReadOnly Epoch As New DateTime(1900, 1, 1)
 
     Private Enum Col
         I2
@@ -460,9 +460,8 @@ Public Class RpcReader
     End Function
 
     Private Shared Function DateTimeOf(b As Byte()) As DateTime
-        Dim base As New DateTime(1900, 1, 1)
-        If b.Length = 4 Then Return base.AddDays(BitConverter.ToUInt16(b, 0)).AddMinutes(BitConverter.ToUInt16(b, 2))
-        Return base.AddDays(BitConverter.ToInt32(b, 0)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(b, 4) / 0.3))
+        If b.Length = 4 Then Return TdsSession.Epoch.AddDays(BitConverter.ToUInt16(b, 0)).AddMinutes(BitConverter.ToUInt16(b, 2))
+        Return TdsSession.Epoch.AddDays(BitConverter.ToInt32(b, 0)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(b, 4) / 0.3))
     End Function
 
     Private Shared Function Money(b As Byte()) As Decimal

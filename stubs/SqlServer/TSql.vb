@@ -58,7 +58,7 @@ Public Class ProcDef
 End Class
 
 Public Module TSql
-    ' Names as the schema spelt them: column name (lower case) -> spelling; table -> columns.
+    ' Column names as the schema spelt them, found by the name in any case.
     Public ReadOnly ColumnSpelling As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly Procs As New Dictionary(Of String, ProcDef)(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly NoDefault As Object = Reflection.Missing.Value

@@ -159,8 +159,8 @@ Public Class CommandClient
     Function FalcoResetAllCardAntipass(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoResetAllCardAntipass
     End Function
     Function FalcoGetFirmwareVersion(ip As String, port As Integer, door As Integer, ByRef reply As String, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoGetFirmwareVersion
-        Dim assembly = GetType(CommandClient).Assembly.GetName()
-        reply = assembly.Name & " " & assembly.Version.ToString()
+        Dim assemblyName = GetType(CommandClient).Assembly.GetName()
+        reply = assemblyName.Name & " " & assemblyName.Version.ToString()
     End Function
     Function FalcoPulseDoorOpen(ip As String, port As Integer, door As Integer, ByRef err As String) As Short Implements IMinonoCommandClient.FalcoPulseDoorOpen
     End Function

@@ -41,7 +41,7 @@ Public Class TdsSession
     Private Eng As Engine
     Private PacketId As Integer
     Private Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}   ' Latin1_General_CI_AS
-    Private Shared ReadOnly Epoch As New DateTime(1900, 1, 1)
+    Friend Shared ReadOnly Epoch As New DateTime(1900, 1, 1)
 
     Private Enum Col
         I2
@@ -460,15 +460,13 @@ Public Class RpcReader
     End Function
 
     Private Shared Function DateTimeOf(b As Byte()) As DateTime
-        Dim base As New DateTime(1900, 1, 1)
-        If b.Length = 4 Then Return base.AddDays(BitConverter.ToUInt16(b, 0)).AddMinutes(BitConverter.ToUInt16(b, 2))
-        Return base.AddDays(BitConverter.ToInt32(b, 0)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(b, 4) / 0.3))
+        If b.Length = 4 Then Return TdsSession.Epoch.AddDays(BitConverter.ToUInt16(b, 0)).AddMinutes(BitConverter.ToUInt16(b, 2))
+        Return TdsSession.Epoch.AddDays(BitConverter.ToInt32(b, 0)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(b, 4) / 0.3))
     End Function
 
     Private Shared Function Money(b As Byte()) As Decimal
         If b.Length = 4 Then Return BitConverter.ToInt32(b, 0) / 10000D
-        Dim v = (CLng(BitConverter.ToInt32(b, 0)) << 32) Or BitConverter.ToUInt32(b, 4)
-        Return v / 10000D
+        Return ((CLng(BitConverter.ToInt32(b, 0)) << 32) Or BitConverter.ToUInt32(b, 4)) / 10000D
     End Function
 
     Private Function Date3() As DateTime
@@ -535,8 +533,7 @@ Public Class RpcReader
             Case &H2A, &H2B
                 Dim scale = U8(), n = U8()
                 If n = 0 Then Return DBNull.Value
-                Dim tn = If(t = &H2A, n - 3, n - 5)
-                Dim tm = TimeN(tn, scale)
+                Dim tm = TimeN(If(t = &H2A, n - 3, n - 5), scale)
                 Dim d = Date3().Add(tm)
                 If t = &H2B Then
                     Dim off = BitConverter.ToInt16(Take(2), 0)

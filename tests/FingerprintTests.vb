@@ -1,4 +1,4 @@
-' Fingerprint devices (issue 12): the biometric utility of part 012 (fingerprintUtility.aspx, one job
+' Fingerprint devices: the biometric utility of part 012 (fingerprintUtility.aspx, one job
 ' per brand as Table39_35 sets it, run by its progress bar) and the enrolment pages of part 003.
 ' Devices go into Table43 with Db.Execute, at 127.0.0.1 on a port (or Virdi terminal id) no other
 ' test uses, so each test has its own device in the stand-ins the site process keeps.

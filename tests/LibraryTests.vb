@@ -1,4 +1,4 @@
-' Issue 13: the library parts make their public calls in examples/Libraries (run under Mono and Xvfb).
+' The library parts make their public calls in examples/Libraries (run under Mono and Xvfb).
 Public Class LibraryTests
     <Fact>
     Public Sub ExampleMakesEachLibrarysPublicCall()

@@ -1,4 +1,4 @@
-' Issue 2: log in, see the main page, change the password, log out.
+' Log in, see the main page, change the password, log out.
 Public Class StartTests
     Private Shared Function NewUser(password As String) As String
         Dim id = "u" & Guid.NewGuid().ToString("N").Substring(0, 8)

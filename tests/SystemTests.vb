@@ -1,4 +1,4 @@
-' Issue 11: the configuration menu, system settings, roles and their permissions, system users,
+' The configuration menu, system settings, roles and their permissions, system users,
 ' the alarm list, the audit trail, floor plans, the licence page and badges (parts 012, 003, 031),
 ' driven through the site as a user reaches them after logging in.
 Public Class SystemTests

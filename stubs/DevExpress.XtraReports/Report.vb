@@ -362,9 +362,9 @@ Namespace DevExpress.XtraReports.UI
                 Dim ry As Single = top
                 For Each row In table.Rows
                     Dim rh As Single = If(row.Size.Height > 0, row.Size.Height, h / Math.Max(1, table.Rows.Count))
-                    Dim e2 As New PrintEventArgs()
-                    row.RaiseBeforePrint(e2)
-                    If Not e2.Cancel AndAlso row.Visible Then
+                    Dim rowArgs As New PrintEventArgs()
+                    row.RaiseBeforePrint(rowArgs)
+                    If Not rowArgs.Cancel AndAlso row.Visible Then
                         Dim fixedW As Single = row.Cells.Sum(Function(k) k.Size.Width)
                         Dim free As Integer = row.Cells.Where(Function(k) k.Size.Width <= 0).Count()
                         Dim cx As Single = x

@@ -112,7 +112,7 @@ Namespace DevExpress.Web.ASPxEditors
             _items.Clear()
             Dim src As IEnumerable = Nothing
             If TypeOf DataSource Is IListSource Then
-                src = CType(DirectCast(DataSource, IListSource).GetList(), IEnumerable)
+                src = DirectCast(DataSource, IListSource).GetList()
             Else
                 src = TryCast(DataSource, IEnumerable)
             End If

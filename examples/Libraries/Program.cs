@@ -112,15 +112,15 @@ class Program
 
     static string CreateProvider(Type eventInterface)
     {
-        ComEventInterfaceAttribute join = (ComEventInterfaceAttribute)eventInterface.GetCustomAttributes(typeof(ComEventInterfaceAttribute), false)[0];
+        ComEventInterfaceAttribute comEventInterface = (ComEventInterfaceAttribute)eventInterface.GetCustomAttributes(typeof(ComEventInterfaceAttribute), false)[0];
         try
         {
-            Activator.CreateInstance(join.EventProvider, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic, null, new object[] { new object() }, null);
-            return join.EventProvider.Name + " created";
+            Activator.CreateInstance(comEventInterface.EventProvider, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic, null, new object[] { new object() }, null);
+            return comEventInterface.EventProvider.Name + " created";
         }
         catch (TargetInvocationException e)
         {
-            return join.EventProvider.Name + " can't join a non-COM object (" + e.InnerException.GetType().Name + ")";
+            return comEventInterface.EventProvider.Name + " can't join a non-COM object (" + e.InnerException.GetType().Name + ")";
         }
     }
 

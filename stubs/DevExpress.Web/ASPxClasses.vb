@@ -19,21 +19,21 @@ Namespace DevExpress.Web.ASPxClasses
     ''' <summary>Client-side event handlers (JavaScript function texts) kept as properties.</summary>
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class ClientSideEvents
-        Private ReadOnly _h As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        Private ReadOnly _handlers As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         Public Function GetHandler(name As String) As String
             Dim s As String = Nothing
-            If _h.TryGetValue(name, s) Then Return s
+            If _handlers.TryGetValue(name, s) Then Return s
             Return ""
         End Function
-        Private Sub SetH(name As String, v As String)
-            _h(name) = v
+        Private Sub SetHandler(name As String, v As String)
+            _handlers(name) = v
         End Sub
         Public Property Init As String
             Get
                 Return GetHandler("Init")
             End Get
             Set(v As String)
-                SetH("Init", v)
+                SetHandler("Init", v)
             End Set
         End Property
         Public Property Click As String
@@ -41,7 +41,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("Click")
             End Get
             Set(v As String)
-                SetH("Click", v)
+                SetHandler("Click", v)
             End Set
         End Property
         Public Property ValueChanged As String
@@ -49,7 +49,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("ValueChanged")
             End Get
             Set(v As String)
-                SetH("ValueChanged", v)
+                SetHandler("ValueChanged", v)
             End Set
         End Property
         Public Property SelectedIndexChanged As String
@@ -57,7 +57,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("SelectedIndexChanged")
             End Get
             Set(v As String)
-                SetH("SelectedIndexChanged", v)
+                SetHandler("SelectedIndexChanged", v)
             End Set
         End Property
         Public Property CheckedChanged As String
@@ -65,7 +65,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("CheckedChanged")
             End Get
             Set(v As String)
-                SetH("CheckedChanged", v)
+                SetHandler("CheckedChanged", v)
             End Set
         End Property
         Public Property ButtonClick As String
@@ -73,7 +73,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("ButtonClick")
             End Get
             Set(v As String)
-                SetH("ButtonClick", v)
+                SetHandler("ButtonClick", v)
             End Set
         End Property
         Public Property Tick As String
@@ -81,7 +81,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("Tick")
             End Get
             Set(v As String)
-                SetH("Tick", v)
+                SetHandler("Tick", v)
             End Set
         End Property
         Public Property EndCallback As String
@@ -89,7 +89,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("EndCallback")
             End Get
             Set(v As String)
-                SetH("EndCallback", v)
+                SetHandler("EndCallback", v)
             End Set
         End Property
         Public Property CallbackComplete As String
@@ -97,7 +97,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("CallbackComplete")
             End Get
             Set(v As String)
-                SetH("CallbackComplete", v)
+                SetHandler("CallbackComplete", v)
             End Set
         End Property
         Public Property FocusedRowChanged As String
@@ -105,7 +105,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("FocusedRowChanged")
             End Get
             Set(v As String)
-                SetH("FocusedRowChanged", v)
+                SetHandler("FocusedRowChanged", v)
             End Set
         End Property
         Public Property RowClick As String
@@ -113,7 +113,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("RowClick")
             End Get
             Set(v As String)
-                SetH("RowClick", v)
+                SetHandler("RowClick", v)
             End Set
         End Property
         Public Property RowDblClick As String
@@ -121,7 +121,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("RowDblClick")
             End Get
             Set(v As String)
-                SetH("RowDblClick", v)
+                SetHandler("RowDblClick", v)
             End Set
         End Property
         Public Property SelectionChanged As String
@@ -129,7 +129,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("SelectionChanged")
             End Get
             Set(v As String)
-                SetH("SelectionChanged", v)
+                SetHandler("SelectionChanged", v)
             End Set
         End Property
         Public Property ItemClick As String
@@ -137,7 +137,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("ItemClick")
             End Get
             Set(v As String)
-                SetH("ItemClick", v)
+                SetHandler("ItemClick", v)
             End Set
         End Property
         Public Property PopUp As String
@@ -145,7 +145,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("PopUp")
             End Get
             Set(v As String)
-                SetH("PopUp", v)
+                SetHandler("PopUp", v)
             End Set
         End Property
         Public Property Shown As String
@@ -153,7 +153,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("Shown")
             End Get
             Set(v As String)
-                SetH("Shown", v)
+                SetHandler("Shown", v)
             End Set
         End Property
         Public Property Closing As String
@@ -161,7 +161,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("Closing")
             End Get
             Set(v As String)
-                SetH("Closing", v)
+                SetHandler("Closing", v)
             End Set
         End Property
         Public Property ActiveTabChanged As String
@@ -169,7 +169,7 @@ Namespace DevExpress.Web.ASPxClasses
                 Return GetHandler("ActiveTabChanged")
             End Get
             Set(v As String)
-                SetH("ActiveTabChanged", v)
+                SetHandler("ActiveTabChanged", v)
             End Set
         End Property
         Public Overrides Function ToString() As String

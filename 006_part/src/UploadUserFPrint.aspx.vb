@@ -15,7 +15,7 @@ Partial Public Class UploadStatus
     ''' and DOORID columns.
     ''' </summary>
     Protected Sub UploadUserCard() 'For BW
-        Const cAccessLevel As Integer = 2003
+        Const ControllerPort As Integer = 2003
         Dim wfunc As Integer
         Dim ListCtrl As DataTable
         Dim dr1 As DataRow
@@ -70,7 +70,7 @@ Partial Public Class UploadStatus
 
             ' Used only as a reachability probe: any nonzero result marks the controller as not
             ' connected.
-            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, cAccessLevel, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
+            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
             If (Result1 <> 0) Then
                 dr_connected = False
             Else
@@ -187,7 +187,7 @@ Partial Public Class UploadStatus
     ''' It also logs the card's date and rack access level, and the total line uses localized text.
     ''' </summary>
     Protected Sub UploadUserCardExt()
-        Const cAccessLevel As Integer = 2003
+        Const ControllerPort As Integer = 2003
         Dim wfunc As Integer
         Dim ListCtrl As DataTable
         Dim dr1 As DataRow
@@ -240,7 +240,7 @@ Partial Public Class UploadStatus
 
             ' Used only as a reachability probe: any nonzero result marks the controller as not
             ' connected.
-            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, cAccessLevel, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
+            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
             If (Result1 <> 0) Then
                 dr_connected = False
             Else
@@ -345,7 +345,7 @@ Partial Public Class UploadStatus
     ''' every successful read is logged, with no AccessTimeZone filter, and no total line is added.
     ''' </summary>
     Protected Sub UploadVisitorCard()
-        Const cAccessLevel As Integer = 2003
+        Const ControllerPort As Integer = 2003
         Dim wfunc As Integer
         Dim ListCtrl As DataTable
         Dim dr As DataRow
@@ -373,7 +373,7 @@ Partial Public Class UploadStatus
 
             ' Any nonzero result marks the controller as not connected, and it gets a single
             ' failure row.
-            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, cAccessLevel, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
+            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
             If (Result1 <> 0) Then
                 dr_connected = False
             Else

@@ -43,7 +43,7 @@ Partial Class DownloadStatus
                 uti.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Download\Card", "Download Utility", "Download Card No from " & Session("StartCardNo").ToString & " to " & Session("EndCardNo").ToString & " to Controller (" & Session("From") & " to " & Session("To") & ")")
                 uti = Nothing
                 Dim i As Integer
-                Const ACTION_CODE As Integer = 2003
+                Const ControllerPort As Integer = 2003
                 Dim ExecOK As Boolean
 
                 Dim Sconnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
@@ -78,7 +78,7 @@ Partial Class DownloadStatus
                         ' used. Any nonzero return skips the controller's cards and adds one
                         ' String9 failure row. A non-numeric Controller_02 throws here, since CInt
                         ' is applied to the text directly rather than through Val.
-                        RRet = FalcoCmd.FalcoGetDateTime(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
+                        RRet = FalcoCmd.FalcoGetDateTime(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
                         If RRet <> 0 Then
                             ExecOK = False
                         Else
@@ -161,7 +161,7 @@ Partial Class DownloadStatus
                                             ' argument positions the Filter branch fills from
                                             ' GetIPByTag and GetDoorIDByTag. Only failures get a
                                             ' report row; successes are only counted.
-                                            RRet = FalcoCmd.FalcoQuickSetCardDb(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
+                                            RRet = FalcoCmd.FalcoQuickSetCardDb(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
                                             If RRet <> 0 Then
                                                 dr = DReport.NewRow
                                                 dr("Log") = Me.GetLocalResourceObject("String23").ToString & dataSet.Tables("Card").Rows(f)("CardNo").ToString & " to controller " & dataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -181,7 +181,7 @@ Partial Class DownloadStatus
                                                 progress = GetLocalResourceObject("String92").ToString & " : " & dataSet.Tables("Card").Rows(f)("CardNo").ToString
                                             Catch ex As Exception
                                             End Try
-                                            RRet = FalcoCmd.FalcoQuickClearCardDb(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
+                                            RRet = FalcoCmd.FalcoQuickClearCardDb(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
                                             ' Clears log both outcomes: String27 with String6 on
                                             ' failure, String28 with String8 on success.
                                             If RRet <> 0 Then
@@ -297,7 +297,7 @@ Partial Class DownloadStatus
                         ReturnStr = ""
                         RRet = 0
                         Dim ExecOK As Boolean = False
-                        Const ACTION_CODE As Integer = 2003
+                        Const ControllerPort As Integer = 2003
                         ' The tag is resolved to a door id and an IP per controller; CInt(DoorID)
                         ' in the time read throws if the id is not numeric.
                         DoorID = GetDoorIDByTag(DataSet.Tables("Controller").Rows(i)("AccessControllerTmp").ToString)
@@ -310,7 +310,7 @@ Partial Class DownloadStatus
 
                         Dim DateTime As TorteRix.DateTimeStruct
 
-                        RRet = FalcoCmd.FalcoGetDateTime(DoorIP, ACTION_CODE, CInt(DoorID), DateTime, ReturnStr)
+                        RRet = FalcoCmd.FalcoGetDateTime(DoorIP, ControllerPort, CInt(DoorID), DateTime, ReturnStr)
                         If RRet <> 0 Then
                             ExecOK = False
                         Else
@@ -357,7 +357,7 @@ Partial Class DownloadStatus
 
                                         ' Only failures get a report row here; successes raise
                                         ' CountDownload.
-                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DoorIP, ACTION_CODE, CInt(Val(DoorID)), CardDBStruct, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DoorIP, ControllerPort, CInt(Val(DoorID)), CardDBStruct, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String23").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " to controller " & DataSet.Tables("Controller").Rows(i)("AccessControllerTmp").ToString
@@ -377,7 +377,7 @@ Partial Class DownloadStatus
                                         Catch ex As Exception
                                         End Try
 
-                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DoorIP, ACTION_CODE, CInt(Val(DoorID)), m_CardNo, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DoorIP, ControllerPort, CInt(Val(DoorID)), m_CardNo, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String27").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " at controller " & DataSet.Tables("Controller").Rows(i)("AccessControllerTmp").ToString
@@ -439,7 +439,7 @@ Partial Class DownloadStatus
                         ReturnStr = ""
                         RRet = 0
                         Dim ExecOK As Boolean = False
-                        Const ACTION_CODE As Integer = 2003
+                        Const ControllerPort As Integer = 2003
                         Dim m As Long
                         Dim m_CardNo As Integer
                         Dim DateTime As TorteRix.DateTimeStruct
@@ -449,7 +449,7 @@ Partial Class DownloadStatus
                         Catch ex As Exception
                         End Try
 
-                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
+                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
                         If RRet <> 0 Then
                             ExecOK = False
                         Else
@@ -470,7 +470,7 @@ Partial Class DownloadStatus
                                             progress = GetLocalResourceObject("String92").ToString & " : " & DataSet.Tables("Card").Rows(m)("CardNo").ToString
                                         Catch ex As Exception
                                         End Try
-                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String27").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " at controller " & DataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -533,7 +533,7 @@ Partial Class DownloadStatus
                         ReturnStr = ""
                         RRet = 0
                         Dim ExecOK As Boolean = False
-                        Const ACTION_CODE As Integer = 2003
+                        Const ControllerPort As Integer = 2003
                         Dim m As Long
                         Dim m_CardNo As Integer
                         Dim DateTime As TorteRix.DateTimeStruct
@@ -543,7 +543,7 @@ Partial Class DownloadStatus
                         Catch ex As Exception
                         End Try
 
-                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
+                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
                         If RRet <> 0 Then
                             ExecOK = False
                         Else
@@ -584,7 +584,7 @@ Partial Class DownloadStatus
                                         Catch ex As Exception
                                         End Try
 
-                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String23").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " to controller " & DataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -601,7 +601,7 @@ Partial Class DownloadStatus
                                             progress = GetLocalResourceObject("String92").ToString & " : " & DataSet.Tables("Card").Rows(m)("CardNo").ToString
                                         Catch ex As Exception
                                         End Try
-                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String27").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " at controller " & DataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -666,7 +666,7 @@ Partial Class DownloadStatus
                         ReturnStr = ""
                         RRet = 0
                         Dim ExecOK As Boolean = False
-                        Const ACTION_CODE As Integer = 2003
+                        Const ControllerPort As Integer = 2003
                         Dim m As Long
                         Dim DateTime As TorteRix.DateTimeStruct
 
@@ -676,7 +676,7 @@ Partial Class DownloadStatus
                         Catch ex As Exception
                         End Try
 
-                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
+                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
                         If RRet <> 0 Then
                             ExecOK = False
                         Else
@@ -717,8 +717,8 @@ Partial Class DownloadStatus
                                         ' The clear's result is overwritten by the set below, so
                                         ' only the write decides the report row and a failed clear
                                         ' leaves no row of its own.
-                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
-                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String23").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " to controller " & DataSet.Tables("Controller").Rows(i)("TagName").ToString

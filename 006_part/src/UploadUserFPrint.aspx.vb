@@ -128,7 +128,7 @@ Partial Public Class UploadStatus
                     End Try
 
                     ' Val yields 0 for a DOORID that does not begin with digits.
-                    Result1 = cNetFalco.FalcoQuickGetCardDb(ControllerIP, "2003", Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
+                    Result1 = cNetFalco.FalcoQuickGetCardDb(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
                     ' A failed read logs the card with the String49 status and does not count
                     ' toward the total.
                     If Result1 <> 0 Then
@@ -292,7 +292,7 @@ Partial Public Class UploadStatus
                     End Try
 
                     ' Takes one argument more than FalcoQuickGetCardDb, passed here as 0.
-                    Result1 = cNetFalco.FalcoGetCardDb64(ControllerIP, "2003", Val(ListCtrl.Rows(a).Item("DOORID")), 0, Card, msg, MessageDetail)
+                    Result1 = cNetFalco.FalcoGetCardDb64(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), 0, Card, msg, MessageDetail)
                     If Result1 <> 0 Then
                         dr1 = Result.NewRow
                         dr1.Item("Log") = Me.GetLocalResourceObject("String27").ToString & Format(Val(rs.Item("CardNo").ToString), "0000000000") & " from controller : " & ControllerName
@@ -424,7 +424,7 @@ Partial Public Class UploadStatus
 
                     ' A failed read logs the String33 text and the String49 status; a successful
                     ' one always adds a row.
-                    Result1 = cNetFalco.FalcoQuickGetVisitorCardDb(ControllerIP, "2003", Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
+                    Result1 = cNetFalco.FalcoQuickGetVisitorCardDb(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
                     If Result1 <> 0 Then
                         dr = Result.NewRow
                         dr.Item("Log") = Me.GetLocalResourceObject("String33").ToString & Format(Val(rs.Item("CardNo").ToString), "0000000000") & " from controller : " & ControllerName

@@ -191,7 +191,7 @@ Partial Public Class CameraEdit2
             _systemInfo = New SystemInfo(CamServer, User, Password, AuthenticationType.Basic)
             If SystemInfo.IsConnected Then
                 For Each cam As Camera In SystemInfo.Cameras
-                    cboCamera.Items.Add(cam.ToString, CType(cam.Id, Object))
+                    cboCamera.Items.Add(cam.ToString, cam.Id)
                 Next
             End If
 

@@ -136,7 +136,7 @@ Partial Public Class DetectDoor
                         If szName.ToString.Contains("D") Then
                             ' CheckIP returns True when the IP is already registered under door id
                             ' 1, which marks the row "OLD".
-                            If Not CheckIP(szIPAddr, CStr(1)) Then
+                            If Not CheckIP(szIPAddr, "1") Then
                                 objDR = objDT.NewRow
                                 objDR("IP") = szIPAddr
                                 objDR("Mac") = szMac
@@ -233,7 +233,7 @@ Partial Public Class DetectDoor
                     Dim dr As DataRow = objDT.Rows.Find(szIPAddr)
 
                     If dr Is Nothing Then
-                        If Not CheckIP(szIPAddr, CStr(0)) Then
+                        If Not CheckIP(szIPAddr, "0") Then
                             objDR = objDT.NewRow
                             objDR("IP") = szIPAddr
                             objDR("Mac") = szMac

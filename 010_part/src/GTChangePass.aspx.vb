@@ -33,7 +33,7 @@ Partial Class GuardTour_GTChangePass
             objConn.Open()
             objCommand = New SqlCommand(strSql, objConn)
             objCommand.Parameters.AddWithValue("@Password", txtPass.Text)
-            objCommand.Parameters.AddWithValue("@UserID", CStr("" & Session("GTUsername")))
+            objCommand.Parameters.AddWithValue("@UserID", "" & Session("GTUsername"))
             objCommand.ExecuteNonQuery()
             objConn.Close()
 

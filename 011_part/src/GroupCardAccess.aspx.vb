@@ -60,7 +60,7 @@ Partial Class GroupCardAccess
                 cboGroupNo.Items.Add(Format(n, "00") & GetAccessLevelName(Format(n, "00")), Format(n, "00"))
             Next
             cboGroupNo.SelectedIndex = 0
-            BindGrid(DirectCast(cboGroupNo, ASPxEdit).Value)
+            BindGrid(cboGroupNo.Value)
         End If
     End Sub
 
@@ -232,7 +232,7 @@ Partial Class GroupCardAccess
         SQLConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         SQLConn.Open()
         SQLCmd = New SqlCommand(StrSQL, SQLConn)
-        SQLCmd.Parameters.AddWithValue("@GroupNo", If(DirectCast(cboGroupNo, ASPxEdit).Value, ""))
+        SQLCmd.Parameters.AddWithValue("@GroupNo", If(cboGroupNo.Value, ""))
         SQLCmd.ExecuteNonQuery()
 
         Dim values As List(Of Object) = Me.DataGrid.GetSelectedFieldValues("TagName")
@@ -253,7 +253,7 @@ Partial Class GroupCardAccess
                             StrSQL += "@TZNo,"
                             StrSQL += "@Desc)"
                             SQLCmd = New SqlCommand(StrSQL, SQLConn)
-                            SQLCmd.Parameters.AddWithValue("@GroupNo", If(DirectCast(cboGroupNo, ASPxEdit).Value, ""))
+                            SQLCmd.Parameters.AddWithValue("@GroupNo", If(cboGroupNo.Value, ""))
                             SQLCmd.Parameters.AddWithValue("@TagName", objDT.Rows(i).Item("TagName").ToString)
                             SQLCmd.Parameters.AddWithValue("@TZNo", objDT.Rows(i).Item("TZ").ToString)
                             ' Apostrophes are stripped from the stored description.
@@ -266,7 +266,7 @@ Partial Class GroupCardAccess
             SQLConn.Close()
             Dim LogUtil As Utility = New Utility
             ' The audit entry shows the group number padded to two digits.
-            LogUtil.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Group\Card Access Level", "Group Card Access", "Update Card Access Level : " & Format(Val(DirectCast(cboGroupNo, ASPxEdit).Value), "00"))
+            LogUtil.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Group\Card Access Level", "Group Card Access", "Update Card Access Level : " & Format(Val(cboGroupNo.Value), "00"))
             LogUtil = Nothing
 
             Dim XStr As String
@@ -286,6 +286,6 @@ Partial Class GroupCardAccess
     End Sub
 
     Protected Sub cboGroupNo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboGroupNo.SelectedIndexChanged
-        BindGrid(DirectCast(cboGroupNo, ASPxEdit).Value)
+        BindGrid(cboGroupNo.Value)
     End Sub
 End Class

@@ -660,11 +660,11 @@ Partial Public Class EditController
             strx &= "ExitCam1 = '" & RepStr(cboCamExit2.Text) & "',"
             strx &= "ExitCam2 = '" & RepStr(cboCamExit3.Text) & "',"
             strx &= "ControllerType = '" & "Card Access" & "',"
-            Dim as6w As String = "0"
+            Dim GlobalAntiOn As String = "0"
             If txtGlobalAnti.Value > 0 Then
-                as6w = "1"
+                GlobalAntiOn = "1"
             End If
-            strx &= "Controller_03 = '" & as6w & "',"
+            strx &= "Controller_03 = '" & GlobalAntiOn & "',"
             strx &= "Controller_04 = '" & "0" & "',"
             strx &= "Controller_05 = '" & "0" & "',"
             strx &= "Controller_15 = '" & (IIf(chkFalcoLook.Checked = True, 1, 0)) & "'"
@@ -718,11 +718,11 @@ Partial Public Class EditController
             strx &= "'" & RepStr(cboCamExit2.Text) & "',"
             strx &= "'" & RepStr(cboCamExit3.Text) & "',"
             strx &= "'" & "Card Access" & "',"
-            Dim as6w As String = "0"
+            Dim GlobalAntiOn As String = "0"
             If txtGlobalAnti.Value > 0 Then
-                as6w = "1"
+                GlobalAntiOn = "1"
             End If
-            strx &= "'" & as6w & "',"
+            strx &= "'" & GlobalAntiOn & "',"
             strx &= "'" & "0" & "',"
             strx &= "'" & "0" & "',"
             strx &= "'" & IIf(chkFalcoLook.Checked = True, 1, 0) & "')"

@@ -214,11 +214,11 @@ Partial Class fingerprintUtility
                         ' The checkbox value must be comma-separated with at least four fields:
                         ' field 0 is the device ID and field 3 the connection mode. Fewer fields
                         ' throw, and the outer Catch then ends the whole run.
-                        Dim sese() As String = adminSel.Split(",")
-                        Dim ID As String = sese(0)
-                        Dim IP As String = sese(1)
+                        Dim DevInfos() As String = adminSel.Split(",")
+                        Dim ID As String = DevInfos(0)
+                        Dim IP As String = DevInfos(1)
                         ' Val returns 0 for text that does not start with a number.
-                        ConMode = Val(sese(3))
+                        ConMode = Val(DevInfos(3))
 
                         If e IsNot Nothing Then
                             percentage = percentage + 5

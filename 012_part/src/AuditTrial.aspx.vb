@@ -22,7 +22,7 @@ Partial Class AuditTrial
         If Not Page.IsPostBack Then
             StartDate.Value = Date.Now
             EndDate.Value = Date.Now
-            UpdateALLFunnyData()
+            ReplaceIPv6WorkstationsWithLocalhost()
             LoadCbo()
             LoadUser()
             LoadEvent()
@@ -154,7 +154,7 @@ Partial Class AuditTrial
         Session("ADSQL") = mySQL
         Me.Page.RegisterClientScriptBlock("OpenVar", "<script>window.open('Report/Report.aspx',null,'resizable=yes,toolbar=no,menubar=no,location=no ,scrollbars =yes')</script>")
     End Sub
-    Protected Sub UpdateALLFunnyData()
+    Protected Sub ReplaceIPv6WorkstationsWithLocalhost()
         Dim Conn As SqlConnection
         Dim SQL As String
         SQL = "UPDATE tblAuditTrial set aWorkStation='localhost' where aWorkStation like '%::%'"

@@ -94,9 +94,9 @@ Partial Public Class Launch
     End Sub
 
     Protected Sub rb97_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rb97.CheckedChanged
-        rb()
+        ShowMdbPath()
     End Sub
-    Public Sub rb()
+    Public Sub ShowMdbPath()
         If rb97.Checked = True Then
             txtDesc.Text = "C:\\Inetpub\\wwwroot\\MinonoWeb\\Falcotime.mdb"
         ElseIf rb2000.Checked = True Then
@@ -106,6 +106,6 @@ Partial Public Class Launch
     End Sub
 
     Protected Sub rb2000_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rb2000.CheckedChanged
-        rb()
+        ShowMdbPath()
     End Sub
 End Class

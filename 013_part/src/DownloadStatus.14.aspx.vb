@@ -67,13 +67,13 @@ Partial Public Class DownloadStatus
 
             If stat = True Then
 
-                Dim fcma As Integer = 0
+                Dim ResultCode As Integer = 0
                 'Fungsi download
-                fcma = [lib].FalcoSetSecurityMode(dip, "2003", Val(dt.Rows(j).Item("DOORID")), 1, ErrMsg)
+                ResultCode = [lib].FalcoSetSecurityMode(dip, "2003", Val(dt.Rows(j).Item("DOORID")), 1, ErrMsg)
 
                 ' A nonzero return selects the first log text and zero the second. Both outcomes
                 ' are written to the audit trail.
-                If fcma <> 0 Then
+                If ResultCode <> 0 Then
                     data = DownResult.NewRow()
                     data("Log") = Me.GetLocalResourceObject("String466").ToString() & dt1
                     data("Status") = Me.GetLocalResourceObject("String8").ToString()
@@ -155,11 +155,11 @@ Partial Public Class DownloadStatus
 
             If stat = True Then
 
-                Dim fcma As Integer = 0
+                Dim ResultCode As Integer = 0
                 'Fungsi download
-                fcma = [lib].FalcoExitBarrierOpen(dip, 2003, Val(dt.Rows(j).Item("DOORID")), ErrMsg)
+                ResultCode = [lib].FalcoExitBarrierOpen(dip, 2003, Val(dt.Rows(j).Item("DOORID")), ErrMsg)
 
-                If fcma <> 0 Then
+                If ResultCode <> 0 Then
                     data = DownResult.NewRow()
                     data("Log") = Me.GetLocalResourceObject("String48").ToString() & dt1
                     data("Status") = Me.GetLocalResourceObject("String8").ToString()
@@ -235,11 +235,11 @@ Partial Public Class DownloadStatus
 
             If stat = True Then
 
-                Dim fcma As Integer = 0
+                Dim ResultCode As Integer = 0
                 'Fungsi download
-                fcma = [lib].FalcoEntryBarrierOpen(dip, 2003, Val(dt.Rows(j).Item("DOORID")), ErrMsg)
+                ResultCode = [lib].FalcoEntryBarrierOpen(dip, 2003, Val(dt.Rows(j).Item("DOORID")), ErrMsg)
 
-                If fcma <> 0 Then
+                If ResultCode <> 0 Then
                     data = DownResult.NewRow()
                     data("Log") = Me.GetLocalResourceObject("String50").ToString() & dt1
                     data("Status") = Me.GetLocalResourceObject("String8").ToString()
@@ -315,11 +315,11 @@ Partial Public Class DownloadStatus
 
             If stat = True Then
 
-                Dim fcma As Integer = 0
+                Dim ResultCode As Integer = 0
                 'Fungsi download
-                fcma = [lib].FalcoPulseDoorOpen(dip, 2003, Val(dt.Rows(j).Item("DOORID")), ErrMsg)
+                ResultCode = [lib].FalcoPulseDoorOpen(dip, 2003, Val(dt.Rows(j).Item("DOORID")), ErrMsg)
 
-                If fcma <> 0 Then
+                If ResultCode <> 0 Then
                     data = DownResult.NewRow()
                     data("Log") = Me.GetLocalResourceObject("String52").ToString() & dt1
                     data("Status") = Me.GetLocalResourceObject("String8").ToString()

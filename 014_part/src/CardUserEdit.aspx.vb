@@ -43,7 +43,7 @@ Partial Public Class EditCardUser
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim bwb As String
+        Dim LoadImageScript As String
         Try
             If Not Page.IsPostBack Then
                 If UCase(ConfigurationManager.AppSettings("EnableVirdi34bit")) = "YES" Then
@@ -81,12 +81,12 @@ Partial Public Class EditCardUser
                     rb2.Text = "Programación de Cometidos"
                 End If
 
-                bwb = "<script language=javascript>function LoadImage() { " & _
+                LoadImageScript = "<script language=javascript>function LoadImage() { " & _
                   "Image.SetImageUrl(document.getElementById('ctl00_ContentPlaceMain_ASPxRoundPanelBody_ASPxRoundPanel1_FileUpload1').value); }" & _
                   "</" & "script>"
 
                 If Not Page.IsStartupScriptRegistered("LoadclientScript") Then
-                    Page.RegisterStartupScript("LoadclientScript", bwb)
+                    Page.RegisterStartupScript("LoadclientScript", LoadImageScript)
                 End If
 
 

@@ -1882,10 +1882,7 @@ Partial Public Class Report
 
         Dim ts1 As New TimeSpan(0, aHour, 0)
 
-        Dim aText As String
-        aText = Format(ts1.Hours, "00") & ":" & Format(ts1.Minutes, "00")
-
-        Return aText
+        Return Format(ts1.Hours, "00") & ":" & Format(ts1.Minutes, "00")
 
     End Function
 

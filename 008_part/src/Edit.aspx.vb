@@ -1084,8 +1084,6 @@ Partial Public Class EditController
     End Sub
 
     Function RepStr(ByVal abc As String) As String
-        Dim chr As String
-        chr = abc.Replace("'", "''")
-        Return chr
+        Return abc.Replace("'", "''")
     End Function
 End Class

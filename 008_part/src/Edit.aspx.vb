@@ -1083,7 +1083,7 @@ Partial Public Class EditController
         End Try
     End Sub
 
-    Function RepStr(ByVal abc As String) As String
-        Return abc.Replace("'", "''")
+    Function RepStr(ByVal text As String) As String
+        Return text.Replace("'", "''")
     End Function
 End Class

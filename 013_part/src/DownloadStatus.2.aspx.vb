@@ -10,200 +10,200 @@ Partial Class DownloadStatus
     Inherits System.Web.UI.Page
     Protected Sub ASPxCallbackPanel1_Callback(ByVal source As Object, ByVal e As DevExpress.Web.ASPxClasses.CallbackEventArgsBase) Handles ASPxCallbackPanel1.Callback
         Try
-            Dim aa As Utility
+            Dim clsUtility As Utility
             progress = ""
-            aa = New Utility()
+            clsUtility = New Utility()
             Select Case Session("DA")
                 Case "AIFA"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "FreeAccess") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "FreeAccess") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "AIAL"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "LevelAccess") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "LevelAccess") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "DAP"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "DownloadParameter") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "DownloadParameter") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "DDP"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "DoorParameter") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "DoorParameter") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "DateTime"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "DateTime") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "DateTime") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "Holiday"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "Holiday") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "Holiday") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "TimeSet"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "TimeSet") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "TimeSet") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "TimeZone"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "TimeZone") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "TimeZone") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "LiftAccess"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "LiftAccess") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "LiftAccess") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "AlarmHoliday"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "AlarmHoliday") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "AlarmHoliday") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "PD"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "PulseDoorOpen") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "PulseDoorOpen") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "PBEN"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "PulseBarrierEntry") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "PulseBarrierEntry") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "PBEX"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "PulseExitEntry") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "PulseExitEntry") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "SO"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "SecurityOn") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "SecurityOn") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "SOF"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "SecurityOff") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "SecurityOff") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CAP"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "CAlarmParameter") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "CAlarmParameter") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CCD"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "CCard") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "CCard") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CVD"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "CVisitor") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "CVisitor") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CA"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "CAntipassback") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "CAntipassback") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CLCD"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "CLCD") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "CLCD") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CLA"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "CLiftAccessGroup") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "CLiftAccessGroup") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CACL"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "CAllCardLockout") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "CAllCardLockout") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CSCL"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "CSpecialLockout") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "CSpecialLockout") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CSVCL"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "CSpecialVisitorLockout") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "CSpecialVisitorLockout") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CM"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "CClearMemory") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "CClearMemory") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CIC"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "InstallCard") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "InstallCard") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CDC"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "DeleteCard") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "DeleteCard") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
 
                 Case "CDCG"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "DeleteCard") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "DeleteCard") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "CUC"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "UpdateCard") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "UpdateCard") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "VIC"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "InstallVCard") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "InstallVCard") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "VDC"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "DeleteVCard") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "DeleteVCard") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "VUC"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "UpdateVCard") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "UpdateVCard") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "DHP"
 
                 Case "AOAP"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "AlarmParameter") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "AlarmParameter") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "AOAA"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "ArmAlarm") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "ArmAlarm") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "AODA"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "DisarmAlarm") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "DisarmAlarm") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "AOAO"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "ActiveOutput") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "ActiveOutput") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "AODO"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "DeactiveOutput") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "DeactiveOutput") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
                 Case "DLAC"
-                    If aa.CheckAccess(Session("Role").ToString, "Download", "LiftAccess") = False Then
+                    If clsUtility.CheckAccess(Session("Role").ToString, "Download", "LiftAccess") = False Then
                         ASPxTimerAccess.Enabled = True
                         Exit Sub
                     End If
@@ -388,7 +388,7 @@ Partial Class DownloadStatus
             ElseIf Session("DA") = "CDTC" Then
                 Try
                     If Session("DA222") = "CDTC" Then
-                        Dim aa As String = ""
+                        Dim insertSql As String = ""
                         Dim DelSql = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         Dim cmd As SqlCommand
                         Dim insCmd As SqlCommand = Nothing
@@ -397,9 +397,9 @@ Partial Class DownloadStatus
                         cmd.Parameters.AddWithValue("@ID", Session("TempCardID"))
                         Dim dr As SqlDataReader = cmd.ExecuteReader
                         If dr.Read Then
-                            aa = "INSERT INTO tblTempCardHistory(OriCardNo,TempCardNo,RegisterDate,ReturnDate,ExpiryDate,StaffName,StaffNRIC,StaffDepartment,Remark)"
-                            aa = aa & "VALUES (@OriCardNo,@TempCardNo,@RegisterDate,getdate(),@ExpiryDate,@StaffName,@StaffNRIC,@StaffDepartment,@Remark)"
-                            insCmd = New SqlCommand(aa, DelSql)
+                            insertSql = "INSERT INTO tblTempCardHistory(OriCardNo,TempCardNo,RegisterDate,ReturnDate,ExpiryDate,StaffName,StaffNRIC,StaffDepartment,Remark)"
+                            insertSql = insertSql & "VALUES (@OriCardNo,@TempCardNo,@RegisterDate,getdate(),@ExpiryDate,@StaffName,@StaffNRIC,@StaffDepartment,@Remark)"
+                            insCmd = New SqlCommand(insertSql, DelSql)
                             insCmd.Parameters.AddWithValue("@OriCardNo", CStr(Session("OriCardNo")) & "")
                             insCmd.Parameters.AddWithValue("@TempCardNo", CStr(Session("TempCardNo")) & "")
                             insCmd.Parameters.AddWithValue("@RegisterDate", Format(dr("RegisterDate"), "yyyyMMdd hh:mm:ss tt"))
@@ -411,7 +411,7 @@ Partial Class DownloadStatus
 
                         End If
                         dr.Close()
-                        If aa <> "" Then
+                        If insertSql <> "" Then
                             insCmd.ExecuteNonQuery()
 
                             cmd = New SqlCommand("Delete From tblTempCard Where ID=@ID", DelSql)
@@ -430,7 +430,7 @@ Partial Class DownloadStatus
             ElseIf Session("DA") = "CDTAC" Then
                 Try
                     If Session("DA222") = "CDTAC" Then
-                        Dim aa As String = ""
+                        Dim insertSql As String = ""
                         Dim DelSql = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         Dim cmd As SqlCommand
                         Dim insCmd As SqlCommand = Nothing
@@ -439,9 +439,9 @@ Partial Class DownloadStatus
                         cmd.Parameters.AddWithValue("@ID", Session("TempCardID"))
                         Dim dr As SqlDataReader = cmd.ExecuteReader
                         If dr.Read Then
-                            aa = "INSERT INTO tblTempAccessLevelHistory(OriCardNo,TempAccessLevel,RegisterDate,ReturnDate,ExpiryDate,StaffName,StaffNRIC,StaffDepartment,Remark)"
-                            aa = aa & "VALUES (@OriCardNo,@TempAccessLevel,@RegisterDate,getdate(),@ExpiryDate,@StaffName,@StaffNRIC,@StaffDepartment,@Remark)"
-                            insCmd = New SqlCommand(aa, DelSql)
+                            insertSql = "INSERT INTO tblTempAccessLevelHistory(OriCardNo,TempAccessLevel,RegisterDate,ReturnDate,ExpiryDate,StaffName,StaffNRIC,StaffDepartment,Remark)"
+                            insertSql = insertSql & "VALUES (@OriCardNo,@TempAccessLevel,@RegisterDate,getdate(),@ExpiryDate,@StaffName,@StaffNRIC,@StaffDepartment,@Remark)"
+                            insCmd = New SqlCommand(insertSql, DelSql)
                             insCmd.Parameters.AddWithValue("@OriCardNo", CStr(Session("OriCardNo")) & "")
                             insCmd.Parameters.AddWithValue("@TempAccessLevel", CStr(Session("TempAccessLevel")) & "")
                             insCmd.Parameters.AddWithValue("@RegisterDate", Format(dr("RegisterDate"), "yyyyMMdd hh:mm:ss tt"))
@@ -452,7 +452,7 @@ Partial Class DownloadStatus
                             insCmd.Parameters.AddWithValue("@Remark", dr("Remark").ToString)
                         End If
                         dr.Close()
-                        If aa <> "" Then
+                        If insertSql <> "" Then
                             insCmd.ExecuteNonQuery()
 
                             cmd = New SqlCommand("Delete From tblTempAccessLevel Where ID=@ID", DelSql)
@@ -469,7 +469,7 @@ Partial Class DownloadStatus
             ElseIf Session("DA") = "VDC" Then
                 Try
                     If Session("DA222") = "VDC" Then
-                        Dim aa As String = ""
+                        Dim insertSql As String = ""
                         Dim DelSql = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         Dim cmd As SqlCommand
                         DelSql.Open()
@@ -477,11 +477,11 @@ Partial Class DownloadStatus
                         cmd.Parameters.AddWithValue("@CardNo", CStr(Session("StartCardNo")) & "")
                         Dim dr As SqlDataReader = cmd.ExecuteReader
                         If dr.Read Then
-                            aa = "INSERT INTO Table12 ([Table12_01], [Table12_02], [Table12_03], [Table12_04], [Table12_05], [Table12_06], [Table12_07], [Table12_08], [Table12_09], [Table12_10], [Table12_11], [Table12_12], [Table12_13], [Table12_14], [Table12_15], [Table12_16], [Table12_50]) VALUES ('" & Session("StartCardNo") & "','" & dr("AccessLevel").ToString & "'," & "N'" & dr("Name").ToString & "','" & dr("ExpiryDate").ToString & "'," & "'" & dr("VisitorDetails_06").ToString & "',N'" & dr("Company").ToString & "'," & "'" & dr("ContactNo").ToString & "','" & dr("IDNo").ToString & "'," & "N'" & dr("Title").ToString & "','" & dr("HostCardNo").ToString & "'," & "'" & dr("VisitorDetails_03").ToString & "','" & dr("VisitorDetails_02").ToString & "','" & dr("VisitorDetails_04").ToString & "'," & "'" & dr("VisitorDetails_05").ToString & "','" & dr("PinCardNo").ToString & "',N'" & dr("HostName").ToString & "','" & dr("VisitorDetails_06").ToString & "')"
+                            insertSql = "INSERT INTO Table12 ([Table12_01], [Table12_02], [Table12_03], [Table12_04], [Table12_05], [Table12_06], [Table12_07], [Table12_08], [Table12_09], [Table12_10], [Table12_11], [Table12_12], [Table12_13], [Table12_14], [Table12_15], [Table12_16], [Table12_50]) VALUES ('" & Session("StartCardNo") & "','" & dr("AccessLevel").ToString & "'," & "N'" & dr("Name").ToString & "','" & dr("ExpiryDate").ToString & "'," & "'" & dr("VisitorDetails_06").ToString & "',N'" & dr("Company").ToString & "'," & "'" & dr("ContactNo").ToString & "','" & dr("IDNo").ToString & "'," & "N'" & dr("Title").ToString & "','" & dr("HostCardNo").ToString & "'," & "'" & dr("VisitorDetails_03").ToString & "','" & dr("VisitorDetails_02").ToString & "','" & dr("VisitorDetails_04").ToString & "'," & "'" & dr("VisitorDetails_05").ToString & "','" & dr("PinCardNo").ToString & "',N'" & dr("HostName").ToString & "','" & dr("VisitorDetails_06").ToString & "')"
 
                         End If
                         dr.Close()
-                        If aa <> "" Then
+                        If insertSql <> "" Then
                             cmd = New SqlCommand("INSERT INTO VisitorDetailsTmp SELECT * FROM VisitorDetails where cardno = @CardNo", DelSql)
                             cmd.Parameters.AddWithValue("@CardNo", CStr(Session("StartCardNo")) & "")
                             cmd.ExecuteNonQuery()

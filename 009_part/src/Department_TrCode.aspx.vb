@@ -9,16 +9,16 @@ Partial Public Class Department_TrCode
 #Region "Page Handlers "
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim ConnStr As SqlClient.SqlConnection = New SqlConnection(
+        Dim conn As SqlClient.SqlConnection = New SqlConnection(
                       ConfigurationManager.AppSettings("ConnStr"))
 
         ' Fill opens and closes the connection itself when it is passed closed, so no explicit
         ' Open or Close is needed here.
-        Dim dt As New SqlClient.SqlDataAdapter(
-                   "select CODE,TRANSACTIONS from TrCode", ConnStr)
+        Dim da As New SqlClient.SqlDataAdapter(
+                   "select CODE,TRANSACTIONS from TrCode", conn)
 
         Dim ds As New DataSet()
-        dt.Fill(ds, "Card")
+        da.Fill(ds, "Card")
 
         ' The grid is bound on every request, postbacks included, so it has rows when the export
         ' click handler runs.

@@ -105,10 +105,10 @@ Partial Class CamServerEdit
     Protected Sub ShowData()
 
         Dim objcmd As SqlCommand
-        Dim objconnstr As SqlConnection
-        objconnstr = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        objconnstr.Open()
-        objcmd = New SqlCommand("Select * from Table11 WHere Table11_01=@aID", objconnstr)
+        Dim objconn As SqlConnection
+        objconn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        objconn.Open()
+        objcmd = New SqlCommand("Select * from Table11 WHere Table11_01=@aID", objconn)
         objcmd.Parameters.AddWithValue("@aID", Session("aID") & "")
         Dim objread As SqlDataReader
         objread = objcmd.ExecuteReader()
@@ -127,7 +127,7 @@ Partial Class CamServerEdit
         End If
 
         objread.Close()
-        objconnstr.Close()
+        objconn.Close()
 
     End Sub
 
@@ -161,7 +161,7 @@ Partial Class CamServerEdit
         Else
 
             Dim objcmd As SqlCommand
-            Dim objconnstr As SqlConnection
+            Dim objconn As SqlConnection
             Dim strSQL As String
 
             If Session("CamAction") = "Edit" Then
@@ -205,9 +205,9 @@ Partial Class CamServerEdit
 
             End If
 
-            objconnstr = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-            objconnstr.Open()
-            objcmd = New SqlCommand(strSQL, objconnstr)
+            objconn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+            objconn.Open()
+            objcmd = New SqlCommand(strSQL, objconn)
             If ConfigurationManager.AppSettings("CamServer") = "E" Then
                 objcmd.Parameters.AddWithValue("@Name", txtCamServerName2.Text & "")
             Else
@@ -220,7 +220,7 @@ Partial Class CamServerEdit
             objcmd.Parameters.AddWithValue("@Password", txtPassword.Text)
             objcmd.Parameters.AddWithValue("@aID", Session("aID") & "")
             objcmd.ExecuteNonQuery()
-            objconnstr.Close()
+            objconn.Close()
 
             Session("CamAction") = ""
             Session("aID") = ""

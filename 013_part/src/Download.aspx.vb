@@ -66,7 +66,7 @@ Partial Class Download
     End Sub
 
     Sub BindGrid()
-        Dim ConnStr As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Dim conn As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Dim Cmd As String
 
         ' The task code picks which controllers are listed. Codes not named here list every
@@ -84,7 +84,7 @@ Partial Class Download
                 Cmd = "select * from Controller"
         End Select
 
-        Dim Adapter As SqlDataAdapter = New SqlDataAdapter(Cmd, ConnStr)
+        Dim Adapter As SqlDataAdapter = New SqlDataAdapter(Cmd, conn)
         Dim DS As New DataSet
         Adapter.Fill(DS, "Controller")
         ' Holds the number of controllers listed for this task, not the number selected.
@@ -151,13 +151,13 @@ Partial Class Download
     ''' read is used.
     ''' </summary>
     Protected Function GetIP(ByVal TagName As String) As String
-        Dim ConnStr As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Dim conn As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Dim myCMD As SqlCommand
 
-        ConnStr.Open()
+        conn.Open()
 
         Dim IP As String = ""
-        myCMD = New SqlCommand("select Controller_01 from Controller Where TagName=@TagName", ConnStr)
+        myCMD = New SqlCommand("select Controller_01 from Controller Where TagName=@TagName", conn)
         myCMD.Parameters.AddWithValue("@TagName", If(TagName, ""))
         Dim myReader As SqlDataReader
         myReader = myCMD.ExecuteReader()
@@ -165,19 +165,19 @@ Partial Class Download
             IP = myReader("Controller_01").ToString
         End If
         myReader.Close()
-        ConnStr.Close()
+        conn.Close()
 
         GetIP = IP
     End Function
 
     Protected Function GetDOORID(ByVal TagName As String) As String
-        Dim ConnStr As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Dim conn As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Dim myCMD As SqlCommand
 
-        ConnStr.Open()
+        conn.Open()
 
         Dim DOORID As String = ""
-        myCMD = New SqlCommand("select Controller_02 from Controller Where TagName=@TagName", ConnStr)
+        myCMD = New SqlCommand("select Controller_02 from Controller Where TagName=@TagName", conn)
         myCMD.Parameters.AddWithValue("@TagName", If(TagName, ""))
         Dim myReader As SqlDataReader
         myReader = myCMD.ExecuteReader()
@@ -185,7 +185,7 @@ Partial Class Download
             DOORID = myReader("Controller_02").ToString
         End If
         myReader.Close()
-        ConnStr.Close()
+        conn.Close()
 
         GetDOORID = DOORID
     End Function

@@ -207,12 +207,12 @@ Partial Class DownloadCustomiData
     End Sub
     Sub BindGrid()
 
-        Dim strConn As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings.Item("ConnStr"))
+        Dim conn As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings.Item("ConnStr"))
         Dim strSQL As String
 
         strSQL = "Select CardNo,Name from CardDB Order By CardNo"
 
-        Dim dsCmd As SqlDataAdapter = New SqlDataAdapter(strSQL, strConn)
+        Dim dsCmd As SqlDataAdapter = New SqlDataAdapter(strSQL, conn)
 
         Dim mydata As DataSet = New DataSet
         dsCmd.Fill(mydata, "aData")
@@ -222,7 +222,7 @@ Partial Class DownloadCustomiData
         DataGrid.DataSource = mydata
         DataGrid.DataBind()
 
-        strConn.Close()
+        conn.Close()
 
     End Sub
     Protected Sub ASPxButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ASPxButton1.Click

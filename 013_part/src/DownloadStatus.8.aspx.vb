@@ -48,15 +48,15 @@ Partial Class DownloadStatus
 
                 Dim Sconnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 Dim dataSet As New DataSet
-                Dim sqlCmd As SqlDataAdapter
+                Dim Adapter As SqlDataAdapter
 
                 ' Only controllers with Status=1 whose UnitNo lies in From..To take part; From and
                 ' To must convert to Int.
                 SQLString = "Select * , Cast(UnitNo as Int)from Controller Where UnitNo >= @From AND UnitNo <= @To And Status=1"
-                sqlCmd = New SqlDataAdapter(SQLString, Sconnect)
-                sqlCmd.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
-                sqlCmd.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
-                sqlCmd.Fill(dataSet, "Controller")
+                Adapter = New SqlDataAdapter(SQLString, Sconnect)
+                Adapter.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
+                Adapter.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
+                Adapter.Fill(dataSet, "Controller")
 
                 ' No matching controller means no calls and an empty report.
                 If dataSet.Tables("Controller").Rows.Count <> 0 Then
@@ -94,11 +94,11 @@ Partial Class DownloadStatus
                             ' The join on access level keeps only cards whose level is assigned to
                             ' this controller's TagName.
                             SQLString = "SELECT CardNo,Status,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01,AccessControllerTmp FROM CardDB inner join accessnotmptbl on carddb.accesslevel = accessnotmptbl.accessnocarddbtmp Where CardNo >= @StartCardNo AND CardNo <= @EndCardNo AND AccessControllerTmp=@TagName"
-                            sqlCmd = New SqlDataAdapter(SQLString, Sconnect)
-                            sqlCmd.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
-                            sqlCmd.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
-                            sqlCmd.SelectCommand.Parameters.AddWithValue("@TagName", dataSet.Tables("Controller").Rows(i)("TagName").ToString)
-                            sqlCmd.Fill(dataSet, "Card")
+                            Adapter = New SqlDataAdapter(SQLString, Sconnect)
+                            Adapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
+                            Adapter.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
+                            Adapter.SelectCommand.Parameters.AddWithValue("@TagName", dataSet.Tables("Controller").Rows(i)("TagName").ToString)
+                            Adapter.Fill(dataSet, "Card")
                             Dim f As Long
                             Dim m_CardNo As Integer
                             Dim hex As String
@@ -238,15 +238,15 @@ Partial Class DownloadStatus
                 End If
 
                 Dim SConnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-                Dim SqlCommand As New SqlDataAdapter(SQLString, SConnect)
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
-                SqlCommand.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
-                SqlCommand.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
+                Dim CardAdapter As New SqlDataAdapter(SQLString, SConnect)
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
+                CardAdapter.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
+                CardAdapter.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
                 Dim DataSet As New DataSet
                 ' Cards are selected once by number range and access level range; every selected
                 ' card is then sent to every controller in the list below.
-                SqlCommand.Fill(DataSet, "Card")
+                CardAdapter.Fill(DataSet, "Card")
 
                 If cmd = "CIC" Or cmd = "CUC" Then
                     dr = DReport.NewRow
@@ -282,12 +282,12 @@ Partial Class DownloadStatus
                     SQLString = "Select TagName as AccessControllerTmp from Controller where Status=1"
                 End If
 
-                Dim SqlCmd1 As New SqlDataAdapter(SQLString, SConnect)
-                SqlCmd1.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
-                SqlCmd1.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
-                SqlCmd1.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
-                SqlCmd1.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
-                SqlCmd1.Fill(DataSet, "Controller")
+                Dim ControllerAdapter As New SqlDataAdapter(SQLString, SConnect)
+                ControllerAdapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
+                ControllerAdapter.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
+                ControllerAdapter.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
+                ControllerAdapter.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
+                ControllerAdapter.Fill(DataSet, "Controller")
                 Dim i As Integer
                 If DataSet.Tables("Controller").Rows.Count <> 0 Then
                     For i = 0 To DataSet.Tables("Controller").Rows.Count - 1
@@ -423,16 +423,16 @@ Partial Class DownloadStatus
                 ' Only parameter names go into the SQL text; the values are passed as parameters.
                 SQLString = "SELECT CardNo,Status,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01 FROM CardDB Where CardNo In (" & RecordInList & ")"
                 Dim SConnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-                Dim SqlCommand As New SqlDataAdapter(SQLString, SConnect)
+                Dim CardAdapter As New SqlDataAdapter(SQLString, SConnect)
                 For r As Integer = 0 To RecordIDs.Count - 1
-                    SqlCommand.SelectCommand.Parameters.AddWithValue(RecordIDNames(r), RecordIDs(r))
+                    CardAdapter.SelectCommand.Parameters.AddWithValue(RecordIDNames(r), RecordIDs(r))
                 Next
                 Dim DataSet As New DataSet
-                SqlCommand.Fill(DataSet, "Card")
+                CardAdapter.Fill(DataSet, "Card")
 
                 SQLString = "Select * from Controller where Status=1"
-                Dim sqlcmd1 As New SqlDataAdapter(SQLString, SConnect)
-                sqlcmd1.Fill(DataSet, "Controller")
+                Dim ControllerAdapter As New SqlDataAdapter(SQLString, SConnect)
+                ControllerAdapter.Fill(DataSet, "Controller")
                 Dim i As Integer
                 If DataSet.Tables("Controller").Rows.Count <> 0 Then
                     For i = 0 To DataSet.Tables("Controller").Rows.Count - 1
@@ -507,11 +507,11 @@ Partial Class DownloadStatus
                 ' No controller filter: every card in the range goes to every active controller.
                 SQLString = "SELECT CardNo,Status,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01 FROM CardDB Where CardNo >= @StartCardNo AND CardNo <= @EndCardNo"
                 Dim SConnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-                Dim SqlCommand As New SqlDataAdapter(SQLString, SConnect)
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
+                Dim CardAdapter As New SqlDataAdapter(SQLString, SConnect)
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
                 Dim DataSet As New DataSet
-                SqlCommand.Fill(DataSet, "Card")
+                CardAdapter.Fill(DataSet, "Card")
 
                 ' For CDC no total row is written; each clear logs its own outcome.
                 If cmd = "CIC" Or cmd = "CUC" Then
@@ -525,8 +525,8 @@ Partial Class DownloadStatus
                     DReport.Rows.Add(dr)
                 End If
                 SQLString = "Select * from Controller where Status=1"
-                Dim sqlcmd1 As New SqlDataAdapter(SQLString, SConnect)
-                sqlcmd1.Fill(DataSet, "Controller")
+                Dim ControllerAdapter As New SqlDataAdapter(SQLString, SConnect)
+                ControllerAdapter.Fill(DataSet, "Controller")
                 Dim i As Integer
                 If DataSet.Tables("Controller").Rows.Count <> 0 Then
                     For i = 0 To DataSet.Tables("Controller").Rows.Count - 1
@@ -649,17 +649,17 @@ Partial Class DownloadStatus
                 ' whether active or not.
                 SQLString = "SELECT CardNo,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01 FROM CardDB Where CardNo >= @StartCardNo AND CardNo <= @EndCardNo"
                 Dim SConnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-                Dim SqlCommand As New SqlDataAdapter(SQLString, SConnect)
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
+                Dim CardAdapter As New SqlDataAdapter(SQLString, SConnect)
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
                 Dim DataSet As New DataSet
-                SqlCommand.Fill(DataSet, "Card")
+                CardAdapter.Fill(DataSet, "Card")
 
                 ' Controllers are not filtered by Status here, so inactive ones are probed too and
                 ' get a String9 row if they do not answer.
                 SQLString = "Select * from Controller"
-                Dim sqlcmd1 As New SqlDataAdapter(SQLString, SConnect)
-                sqlcmd1.Fill(DataSet, "Controller")
+                Dim ControllerAdapter As New SqlDataAdapter(SQLString, SConnect)
+                ControllerAdapter.Fill(DataSet, "Controller")
                 Dim i As Integer
                 If DataSet.Tables("Controller").Rows.Count <> 0 Then
                     For i = 0 To DataSet.Tables("Controller").Rows.Count - 1

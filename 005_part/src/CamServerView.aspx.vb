@@ -131,13 +131,13 @@ Public Class CamServerView
     End Sub
 
     Sub BindGrid()
-        Dim oraconn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim cmd As New SqlDataAdapter("select * from Table11", oraconn)
+        Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Dim cmd As New SqlDataAdapter("select * from Table11", conn)
         Dim dst As New DataSet
         cmd.Fill(dst, "CamServer")
         DataGrid.DataSource = dst
         DataGrid.DataBind()
-        oraconn.Close()
+        conn.Close()
     End Sub
 
     Protected Sub BtnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnEdit.Click

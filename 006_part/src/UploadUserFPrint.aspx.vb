@@ -15,7 +15,7 @@ Partial Public Class UploadStatus
     ''' and DOORID columns.
     ''' </summary>
     Protected Sub UploadUserCard() 'For BW
-        Const cAccessLevel As Integer = 2003
+        Const ControllerPort As Integer = 2003
         Dim wfunc As Integer
         Dim ListCtrl As DataTable
         Dim dr1 As DataRow
@@ -70,7 +70,7 @@ Partial Public Class UploadStatus
 
             ' Used only as a reachability probe: any nonzero result marks the controller as not
             ' connected.
-            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, cAccessLevel, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
+            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
             If (Result1 <> 0) Then
                 dr_connected = False
             Else
@@ -128,7 +128,7 @@ Partial Public Class UploadStatus
                     End Try
 
                     ' Val yields 0 for a DOORID that does not begin with digits.
-                    Result1 = cNetFalco.FalcoQuickGetCardDb(ControllerIP, "2003", Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
+                    Result1 = cNetFalco.FalcoQuickGetCardDb(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
                     ' A failed read logs the card with the String49 status and does not count
                     ' toward the total.
                     If Result1 <> 0 Then
@@ -187,7 +187,7 @@ Partial Public Class UploadStatus
     ''' It also logs the card's date and rack access level, and the total line uses localized text.
     ''' </summary>
     Protected Sub UploadUserCardExt()
-        Const cAccessLevel As Integer = 2003
+        Const ControllerPort As Integer = 2003
         Dim wfunc As Integer
         Dim ListCtrl As DataTable
         Dim dr1 As DataRow
@@ -240,7 +240,7 @@ Partial Public Class UploadStatus
 
             ' Used only as a reachability probe: any nonzero result marks the controller as not
             ' connected.
-            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, cAccessLevel, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
+            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
             If (Result1 <> 0) Then
                 dr_connected = False
             Else
@@ -292,7 +292,7 @@ Partial Public Class UploadStatus
                     End Try
 
                     ' Takes one argument more than FalcoQuickGetCardDb, passed here as 0.
-                    Result1 = cNetFalco.FalcoGetCardDb64(ControllerIP, "2003", Val(ListCtrl.Rows(a).Item("DOORID")), 0, Card, msg, MessageDetail)
+                    Result1 = cNetFalco.FalcoGetCardDb64(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), 0, Card, msg, MessageDetail)
                     If Result1 <> 0 Then
                         dr1 = Result.NewRow
                         dr1.Item("Log") = Me.GetLocalResourceObject("String27").ToString & Format(Val(rs.Item("CardNo").ToString), "0000000000") & " from controller : " & ControllerName
@@ -345,7 +345,7 @@ Partial Public Class UploadStatus
     ''' every successful read is logged, with no AccessTimeZone filter, and no total line is added.
     ''' </summary>
     Protected Sub UploadVisitorCard()
-        Const cAccessLevel As Integer = 2003
+        Const ControllerPort As Integer = 2003
         Dim wfunc As Integer
         Dim ListCtrl As DataTable
         Dim dr As DataRow
@@ -373,7 +373,7 @@ Partial Public Class UploadStatus
 
             ' Any nonzero result marks the controller as not connected, and it gets a single
             ' failure row.
-            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, cAccessLevel, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
+            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
             If (Result1 <> 0) Then
                 dr_connected = False
             Else
@@ -424,7 +424,7 @@ Partial Public Class UploadStatus
 
                     ' A failed read logs the String33 text and the String49 status; a successful
                     ' one always adds a row.
-                    Result1 = cNetFalco.FalcoQuickGetVisitorCardDb(ControllerIP, "2003", Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
+                    Result1 = cNetFalco.FalcoQuickGetVisitorCardDb(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
                     If Result1 <> 0 Then
                         dr = Result.NewRow
                         dr.Item("Log") = Me.GetLocalResourceObject("String33").ToString & Format(Val(rs.Item("CardNo").ToString), "0000000000") & " from controller : " & ControllerName

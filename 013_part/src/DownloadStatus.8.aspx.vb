@@ -43,20 +43,20 @@ Partial Class DownloadStatus
                 uti.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Download\Card", "Download Utility", "Download Card No from " & Session("StartCardNo").ToString & " to " & Session("EndCardNo").ToString & " to Controller (" & Session("From") & " to " & Session("To") & ")")
                 uti = Nothing
                 Dim i As Integer
-                Const ACTION_CODE As Integer = 2003
+                Const ControllerPort As Integer = 2003
                 Dim ExecOK As Boolean
 
                 Dim Sconnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 Dim dataSet As New DataSet
-                Dim sqlCmd As SqlDataAdapter
+                Dim Adapter As SqlDataAdapter
 
                 ' Only controllers with Status=1 whose UnitNo lies in From..To take part; From and
                 ' To must convert to Int.
                 SQLString = "Select * , Cast(UnitNo as Int)from Controller Where UnitNo >= @From AND UnitNo <= @To And Status=1"
-                sqlCmd = New SqlDataAdapter(SQLString, Sconnect)
-                sqlCmd.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
-                sqlCmd.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
-                sqlCmd.Fill(dataSet, "Controller")
+                Adapter = New SqlDataAdapter(SQLString, Sconnect)
+                Adapter.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
+                Adapter.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
+                Adapter.Fill(dataSet, "Controller")
 
                 ' No matching controller means no calls and an empty report.
                 If dataSet.Tables("Controller").Rows.Count <> 0 Then
@@ -78,7 +78,7 @@ Partial Class DownloadStatus
                         ' used. Any nonzero return skips the controller's cards and adds one
                         ' String9 failure row. A non-numeric Controller_02 throws here, since CInt
                         ' is applied to the text directly rather than through Val.
-                        RRet = FalcoCmd.FalcoGetDateTime(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
+                        RRet = FalcoCmd.FalcoGetDateTime(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
                         If RRet <> 0 Then
                             ExecOK = False
                         Else
@@ -94,11 +94,11 @@ Partial Class DownloadStatus
                             ' The join on access level keeps only cards whose level is assigned to
                             ' this controller's TagName.
                             SQLString = "SELECT CardNo,Status,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01,AccessControllerTmp FROM CardDB inner join accessnotmptbl on carddb.accesslevel = accessnotmptbl.accessnocarddbtmp Where CardNo >= @StartCardNo AND CardNo <= @EndCardNo AND AccessControllerTmp=@TagName"
-                            sqlCmd = New SqlDataAdapter(SQLString, Sconnect)
-                            sqlCmd.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
-                            sqlCmd.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
-                            sqlCmd.SelectCommand.Parameters.AddWithValue("@TagName", dataSet.Tables("Controller").Rows(i)("TagName").ToString)
-                            sqlCmd.Fill(dataSet, "Card")
+                            Adapter = New SqlDataAdapter(SQLString, Sconnect)
+                            Adapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
+                            Adapter.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
+                            Adapter.SelectCommand.Parameters.AddWithValue("@TagName", dataSet.Tables("Controller").Rows(i)("TagName").ToString)
+                            Adapter.Fill(dataSet, "Card")
                             Dim f As Long
                             Dim m_CardNo As Integer
                             Dim hex As String
@@ -161,7 +161,7 @@ Partial Class DownloadStatus
                                             ' argument positions the Filter branch fills from
                                             ' GetIPByTag and GetDoorIDByTag. Only failures get a
                                             ' report row; successes are only counted.
-                                            RRet = FalcoCmd.FalcoQuickSetCardDb(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
+                                            RRet = FalcoCmd.FalcoQuickSetCardDb(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
                                             If RRet <> 0 Then
                                                 dr = DReport.NewRow
                                                 dr("Log") = Me.GetLocalResourceObject("String23").ToString & dataSet.Tables("Card").Rows(f)("CardNo").ToString & " to controller " & dataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -181,7 +181,7 @@ Partial Class DownloadStatus
                                                 progress = GetLocalResourceObject("String92").ToString & " : " & dataSet.Tables("Card").Rows(f)("CardNo").ToString
                                             Catch ex As Exception
                                             End Try
-                                            RRet = FalcoCmd.FalcoQuickClearCardDb(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
+                                            RRet = FalcoCmd.FalcoQuickClearCardDb(dataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(dataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
                                             ' Clears log both outcomes: String27 with String6 on
                                             ' failure, String28 with String8 on success.
                                             If RRet <> 0 Then
@@ -238,15 +238,15 @@ Partial Class DownloadStatus
                 End If
 
                 Dim SConnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-                Dim SqlCommand As New SqlDataAdapter(SQLString, SConnect)
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
-                SqlCommand.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
-                SqlCommand.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
+                Dim CardAdapter As New SqlDataAdapter(SQLString, SConnect)
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
+                CardAdapter.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
+                CardAdapter.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
                 Dim DataSet As New DataSet
                 ' Cards are selected once by number range and access level range; every selected
                 ' card is then sent to every controller in the list below.
-                SqlCommand.Fill(DataSet, "Card")
+                CardAdapter.Fill(DataSet, "Card")
 
                 If cmd = "CIC" Or cmd = "CUC" Then
                     dr = DReport.NewRow
@@ -282,12 +282,12 @@ Partial Class DownloadStatus
                     SQLString = "Select TagName as AccessControllerTmp from Controller where Status=1"
                 End If
 
-                Dim SqlCmd1 As New SqlDataAdapter(SQLString, SConnect)
-                SqlCmd1.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
-                SqlCmd1.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
-                SqlCmd1.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
-                SqlCmd1.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
-                SqlCmd1.Fill(DataSet, "Controller")
+                Dim ControllerAdapter As New SqlDataAdapter(SQLString, SConnect)
+                ControllerAdapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
+                ControllerAdapter.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
+                ControllerAdapter.SelectCommand.Parameters.Add("@From", SqlDbType.Int).Value = Session("From")
+                ControllerAdapter.SelectCommand.Parameters.Add("@To", SqlDbType.Int).Value = Session("To")
+                ControllerAdapter.Fill(DataSet, "Controller")
                 Dim i As Integer
                 If DataSet.Tables("Controller").Rows.Count <> 0 Then
                     For i = 0 To DataSet.Tables("Controller").Rows.Count - 1
@@ -297,7 +297,7 @@ Partial Class DownloadStatus
                         ReturnStr = ""
                         RRet = 0
                         Dim ExecOK As Boolean = False
-                        Const ACTION_CODE As Integer = 2003
+                        Const ControllerPort As Integer = 2003
                         ' The tag is resolved to a door id and an IP per controller; CInt(DoorID)
                         ' in the time read throws if the id is not numeric.
                         DoorID = GetDoorIDByTag(DataSet.Tables("Controller").Rows(i)("AccessControllerTmp").ToString)
@@ -310,7 +310,7 @@ Partial Class DownloadStatus
 
                         Dim DateTime As TorteRix.DateTimeStruct
 
-                        RRet = FalcoCmd.FalcoGetDateTime(DoorIP, ACTION_CODE, CInt(DoorID), DateTime, ReturnStr)
+                        RRet = FalcoCmd.FalcoGetDateTime(DoorIP, ControllerPort, CInt(DoorID), DateTime, ReturnStr)
                         If RRet <> 0 Then
                             ExecOK = False
                         Else
@@ -357,7 +357,7 @@ Partial Class DownloadStatus
 
                                         ' Only failures get a report row here; successes raise
                                         ' CountDownload.
-                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DoorIP, ACTION_CODE, CInt(Val(DoorID)), CardDBStruct, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DoorIP, ControllerPort, CInt(Val(DoorID)), CardDBStruct, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String23").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " to controller " & DataSet.Tables("Controller").Rows(i)("AccessControllerTmp").ToString
@@ -377,7 +377,7 @@ Partial Class DownloadStatus
                                         Catch ex As Exception
                                         End Try
 
-                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DoorIP, ACTION_CODE, CInt(Val(DoorID)), m_CardNo, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DoorIP, ControllerPort, CInt(Val(DoorID)), m_CardNo, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String27").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " at controller " & DataSet.Tables("Controller").Rows(i)("AccessControllerTmp").ToString
@@ -423,23 +423,23 @@ Partial Class DownloadStatus
                 ' Only parameter names go into the SQL text; the values are passed as parameters.
                 SQLString = "SELECT CardNo,Status,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01 FROM CardDB Where CardNo In (" & RecordInList & ")"
                 Dim SConnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-                Dim SqlCommand As New SqlDataAdapter(SQLString, SConnect)
+                Dim CardAdapter As New SqlDataAdapter(SQLString, SConnect)
                 For r As Integer = 0 To RecordIDs.Count - 1
-                    SqlCommand.SelectCommand.Parameters.AddWithValue(RecordIDNames(r), RecordIDs(r))
+                    CardAdapter.SelectCommand.Parameters.AddWithValue(RecordIDNames(r), RecordIDs(r))
                 Next
                 Dim DataSet As New DataSet
-                SqlCommand.Fill(DataSet, "Card")
+                CardAdapter.Fill(DataSet, "Card")
 
                 SQLString = "Select * from Controller where Status=1"
-                Dim sqlcmd1 As New SqlDataAdapter(SQLString, SConnect)
-                sqlcmd1.Fill(DataSet, "Controller")
+                Dim ControllerAdapter As New SqlDataAdapter(SQLString, SConnect)
+                ControllerAdapter.Fill(DataSet, "Controller")
                 Dim i As Integer
                 If DataSet.Tables("Controller").Rows.Count <> 0 Then
                     For i = 0 To DataSet.Tables("Controller").Rows.Count - 1
                         ReturnStr = ""
                         RRet = 0
                         Dim ExecOK As Boolean = False
-                        Const ACTION_CODE As Integer = 2003
+                        Const ControllerPort As Integer = 2003
                         Dim m As Long
                         Dim m_CardNo As Integer
                         Dim DateTime As TorteRix.DateTimeStruct
@@ -449,7 +449,7 @@ Partial Class DownloadStatus
                         Catch ex As Exception
                         End Try
 
-                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
+                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
                         If RRet <> 0 Then
                             ExecOK = False
                         Else
@@ -470,7 +470,7 @@ Partial Class DownloadStatus
                                             progress = GetLocalResourceObject("String92").ToString & " : " & DataSet.Tables("Card").Rows(m)("CardNo").ToString
                                         Catch ex As Exception
                                         End Try
-                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String27").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " at controller " & DataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -507,11 +507,11 @@ Partial Class DownloadStatus
                 ' No controller filter: every card in the range goes to every active controller.
                 SQLString = "SELECT CardNo,Status,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01 FROM CardDB Where CardNo >= @StartCardNo AND CardNo <= @EndCardNo"
                 Dim SConnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-                Dim SqlCommand As New SqlDataAdapter(SQLString, SConnect)
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
+                Dim CardAdapter As New SqlDataAdapter(SQLString, SConnect)
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
                 Dim DataSet As New DataSet
-                SqlCommand.Fill(DataSet, "Card")
+                CardAdapter.Fill(DataSet, "Card")
 
                 ' For CDC no total row is written; each clear logs its own outcome.
                 If cmd = "CIC" Or cmd = "CUC" Then
@@ -525,15 +525,15 @@ Partial Class DownloadStatus
                     DReport.Rows.Add(dr)
                 End If
                 SQLString = "Select * from Controller where Status=1"
-                Dim sqlcmd1 As New SqlDataAdapter(SQLString, SConnect)
-                sqlcmd1.Fill(DataSet, "Controller")
+                Dim ControllerAdapter As New SqlDataAdapter(SQLString, SConnect)
+                ControllerAdapter.Fill(DataSet, "Controller")
                 Dim i As Integer
                 If DataSet.Tables("Controller").Rows.Count <> 0 Then
                     For i = 0 To DataSet.Tables("Controller").Rows.Count - 1
                         ReturnStr = ""
                         RRet = 0
                         Dim ExecOK As Boolean = False
-                        Const ACTION_CODE As Integer = 2003
+                        Const ControllerPort As Integer = 2003
                         Dim m As Long
                         Dim m_CardNo As Integer
                         Dim DateTime As TorteRix.DateTimeStruct
@@ -543,7 +543,7 @@ Partial Class DownloadStatus
                         Catch ex As Exception
                         End Try
 
-                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
+                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
                         If RRet <> 0 Then
                             ExecOK = False
                         Else
@@ -584,7 +584,7 @@ Partial Class DownloadStatus
                                         Catch ex As Exception
                                         End Try
 
-                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String23").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " to controller " & DataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -601,7 +601,7 @@ Partial Class DownloadStatus
                                             progress = GetLocalResourceObject("String92").ToString & " : " & DataSet.Tables("Card").Rows(m)("CardNo").ToString
                                         Catch ex As Exception
                                         End Try
-                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String27").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " at controller " & DataSet.Tables("Controller").Rows(i)("TagName").ToString
@@ -649,24 +649,24 @@ Partial Class DownloadStatus
                 ' whether active or not.
                 SQLString = "SELECT CardNo,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01 FROM CardDB Where CardNo >= @StartCardNo AND CardNo <= @EndCardNo"
                 Dim SConnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-                Dim SqlCommand As New SqlDataAdapter(SQLString, SConnect)
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
-                SqlCommand.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
+                Dim CardAdapter As New SqlDataAdapter(SQLString, SConnect)
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
+                CardAdapter.SelectCommand.Parameters.AddWithValue("@EndCardNo", Convert.ToString(Session("EndCardNo")))
                 Dim DataSet As New DataSet
-                SqlCommand.Fill(DataSet, "Card")
+                CardAdapter.Fill(DataSet, "Card")
 
                 ' Controllers are not filtered by Status here, so inactive ones are probed too and
                 ' get a String9 row if they do not answer.
                 SQLString = "Select * from Controller"
-                Dim sqlcmd1 As New SqlDataAdapter(SQLString, SConnect)
-                sqlcmd1.Fill(DataSet, "Controller")
+                Dim ControllerAdapter As New SqlDataAdapter(SQLString, SConnect)
+                ControllerAdapter.Fill(DataSet, "Controller")
                 Dim i As Integer
                 If DataSet.Tables("Controller").Rows.Count <> 0 Then
                     For i = 0 To DataSet.Tables("Controller").Rows.Count - 1
                         ReturnStr = ""
                         RRet = 0
                         Dim ExecOK As Boolean = False
-                        Const ACTION_CODE As Integer = 2003
+                        Const ControllerPort As Integer = 2003
                         Dim m As Long
                         Dim DateTime As TorteRix.DateTimeStruct
 
@@ -676,7 +676,7 @@ Partial Class DownloadStatus
                         Catch ex As Exception
                         End Try
 
-                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
+                        RRet = FalcoCmd.FalcoGetDateTime(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString), DateTime, ReturnStr)
                         If RRet <> 0 Then
                             ExecOK = False
                         Else
@@ -717,8 +717,8 @@ Partial Class DownloadStatus
                                         ' The clear's result is overwritten by the set below, so
                                         ' only the write decides the report row and a failed clear
                                         ' leaves no row of its own.
-                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
-                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ACTION_CODE, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String23").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " to controller " & DataSet.Tables("Controller").Rows(i)("TagName").ToString

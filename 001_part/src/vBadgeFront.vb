@@ -30,23 +30,23 @@ Public Class vBadgeFront
         xrName.Font = New System.Drawing.Font("Garamond", 140, FontStyle.Bold)
         ' First match wins and "g" is tested before the digits, so "hkg" gives "G". With no match
         ' the designer text "G" stays.
-        If aID.ToString.ToLower.Contains("g") Then
+        If aID.ToLower.Contains("g") Then
             xrFloortext.Text = "G"
-        ElseIf aID.ToString.ToLower.Contains("1") Then
+        ElseIf aID.ToLower.Contains("1") Then
             xrFloortext.Text = "1 "
-        ElseIf aID.ToString.ToLower.Contains("2") Then
+        ElseIf aID.ToLower.Contains("2") Then
             xrFloortext.Text = "2 "
-        ElseIf aID.ToString.ToLower.Contains("3") Then
+        ElseIf aID.ToLower.Contains("3") Then
             xrFloortext.Text = "3 "
-        ElseIf aID.ToString.ToLower.Contains("4") Then
+        ElseIf aID.ToLower.Contains("4") Then
             ' Code digit 4 prints as "3A ", not "4".
             xrFloortext.Text = "3A "
-        ElseIf aID.ToString.ToLower.Contains("5") Then
+        ElseIf aID.ToLower.Contains("5") Then
             xrFloortext.Text = "5 "
         End If
         ' Whole-code match only. The colour follows the floor suffix: g Navy, 1 DarkGreen, 2
         ' DarkGray, 3 Brown, 4 DarkOrange, 5 Gold.
-        Select Case aID.ToString.ToLower
+        Select Case aID.ToLower
             Case "vg"
                 xrName.Text = "V"
                 xrFloor.BackColor = Color.Navy

@@ -8,7 +8,7 @@ Partial Public Class GuardTour_GTCardList
         Try
             BindGrid()
         Catch ex As Exception
-            Session("Error") = ex.Message.ToString
+            Session("Error") = ex.Message
             Response.Redirect("~/info.aspx")
         End Try
     End Sub

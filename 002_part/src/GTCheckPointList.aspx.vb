@@ -20,7 +20,7 @@ Public Class GuardTour_GTCheckPointList
         Try
             BindGrid()
         Catch ex As Exception
-            Session("Error") = ex.Message.ToString
+            Session("Error") = ex.Message
             Response.Redirect("~/info.aspx")
         End Try
     End Sub

@@ -55,7 +55,7 @@ Partial Public Class GuardTour_GTLogin
             End Try
 
         Catch ex As Exception
-            lblMsg.Text = ex.Message.ToString
+            lblMsg.Text = ex.Message
             txtPass.Focus()
         End Try
     End Sub

@@ -54,7 +54,7 @@ Partial Public Class GuardTour_GTRouteEdit
         Catch ex As Exception
             ' Any failure during load, including a database error, ends in a redirect to the info
             ' page instead of a partial form.
-            Session("Error") = ex.Message.ToString
+            Session("Error") = ex.Message
             Response.Redirect("~/info.aspx")
         End Try
 

@@ -42,7 +42,7 @@ Partial Class GuardTour_GTTSReport
             ReportViewer1.Report = report
 
         Catch ex As Exception
-            Session("Error") = ex.Message.ToString
+            Session("Error") = ex.Message
         End Try
     End Sub
 

@@ -90,7 +90,7 @@ Partial Public Class CamPlayBackG
             Page.RegisterClientScriptBlock("KAKAKANPlay", ScriptStmt)
 
         Catch ex As Exception
-            Response.Write(ex.Message.ToString())
+            Response.Write(ex.Message)
         End Try
     End Sub
 

@@ -106,7 +106,7 @@ Partial Class CamPlayBackN
             Page.RegisterClientScriptBlock("KAKAKANPlay", sScript)
 
         Catch ex As Exception
-            Response.Write(ex.Message.ToString)
+            Response.Write(ex.Message)
         End Try
 
     End Sub

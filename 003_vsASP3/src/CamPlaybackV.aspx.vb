@@ -54,7 +54,7 @@ Partial Public Class CamPlaybackV
                     hCAMID.Value = CAMID
                     Call RefreshImage2()
                 Catch ex As Exception
-                    Response.Write(ex.Message.ToString)
+                    Response.Write(ex.Message)
                 End Try
             Catch ex As Exception
             End Try
@@ -74,7 +74,7 @@ Partial Public Class CamPlaybackV
                 cboDateProcess.Value = D1.AddSeconds(1)
             End If
         Catch ex As Exception
-            lblTime.Text = ex.Message.ToString
+            lblTime.Text = ex.Message
         End Try
     End Sub
 

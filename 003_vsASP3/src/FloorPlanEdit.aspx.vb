@@ -685,7 +685,7 @@ Public Class FloorPlanEdit
     End Sub
     Private Function UpdateDoor(ByVal tagname As String, ByVal top As Integer, ByVal left As Integer) As Boolean
         ' "DOOR17" becomes "17", the row ID passed to the WHERE clause.
-        tagname = tagname.ToString.Replace("DOOR", "")
+        tagname = tagname.Replace("DOOR", "")
         Dim StrSQL As String = ""
         StrSQL = "Update FloorPlan Set "
         StrSQL &= "DoorX = @Top,"
@@ -707,7 +707,7 @@ Public Class FloorPlanEdit
     Private Function UpdateZone(ByVal tagname As String, ByVal top As Integer, ByVal left As Integer) As Boolean
         ' Same prefix rule as UpdateDoor, here with "ZONE"; the prefix must match the one given in
         ' ShowZone.
-        tagname = tagname.ToString.Replace("ZONE", "")
+        tagname = tagname.Replace("ZONE", "")
         Dim StrSQL As String = ""
         StrSQL = "Update ZonePlan Set "
         StrSQL &= "zoneX = @Top,"
@@ -727,7 +727,7 @@ Public Class FloorPlanEdit
         sql.Dispose()
     End Function
     Private Function UpdateOutput(ByVal tagname As String, ByVal top As Integer, ByVal left As Integer) As Boolean
-        tagname = tagname.ToString.Replace("OUTPUT", "")
+        tagname = tagname.Replace("OUTPUT", "")
         Dim StrSQL As String = ""
         StrSQL = "Update OutputPlan Set "
         StrSQL &= "zoneX = @Top,"
@@ -747,7 +747,7 @@ Public Class FloorPlanEdit
         sql.Dispose()
     End Function
     Private Function UpdateInput(ByVal tagname As String, ByVal top As Integer, ByVal left As Integer) As Boolean
-        tagname = tagname.ToString.Replace("INPUT", "")
+        tagname = tagname.Replace("INPUT", "")
         Dim StrSQL As String = ""
         StrSQL = "Update InputPlan Set "
         StrSQL &= "zoneX = @Top,"
@@ -767,7 +767,7 @@ Public Class FloorPlanEdit
         sql.Dispose()
     End Function
     Private Function UpdateCam(ByVal tagname As String, ByVal top As Integer, ByVal left As Integer) As Boolean
-        tagname = tagname.ToString.Replace("CAM", "")
+        tagname = tagname.Replace("CAM", "")
         Dim StrSQL As String = ""
         StrSQL = "Update CamPlan Set "
         StrSQL &= "zoneX = @Top,"

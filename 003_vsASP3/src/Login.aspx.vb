@@ -266,7 +266,7 @@ SkipIt:
                 cnADO.Close()
             End Try
         Catch ex1 As Exception
-            lblMsg.Text = ex1.Message.ToString
+            lblMsg.Text = ex1.Message
             txtPass.Focus()
 
         End Try

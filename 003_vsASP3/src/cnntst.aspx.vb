@@ -6,7 +6,7 @@ Partial Class TestConn
     Inherits System.Web.UI.Page
 
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim conn As New SqlConnection(txtConn.Text.ToString)
+        Dim conn As New SqlConnection(txtConn.Text)
         Try
             conn.Open()
             Dim cmd As SqlCommand = New SqlCommand("Select * from Systemuser", conn)
@@ -16,7 +16,7 @@ Partial Class TestConn
             End If
             dzReader.Close()
         Catch ex As Exception
-            Me.lblError.Text = Server.HtmlEncode(ex.Message.ToString)
+            Me.lblError.Text = Server.HtmlEncode(ex.Message)
         Finally
             conn.Close()
         End Try
@@ -33,7 +33,7 @@ Partial Class TestConn
             End If
             dzReader.Close()
         Catch ex As Exception
-            Me.lblError.Text = Server.HtmlEncode(ex.Message.ToString)
+            Me.lblError.Text = Server.HtmlEncode(ex.Message)
         Finally
             conn.Close()
         End Try

@@ -72,7 +72,7 @@ Public Class CardReport
                 Me.TopMargin.Visible = False
             Else
                 Me.TopMargin.Visible = True
-                CType(Me.lblHeaderCompanyName, XRLabel).Text = lCompName
+                Me.lblHeaderCompanyName.Text = lCompName
             End If
         Catch ex As Exception
         Finally

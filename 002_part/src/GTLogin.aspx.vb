@@ -36,7 +36,7 @@ Partial Public Class GuardTour_GTLogin
                     Session("GTUsername") = txtUserName.Text
                     Session("GTAccessLevel") = rdrConnect.Item("AccessLevel").ToString
                     Dim Utility As New Utility
-                    Utility.InsertGTTransaction(Format(Date.Now, "yyyy/MM/dd"), Format(Date.Now, "HH:mm:ss"), CStr(Session("GTUsername")), CStr(Session("GTUsername") & " - " & Session("GTAccessLevel")), "", "", "Log In", "", "")
+                    Utility.InsertGTTransaction(Format(Date.Now, "yyyy/MM/dd"), Format(Date.Now, "HH:mm:ss"), CStr(Session("GTUsername")), Session("GTUsername") & " - " & Session("GTAccessLevel"), "", "", "Log In", "", "")
                     Utility = Nothing
 
                     Response.Redirect("GTTransactionList.aspx")

@@ -181,8 +181,8 @@ Public Class FloorPlanEdit
             CtlPopupDoor.PopupAction = PopupAction.LeftMouseClick
             CtlPopupDoor.ShowShadow = False
             ' Doors are 47 by 65 pixels; the other markers are 25 by 30.
-            CtlPopupDoor.Width = CInt("47")
-            CtlPopupDoor.Height = CInt("65")
+            CtlPopupDoor.Width = 47
+            CtlPopupDoor.Height = 65
             CtlPopupDoor.ShowCloseButton = False
             CtlPopupDoor.ShowHeader = False
             CtlPopupDoor.PopupHorizontalAlign = PopupHorizontalAlign.RightSides
@@ -238,8 +238,8 @@ Public Class FloorPlanEdit
             CtlPopupZone.HeaderText = ""
             CtlPopupZone.PopupAction = PopupAction.LeftMouseClick
             CtlPopupZone.ShowShadow = False
-            CtlPopupZone.Width = CInt("25")
-            CtlPopupZone.Height = CInt("30")
+            CtlPopupZone.Width = 25
+            CtlPopupZone.Height = 30
             CtlPopupZone.ShowCloseButton = False
             CtlPopupZone.ShowHeader = False
             CtlPopupZone.PopupHorizontalAlign = PopupHorizontalAlign.RightSides
@@ -286,8 +286,8 @@ Public Class FloorPlanEdit
             CtlPopupCam.HeaderText = ""
             CtlPopupCam.PopupAction = PopupAction.LeftMouseClick
             CtlPopupCam.ShowShadow = False
-            CtlPopupCam.Width = CInt("25")
-            CtlPopupCam.Height = CInt("30")
+            CtlPopupCam.Width = 25
+            CtlPopupCam.Height = 30
             CtlPopupCam.ShowCloseButton = False
             CtlPopupCam.ShowHeader = False
             CtlPopupCam.PopupHorizontalAlign = PopupHorizontalAlign.RightSides
@@ -336,8 +336,8 @@ Public Class FloorPlanEdit
             CtlPopupOutput.HeaderText = ""
             CtlPopupOutput.PopupAction = PopupAction.LeftMouseClick
             CtlPopupOutput.ShowShadow = False
-            CtlPopupOutput.Width = CInt("25")
-            CtlPopupOutput.Height = CInt("30")
+            CtlPopupOutput.Width = 25
+            CtlPopupOutput.Height = 30
             CtlPopupOutput.ShowCloseButton = False
             CtlPopupOutput.ShowHeader = False
             CtlPopupOutput.PopupHorizontalAlign = PopupHorizontalAlign.RightSides
@@ -385,8 +385,8 @@ Public Class FloorPlanEdit
             CtlPopupInput.HeaderText = ""
             CtlPopupInput.PopupAction = PopupAction.LeftMouseClick
             CtlPopupInput.ShowShadow = False
-            CtlPopupInput.Width = CInt("25")
-            CtlPopupInput.Height = CInt("30")
+            CtlPopupInput.Width = 25
+            CtlPopupInput.Height = 30
             CtlPopupInput.ShowCloseButton = False
             CtlPopupInput.ShowHeader = False
             CtlPopupInput.PopupHorizontalAlign = PopupHorizontalAlign.RightSides

@@ -314,7 +314,7 @@ SkipIt:
                 cnADOcc.Open()
 
                 Dim cmdADO As New SqlCommand(strSQL, cnADOcc)
-                cmdADO.Parameters.AddWithValue("@UserID", CStr(Cache("Username") & ""))
+                cmdADO.Parameters.AddWithValue("@UserID", Cache("Username") & "")
                 cmdADO.ExecuteNonQuery()
                 cnADOcc.Close()
             End If

@@ -37,8 +37,7 @@ Public Class Utility
 #Region " Utility "
 
     Function GetProductTitle() As String
-        Dim xValue As String = PTITLE
-        Return xValue
+        Return PTITLE
     End Function
 
     Function CheckVisitor() As Boolean

@@ -96,8 +96,7 @@ Partial Class a1
     Private WithEvents xrFloorText As DevExpress.XtraReports.UI.XRLabel
 
     Private Function GetResourceManager() As System.Resources.ResourceManager
-        Dim resources As System.Resources.ResourceManager = Global.Resources.a1.ResourceManager
-        Return resources
+        Return Global.Resources.a1.ResourceManager
     End Function
 
 End Class

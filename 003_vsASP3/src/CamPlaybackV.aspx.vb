@@ -79,7 +79,6 @@ Partial Public Class CamPlaybackV
     End Sub
 
     Function GetGuid() As String
-        Dim myGUID As String = System.Guid.NewGuid().ToString()
-        Return myGUID
+        Return System.Guid.NewGuid().ToString()
     End Function
 End Class

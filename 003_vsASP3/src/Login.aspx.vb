@@ -470,8 +470,7 @@ SkipIt:
         Response.Redirect("login.aspx")
     End Sub
     Function RepStr(ByVal abc As String) As String
-        Dim result As String = abc.Replace("'", "''")
-        Return result
+        Return abc.Replace("'", "''")
     End Function
 
     Protected Sub cboLanguage_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLanguage.SelectedIndexChanged

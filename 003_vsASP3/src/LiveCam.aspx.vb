@@ -44,41 +44,41 @@ Partial Public Class LiveCamD
                 Dim aid = System.Text.Encoding.UTF8.GetBytes(Cache("SID").ToString)
                 Dim pass = System.Text.Encoding.UTF8.GetBytes(Cache("SPASS").ToString)
 
-                Dim votdigi = ""
+                Dim playerObject = ""
                 Dim strPlayerConnection As String = "NA:" & Cache("DFServerName").ToString & ",AD:" & Cache("DFServerIP").ToString & ",PO:" & Cache("DFServerPort").ToString & ",US:" & Convert.ToBase64String(aid) & ",PW:" & Convert.ToBase64String(pass) & ",CM:1"
 
                 Dim TestString1 As String = "NA:" & Cache("SCAMNAME") & ",SV:" & Cache("DFServerName") & ""
 
-                votdigi += "<object classid='clsid:EAFD7012-D574-4C21-BB0B-EF6A7A96E70C' codebase='XDigiLive.OCX#6,3,0,0' width=780 height=600 align=center hspace=0 vspace=0>"
-                votdigi += "<param name='ConnectionString' value='" & AttributeValue(strPlayerConnection) & "' />"
-                votdigi += "<param name='Language' value='2' />"
-                votdigi += "<param name='HideControls' value='0' />"
-                votdigi += "<param name='AutoLoadScreenStyleID' value='1399' />"
-                votdigi += "<param name='AutoLoadObjectType' value='0' />"
-                votdigi += "<param name='AutoLoadObjectID' value='" & AttributeValue(TestString1) & "' />"
-                votdigi += "</object>"
+                playerObject += "<object classid='clsid:EAFD7012-D574-4C21-BB0B-EF6A7A96E70C' codebase='XDigiLive.OCX#6,3,0,0' width=780 height=600 align=center hspace=0 vspace=0>"
+                playerObject += "<param name='ConnectionString' value='" & AttributeValue(strPlayerConnection) & "' />"
+                playerObject += "<param name='Language' value='2' />"
+                playerObject += "<param name='HideControls' value='0' />"
+                playerObject += "<param name='AutoLoadScreenStyleID' value='1399' />"
+                playerObject += "<param name='AutoLoadObjectType' value='0' />"
+                playerObject += "<param name='AutoLoadObjectID' value='" & AttributeValue(TestString1) & "' />"
+                playerObject += "</object>"
 
-                Response.Write(votdigi)
+                Response.Write(playerObject)
 
 
             Else
                 Dim aid = System.Text.Encoding.UTF8.GetBytes(Cache("SID").ToString)
                 Dim pass = System.Text.Encoding.UTF8.GetBytes(Cache("SPASS").ToString)
 
-                Dim votdigi = ""
+                Dim playerObject = ""
                 Dim strPlayerConnection As String = "NA:" & Cache("DFServerName").ToString & ",AD:" & Cache("DFServerIP").ToString & ",PO:" & Cache("DFServerPort").ToString & ",US:" & Convert.ToBase64String(aid) & ",PW:" & Convert.ToBase64String(pass) & ",CM:1"
 
                 Dim TestString1 As String = "NA:" & Cache("SCAMNAME") & ",SV:" & Cache("DFServerName") & ""
 
-                votdigi += "<object classid='clsid:EAFD7012-D574-4C21-BB0B-EF6A7A96E70C' codebase='XDigiLive.OCX#6,3,0,0' width=780 height=600 align=center hspace=0 vspace=0>"
-                votdigi += "<param name='ConnectionString' value='" & AttributeValue(strPlayerConnection) & "' />"
-                votdigi += "<param name='Language' value='2' />"
-                votdigi += "<param name='HideControls' value='0' />"
-                votdigi += "<param name='AutoLoadScreenStyleID' value='1399' />"
-                votdigi += "<param name='AutoLoadObjectType' value='0' />"
-                votdigi += "<param name='AutoLoadObjectID' value='" & AttributeValue(TestString1) & "' />"
-                votdigi += "</object>"
-                Response.Write(votdigi)
+                playerObject += "<object classid='clsid:EAFD7012-D574-4C21-BB0B-EF6A7A96E70C' codebase='XDigiLive.OCX#6,3,0,0' width=780 height=600 align=center hspace=0 vspace=0>"
+                playerObject += "<param name='ConnectionString' value='" & AttributeValue(strPlayerConnection) & "' />"
+                playerObject += "<param name='Language' value='2' />"
+                playerObject += "<param name='HideControls' value='0' />"
+                playerObject += "<param name='AutoLoadScreenStyleID' value='1399' />"
+                playerObject += "<param name='AutoLoadObjectType' value='0' />"
+                playerObject += "<param name='AutoLoadObjectID' value='" & AttributeValue(TestString1) & "' />"
+                playerObject += "</object>"
+                Response.Write(playerObject)
 
             End If
         End If

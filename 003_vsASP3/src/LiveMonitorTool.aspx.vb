@@ -37,13 +37,13 @@ Partial Public Class LiveMonitorTool
                 Response.Write("<script>var mywindow; mywindow=window.open('FloorPlanOnline.aspx','properties2');mywindow.focus();</script>")
             End If
 
-            Dim SQLCommand As String
+            Dim sql As String
             ' Only these event codes also open the cardholder window. Other pop-up codes get only
             ' the alert and floor-plan windows.
             Select Case Session("POPTrCode").ToString
                 Case "C!", "CI", "CO", "C1", "C2", "C3", "CJ", "Cm", "Cn", "24"
-                    SQLCommand = "SELECT TOP 1 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive  ORDER BY ID DESC"
-                    Session("TGSQL2") = SQLCommand
+                    sql = "SELECT TOP 1 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive  ORDER BY ID DESC"
+                    Session("TGSQL2") = sql
                     Response.Write("<script>var mywindow; mywindow=window.open('Group/CardUserInfo.aspx?J78789=0978','properties','width=300px,height=360px,toolbar=no,menubar=no,location=no,scrollbars =no');mywindow.focus();</script>")
 
             End Select
@@ -249,7 +249,7 @@ Partial Public Class LiveMonitorTool
     ''' row or an error all give False.
     ''' </summary>
     Public Function CheckPopup(ByVal TrCode As String) As Boolean
-        Dim TrCode_08 As Boolean = False
+        Dim isPopup As Boolean = False
         Dim Conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Dim sql As String = ""
         Try
@@ -263,18 +263,18 @@ Partial Public Class LiveMonitorTool
             If RdrTrCode.Read Then
 
                 If RdrTrCode(0).ToString = "" Then
-                    TrCode_08 = False
+                    isPopup = False
 
                 ElseIf RdrTrCode(0).ToString = "True" Then
-                    TrCode_08 = True
+                    isPopup = True
                 Else
-                    TrCode_08 = False
+                    isPopup = False
                 End If
 
             End If
             RdrTrCode.Close()
 
-            Return TrCode_08
+            Return isPopup
 
         Catch ex As Exception
             Return False

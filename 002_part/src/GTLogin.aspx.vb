@@ -36,7 +36,7 @@ Partial Public Class GuardTour_GTLogin
                     Session("GTUsername") = txtUserName.Text
                     Session("GTAccessLevel") = rdrConnect.Item("AccessLevel").ToString
                     Dim Utility As New Utility
-                    Utility.InsertGTTransaction(Format(Date.Now, "yyyy/MM/dd"), Format(Date.Now, "HH:mm:ss"), CStr(Session("GTUsername")), CStr(Session("GTUsername") & " - " & Session("GTAccessLevel")), "", "", "Log In", "", "")
+                    Utility.InsertGTTransaction(Format(Date.Now, "yyyy/MM/dd"), Format(Date.Now, "HH:mm:ss"), CStr(Session("GTUsername")), Session("GTUsername") & " - " & Session("GTAccessLevel"), "", "", "Log In", "", "")
                     Utility = Nothing
 
                     Response.Redirect("GTTransactionList.aspx")
@@ -55,7 +55,7 @@ Partial Public Class GuardTour_GTLogin
             End Try
 
         Catch ex As Exception
-            lblMsg.Text = ex.Message.ToString
+            lblMsg.Text = ex.Message
             txtPass.Focus()
         End Try
     End Sub

@@ -181,8 +181,8 @@ Public Class FloorPlanEdit
             CtlPopupDoor.PopupAction = PopupAction.LeftMouseClick
             CtlPopupDoor.ShowShadow = False
             ' Doors are 47 by 65 pixels; the other markers are 25 by 30.
-            CtlPopupDoor.Width = CInt("47")
-            CtlPopupDoor.Height = CInt("65")
+            CtlPopupDoor.Width = 47
+            CtlPopupDoor.Height = 65
             CtlPopupDoor.ShowCloseButton = False
             CtlPopupDoor.ShowHeader = False
             CtlPopupDoor.PopupHorizontalAlign = PopupHorizontalAlign.RightSides
@@ -238,8 +238,8 @@ Public Class FloorPlanEdit
             CtlPopupZone.HeaderText = ""
             CtlPopupZone.PopupAction = PopupAction.LeftMouseClick
             CtlPopupZone.ShowShadow = False
-            CtlPopupZone.Width = CInt("25")
-            CtlPopupZone.Height = CInt("30")
+            CtlPopupZone.Width = 25
+            CtlPopupZone.Height = 30
             CtlPopupZone.ShowCloseButton = False
             CtlPopupZone.ShowHeader = False
             CtlPopupZone.PopupHorizontalAlign = PopupHorizontalAlign.RightSides
@@ -286,8 +286,8 @@ Public Class FloorPlanEdit
             CtlPopupCam.HeaderText = ""
             CtlPopupCam.PopupAction = PopupAction.LeftMouseClick
             CtlPopupCam.ShowShadow = False
-            CtlPopupCam.Width = CInt("25")
-            CtlPopupCam.Height = CInt("30")
+            CtlPopupCam.Width = 25
+            CtlPopupCam.Height = 30
             CtlPopupCam.ShowCloseButton = False
             CtlPopupCam.ShowHeader = False
             CtlPopupCam.PopupHorizontalAlign = PopupHorizontalAlign.RightSides
@@ -336,8 +336,8 @@ Public Class FloorPlanEdit
             CtlPopupOutput.HeaderText = ""
             CtlPopupOutput.PopupAction = PopupAction.LeftMouseClick
             CtlPopupOutput.ShowShadow = False
-            CtlPopupOutput.Width = CInt("25")
-            CtlPopupOutput.Height = CInt("30")
+            CtlPopupOutput.Width = 25
+            CtlPopupOutput.Height = 30
             CtlPopupOutput.ShowCloseButton = False
             CtlPopupOutput.ShowHeader = False
             CtlPopupOutput.PopupHorizontalAlign = PopupHorizontalAlign.RightSides
@@ -385,8 +385,8 @@ Public Class FloorPlanEdit
             CtlPopupInput.HeaderText = ""
             CtlPopupInput.PopupAction = PopupAction.LeftMouseClick
             CtlPopupInput.ShowShadow = False
-            CtlPopupInput.Width = CInt("25")
-            CtlPopupInput.Height = CInt("30")
+            CtlPopupInput.Width = 25
+            CtlPopupInput.Height = 30
             CtlPopupInput.ShowCloseButton = False
             CtlPopupInput.ShowHeader = False
             CtlPopupInput.PopupHorizontalAlign = PopupHorizontalAlign.RightSides
@@ -685,7 +685,7 @@ Public Class FloorPlanEdit
     End Sub
     Private Function UpdateDoor(ByVal tagname As String, ByVal top As Integer, ByVal left As Integer) As Boolean
         ' "DOOR17" becomes "17", the row ID passed to the WHERE clause.
-        tagname = tagname.ToString.Replace("DOOR", "")
+        tagname = tagname.Replace("DOOR", "")
         Dim StrSQL As String = ""
         StrSQL = "Update FloorPlan Set "
         StrSQL &= "DoorX = @Top,"
@@ -707,7 +707,7 @@ Public Class FloorPlanEdit
     Private Function UpdateZone(ByVal tagname As String, ByVal top As Integer, ByVal left As Integer) As Boolean
         ' Same prefix rule as UpdateDoor, here with "ZONE"; the prefix must match the one given in
         ' ShowZone.
-        tagname = tagname.ToString.Replace("ZONE", "")
+        tagname = tagname.Replace("ZONE", "")
         Dim StrSQL As String = ""
         StrSQL = "Update ZonePlan Set "
         StrSQL &= "zoneX = @Top,"
@@ -727,7 +727,7 @@ Public Class FloorPlanEdit
         sql.Dispose()
     End Function
     Private Function UpdateOutput(ByVal tagname As String, ByVal top As Integer, ByVal left As Integer) As Boolean
-        tagname = tagname.ToString.Replace("OUTPUT", "")
+        tagname = tagname.Replace("OUTPUT", "")
         Dim StrSQL As String = ""
         StrSQL = "Update OutputPlan Set "
         StrSQL &= "zoneX = @Top,"
@@ -747,7 +747,7 @@ Public Class FloorPlanEdit
         sql.Dispose()
     End Function
     Private Function UpdateInput(ByVal tagname As String, ByVal top As Integer, ByVal left As Integer) As Boolean
-        tagname = tagname.ToString.Replace("INPUT", "")
+        tagname = tagname.Replace("INPUT", "")
         Dim StrSQL As String = ""
         StrSQL = "Update InputPlan Set "
         StrSQL &= "zoneX = @Top,"
@@ -767,7 +767,7 @@ Public Class FloorPlanEdit
         sql.Dispose()
     End Function
     Private Function UpdateCam(ByVal tagname As String, ByVal top As Integer, ByVal left As Integer) As Boolean
-        tagname = tagname.ToString.Replace("CAM", "")
+        tagname = tagname.Replace("CAM", "")
         Dim StrSQL As String = ""
         StrSQL = "Update CamPlan Set "
         StrSQL &= "zoneX = @Top,"

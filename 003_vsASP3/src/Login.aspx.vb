@@ -266,7 +266,7 @@ SkipIt:
                 cnADO.Close()
             End Try
         Catch ex1 As Exception
-            lblMsg.Text = ex1.Message.ToString
+            lblMsg.Text = ex1.Message
             txtPass.Focus()
 
         End Try
@@ -314,7 +314,7 @@ SkipIt:
                 cnADOcc.Open()
 
                 Dim cmdADO As New SqlCommand(strSQL, cnADOcc)
-                cmdADO.Parameters.AddWithValue("@UserID", CStr(Cache("Username") & ""))
+                cmdADO.Parameters.AddWithValue("@UserID", Cache("Username") & "")
                 cmdADO.ExecuteNonQuery()
                 cnADOcc.Close()
             End If
@@ -469,9 +469,8 @@ SkipIt:
         Session("DL") = "pt-BR"
         Response.Redirect("login.aspx")
     End Sub
-    Function RepStr(ByVal abc As String) As String
-        Dim result As String = abc.Replace("'", "''")
-        Return result
+    Function RepStr(ByVal value As String) As String
+        Return value.Replace("'", "''")
     End Function
 
     Protected Sub cboLanguage_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLanguage.SelectedIndexChanged

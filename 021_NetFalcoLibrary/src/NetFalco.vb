@@ -683,7 +683,7 @@ Public Class NetFalco
     End Sub
 
     Public Function JSetDoorParameterExt(ByVal IP As String, ByVal DoorID As Integer, ByVal param As nDoorParameterExt, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         ReceivedStatus = 0
         Dim arrayData(128) As Byte
         Try
@@ -938,12 +938,12 @@ Public Class NetFalco
             Next
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -951,7 +951,7 @@ Public Class NetFalco
     End Function
 
     Public Function JGetDoorParameterExt(ByVal IP As String, ByVal DoorID As Integer, ByRef param As nDoorParameterExt, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(8) As Byte
 
         Try
@@ -981,12 +981,12 @@ Public Class NetFalco
 
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -994,7 +994,7 @@ Public Class NetFalco
     End Function
 
     Public Function JClearDoorParameterExt(ByVal IP As String, ByVal DoorID As Integer, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(8) As Byte
 
         Try
@@ -1023,12 +1023,12 @@ Public Class NetFalco
 
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1036,7 +1036,7 @@ Public Class NetFalco
     End Function
 
     Public Function JSetLiftZoneParameter(ByVal IP As String, ByVal DoorID As Integer, ByVal param As nLiftTimeZoneParameter, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         ReceivedStatus = 0
         Dim arrayData(73) As Byte
         Try
@@ -1130,12 +1130,12 @@ Public Class NetFalco
             Next
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1143,7 +1143,7 @@ Public Class NetFalco
     End Function
 
     Public Function JGetLiftZoneParameter(ByVal IP As String, ByVal DoorID As Integer, ByRef param As nLiftTimeZoneParameter, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(8) As Byte
 
         Try
@@ -1173,12 +1173,12 @@ Public Class NetFalco
 
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1186,7 +1186,7 @@ Public Class NetFalco
     End Function
 
     Public Function JClearLiftZoneParameter(ByVal IP As String, ByVal DoorID As Integer, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(8) As Byte
 
         Try
@@ -1215,12 +1215,12 @@ Public Class NetFalco
 
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1228,7 +1228,7 @@ Public Class NetFalco
     End Function
 
     Public Function JSetRackParameter(ByVal IP As String, ByVal DoorID As Integer, ByVal param As nRackAccessParameter, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         ReceivedStatus = 0
         Dim arrayData(50) As Byte
         Try
@@ -1309,12 +1309,12 @@ Public Class NetFalco
             Next
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1322,7 +1322,7 @@ Public Class NetFalco
     End Function
 
     Public Function JGetRackParameter(ByVal IP As String, ByVal DoorID As Integer, ByVal RackID As Integer, ByRef param As nRackAccessParameter, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(10) As Byte
 
         Try
@@ -1357,12 +1357,12 @@ Public Class NetFalco
 
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1370,7 +1370,7 @@ Public Class NetFalco
     End Function
 
     Public Function JClearRackParameter(ByVal IP As String, ByVal DoorID As Integer, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(8) As Byte
 
         Try
@@ -1399,12 +1399,12 @@ Public Class NetFalco
 
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1412,7 +1412,7 @@ Public Class NetFalco
     End Function
 
     Public Function JPulseDoorRack(ByVal IP As String, ByVal DoorID As Integer, ByVal nRackNo As Short, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(30) As Byte
         ReceivedStatus = 0
         Try
@@ -1445,12 +1445,12 @@ Public Class NetFalco
             Next
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1458,7 +1458,7 @@ Public Class NetFalco
     End Function
 
     Public Function JSetAlarmParameter(ByVal IP As String, ByVal DoorID As Integer, ByVal param As nAlarmParameter, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         ReceivedStatus = 0
         Dim arrayData(59) As Byte
         Try
@@ -1564,12 +1564,12 @@ Public Class NetFalco
             Next
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1577,7 +1577,7 @@ Public Class NetFalco
     End Function
 
     Public Function JGetAlarmParameter(ByVal IP As String, ByVal DoorID As Integer, ByRef param As nAlarmParameter, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(8) As Byte
 
         Try
@@ -1607,12 +1607,12 @@ Public Class NetFalco
 
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1620,7 +1620,7 @@ Public Class NetFalco
     End Function
 
     Public Function JPulseDoor(ByVal IP As String, ByVal DoorID As Integer, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(8) As Byte
 
         Try
@@ -1649,12 +1649,12 @@ Public Class NetFalco
 
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1662,7 +1662,7 @@ Public Class NetFalco
     End Function
 
     Public Function JGetDateTime(ByVal IP As String, ByVal DoorID As Integer, ByRef param As nDateTime, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(8) As Byte
 
         Try
@@ -1692,12 +1692,12 @@ Public Class NetFalco
 
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False
@@ -1705,7 +1705,7 @@ Public Class NetFalco
     End Function
 
     Public Function JSendDateTime(ByVal IP As String, ByVal DoorID As Integer, ByRef err As String) As Boolean
-        Dim bolIsTimeOut As Boolean = False
+        Dim bolReplyReceived As Boolean = False
         Dim arrayData(15) As Byte
         Try
             arrayData(0) = &H0
@@ -1736,12 +1736,12 @@ Public Class NetFalco
             Thread.Sleep(500)
             If (ReceivedStatus = 1) Then
                 ReceivedStatus = 0
-                bolIsTimeOut = True
+                bolReplyReceived = True
             Else
-                bolIsTimeOut = False
+                bolReplyReceived = False
                 err = "Time Out"
             End If
-            Return bolIsTimeOut
+            Return bolReplyReceived
         Catch ex As Exception
             err = ex.Message.ToString
             Return False

@@ -26,9 +26,9 @@ Partial Public Class LCD
         Try
 
        
-        Dim x As New Utility
+        Dim CheckAccess As New Utility
         ' A missing Session("Role") throws, and the Catch sends the user to the same access page.
-        If x.CheckAccess(Session("Role").ToString, "LCD", "Update") = False Then
+        If CheckAccess.CheckAccess(Session("Role").ToString, "LCD", "Update") = False Then
             Response.Redirect("~/SystemAccessInfo.aspx")
         End If
 
@@ -68,50 +68,50 @@ Partial Public Class LCD
         Dim cmd As SqlCommand
         conn = (New SqlConnection(ConfigurationManager.AppSettings("ConnStr")))
         conn.Open()
-        Dim ss As String
+        Dim sql As String
         Dim dr As SqlDataReader
-        Dim insert As Boolean = False
+        Dim rowExists As Boolean = False
         Dim cmdd As SqlCommand
         Dim conns As SqlConnection
         cmdd = New SqlCommand("Select * from tblLCDMessage", conn)
         dr = cmdd.ExecuteReader()
-        ' A row already present sets insert to True, which leads to the UPDATE branch; an empty
+        ' A row already present sets rowExists to True, which leads to the UPDATE branch; an empty
         ' table leads to the INSERT.
         If dr.Read Then
-            insert = True
+            rowExists = True
         End If
         dr.Close()
         conn.Close()
 
-        If insert = True Then
-            ss = "UPDATE tblLCDMessage set "
-            ss = ss & "Message1 = @Message1,"
-            ss = ss & "Message2 = @Message2,"
-            ss = ss & "Message3 = @Message3"
-            Dim A As New Utility
+        If rowExists = True Then
+            sql = "UPDATE tblLCDMessage set "
+            sql = sql & "Message1 = @Message1,"
+            sql = sql & "Message2 = @Message2,"
+            sql = sql & "Message3 = @Message3"
+            Dim audit As New Utility
             ' The audit entry is written before the statement runs, with the same text on both
             ' branches.
-            A.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "LCD", "LCD Message Display", "Update LCD Message")
-            A = Nothing
+            audit.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "LCD", "LCD Message Display", "Update LCD Message")
+            audit = Nothing
         Else
-            ss = "INSERT INTO tblLCDMessage(Message1,Message2,Message3,ExpiredDate)"
-            ss = ss & "VALUES (@Message1,"
-            ss = ss & "@Message2,"
-            ss = ss & "@Message3,"
+            sql = "INSERT INTO tblLCDMessage(Message1,Message2,Message3,ExpiredDate)"
+            sql = sql & "VALUES (@Message1,"
+            sql = sql & "@Message2,"
+            sql = sql & "@Message3,"
             ' Now is turned into text using the culture set in InitializeCulture, so this
             ' literal's date format follows Session("DL").
-            ss = ss & "'" & Now & "')"
+            sql = sql & "'" & Now & "')"
 
-            Dim A As New Utility
-            A.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "LCD", "LCD Message Display", "Update LCD Message")
-            A = Nothing
+            Dim audit As New Utility
+            audit.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "LCD", "LCD Message Display", "Update LCD Message")
+            audit = Nothing
         End If
 
         conns = (New SqlConnection(ConfigurationManager.AppSettings("ConnStr")))
         conns.Open()
 
 
-        cmdd = New SqlCommand(ss, conns)
+        cmdd = New SqlCommand(sql, conns)
         cmdd.Parameters.AddWithValue("@Message1", txtLCD1.Text)
         cmdd.Parameters.AddWithValue("@Message2", txtLCD2.Text)
         cmdd.Parameters.AddWithValue("@Message3", txtLCD3.Text)

@@ -165,27 +165,27 @@ Partial Public Class EditAppUser
             End If
 
         End If
-        Dim cbox1aa, cbox1bb, cbox1cc, cbox1dd As String
+        Dim mustChangePassword, cannotChangePassword, passwordNeverExpires, accountDisabled As String
 
         If (CheckBox1.Checked = True) Then
-            cbox1aa = "TRUE"
+            mustChangePassword = "TRUE"
         Else
-            cbox1aa = "FALSE"
+            mustChangePassword = "FALSE"
         End If
         If (CheckBox2.Checked = True) Then
-            cbox1bb = "TRUE"
+            cannotChangePassword = "TRUE"
         Else
-            cbox1bb = "FALSE"
+            cannotChangePassword = "FALSE"
         End If
         If (CheckBox3.Checked = True) Then
-            cbox1cc = "TRUE"
+            passwordNeverExpires = "TRUE"
         Else
-            cbox1cc = "FALSE"
+            passwordNeverExpires = "FALSE"
         End If
         If (CheckBox4.Checked = True) Then
-            cbox1dd = "TRUE"
+            accountDisabled = "TRUE"
         Else
-            cbox1dd = "FALSE"
+            accountDisabled = "FALSE"
         End If
         Dim sqlStr As String
         Dim userIdValue As String
@@ -202,20 +202,20 @@ Partial Public Class EditAppUser
                 roleLevel = txtRole.SelectedItem.Value
             End If
             sqlStr = sqlStr & "RoleLevel = @RoleLevel,"
-            sqlStr = sqlStr & "SystemUser_01 = '" & cbox1aa & "',"
-            sqlStr = sqlStr & "SystemUser_02 = '" & cbox1bb & "',"
-            sqlStr = sqlStr & "SystemUser_03 = '" & cbox1cc & "',"
-            sqlStr = sqlStr & "SystemUser_04 = '" & cbox1dd & "'"
+            sqlStr = sqlStr & "SystemUser_01 = '" & mustChangePassword & "',"
+            sqlStr = sqlStr & "SystemUser_02 = '" & cannotChangePassword & "',"
+            sqlStr = sqlStr & "SystemUser_03 = '" & passwordNeverExpires & "',"
+            sqlStr = sqlStr & "SystemUser_04 = '" & accountDisabled & "'"
 
 
             sqlStr = sqlStr & " Where UserID=@UserID"
             userIdValue = txtUserid.Text
 
 
-            Dim y As New Utility
+            Dim audit As New Utility
 
-            y.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "System User", "System User", "Update System User : " & txtUserid.Text)
-            y = Nothing
+            audit.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "System User", "System User", "Update System User : " & txtUserid.Text)
+            audit = Nothing
 
         Else
             sqlStr = "INSERT INTO SystemUser(UserID,Passwd,Role,RoleLevel,SystemUserAccessNo,SystemUser_01,SystemUser_02,SystemUser_03,SystemUser_04)"
@@ -229,15 +229,15 @@ Partial Public Class EditAppUser
             End If
             sqlStr = sqlStr & "@RoleLevel,"
             sqlStr = sqlStr & "'01',"
-            sqlStr = sqlStr & "'" & cbox1aa & "',"
-            sqlStr = sqlStr & "'" & cbox1bb & "',"
-            sqlStr = sqlStr & "'" & cbox1cc & "',"
-            sqlStr = sqlStr & "'" & cbox1dd & "')"
+            sqlStr = sqlStr & "'" & mustChangePassword & "',"
+            sqlStr = sqlStr & "'" & cannotChangePassword & "',"
+            sqlStr = sqlStr & "'" & passwordNeverExpires & "',"
+            sqlStr = sqlStr & "'" & accountDisabled & "')"
             userIdValue = txtUserid.Text.Replace("'", "")
-            Dim y As New Utility
+            Dim audit As New Utility
 
-            y.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "System User", "System User", "Add New System User : " & txtUserid.Text)
-            y = Nothing
+            audit.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "System User", "System User", "Add New System User : " & txtUserid.Text)
+            audit = Nothing
 
 
         End If

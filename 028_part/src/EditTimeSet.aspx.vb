@@ -67,9 +67,9 @@ Partial Public Class EditTimeSet
                 mySQL += " Where TSNo=" & Session.Item("TSNo") & ""
                 ' The audit entry is written before the statement runs, so it is logged even if
                 ' the save then fails.
-                Dim u As New Utility
-                u.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Time Set", "Controller Time Set", "Update Time Set : " & Format(Val(txtTimeSetNo.Text), "00"))
-                u = Nothing
+                Dim audit As New Utility
+                audit.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Time Set", "Controller Time Set", "Update Time Set : " & Format(Val(txtTimeSetNo.Text), "00"))
+                audit = Nothing
             Else
                 ' Insert Data
                 mySQL = "INSERT INTO TimeSet(TSNo,Start01,Start02,Start03,End01,End02,End03,Descr)"
@@ -82,9 +82,9 @@ Partial Public Class EditTimeSet
                 mySQL += "'" & Format(Val(ITH3.Text), "00") & ":" & Format(Val(ITM3.Text), "00") & "',"
                 mySQL += "@Descr)"
 
-                Dim u As New Utility
-                u.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Time Set", "Controller Time Set", "Add New Time Set : " & Format(Val(txtTimeSetNo.Text), "00"))
-                u = Nothing
+                Dim audit As New Utility
+                audit.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Time Set", "Controller Time Set", "Add New Time Set : " & Format(Val(txtTimeSetNo.Text), "00"))
+                audit = Nothing
 
             End If
             Dim myConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
@@ -106,15 +106,15 @@ Partial Public Class EditTimeSet
         myConn.Open()
         Dim myCmd As New SqlCommand("Select Max(TSNo) from TimeSet", myConn)
         Dim dr As SqlDataReader = myCmd.ExecuteReader
-        Dim tmp As String = "0"
+        Dim nextNo As String = "0"
         If dr.Read Then
             ' Max over an empty table still returns one row with NULL. Its text is empty, Val
             ' gives 0, and the next number is 1. If the maximum is "07", the result is 8.
-            tmp = Val(dr(0).ToString) + 1
+            nextNo = Val(dr(0).ToString) + 1
         End If
         dr.Close()
         myConn.Close()
-        GetNextNo = tmp
+        GetNextNo = nextNo
     End Function
     Protected Sub ShowData()
         Dim myConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))

@@ -358,8 +358,7 @@ Partial Public Class EditAlarmParameter
         Dim cnn As SqlConnection
         Dim cmd As SqlCommand
         Dim rd As SqlDataReader = Nothing
-        ' This local Boolean hides the Val function for the rest of this method.
-        Dim Val As Boolean = True
+        Dim controllerTaken As Boolean = True
         cnn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         cnn.Open()
         ' When editing without changing the controller, the row being edited would match itself.
@@ -370,13 +369,13 @@ Partial Public Class EditAlarmParameter
                 cmd.Parameters.AddWithValue("@Controller", cboController.Text)
                 rd = cmd.ExecuteReader
                 If rd.Read Then
-                    Val = True
+                    controllerTaken = True
                 Else
-                    Val = False
+                    controllerTaken = False
                 End If
 
             Else
-                Val = False
+                controllerTaken = False
             End If
 
         Else
@@ -384,9 +383,9 @@ Partial Public Class EditAlarmParameter
             cmd.Parameters.AddWithValue("@Controller", cboController.Text)
             rd = cmd.ExecuteReader
             If rd.Read Then
-                Val = True
+                controllerTaken = True
             Else
-                Val = False
+                controllerTaken = False
             End If
 
         End If
@@ -396,7 +395,7 @@ Partial Public Class EditAlarmParameter
         End If
 
         cnn.Close()
-        Return Val
+        Return controllerTaken
     End Function
     ''' <summary>
     ''' Doubles each single quote so text can sit inside a quoted SQL literal. For example, O'Neil

@@ -196,11 +196,9 @@ Partial Class EditAlarmHoliday
         conn.Close()
     End Function
 
-    Public Function RepStr(ByVal abc As String) As String
-        Dim abcd As String
+    Public Function RepStr(ByVal text As String) As String
         ' Doubles each single quote, so it's becomes it''s.
-        abcd = abc.Replace("'", "''")
-        RepStr = abcd
+        RepStr = text.Replace("'", "''")
     End Function
 
     Protected Sub ASPxButton3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ASPxButton3.Click

@@ -401,9 +401,7 @@ Partial Public Class EditAlarmParameter
     ''' Doubles each single quote so text can sit inside a quoted SQL literal. For example, O'Neil
     ''' becomes O''Neil.
     ''' </summary>
-    Public Function RepStr(ByVal abc As String) As String
-        Dim j As String
-        j = abc.Replace("'", "''")
-        Return j
+    Public Function RepStr(ByVal text As String) As String
+        Return text.Replace("'", "''")
     End Function
 End Class

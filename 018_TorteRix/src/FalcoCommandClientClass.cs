@@ -19,40 +19,40 @@ namespace TorteRix
     public class FalcoCommandClientClass : IMinonoCommandClient, FalcoCommandClient, IMinonoCommandClientEvents_Event
     {
         /// <summary>
-        /// TypeLibFunc 64 is the FHidden flag of TypeLibFuncFlags, so dummyFunc1 to dummyFunc15 are
-        /// hidden from type library browsers. Each takes one struct by value marked [In], so
-        /// nothing is copied back to the caller. Their DispIds 186 to 200 must stay as they are,
-        /// because calls are matched to the type library by DispId.
+        /// TypeLibFuncFlags.FHidden hides dummyFunc1 to dummyFunc15 from type library browsers.
+        /// Each takes one struct by value marked [In], so nothing is copied back to the caller.
+        /// Their DispIds 186 to 200 must stay as they are, because calls are matched to the type
+        /// library by DispId.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc((short)64), DispId(186)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(186)]
         public virtual extern void dummyFunc1([In] AutoPinTimezoneStruct param);
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(187), TypeLibFunc((short)64)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(187), TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern void dummyFunc2([In] TimesetStruct param);
-        [TypeLibFunc((short)64), DispId(188), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(188), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern void dummyFunc3([In] TimezoneStruct param);
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc((short)64), DispId(189)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(189)]
         public virtual extern void dummyFunc4([In] CardDbStruct param);
-        [DispId(190), TypeLibFunc((short)64), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        [DispId(190), TypeLibFunc(TypeLibFuncFlags.FHidden), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern void dummyFunc5([In] VisitorCardDbStruct param);
-        [TypeLibFunc((short)64), DispId(191), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(191), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern void dummyFunc6([In] HolidayTimesetStruct param);
-        [DispId(192), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc((short)64)]
+        [DispId(192), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern void dummyFunc7([In] AlarmHolidayTimesetStruct param);
-        [TypeLibFunc((short)64), DispId(193), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(193), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern void dummyFunc8([In] OutputSirenHolidayTimesetStruct param);
-        [DispId(194), TypeLibFunc((short)64), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+        [DispId(194), TypeLibFunc(TypeLibFuncFlags.FHidden), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         public virtual extern void dummyFunc9([In] AlarmParameterStruct param);
-        [TypeLibFunc((short)64), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(195)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(195)]
         public virtual extern void dummyFunc10([In] LiftAccessRangeStruct param);
-        [DispId(196), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc((short)64)]
+        [DispId(196), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern void dummyFunc11([In] OutputSirenTimeDurationStruct param);
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(197), TypeLibFunc((short)64)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(197), TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern void dummyFunc12([In] OutputSirenTimesetStruct param);
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc((short)64), DispId(198)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc(TypeLibFuncFlags.FHidden), DispId(198)]
         public virtual extern void dummyFunc13([In] OutputSirenTimezoneStruct param);
-        [DispId(199), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc((short)64)]
+        [DispId(199), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern void dummyFunc14([In] OutputSirenOnOffStruct param);
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(200), TypeLibFunc((short)64)]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(200), TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern void dummyFunc15([In] OutputSirenChannelTimezoneStruct param);
 
         /// <summary>
@@ -61,7 +61,7 @@ namespace TorteRix
         /// string and frees, so the caller need not initialise it. The year is a short and the
         /// other date parts are bytes, so values above 255 cannot reach the month to second fields.
         /// </summary>
-        [DispId(201),MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc((short)64)]
+        [DispId(201),MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern short FalcoSetDateTime([In, MarshalAs(UnmanagedType.BStr)]
         string aipaddress, [In] int aport, [In] int adoorid, [In] short ayear, [In] byte amonth, [In] byte aday, [In] byte ahour, [In] byte aminute, [In] byte asecond, [MarshalAs(UnmanagedType.BStr)]
         out string aerrormsg);

@@ -80,10 +80,10 @@ namespace TorteRix
 	/// <summary>
 	/// The COM object implements these members. Each DispId must match the registered type library.
 	/// </summary>
-	[TypeLibType((short)2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[Guid("A319D037-E2F7-404E-AD33-CC8B1CC2DE1E")]
 	[ComSourceInterfaces("TorteRix.IMinonoTransactionsServerEvents\0\0")]
-	[ClassInterface((short)0)]
+	[ClassInterface(ClassInterfaceType.None)]
 	[ComImport]
 	public class MinonoTransactionsServerClass : IMinonoTransactionsServer, MinonoTransactionsServer, IMinonoTransactionsServerEvents_Event
 	{
@@ -104,10 +104,10 @@ namespace TorteRix
 		public virtual extern bool RemoveController([In] [MarshalAs(UnmanagedType.BStr)] string aip, [MarshalAs(UnmanagedType.BStr)] out string aerrormsg);
 	}
 
-	[TypeLibType((short)2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[Guid("D4E001BB-9144-4543-906A-16F941DE6E11")]
 	[ComSourceInterfaces("TorteRix.IMinonoTransactionsClientEvents\0\0")]
-	[ClassInterface((short)0)]
+	[ClassInterface(ClassInterfaceType.None)]
 	[ComImport]
 	public class MinonoTransactionsClientClass : IMinonoTransactionsClient, MinonoTransactionsClient, IMinonoTransactionsClientEvents_Event
 	{

@@ -17,8 +17,8 @@ namespace Interop.MediaAuthenticatorLib
     /// Event Interface 
     /// </summary>
     [ComImport(),
-    TypeLibType((short)4096), //TYPELIBTYPE_FDISPATCHABLE
-    InterfaceType((short)ComInterfaceType.InterfaceIsIDispatch),
+    TypeLibType(TypeLibTypeFlags.FDispatchable),
+    InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
     Guid("0AC2FD9D-232B-47BC-AFC8-D5D90B282979")]
     public interface _IMediaFingerPrintCheckEvents
     {
@@ -35,7 +35,7 @@ namespace Interop.MediaAuthenticatorLib
     /// <summary>
     /// This support signaling the EventHandler delegates in the sink interface.
     /// </summary>
-    [TypeLibType((short)(TypeLibTypeFlags.FHidden)), ClassInterface(ClassInterfaceType.None)]
+    [TypeLibType(TypeLibTypeFlags.FHidden), ClassInterface(ClassInterfaceType.None)]
     public sealed class _IMediaFingerPrintCheckEvents_SinkHelper : _IMediaFingerPrintCheckEvents
     {
         /// <summary>
@@ -175,7 +175,7 @@ namespace Interop.MediaAuthenticatorLib
     /// </summary>
     [ComImport(),
     Guid("C14DD26B-6823-4EE5-9A62-91D0E91F432A"),
-    InterfaceType((short)ComInterfaceType.InterfaceIsDual)]
+    InterfaceType(ComInterfaceType.InterfaceIsDual)]
     public interface IMediaFingerPrintCheck
     {
 
@@ -198,7 +198,7 @@ namespace Interop.MediaAuthenticatorLib
     /// MediaFingerPrintCheck Class: Implements Interface IMediaFingerPrintCheck and Event _IMediaFingerPrintCheckEvents
     /// </summary>
     [ClassInterface(ClassInterfaceType.None),
-    TypeLibType((short)2), // TYPELIBTYPE_CANCREATE
+    TypeLibType(TypeLibTypeFlags.FCanCreate),
     Guid("247F0AC9-959F-4795-9992-BE116226A522"),
     ComSourceInterfaces(typeof(_IMediaFingerPrintCheckEvents))]
     [ComImport]

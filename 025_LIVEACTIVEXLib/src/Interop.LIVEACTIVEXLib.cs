@@ -11,7 +11,7 @@ namespace LIVEACTIVEXLib
     [global::System.Runtime.InteropServices.Guid("019C374F-89BE-4B41-9FCC-D32B7E2F455C")]
     [global::System.Runtime.InteropServices.ComSourceInterfacesAttribute("LIVEACTIVEXLib._DLiveActiveXEvents\0\0")]
     [global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(34)))]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate | global::System.Runtime.InteropServices.TypeLibTypeFlags.FControl)]
     public partial class LiveActiveXClass : global::LIVEACTIVEXLib._DLiveActiveX, global::LIVEACTIVEXLib.LiveActiveX, global::LIVEACTIVEXLib._DLiveActiveXEvents_Event
     {
         

@@ -6,7 +6,7 @@ Partial Class TESTFOLDER_Default2
     Protected Sub ProgressBar1_RunTask(ByVal sender As Object, ByVal e As EO.Web.ProgressTaskEventArgs)
         '/////////////// Initialize Progress Bar Here /////////////////////////
         e.UpdateProgress(0, "Running...")
-        Dim percentDonet As Integer = 0
+        Dim percentDone As Integer = 0
 
         While (True)
             ' Stop is checked only at the top of each pass; a stop during the sleep still lets
@@ -23,19 +23,19 @@ Partial Class TESTFOLDER_Default2
             Thread.Sleep(500)           ' Wait half second...        
             ' Strictly greater than 50, so 51 timestamp updates (0 to 50) come before the first
             ' "Half done...".
-            If percentDonet > 50 Then
-                e.UpdateProgress(percentDonet, "Half done...")
+            If percentDone > 50 Then
+                e.UpdateProgress(percentDone, "Half done...")
             Else
-                e.UpdateProgress(percentDonet, Format(Now, "dd-MM-yyyy HH:mm:ss"))
+                e.UpdateProgress(percentDone, Format(Now, "dd-MM-yyyy HH:mm:ss"))
             End If
             '////////////////////////////// End /////////////////////////////////
 
             ' Update the progress.
             '///////////////////////// Increment Progressbar ///////////////////////////
-            percentDonet += 1
+            percentDone += 1
 
             ' Ends after 100 passes, about 50 seconds at 500 ms each.
-            If percentDonet > 99 Then
+            If percentDone > 99 Then
                 Exit While
             End If
         End While

@@ -6,7 +6,7 @@ Partial Class TESTFOLDER_Default
     Protected Sub ProgressBar1_RunTask(ByVal sender As Object, ByVal e As EO.Web.ProgressTaskEventArgs)
         '/////////////// Initialize Progress Bar Here /////////////////////////
         e.UpdateProgress(0, "Running...")
-        Dim percentDonet As Integer = 0
+        Dim percentDone As Integer = 0
 
         ' Each pass sleeps 500 ms and reports one percent, so 100 passes take about 50 seconds.
         While (True)
@@ -21,19 +21,19 @@ Partial Class TESTFOLDER_Default
             '//////////////////////// Progressbar Status  ///////////////////////////
             Thread.Sleep(500)           ' Wait half second...        
             ' Percents 0 to 50 show the current time; 51 to 99 show "Half done...".
-            If percentDonet > 50 Then
-                e.UpdateProgress(percentDonet, "Half done...")
+            If percentDone > 50 Then
+                e.UpdateProgress(percentDone, "Half done...")
             Else
-                e.UpdateProgress(percentDonet, Format(Now, "dd-MM-yyyy HH:mm:ss"))
+                e.UpdateProgress(percentDone, Format(Now, "dd-MM-yyyy HH:mm:ss"))
             End If
             '////////////////////////////// End /////////////////////////////////
 
             ' Update the progress.
             '///////////////////////// Increment Progressbar ///////////////////////////
-            percentDonet += 1
+            percentDone += 1
 
             ' The last in-loop update is 99; 100 is sent only after the loop.
-            If percentDonet > 99 Then
+            If percentDone > 99 Then
                 Exit While
             End If
         End While

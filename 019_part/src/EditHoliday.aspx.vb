@@ -108,17 +108,17 @@ Partial Public Class EditHoliday
         End If
         Dim sSQL As String
         Dim holNo As String
-        Dim utilx As New Utility
+        Dim audit As New Utility
         If Session("HolidayAction") = "Edit" Then
             sSQL = "UPDATE Holiday set TSNo = @TSNo, DD = @DD, MM = @MM, [Desc] = @Desc Where HolNo=@HolNo"
             holNo = Convert.ToString(Session("HolNo"))
-            utilx.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Holiday", "Holiday Management", "Update Holiday No : " & holNo)
+            audit.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Holiday", "Holiday Management", "Update Holiday No : " & holNo)
         Else
             sSQL = "INSERT INTO Holiday(HolNo,TSNo,MM,DD,[Desc]) VALUES (@HolNo,@TSNo,@MM,@DD,@Desc)"
             holNo = Format(Val(txtHolidayNo.Text), "00")
-            utilx.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Holiday", "Holiday Management", "Add New Holiday No : " & holNo)
+            audit.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Holiday", "Holiday Management", "Add New Holiday No : " & holNo)
         End If
-        utilx = Nothing
+        audit = Nothing
         Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         conn.Open()
         Dim comm As New SqlCommand(sSQL, conn)

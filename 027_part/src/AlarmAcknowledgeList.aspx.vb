@@ -4,16 +4,16 @@ Partial Class AlarmAcknowledgeList
 
     Protected Overrides Sub InitializeCulture()
 
-        Dim myCheck As String
+        Dim cultureName As String
         If Session("DL") = "" Then
-            myCheck = "en-US"
+            cultureName = "en-US"
         Else
-            myCheck = Session("DL").ToString
+            cultureName = Session("DL").ToString
         End If
-        Me.UICulture = myCheck
-        Me.Culture = myCheck
-        System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(myCheck)
-        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(myCheck)
+        Me.UICulture = cultureName
+        Me.Culture = cultureName
+        System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(cultureName)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(cultureName)
 
         MyBase.InitializeCulture()
     End Sub
@@ -96,9 +96,9 @@ Partial Class AlarmAcknowledgeList
 
         Dim strSQL As String
 
-        Dim strPWD As String
+        Dim strDoor As String
 
-        Dim strName As String
+        Dim strTrDateTime As String
 
         Dim objConnS As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         Dim objCmdS As SqlClient.SqlCommand
@@ -136,24 +136,24 @@ Partial Class AlarmAcknowledgeList
         If Val(DataGrid.FocusedRowIndex) = -1 Then
             lblError.Text = "No record selected for delete."
         Else
-            strName = ""
-            strPWD = ""
-            strPWD = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Table40_01").ToString
-            strName = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Table40_03").ToString
+            strTrDateTime = ""
+            strDoor = ""
+            strDoor = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Table40_01").ToString
+            strTrDateTime = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Table40_03").ToString
             objConnD = New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             Try
                 objConnD.Open()
                 dbCmdD = New SqlClient.SqlCommand("Delete From Table40 Where Table40_01 = @key01 AND Table40_03 = @key03", objConnD)
-                dbCmdD.Parameters.AddWithValue("@key01", strPWD)
-                dbCmdD.Parameters.AddWithValue("@key03", strName)
+                dbCmdD.Parameters.AddWithValue("@key01", strDoor)
+                dbCmdD.Parameters.AddWithValue("@key03", strTrDateTime)
                 dbCmdD.ExecuteNonQuery()
 
             Catch ex As Exception
             Finally
                 objConnD.Close()
-                Dim data As New Utility
-                With data
-                    .AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Aknowledge Alarm", "Aknowledge Alarm List", "Delete Alarm Aknowledge " & strPWD & "(" & strName & ")")
+                Dim audit As New Utility
+                With audit
+                    .AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Aknowledge Alarm", "Aknowledge Alarm List", "Delete Alarm Aknowledge " & strDoor & "(" & strTrDateTime & ")")
                 End With
             End Try
             Response.Redirect("AlarmAcknowledgeList.aspx")

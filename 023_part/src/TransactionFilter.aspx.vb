@@ -78,7 +78,7 @@ Partial Public Class TransactionFilter
 
                 ' Postbacks rebind from the DataSet cached in Session("tmpCardUser"). That holds
                 ' card users or visitors, depending on which bind ran last.
-                DataGrid.DataSource = CType(Session("tmpCardUser"), Object)
+                DataGrid.DataSource = Session("tmpCardUser")
                 DataGrid.DataBind()
 
             Catch ex As Exception
@@ -102,9 +102,9 @@ Partial Public Class TransactionFilter
         Dim dsacc As DataSet = New DataSet
         sda.Fill(dsacc, "aData")
         ' The DataSet is cached so later postbacks can rebind the grid without another query.
-        Session("tmpCardUser") = CType(dsacc, Object)
+        Session("tmpCardUser") = dsacc
 
-        DataGrid.DataSource = CType(dsacc, Object)
+        DataGrid.DataSource = dsacc
         DataGrid.DataBind()
         conn.Close()
 
@@ -122,9 +122,9 @@ Partial Public Class TransactionFilter
 
         sda.Fill(dsacc, "aData")
 
-        Session("tmpCardUser") = CType(dsacc, Object)
+        Session("tmpCardUser") = dsacc
 
-        DataGrid.DataSource = CType(dsacc, Object)
+        DataGrid.DataSource = dsacc
         DataGrid.DataBind()
         conn.Close()
 

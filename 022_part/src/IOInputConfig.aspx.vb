@@ -201,7 +201,7 @@ Partial Public Class IOInputConfig
                 cmd.Parameters.AddWithValue("@OutputTriggerGroup", cboOTGGrid.SelectedValue)
                 cmd.Parameters.AddWithValue("@TZNo", cboTimezoneGrid.SelectedValue)
                 ' Apostrophes are removed from the name before it is stored.
-                cmd.Parameters.AddWithValue("@InputName", CStr(txtNameGrid.Text.Replace("'", "")))
+                cmd.Parameters.AddWithValue("@InputName", txtNameGrid.Text.Replace("'", ""))
                 ' IOID comes from the text of cell 0, so that column must render the raw IOID.
                 cmd.Parameters.AddWithValue("@IOID", DataGrid1.Items(inc).Cells(0).Text.ToString)
                 cmd.ExecuteNonQuery()

@@ -133,12 +133,12 @@ Partial Public Class TransactionFilter
     Protected Sub LoadCompany()
         Me.cboCompany.Items.Clear()
         Try
-            Dim sda As SqlCommand
+            Dim cmd As SqlCommand
             Dim cn3 As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             cn3.Open()
-            sda = New SqlCommand("Select DISTINCT CardDB_09 from CardDB ", cn3)
+            cmd = New SqlCommand("Select DISTINCT CardDB_09 from CardDB ", cn3)
             Dim dr As SqlDataReader
-            dr = sda.ExecuteReader()
+            dr = cmd.ExecuteReader()
             While dr.Read()
                 ' Blank and whitespace-only company names are left out of the list.
                 If dr.Item("CardDB_09").ToString.Trim() <> "" Then
@@ -156,12 +156,12 @@ Partial Public Class TransactionFilter
     Protected Sub LoadAL()
         Me.cboGroupNo.Items.Clear()
         Try
-            Dim sda As SqlCommand
+            Dim cmd As SqlCommand
             Dim cn3 As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             cn3.Open()
-            sda = New SqlCommand("Select DISTINCT AccessNoCardDBtmp from AccessNoTmptbl ", cn3)
+            cmd = New SqlCommand("Select DISTINCT AccessNoCardDBtmp from AccessNoTmptbl ", cn3)
             Dim dr As SqlDataReader
-            dr = sda.ExecuteReader()
+            dr = cmd.ExecuteReader()
             While dr.Read()
                 cboGroupNo.Items.Add(dr.Item("AccessNoCardDBtmp").ToString())
             End While
@@ -383,27 +383,27 @@ Partial Public Class TransactionFilter
 
             Dim cn3 As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             cn3.Open()
-            Dim sda As SqlCommand
-            Dim G As Integer = 0
+            Dim cmd As SqlCommand
+            Dim controllerCount As Integer = 0
             ' Each row returned is one controller in the chosen access group. These are OR'd into
             ' a single condition.
-            sda = New SqlCommand("Select AccessControllerTmp from AccessNoTmptbl Where AccessNoCardDBtmp = @AccessNo", cn3)
-            sda.Parameters.AddWithValue("@AccessNo", cboGroupNo.Text)
+            cmd = New SqlCommand("Select AccessControllerTmp from AccessNoTmptbl Where AccessNoCardDBtmp = @AccessNo", cn3)
+            cmd.Parameters.AddWithValue("@AccessNo", cboGroupNo.Text)
             Dim dr As SqlDataReader
-            dr = sda.ExecuteReader()
+            dr = cmd.ExecuteReader()
 
             While dr.Read()
-                If G = 0 Then
+                If controllerCount = 0 Then
                     TGroup = TGroup & "TrController='" & Replace(dr.Item("AccessControllerTmp").ToString, "'", "''") & "'"
                 Else
                     TGroup = TGroup & " OR TrController='" & Replace(dr.Item("AccessControllerTmp").ToString, "'", "''") & "'"
                 End If
-                G = G + 1
+                controllerCount = controllerCount + 1
             End While
 
-            ' If the group has no controller rows, G stays 0 and TGroup stays empty, so no
-            ' controller condition is added for the group.
-            If G > 0 Then
+            ' If the group has no controller rows, controllerCount stays 0 and TGroup stays empty,
+            ' so no controller condition is added for the group.
+            If controllerCount > 0 Then
                 TGroup = " AND (" & TGroup & ")"
             End If
             dr.Close()

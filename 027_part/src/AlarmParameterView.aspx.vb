@@ -63,10 +63,10 @@ Partial Public Class AlarmParameterView
 
     Sub BindGrid()
         Dim SQLC As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim SQLDAAxS As New SqlDataAdapter("select * from AlarmParameters", SQLC)
+        Dim SQLDA As New SqlDataAdapter("select * from AlarmParameters", SQLC)
         Dim DS As New DataSet
 
-        SQLDAAxS.Fill(DS, "AP")
+        SQLDA.Fill(DS, "AP")
         DataGrid.DataSource = DS
         DataGrid.DataBind()
     End Sub

@@ -299,14 +299,14 @@ Public Class EventConfig
 
         ' Only data rows contain the dropdown. Header and footer rows have none.
         If ((e.Item.ItemType = ListItemType.AlternatingItem) Or (e.Item.ItemType = ListItemType.[Item])) Then
-            Dim drodrop As DropDownList = CType(e.Item.FindControl("ItemDropDown"), DropDownList)
+            Dim colorDropDown As DropDownList = CType(e.Item.FindControl("ItemDropDown"), DropDownList)
             ' The blank entry at index 0 means "no colour". The names are also used directly as
             ' CSS background colours, so each item shows its own colour.
             Dim textcolors As String() = {"", "Black", "Blue", "Red", "Orange", "Yellow"}
-            drodrop.DataSource = textcolors
-            drodrop.DataBind()
-            For intCounter As Integer = 0 To drodrop.Items.Count - 1
-                drodrop.Items(intCounter).Attributes.Add("style", "background-color:" & drodrop.Items(intCounter).Value)
+            colorDropDown.DataSource = textcolors
+            colorDropDown.DataBind()
+            For intCounter As Integer = 0 To colorDropDown.Items.Count - 1
+                colorDropDown.Items(intCounter).Attributes.Add("style", "background-color:" & colorDropDown.Items(intCounter).Value)
             Next
 
         ElseIf ((e.Item.ItemType = ListItemType.Header)) Then

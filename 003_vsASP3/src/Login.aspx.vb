@@ -469,8 +469,8 @@ SkipIt:
         Session("DL") = "pt-BR"
         Response.Redirect("login.aspx")
     End Sub
-    Function RepStr(ByVal value As String) As String
-        Return value.Replace("'", "''")
+    Function RepStr(ByVal text As String) As String
+        Return text.Replace("'", "''")
     End Function
 
     Protected Sub cboLanguage_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLanguage.SelectedIndexChanged

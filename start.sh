@@ -8,6 +8,9 @@ top=$(cd "$(dirname "$0")" && pwd)
 run="$top/.run"; mkdir -p "$run/tmp"
 cd "$top"
 export MONO_IOMAP=all
+# Mono keeps 100 web config sections by default; the site needs more, and evicting them mid-run has
+# gone with a failed request in the host
+export MONO_ASPNET_WEBCONFIG_CACHESIZE=1000
 wait_port() { for _ in $(seq 1 120); do (exec 3<>/dev/tcp/127.0.0.1/$1) 2>/dev/null && return 0; sleep 0.5; done; echo "port $1 did not open"; exit 1; }
 # stops the server this script started before, by the pid file it keeps under .run/
 stop() { [ -f "$run/$1.pid" ] && kill "$(cat "$run/$1.pid")" 2>/dev/null && sleep 1 || true; }

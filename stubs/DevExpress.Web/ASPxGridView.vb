@@ -280,7 +280,7 @@ Namespace DevExpress.Web.ASPxGridView
             If visibleIndex < 0 OrElse visibleIndex >= r.Length Then Return Nothing
             Dim k As Integer = FieldIndex(fieldName)
             If k < 0 Then Return Nothing
-            Return CType(r(visibleIndex), Object())(k)
+            Return If(CType(r(visibleIndex), Object())(k), DBNull.Value)
         End Function
 
         ''' <summary>One field's value, or an array of values for several fields (Nothing for a row that isn't there).</summary>
@@ -369,8 +369,11 @@ Namespace DevExpress.Web.ASPxGridView
                 For Each item As Object In src
                     If props Is Nothing Then props = TypeDescriptor.GetProperties(item)
                     Dim a(props.Count - 1) As Object
+                    ' An empty field is kept as Nothing in the view state (Mono writes out each DBNull at
+                    ' length); ValueAt gives it back as DBNull.
                     For k As Integer = 0 To props.Count - 1
-                        a(k) = props(k).GetValue(item)
+                        Dim v As Object = props(k).GetValue(item)
+                        If Not TypeOf v Is DBNull Then a(k) = v
                     Next
                     rows.Add(a)
                 Next

@@ -15,12 +15,13 @@ Public Class DownloadTests
         Return tag
     End Function
 
-    ' Ticks the controllers' rows in the grid (each found from the grid's first page) and presses
-    ' the button that starts the job.
+    ' Ticks the controllers' rows in the grid (each found from the grid's first page: the page is
+    ' loaded again after the first, which RowOf may have paged on) and presses the button that
+    ' starts the job.
     Private Shared Sub PickAndStart(b As Browser, ParamArray tags() As String)
         Dim rows As New List(Of String)
         For Each tag In tags
-            b.Get(b.Url)
+            If rows.Count > 0 Then b.Get(b.Url)
             rows.Add(RowOf(b, tag))
         Next
         b.Click(b.Name("BtnEdit"), Form(b, "DataGrid$SEL", String.Join(",", rows)))

@@ -287,6 +287,12 @@ Public Class DoorTests
         Return b
     End Function
 
+    ' The name of a field in the grid row of the point (the row's second cell). The page selects the
+    ' points with no ORDER BY, so the database may give them in any order.
+    Private Shared Function PointField(b As Browser, point As Integer, field As String) As String
+        Return Regex.Match(b.Html, "<td>\d+</td><td>" & point & "</td>(?:(?!</tr>).)*?name=""([^""]+\$" & field & ")""", RegexOptions.Singleline).Groups(1).Value
+    End Function
+
     <Fact>
     Public Sub InputPointsAreSeededConfiguredAndHandedToTheDownload()
         Dim tag = NewTag("I")
@@ -294,9 +300,8 @@ Public Class DoorTests
         Dim b = IOPage("IO/IOInputConfig.aspx", tag)
         Assert.Equal(32L, CLng(Db.Scalar("SELECT count(*) FROM tblioinput WHERE tagname = @p0", tag)))
         Dim names = b.Fields().Keys.Where(Function(k) k.EndsWith("txtInputName")).ToList()
-        Dim types = b.Fields().Keys.Where(Function(k) k.EndsWith("cboInputType")).ToList()
         Assert.Equal(32, names.Count)
-        b.Click(b.Name("BtnEdit"), New Dictionary(Of String, String) From {{names(0), "Front sensor"}, {types(0), "5"}})
+        b.Click(b.Name("BtnEdit"), New Dictionary(Of String, String) From {{PointField(b, 1, "txtInputName"), "Front sensor"}, {PointField(b, 1, "cboInputType"), "5"}})
         Assert.True(PopupShown(b))
         Assert.Equal("Front sensor", CStr(Db.Scalar("SELECT inputname FROM tblioinput WHERE tagname = @p0 AND inputpoint = 1", tag)))
         Assert.Equal("5", CStr(Db.Scalar("SELECT inputtype FROM tblioinput WHERE tagname = @p0 AND inputpoint = 1", tag)))
@@ -332,7 +337,7 @@ Public Class DoorTests
         Assert.Equal(64L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutput WHERE tagname = @p0", tag64)))
         Dim names = b.Fields().Keys.Where(Function(k) k.EndsWith("txtOutputName")).ToList()
         Assert.Equal(64, names.Count)
-        b.Click(b.Name("BtnEdit"), New Dictionary(Of String, String) From {{names(1), "Siren"}})
+        b.Click(b.Name("BtnEdit"), New Dictionary(Of String, String) From {{PointField(b, 2, "txtOutputName"), "Siren"}})
         Assert.True(PopupShown(b))
         Assert.Equal("Siren", CStr(Db.Scalar("SELECT outputname FROM tbliooutput WHERE tagname = @p0 AND outputpoint = 2", tag64)))
         b.Click(b.Name("ASPxButton2"))

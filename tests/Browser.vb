@@ -194,4 +194,13 @@ Public Module Db
             End Using
         End Using
     End Sub
+
+    ' A random unit number in [low, high) that no controller has yet.
+    Public Function FreeUnit(low As Integer, high As Integer) As String
+        Dim unit As String
+        Do
+            unit = CStr(New Random().Next(low, high))
+        Loop While CLng(Scalar("SELECT count(*) FROM controller WHERE unitno = @p0", unit)) > 0
+        Return unit
+    End Function
 End Module

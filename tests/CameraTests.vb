@@ -63,9 +63,7 @@ Public Class CameraTests
         Public Card As String = Format(Rnd.Next(100000000, 999999999), "0000000000")
         Public Sub New()
             ' A unit number no other controller has: the pages find the door by it.
-            Do
-                Unit = Format(Rnd.Next(3000, 9999), "0000")
-            Loop While CLng(Db.Scalar("SELECT count(*) FROM controller WHERE unitno = @p0", Unit)) > 0
+            Unit = FreeUnit(3000, 9999)
             Db.Execute("INSERT INTO table11 VALUES (@p0, '127.0.0.1', '8080', '8081', 'viewer', 'pw1')", Server)
             Db.Execute("INSERT INTO table16 VALUES (@p0, @p1, '3'), (@p0, @p2, '4')", Server, Entry, [Exit])
             Db.Execute("INSERT INTO controller (tagname, unitno, entrycam, exitcam, entrycam1, exitcam1) VALUES (@p0, @p1, @p2, @p3, @p2, @p3)", Door, Unit, Entry, [Exit])

@@ -21,10 +21,7 @@ Public Class DoorTests
     ' A controller row as EditController.aspx writes it, on door id 1 (outside the count the Add
     ' buttons check); unit numbers 5000-9999 are left to tests.
     Private Shared Function AddController(tag As String, Optional alarm As Boolean = False, Optional flag15 As String = "0") As String
-        Dim unit As String
-        Do
-            unit = Format(New Random().Next(5000, 9999), "0000")
-        Loop While CLng(Db.Scalar("SELECT count(*) FROM controller WHERE unitno = @p0", unit)) > 0
+        Dim unit = FreeUnit(5000, 9999)
         Db.Execute("INSERT INTO controller (tagname, workstation, ""desc"", unitno, controller_01, controller_02, controller_09, controller_10, autopin, cardpinmode, cardlockout, buzzer, controller_12, reportmode, gtmode, rcmode, alarmmode, controller_08, liftmode, dualcardmode, dualcardintz, dualcardouttz, rackoutputcontrol, rackid, status, cardpinintz, cardpinouttz, reltz, antipbtz, pushbuttontz, opentime, releasetime, controller_07, unitpinno, unitpinnotz, entrycam, entrycam1, entrycam2, exitcam, exitcam1, exitcam2, controllertype, controller_03, controller_04, controller_05, controller_15) " &
                    "VALUES (@p0, '127.0.0.1', 'Test door', @p1, '127.0.0.1', '1', '00.11.22.33.44.55', 'T2.35', false, false, false, true, 0, 0, false, false, @p2, false, false, false, '00', '00', 0, 0, true, '00', '00', '00', '00', '01', 5, 3, '0', '0000000000000000000000000000000000000000', '01010101010101010101', 'Null', 'Null', 'Null', 'Null', 'Null', 'Null', 'Card Access', '0', '0', '0', @p3)", tag, unit, alarm, flag15)
         Return unit

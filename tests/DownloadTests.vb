@@ -7,10 +7,7 @@ Public Class DownloadTests
     ' Download.aspx.
     Private Shared Function NewController(Optional door As String = "1") As String
         Dim tag = "DL" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim unit As String
-        Do
-            unit = CStr(New Random().Next(1000, 9999))
-        Loop While CLng(Db.Scalar("SELECT count(*) FROM controller WHERE unitno = @p0", unit)) > 0
+        Dim unit = FreeUnit(1000, 9999)
         Db.Execute("INSERT INTO controller (tagname, unitno, controller_01, controller_02, status, alarmmode, liftmode, controller_08, controller_15) VALUES (@p0, @p1, '127.0.0.1', @p2, true, true, true, true, '1')", tag, unit, door)
         Return tag
     End Function

@@ -60,14 +60,6 @@ Public Class GroupTests
         Db.Execute("INSERT INTO controller (tagname, ""desc"", unitno, alarmmode, liftmode, controller_03, controller_07, controller_11, antipbtz) VALUES (@p0, 'Group test door', @p1, @p2, @p3, '0', '0', 'NULL', 0)", tag, unit, alarm, lift)
     End Sub
 
-    Private Shared Function FreeUnit() As String
-        Dim unit As String
-        Do
-            unit = CStr(New Random().Next(30000, 39999))
-        Loop While CLng(Db.Scalar("SELECT count(*) FROM controller WHERE unitno = @p0", unit)) > 0
-        Return unit
-    End Function
-
     ' ---- 017 time zones ----------------------------------------------------------------------
 
     <Fact>
@@ -194,7 +186,7 @@ Public Class GroupTests
     <Fact>
     Public Sub AlarmParametersAndPointsAreAddedEditedAndDeleted()
         Dim tag = NewTag("AP")
-        Dim unit = FreeUnit()
+        Dim unit = FreeUnit(30000, 39999)
         AddController(tag, unit, alarm:=True)
         Try
             Dim b = LoggedIn("Alarm/AlarmParameterView.aspx")
@@ -291,7 +283,7 @@ Public Class GroupTests
     <Fact>
     Public Sub AccessLevelIsSavedAndAnIdenticalLevelIsRefused()
         Dim tag = NewTag("GL")
-        AddController(tag, FreeUnit())
+        AddController(tag, FreeUnit(30000, 39999))
         Dim lvl1 = CStr(New Random().Next(100, 180)), lvl2 = CStr(New Random().Next(181, 255))
         Try
             Dim b = LoggedIn("Group/GroupAccessLevel.aspx")
@@ -317,7 +309,7 @@ Public Class GroupTests
     <Fact>
     Public Sub GroupCardAccessTakesTheTimeZoneEditedInTheGrid()
         Dim tag = NewTag("GC")
-        AddController(tag, FreeUnit())
+        AddController(tag, FreeUnit(30000, 39999))
         Dim lvl = CStr(New Random().Next(100, 255))
         Try
             Dim b = LoggedIn("Group/GroupCardAccess.aspx")
@@ -337,7 +329,7 @@ Public Class GroupTests
     <Fact>
     Public Sub AntiPassbackGroupIsSavedAndHandedToTheDownload()
         Dim tag = NewTag("GA")
-        AddController(tag, FreeUnit())
+        AddController(tag, FreeUnit(30000, 39999))
         Try
             Dim b = LoggedIn("Group/GroupAP.aspx")
             Callback(b, "ASPxCallbackPanel1", "37", Form(b, "cboGroupNo", "37"))
@@ -354,7 +346,7 @@ Public Class GroupTests
     <Fact>
     Public Sub AutoDeleteControllersAreSaved()
         Dim tag = NewTag("GD")
-        AddController(tag, FreeUnit())
+        AddController(tag, FreeUnit(30000, 39999))
         Dim before = CLng(Db.Scalar("SELECT count(*) FROM table42"))
         Dim kept = Db.Scalar("SELECT string_agg(table42_01, ',') FROM table42")
         Try
@@ -379,7 +371,7 @@ Public Class GroupTests
     Public Sub CardTrackAssignsCardsToTheUserAndOpensTheLiveView()
         Dim card = "9" & CStr(New Random().Next(100000000, 999999999))
         Db.Execute("INSERT INTO carddb (cardno, name) VALUES (@p0, 'Track Test')", card)
-        Dim unit = FreeUnit()
+        Dim unit = FreeUnit(30000, 39999)
         Db.Execute("INSERT INTO tbltransactionlive (trdate, trtime, cardno, unitno, ""transaction"", trcode, trcontroller, trname, isacknowledged) VALUES ('2024/01/02', '08:00:00', @p0, @p1, 'Card In', 'CI', 'Door', 'Track Test', 'Y')", card, unit)
         Try
             Dim b = LoggedIn("Group/GroupCardTrack.aspx")
@@ -407,7 +399,7 @@ Public Class GroupTests
     <Fact>
     Public Sub LiveViewDefaultsAreSavedAndViewed()
         Dim tag = NewTag("GT")
-        AddController(tag, FreeUnit())
+        AddController(tag, FreeUnit(30000, 39999))
         Try
             Dim b = LoggedIn("Group/GroupTransaction.aspx")
             Dim item = ListItem(b, "chkboxController", tag)
@@ -428,7 +420,7 @@ Public Class GroupTests
     <Fact>
     Public Sub DoorMonitorShowsTheNewestCardsAndReloadsOnANewOne()
         Dim tag = NewTag("DM")
-        Dim unit = FreeUnit()
+        Dim unit = FreeUnit(30000, 39999)
         AddController(tag, unit)
         Dim card = "8" & CStr(New Random().Next(100000000, 999999999))
         Dim today = DateTime.Now.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture)
@@ -491,7 +483,7 @@ Public Class GroupTests
     <Fact>
     Public Sub LiftGroupGetsItsControllersAndLevel()
         Dim tag = NewTag("LG")
-        AddController(tag, FreeUnit(), lift:=True)
+        AddController(tag, FreeUnit(30000, 39999), lift:=True)
         Dim no = FreeNo("liftaccess", "liftid")
         Db.Execute("INSERT INTO liftaccess (liftid, descr) VALUES (@p0, 'Lobby')", no)
         Dim grp = Format(New Random().Next(500, 999), "000")

@@ -322,12 +322,13 @@ Public Class GuardTourTests
         b.Click(b.Name("ASPxButton2"), New Dictionary(Of String, String) From {{fr, row}})
         Assert.Equal(True, Bool("SELECT status FROM gtroute WHERE routeid=@p0", id))
         Assert.Contains("Tour Active", b.Html)
-        PostEvent(b, fr.Replace("DataGridRoute$FR", "DataGridCP"), "", New Dictionary(Of String, String) From {{fr, row}})
+        ' The grid is bound again after the update; the page keeps the route focused wherever its row now stands.
+        PostEvent(b, fr.Replace("DataGridRoute$FR", "DataGridCP"), "")
         Assert.Equal(2L, Count("SELECT count(*) FROM gtrouteprocess WHERE routeid=@p0 AND trdate=@p1", id, Today()))
         Assert.Equal("20", Str("SELECT allowedtraveltime FROM gtrouteprocess WHERE routeid=@p0 AND location='02'", id))
         Assert.Equal("CP-B", Str("SELECT checkpoint FROM gtrouteprocess WHERE routeid=@p0 AND location='02'", id))
         Assert.Contains("<td>CP-B</td>", b.Html)
-        b.Click(b.Name("ASPxButton1"), New Dictionary(Of String, String) From {{fr, row}})
+        b.Click(b.Name("ASPxButton1"))
         Assert.Equal(False, Bool("SELECT status FROM gtroute WHERE routeid=@p0", id))
     End Sub
 

@@ -9,6 +9,8 @@ Public Class StartTests
     <Fact>
     Public Sub LoginOpensMainPageWithLiveTransactions()
         Dim tag = "T" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        ' Main shows the newest 20 live rows: earlier runs' rows of the same day are cleared so this one is among them.
+        Db.Execute("DELETE FROM tblTransactionLive WHERE TrName = 'Live Test'")
         Db.Execute("INSERT INTO tblTransactionLive (TrDate, TrTime, CardNo, UnitNo, TrCode, TrController, TrName) VALUES (@p0, '23:59:59', '0000000001', '01', 'C6', @p1, 'Live Test')", Now.ToString("yyyy/MM/dd"), tag)
         Dim b As New Browser
         b.Login()

@@ -271,10 +271,16 @@ Public Class GuardTourTests
         Dim tag = Unique("CP-")
         Db.Execute("INSERT INTO carddb (cardno, name, gtcard) VALUES (@p0, 'Tour Guard', true)", card)
         Db.Execute("INSERT INTO controller (tagname, unitno, gtmode) VALUES (@p0, '99', true)", tag)
-        Dim b = LoggedIn("GTCardList.aspx")
-        Assert.Contains("<td>" & card & "</td>", b.Html)
-        b.Get("GTCheckPointList.aspx")
-        Assert.Contains("<td>" & tag & "</td>", b.Html)
+        ' The lists are paged and unordered: the new rows may stand on any page.
+        Try
+            Dim b = LoggedIn("GTCardList.aspx")
+            RowOf(b, card)
+            b.Get("GTCheckPointList.aspx")
+            RowOf(b, tag)
+        Finally
+            Db.Execute("DELETE FROM carddb WHERE cardno = @p0", card)
+            Db.Execute("DELETE FROM controller WHERE tagname = @p0", tag)
+        End Try
     End Sub
 
     ' ---- live lists ----
@@ -321,7 +327,10 @@ Public Class GuardTourTests
         Dim fr = b.Name("DataGridRoute$FR")
         b.Click(b.Name("ASPxButton2"), New Dictionary(Of String, String) From {{fr, row}})
         Assert.Equal(True, Bool("SELECT status FROM gtroute WHERE routeid=@p0", id))
-        Assert.Contains("Tour Active", b.Html)
+        ' The route's row may now stand on another page of the list: it is looked up on a fresh one.
+        Dim list = LoggedIn("GTRouteList.aspx")
+        RowOf(list, desc, "DataGridRoute")
+        Assert.Matches("<td>" & desc & "</td><td>[^<]*</td><td>[^<]*</td><td>Tour Active</td>", list.Html)
         ' The grid is bound again after the update; the page keeps the route focused wherever its row now stands.
         PostEvent(b, fr.Replace("DataGridRoute$FR", "DataGridCP"), "")
         Assert.Equal(2L, Count("SELECT count(*) FROM gtrouteprocess WHERE routeid=@p0 AND trdate=@p1", id, Today()))

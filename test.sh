@@ -14,4 +14,4 @@ dotnet build AccessControl.slnx -v q -nologo -clp:ErrorsOnly
 # the tests run on a database of their own; ./start.sh alone starts on the user's
 export DATABASE_NAME=accesscontrol_test
 ./start.sh
-dotnet test tests/Tests.vbproj -nologo -v q
+dotnet test tests/Tests.vbproj -nologo -v q --logger "console;verbosity=minimal"

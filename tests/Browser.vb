@@ -54,7 +54,7 @@ Public Class Browser
             Dim n = System.Net.WebUtility.HtmlDecode(m.Groups(1).Value)
             If n = id OrElse n.EndsWith("$" & id) Then Return n
         Next
-        Throw New Xunit.Sdk.XunitException("no field " & id & " on " & Url)
+        Throw New Xunit.Sdk.XunitException("no field " & id & " on " & Url & " (" & Status & ")")
     End Function
 
     Public Function Value(name As String) As String
@@ -108,11 +108,20 @@ Public Class Browser
         Return New Uri(New Uri(baseUri), path).ToString()
     End Function
 
-    Private Function Send(req As HttpRequestMessage) As String
+    Private Function Send(req As HttpRequestMessage, Optional again As Boolean = False) As String
+        Dim form = If(req.Content Is Nothing, Nothing, req.Content.ReadAsStringAsync().Result)
         Dim resp = client.SendAsync(req).Result
         Url = resp.RequestMessage.RequestUri.ToString()
         Status = CInt(resp.StatusCode)
         Html = resp.Content.ReadAsStringAsync().Result
+        ' Mono's System.Web now and then fails a request in Page.ProcessRequest with this error of its
+        ' own (a thread abort that the request itself did not raise); the failed request is sent once
+        ' more, as a user would reload.
+        If Status = 500 AndAlso Not again AndAlso Html.Contains("Unable to reset abort because no abort was requested") Then
+            Dim retry As New HttpRequestMessage(resp.RequestMessage.Method, resp.RequestMessage.RequestUri)
+            If resp.RequestMessage.Method = HttpMethod.Post Then retry.Content = New StringContent(form, Text.Encoding.UTF8, "application/x-www-form-urlencoded")
+            Return Send(retry, True)
+        End If
         ' A page that answers with a script sending the browser elsewhere is followed, as a browser does.
         Dim go = Regex.Match(Html, "<script>\s*window\.location\s*=\s*'([^']+)';\s*</script>")
         If go.Success Then Return Send(New HttpRequestMessage(HttpMethod.Get, Resolve(go.Groups(1).Value)))

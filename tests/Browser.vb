@@ -109,7 +109,6 @@ Public Class Browser
     End Function
 
     Private Function Send(req As HttpRequestMessage, Optional again As Boolean = False) As String
-        Dim form = If(req.Content Is Nothing, Nothing, req.Content.ReadAsStringAsync().Result)
         Dim resp = client.SendAsync(req).Result
         Url = resp.RequestMessage.RequestUri.ToString()
         Status = CInt(resp.StatusCode)
@@ -118,9 +117,7 @@ Public Class Browser
         ' own (a thread abort that the request itself did not raise); the failed request is sent once
         ' more, as a user would reload.
         If Status = 500 AndAlso Not again AndAlso Html.Contains("Unable to reset abort because no abort was requested") Then
-            Dim retry As New HttpRequestMessage(resp.RequestMessage.Method, resp.RequestMessage.RequestUri)
-            If resp.RequestMessage.Method = HttpMethod.Post Then retry.Content = New StringContent(form, Text.Encoding.UTF8, "application/x-www-form-urlencoded")
-            Return Send(retry, True)
+            Return Send(New HttpRequestMessage(resp.RequestMessage.Method, resp.RequestMessage.RequestUri) With {.Content = resp.RequestMessage.Content}, True)
         End If
         ' A page that answers with a script sending the browser elsewhere is followed, as a browser does.
         Dim go = Regex.Match(Html, "<script>\s*window\.location\s*=\s*'([^']+)';\s*</script>")

@@ -78,8 +78,8 @@ Public Class AlarmReport
 
         Dim DbConnection1 As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         Dim strComp As String = ""
-        ' If the query fails, TopMargin keeps its designer state: visible, with the designer label
-        ' text.
+        ' If the query fails, the error is traced and the company name label is cleared; TopMargin
+        ' stays visible with the printed date and time.
         Try
             DbConnection1.Open()
             Dim sql As String = "Select table41_01 from table41"
@@ -100,7 +100,8 @@ Public Class AlarmReport
             End If
 
         Catch ex As Exception
-
+            System.Diagnostics.Trace.TraceError(ex.ToString())
+            Me.lblHeaderCompanyName.Text = ""
         Finally
             ' Runs even when Open failed; closing a connection that never opened does nothing.
             DbConnection1.Close()

@@ -61,8 +61,8 @@ Public Class CardReportNew
         Dim lCmdText As String = ""
         Dim lCompanyName As String = ""
 
-        ' Any error in this block is swallowed so the report still builds. The top margin then
-        ' keeps its designer settings.
+        ' Any error in this block is swallowed so the report still builds. The top margin is then
+        ' hidden, as for an empty company name.
         Try
             lMySqlConnection.Open()
 
@@ -87,6 +87,7 @@ Public Class CardReportNew
             End If
 
         Catch ex As Exception
+            TopMargin.Visible = False
         Finally
             ' This runs on success and on failure, so the connection is closed either way.
             lMySqlConnection.Close()

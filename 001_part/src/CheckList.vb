@@ -58,7 +58,7 @@ Public Class CheckList
         ' neither language.
         If HttpContext.Current.Session("DL") = "pt-BR" Then
             Me.lblDate.Text = "Data"
-            Me.lblCard.Text = "Tarjeta"
+            Me.lblCard.Text = "Cartao"
             Me.lblto.Text = "Para"
             Me.lblto2.Text = "Para"
 
@@ -165,7 +165,7 @@ Public Class CheckList
             End If
 
         Catch ex As Exception
-
+            Me.TopMargin.Visible = False
         Finally
             ' Runs even when Open failed. Closing also releases a reader left open by an
             ' exception.
@@ -236,7 +236,7 @@ Public Class CheckList
             End If
 
         Catch ex As Exception
-
+            Me.TopMargin.Visible = False
         Finally
             locconnection.Close()
         End Try
@@ -923,7 +923,7 @@ Public Class CheckList
         Me.Bands.AddRange(New DevExpress.XtraReports.UI.Band() {Me.Detail, Me.PageHeader, Me.PageFooter, Me.GroupHeader1, Me.GroupFooter1, Me.TopMargin})
         Me.Landscape = True
         Me.Margins = New System.Drawing.Printing.Margins(30, 0, 50, 0)
-        Me.PageHeight = 1169
+        Me.PageHeight = 827
         Me.PageWidth = 1169
         Me.PaperKind = System.Drawing.Printing.PaperKind.Custom
         CType(Me.xrTable2, System.ComponentModel.ISupportInitialize).EndInit()

@@ -34,6 +34,7 @@ Public Class CombineSummary2
         End If
        
         'Field
+        dfCardNo.DataBindings.Add("Text", aInfo, "CardNo")
         dfOT1.DataBindings.Add("Text", aInfo, "OT1")
         dfOT2.DataBindings.Add("Text", aInfo, "OT2")
         dfOT3.DataBindings.Add("Text", aInfo, "OT3")
@@ -44,6 +45,7 @@ Public Class CombineSummary2
         dfAL.DataBindings.Add("Text", aInfo, "AL")
         dfMC.DataBindings.Add("Text", aInfo, "MC")
         dfNPL.DataBindings.Add("Text", aInfo, "NPL")
+        dfAbsentee.DataBindings.Add("Text", aInfo, "Absent")
 
     End Sub
 
@@ -244,7 +246,7 @@ Public Class CombineSummary2
         Me.xrTableCell24.Name = "xrTableCell24"
         Me.xrTableCell24.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.xrTableCell24.Size = New System.Drawing.Size(58, 25)
-        Me.xrTableCell24.Text = "xrTableCell24"
+        Me.xrTableCell24.Text = ""
         '
         'dfNPL
         '
@@ -303,6 +305,7 @@ Public Class CombineSummary2
         Me.xrTableCell6.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.xrTableCell6.ParentStyleUsing.UseFont = False
         Me.xrTableCell6.Size = New System.Drawing.Size(100, 25)
+        Me.xrTableCell6.Text = "Card No"
         '
         'xrTableCell1
         '
@@ -398,7 +401,7 @@ Public Class CombineSummary2
         Me.xrTableCell10.Name = "xrTableCell10"
         Me.xrTableCell10.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.xrTableCell10.Size = New System.Drawing.Size(58, 25)
-        Me.xrTableCell10.Text = "xrTableCell10"
+        Me.xrTableCell10.Text = ""
         '
         'xrTableCell9
         '

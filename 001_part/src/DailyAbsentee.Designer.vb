@@ -90,6 +90,7 @@ Public Class DailyAbsentee
 
             End If
         Catch ex As Exception
+            Me.TopMargin.Visible = False
         Finally
             myConn.Close()
         End Try

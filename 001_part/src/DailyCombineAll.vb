@@ -128,8 +128,7 @@ Public Class DailyCombineAll
             End If
             aReader.Close()
             ' TopMargin also holds the printed date and time, so an empty company name hides that
-            ' too. If the query throws before this point, the band keeps its designer state and
-            ' shows the placeholder text.
+            ' too. If the query throws, the band is hidden as well.
             If sCompanyName = "" Then
                 Me.TopMargin.Visible = False
             Else
@@ -137,7 +136,7 @@ Public Class DailyCombineAll
                 Me.lblHeaderCompanyName.Text = sCompanyName
             End If
         Catch ex As Exception
-
+            Me.TopMargin.Visible = False
         Finally
             aConn.Close()
         End Try
@@ -170,15 +169,15 @@ Public Class DailyCombineAll
                 End If
             Next
         End If
-        ' The footer shows only when a summary row matches the card. Visible is set to False here,
-        ' and nothing in this handler sets it back to True.
-        If Not isCardFound Then Me.GroupFooter1.Visible = False
+        ' The footer shows only when a summary row matches the card. Visible is set for each card
+        ' group from whether a match was found.
+        Me.GroupFooter1.Visible = isCardFound
     End Sub
 
 
     ''' <summary>
     ''' This counts ManualEntrytbl rows for the card with both range ends inclusive. Any database
-    ''' error is reported as 0, the same as having no entries.
+    ''' error is passed on to the caller, so it is not printed as a count of 0.
     ''' </summary>
     Function GetTotalAnnualLeave(ByVal dfrom As String, ByVal dto As String, ByVal CardNo As String) As Integer
         Dim aConn As SqlClient.SqlConnection = New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
@@ -207,7 +206,7 @@ Public Class DailyCombineAll
             Return aCount
 
         Catch ex As Exception
-            Return 0
+            Throw
         Finally
             aConn.Close()
         End Try
@@ -242,14 +241,14 @@ Public Class DailyCombineAll
             Return aCount
 
         Catch ex As Exception
-            Return 0
+            Throw
         Finally
             aConn.Close()
         End Try
     End Function
 
     ''' <summary>
-    ''' Same query shape as GetTotalAnnualLeave, with reason 2. Errors also return 0.
+    ''' Same query shape as GetTotalAnnualLeave, with reason 2. Errors are also passed on.
     ''' </summary>
     Function GetTotalMC(ByVal dfrom As String, ByVal dto As String, ByVal CardNo As String) As Integer
         Dim aConn As SqlClient.SqlConnection = New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
@@ -276,14 +275,14 @@ Public Class DailyCombineAll
             Return aCount
 
         Catch ex As Exception
-            Return 0
+            Throw
         Finally
             aConn.Close()
         End Try
     End Function
 
     ''' <summary>
-    ''' Same query shape as GetTotalAnnualLeave, with reason 4. Errors also return 0.
+    ''' Same query shape as GetTotalAnnualLeave, with reason 4. Errors are also passed on.
     ''' </summary>
     Function GetTotalNPL(ByVal dfrom As String, ByVal dto As String, ByVal CardNo As String) As Integer
         Dim aConn As SqlClient.SqlConnection = New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
@@ -310,7 +309,7 @@ Public Class DailyCombineAll
             Return aCount
 
         Catch ex As Exception
-            Return 0
+            Throw
         Finally
             aConn.Close()
         End Try

@@ -104,9 +104,10 @@ Public Class DailyCombineSummary
                 lblHeaderCompanyName.Text = strCompName
             End If
         Catch ex As Exception
+            TopMargin.Visible = False
         Finally
-            ' Any error in the lookup is caught silently. The top margin then keeps its designer
-            ' state and text.
+            ' Any error in the lookup is caught silently. The top margin is then hidden, as for an
+            ' empty name.
             dbconn.Close()
         End Try
     End Sub
@@ -757,8 +758,8 @@ Public Class DailyCombineSummary
             sdr.Close()
             Return intTotal
         Catch ex As Exception
-            ' Any failure returns 0, which prints the same as having no entries.
-            Return 0
+            ' Any failure is passed on to the caller, so it is not printed as a count of 0.
+            Throw
         Finally
             dbconn.Close()
         End Try
@@ -787,7 +788,7 @@ Public Class DailyCombineSummary
             sdr.Close()
             Return intTotal
         Catch ex As Exception
-            Return 0
+            Throw
         Finally
             dbconn.Close()
         End Try
@@ -816,7 +817,7 @@ Public Class DailyCombineSummary
             sdr.Close()
             Return intTotal
         Catch ex As Exception
-            Return 0
+            Throw
         Finally
             dbconn.Close()
         End Try
@@ -845,7 +846,7 @@ Public Class DailyCombineSummary
             sdr.Close()
             Return intTotal
         Catch ex As Exception
-            Return 0
+            Throw
         Finally
             dbconn.Close()
         End Try

@@ -133,10 +133,10 @@ Public Class DailyOverTime
             End If
 
         Catch ex As Exception
-
+            TopMargin.Visible = False
         Finally
-            ' Runs whether the query succeeds or throws. After an exception, TopMargin keeps its
-            ' designer state and prints the placeholder "Company Name".
+            ' Runs whether the query succeeds or throws. After an exception, TopMargin is hidden,
+            ' as when no company name is found.
             conn2.Close()
         End Try
 

@@ -106,9 +106,10 @@ Public Class LunchReport
             End If
 
         Catch ex As Exception
+            TopMargin.Visible = False
         Finally
             ' Runs even if Open failed. Any error above is ignored, and the report still builds
-            ' with the top margin's designer state and placeholder text.
+            ' with the top margin hidden, as for an empty name.
             connection.Close()
         End Try
     End Sub

@@ -58,8 +58,7 @@ Public Class ManualEntry
         Dim sqlReader As SqlDataReader
         Dim sCompanyName As String = ""
         Dim sSQL As String
-        ' Any error is swallowed. If it happens before the visibility is set, the top margin keeps
-        ' its designer text.
+        ' Any error is swallowed, and the top margin is then hidden, as for an empty name.
         Try
             m_con.Open()
             sSQL = "Select table41_01 from table41"
@@ -80,6 +79,7 @@ Public Class ManualEntry
                 Me.lblHeaderCompanyName.Text = sCompanyName
             End If
         Catch ex As Exception
+            Me.TopMargin.Visible = False
         Finally
             ' This runs on success and on failure, so the connection is closed either way.
             m_con.Close()

@@ -174,8 +174,11 @@ Public Class MonthlyStaffTimeAttendanceReport
             End If
 
         Catch ex As Exception
-            ' If the query fails, the report is still returned with its data bound. The header
-            ' then keeps the designer's placeholder company text. Finally still runs on this exit.
+            ' If the query fails, the report is still returned with its data bound. The error is
+            ' traced and the company header is hidden, as when no name is stored. Finally still
+            ' runs on this exit.
+            System.Diagnostics.Trace.TraceError(ex.ToString())
+            Me.TopMargin.Visible = False
             Exit Sub
         Finally
             ' Closing the connection here also releases the reader if ExecuteReader or Read threw
@@ -1367,7 +1370,7 @@ Public Class MonthlyStaffTimeAttendanceReport
         Me.Bands.AddRange(New DevExpress.XtraReports.UI.Band() {Me.Detail, Me.PageHeader, Me.PageFooter, Me.GroupHeader1, Me.GroupFooter1, Me.TopMargin})
         Me.Landscape = True
         Me.Margins = New System.Drawing.Printing.Margins(30, 0, 50, 0)
-        Me.PageHeight = 1169
+        Me.PageHeight = 827
         Me.PageWidth = 1169
         Me.PaperKind = System.Drawing.Printing.PaperKind.Custom
         CType(Me.xrTable2, System.ComponentModel.ISupportInitialize).EndInit()

@@ -151,6 +151,7 @@ Public Class MonthlyTimeAttendanceReport2
                 lblHeaderCompanyName.Text = ComLogo
             End If
         Catch ex As Exception
+            Me.TopMargin.Visible = False
         Finally
             ' Runs on every path, so the connection is closed even when Open or the query fails.
             MySQLConn.Close()
@@ -1110,7 +1111,7 @@ Public Class MonthlyTimeAttendanceReport2
         Me.Bands.AddRange(New DevExpress.XtraReports.UI.Band() {Me.Detail, Me.PageHeader, Me.GroupHeader1, Me.TopMargin, Me.GroupFooter1})
         Me.Landscape = True
         Me.Margins = New System.Drawing.Printing.Margins(30, 0, 50, 0)
-        Me.PageHeight = 1169
+        Me.PageHeight = 827
         Me.PageWidth = 1169
         Me.PaperKind = System.Drawing.Printing.PaperKind.Custom
         CType(Me.xrTable2, System.ComponentModel.ISupportInitialize).EndInit()

@@ -142,6 +142,8 @@ Public Class TempCardReport
                 lblHeaderCompanyName.Text = lHeaderCompanyName
             End If
         Catch ex As Exception
+            System.Diagnostics.Trace.TraceError(ex.ToString)
+            TopMargin.Visible = False
         Finally
             SQLConn.Close()
         End Try

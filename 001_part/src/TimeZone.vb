@@ -116,6 +116,7 @@ Public Class TimeZone
                 Me.lblHeaderCompanyName.Text = CompanyName
             End If
         Catch ex As Exception
+            Me.TopMargin.Visible = False
         Finally
             conn.Close()
         End Try

@@ -1096,6 +1096,7 @@ Exit_Invalid:
         Dim xRdr As SqlDataReader
         Dim xRet As Boolean
 
+        Try
         xSQL = "Select Table14_04 from Table14 Where Table14_01=@Role AND Table14_02=@Module AND Table14_03=@Function"
         xCmd = New SqlCommand(xSQL, xConn)
         xCmd.Parameters.AddWithValue("@Role", If(aRole, ""))
@@ -1108,8 +1109,12 @@ Exit_Invalid:
         Else
             xRet = False
         End If
-        xRdr.Close()
-        xConn.Close()
+        Finally
+            If xRdr IsNot Nothing Then
+                xRdr.Close()
+            End If
+            xConn.Close()
+        End Try
 
         If aRole = "Enterprise System Admin" Then
             xRet = True

@@ -63,11 +63,12 @@ Public Class vcBadgeFront
                 Me.DataSource = DS
                 ' The bound field names must match columns returned by the join. The ID number
                 ' label reads the Region column.
-                xrIC.DataBindings.Add("Text", DS, "Region")
-                xrName.DataBindings.Add("Text", DS, "Name")
-                xrDept.DataBindings.Add("Text", DS, "DepartmentDescription")
-                xrPhoto.DataBindings.Add("Image", DS, "Photo")
+                xrIC.DataBindings.Add("Text", DS, "CDR.Region")
+                xrName.DataBindings.Add("Text", DS, "CDR.Name")
+                xrDept.DataBindings.Add("Text", DS, "CDR.DepartmentDescription")
+                xrPhoto.DataBindings.Add("Image", DS, "CDR.Photo")
             Catch ex As Exception
+                Throw
 
             Finally
                 ' Runs whether or not the fill succeeds, so the connection is always closed.

@@ -9,7 +9,7 @@ Partial Class GuardTour_GTEventEdit
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not Page.IsPostBack Then
-            lblMode.Text = Me.Request.Params("Mode").ToString
+            lblMode.Text = Server.HtmlEncode(Me.Request.Params("Mode").ToString)
             Select Case Me.Request.Params("Mode").ToString
                 Case "Edit"
                     txtEventID.Enabled = False
@@ -28,6 +28,7 @@ Partial Class GuardTour_GTEventEdit
     Protected Sub ShowData()
         Dim con As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         con.Open()
+        Try
         Dim comms As SqlCommand = New SqlCommand("Select * from GTEventCode where EventID=@EventID", con)
         comms.Parameters.AddWithValue("@EventID", Me.Request.Params("ID").ToString)
         Dim dtr As SqlDataReader
@@ -39,8 +40,9 @@ Partial Class GuardTour_GTEventEdit
             lblHeaderModule.Text = "Event Code : " & dtr("EventID").ToString & " &nbsp;&nbsp;"
         End If
         dtr.Close()
-
+        Finally
         con.Close()
+        End Try
 
     End Sub
 
@@ -73,13 +75,16 @@ Partial Class GuardTour_GTEventEdit
             Dim comms As SqlCommand
 
             con.Open()
+            Try
             comms = New SqlCommand(strSql, con)
-            comms.Parameters.AddWithValue("@EventDesc", txtEventDesc.Text.Replace("'", ""))
+            comms.Parameters.AddWithValue("@EventDesc", txtEventDesc.Text)
             If Me.Request.Params("Mode").ToString = "Edit" Then
                 comms.Parameters.AddWithValue("@EventID", Me.Request.Params("ID").ToString)
             End If
             comms.ExecuteNonQuery()
+            Finally
             con.Close()
+            End Try
 
             Return True
         End If

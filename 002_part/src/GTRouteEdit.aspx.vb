@@ -113,6 +113,7 @@ Partial Public Class GuardTour_GTRouteEdit
         Dim reader As SqlDataReader
 
         objConn.Open()
+        Try
 
 
         ' Each SchID becomes one combo item, in the order the table returns them.
@@ -123,7 +124,9 @@ Partial Public Class GuardTour_GTRouteEdit
         Loop
         reader.Close()
 
-        objConn.Close()
+        Finally
+            objConn.Close()
+        End Try
     End Sub
 #End Region
 #Region "Show Data"
@@ -135,6 +138,7 @@ Partial Public Class GuardTour_GTRouteEdit
         Dim reader As SqlDataReader
 
         objConn.Open()
+        Try
 
         cmd = New SqlCommand("Select * from GTRoute where RouteID=@ID", objConn)
         ' The route is looked up by the ID query parameter, not by txtRouteID.
@@ -223,7 +227,9 @@ Partial Public Class GuardTour_GTRouteEdit
         End If
         reader.Close()
 
-        objConn.Close()
+        Finally
+            objConn.Close()
+        End Try
 
     End Sub
 #End Region
@@ -435,11 +441,10 @@ Partial Public Class GuardTour_GTRouteEdit
         '*************************
         '* SQL Execute
         '*************************
+        Try
         objConn.Open()
         cmd = New SqlCommand(strSQL, objConn)
-        ' Apostrophes are removed from the description before saving, so "O'Brien" is stored as
-        ' "OBrien".
-        cmd.Parameters.AddWithValue("@RouteDesc", txtRouteDesc.Text.Replace("'", ""))
+        cmd.Parameters.AddWithValue("@RouteDesc", txtRouteDesc.Text)
         cmd.Parameters.AddWithValue("@CardNo1", txtCardNo1.Text)
         cmd.Parameters.AddWithValue("@CardNo2", txtCardNo2.Text)
         cmd.Parameters.AddWithValue("@CardNo3", txtCardNo3.Text)
@@ -461,7 +466,12 @@ Partial Public Class GuardTour_GTRouteEdit
         ' @ID is added in both modes. Only the UPDATE text refers to it.
         cmd.Parameters.AddWithValue("@ID", Convert.ToString(Request.Params("ID")))
         cmd.ExecuteNonQuery()
-        objConn.Close()
+        Catch ex As Exception
+            Session("Error") = ex.Message.ToString
+            Response.Redirect("~/info.aspx")
+        Finally
+            objConn.Close()
+        End Try
         SaveData = True
     End Function
 #End Region

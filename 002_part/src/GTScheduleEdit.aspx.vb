@@ -46,6 +46,7 @@ Partial Class GuardTour_GTScheduleEdit
 
         Dim cn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         cn.Open()
+        Try
         Dim Cmd As New SqlCommand("Select * from GTTimeSchedule where SchID=@SchID", cn)
         Cmd.Parameters.AddWithValue("@SchID", Request.Params("ID").ToString)
         Dim rd1 As SqlDataReader = Cmd.ExecuteReader()
@@ -119,7 +120,9 @@ Partial Class GuardTour_GTScheduleEdit
         End If
 
         rd1.Close()
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
     Protected Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
 
@@ -189,9 +192,9 @@ Partial Class GuardTour_GTScheduleEdit
 
             Dim con As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             con.Open()
+            Try
             cmd = New SqlCommand(strSQL, con)
-            ' Apostrophes are stripped, so "O'Neil" is stored as "ONeil".
-            cmd.Parameters.AddWithValue("@SchDesc", txtSchDesc.Text.Replace("'", ""))
+            cmd.Parameters.AddWithValue("@SchDesc", txtSchDesc.Text)
             ' Times are joined as min & ":" & sec, e.g. "08" and "30" become "08:30". ShowData
             ' splits on the same colon, so both formats must stay matched.
             cmd.Parameters.AddWithValue("@StartTime1", STMin1.Text & ":" & STSec1.Text)
@@ -213,7 +216,9 @@ Partial Class GuardTour_GTScheduleEdit
                 cmd.Parameters.AddWithValue("@SchID", Request.Params("ID").ToString)
             End If
             cmd.ExecuteNonQuery()
-            con.Close()
+            Finally
+                con.Close()
+            End Try
 
             Return True
         End If

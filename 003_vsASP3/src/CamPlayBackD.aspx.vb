@@ -47,8 +47,8 @@ Partial Public Class CamPlayBackD
         Dim ServerName As String
         Dim aCAMIP As String
         Dim aCAMPORT As String
-        Dim aCAMPUSER As String
-        Dim aCAMPASS As String
+        Dim aCAMPUSER As String = ""
+        Dim aCAMPASS As String = ""
         Dim RawAuth As Byte()
         Dim RawAuth2 As Byte()
         Dim aCamConnStr As String = ""
@@ -59,9 +59,10 @@ Partial Public Class CamPlayBackD
         EndingTime = Format(DC.AddSeconds(1), "MM/dd/yyyy HH:mm:ss")
 
         conn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+        Try
         conn.Open()
         cmd = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", conn)
-        cmd.Parameters.AddWithValue("@CamName", Cache.Item("wCamName").ToString)
+        cmd.Parameters.AddWithValue("@CamName", Convert.ToString(Cache.Item("wCamName")))
         Dim dr As SqlDataReader = cmd.ExecuteReader
         If dr.Read Then
             ServerName = dr("Table11_01").ToString
@@ -72,7 +73,9 @@ Partial Public Class CamPlayBackD
             aCAMPASS = dr("Table11_06").ToString
         End If
         dr.Close()
+        Finally
         conn.Close()
+        End Try
 
         RawAuth = System.Text.Encoding.UTF8.GetBytes(aCAMPUSER)
         RawAuth2 = System.Text.Encoding.UTF8.GetBytes(aCAMPASS)

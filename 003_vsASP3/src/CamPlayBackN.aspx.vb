@@ -66,6 +66,7 @@ Partial Class CamPlayBackN
             Dim dr As SqlDataReader
 
             conn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+            Try
             conn.Open()
             cmd = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", conn)
             cmd.Parameters.AddWithValue("@CamName", sCamName)
@@ -78,7 +79,9 @@ Partial Class CamPlayBackN
                 iRealCam = CInt(dr("Table16_03").ToString)
             End If
             dr.Close()
+            Finally
             conn.Close()
+            End Try
 
             Dim strBinNo As String
             Dim strBinResult As String
@@ -90,7 +93,7 @@ Partial Class CamPlayBackN
             sScript = sScript & "var StartTime = '" & strDateSp1 & "';"
             sScript = sScript & "var EndTime = '" & strDateSp2 & "';"
 
-            sScript = sScript & "var sIP = '" & sIP & "';"
+            sScript = sScript & "var sIP = '" & HttpUtility.JavaScriptStringEncode(sIP) & "';"
             sScript = sScript & "var sPort = '" & sPort & "';"
 
             sScript = sScript & "var sRealCamID = '" & iRealCam & "';"
@@ -99,9 +102,9 @@ Partial Class CamPlayBackN
             strBinResult = Bin_To_Dec("1" & strBinNo.Substring(0, iRealCam))
             sScript = sScript & "var sCamID = '" & strBinResult & "';"
 
-            sScript = sScript & "var sID = '" & sID & "';"
-            sScript = sScript & "var sPassword = '" & sPassword & "';"
-            sScript = sScript & "var sCamName = '" & sCamName & "';"
+            sScript = sScript & "var sID = '" & HttpUtility.JavaScriptStringEncode(sID) & "';"
+            sScript = sScript & "var sPassword = '" & HttpUtility.JavaScriptStringEncode(sPassword) & "';"
+            sScript = sScript & "var sCamName = '" & HttpUtility.JavaScriptStringEncode(sCamName) & "';"
             sScript = sScript & "</script>"
             Page.RegisterClientScriptBlock("KAKAKANPlay", sScript)
 

@@ -7,7 +7,7 @@ Partial Public Class CamPlaybackV
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not Page.IsPostBack Then
             Try
-                If Page.Request("Lang").ToString = "pt-BR" Then
+                If Convert.ToString(Page.Request("Lang")) = "pt-BR" Then
                     lblSave.Text = "Salvar"
                     lbldoor.Text = "Porta :"
                     lblTransaction.Text = "Evento :"
@@ -34,6 +34,7 @@ Partial Public Class CamPlaybackV
                         SCAMNAME = Cache("wCamName")
                     End If
                     Dim SQLConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+                    Try
                     SQLConn.Open()
                     Dim SQLcmd As SqlCommand = New SqlCommand("select *,'tcp://' + Table11_02 + ':' + Table11_04 as aURL from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", SQLConn)
                     SQLcmd.Parameters.AddWithValue("@CamName", SCAMNAME)
@@ -46,7 +47,9 @@ Partial Public Class CamPlaybackV
                         SPASS = dr("Table11_06").ToString
                     End If
                     dr.Close()
+                    Finally
                     SQLConn.Close()
+                    End Try
                     GUID.Value = GetGuid()
                     hURL.Value = aURL
                     hSID.Value = SID

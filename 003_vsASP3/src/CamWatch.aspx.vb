@@ -136,6 +136,7 @@ Partial Public Class CamWatch
     Protected Sub ASPxCallbackPanel1_Callback(ByVal source As Object, ByVal e As DevExpress.Web.ASPxClasses.CallbackEventArgsBase) Handles ASPxCallbackPanel1.Callback
         Dim conn1 As SqlConnection
         conn1 = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Try
 
         Dim strTrDateTime, strController As String
         Dim strCardNo As String
@@ -160,7 +161,7 @@ Partial Public Class CamWatch
         End If
         dr1.Close()
 
-        If Not strTrDateTime = Cache("wExit").ToString Then
+        If Not strTrDateTime = Convert.ToString(Cache("wExit")) Then
             Cache("wCardNo") = strCardNo
             Cache("wName") = strName
             Cache("wDoor") = strController
@@ -194,7 +195,9 @@ Partial Public Class CamWatch
 
         End If
         conn1.Close()
+        Finally
         conn1.Dispose()
+        End Try
     End Sub
 
 End Class

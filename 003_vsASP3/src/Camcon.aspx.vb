@@ -42,20 +42,21 @@ Partial Public Class LiveCam
         Dim sCamName As String = "[cam1] Camera 1"
         Dim nCheck As Integer = Request.Url.ToString.IndexOf("?")
         If nCheck > 0 Then
-            Dim SqlConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+            Using SqlConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             SqlConn.Open()
             Dim scmd As New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamID", SqlConn)
-            scmd.Parameters.AddWithValue("@CamID", Request.Params("CamID").ToString())
+            scmd.Parameters.AddWithValue("@CamID", Convert.ToString(Request.Params("CamID")))
             Dim nRs As SqlDataReader
             nRs = scmd.ExecuteReader
             If nRs.Read Then
                 Url = "http://" & nRs.Item("Table11_02").ToString & ":" & nRs.Item("Table11_03").ToString
                 sID = nRs.Item("Table11_05").ToString
                 sPassword = nRs.Item("Table11_06").ToString
-                sCamName = Request.Params("CamID").ToString()
+                sCamName = Convert.ToString(Request.Params("CamID"))
             End If
             nRs.Close()
             SqlConn.Close()
+            End Using
         Else
             If Not Cache("URL") = "" Then
                 Url = Cache("URL")

@@ -53,6 +53,7 @@ Partial Class FalcoLook
 
         Dim cn2 As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
 
+        Try
         cn2.Open()
         Dim Cmm As New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", cn2)
         Cmm.Parameters.AddWithValue("@CamName", If(sCamName, ""))
@@ -65,7 +66,9 @@ Partial Class FalcoLook
 
         End If
         rr.Close()
+        Finally
         cn2.Close()
+        End Try
 
         Dim msg As String = "<script language='javascript'>var sTime = '" & System.Web.HttpUtility.JavaScriptStringEncode(Convert.ToString(Cache.Item("wTime"))) & "';" & "</script>"
         Page.RegisterClientScriptBlock("email", msg)

@@ -25,9 +25,9 @@ Public Class FingerPrintRegister
         If Not Page.IsPostBack Then
 
             Dim lang As String
-            ' Requires Session("DL") to be set; en-US or any other value keeps the English text
+            ' A missing Session("DL") reads as empty; en-US or any other value keeps the English text
             ' from the markup.
-            lang = Session("DL").ToString
+            lang = Convert.ToString(Session("DL"))
             If lang = "en-US" Then
             ElseIf lang = "pt-BR" Then
                 ASPxLabel5.Text = "Clique em Buscar para selecionar o usuario"
@@ -54,11 +54,15 @@ Public Class FingerPrintRegister
             End If
             BindGrid()
         Else
-            ' Postbacks rebind from the DataSet cached by BindGrid instead of querying again; any
-            ' failure here is swallowed.
+            ' Postbacks rebind from the DataSet cached by BindGrid instead of querying again; only
+            ' a missing set is queried again, and any other failure here is swallowed.
             Try
-                Me.DataGrid.DataSource = Session("tmpCardUser")
-                Me.DataGrid.DataBind()
+                If Session("tmpCardUser") Is Nothing Then
+                    BindGrid()
+                Else
+                    Me.DataGrid.DataSource = Session("tmpCardUser")
+                    Me.DataGrid.DataBind()
+                End If
             Catch ex As Exception
 
             End Try

@@ -39,7 +39,7 @@ Partial Public Class FingerPrintRegisterS
         If Not (Page.IsPostBack) Then
 
             ' For en-US the captions stay as set in the markup, and only pt-BR overrides them.
-            Select Case Session("DL").ToString
+            Select Case Convert.ToString(Session("DL"))
                 Case "en-US"
 
                 Case "pt-BR"
@@ -53,12 +53,16 @@ Partial Public Class FingerPrintRegisterS
             BindGrid()
         Else
             ' On postback the grid is rebound from the session copy so that FocusedRowIndex points
-            ' at the same rows as the first load.
+            ' at the same rows as the first load; only a missing copy is queried again.
             Try
-                DataGrid.DataSource = Session("tmpCardUser")
-                DataGrid.DataBind()
+                If Session("tmpCardUser") Is Nothing Then
+                    BindGrid()
+                Else
+                    DataGrid.DataSource = Session("tmpCardUser")
+                    DataGrid.DataBind()
+                End If
             Catch ex As Exception
-
+                ShowMessage(ex.Message)
             End Try
         End If
 
@@ -87,7 +91,7 @@ Partial Public Class FingerPrintRegisterS
                 cboDevice.SelectedIndex = 0
             End If
         Catch ex As Exception
-
+            ShowMessage("Cannot load the device list.")
         Finally
             cn.Close()
         End Try
@@ -154,7 +158,8 @@ Partial Public Class FingerPrintRegisterS
         If result <> 0 Then
             Exit Sub
         End If
-        result = BSSDK.BS_OpenInternalUDP(m_Handle)
+        Dim udpHandle As Integer
+        result = BSSDK.BS_OpenInternalUDP(udpHandle)
         If result <> 0 Then
             Exit Sub
         End If
@@ -169,6 +174,10 @@ Partial Public Class FingerPrintRegisterS
         Dim strPort As String
         Dim strKey As String
         ' The field order comes from the value built in LoadDevice.
+        If cboDevice.Value Is Nothing Then
+            BSSDK.BS_CloseInternalUDP(udpHandle)
+            Exit Sub
+        End If
         strParameters = cboDevice.Value.ToString.Split(",")
         strIPAddress = strParameters(0)
         strPort = strParameters(1)
@@ -261,6 +270,7 @@ Partial Public Class FingerPrintRegisterS
 
                     ' The template is stored whatever the enroll call returned.
                     Dim cn As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                    Try
                     cn.Open()
                     Dim FID As Integer = 1
                     Const FRID As Integer = 1
@@ -313,17 +323,28 @@ Partial Public Class FingerPrintRegisterS
                     myCommand.Parameters.AddWithValue("@Template", strTemplate)
                     myCommand.ExecuteNonQuery()
 
-                    cn.Close()
+                    Finally
+                        cn.Close()
+                    End Try
                 End If
             End If
 
+            If message <> "" Then
+                ShowMessage(message)
+            End If
             ' The socket is closed on both the normal and the exception path.
             BSSDK.BS_CloseSocket(m_Handle)
         Catch ex As Exception
             BSSDK.BS_CloseSocket(m_Handle)
+            ShowMessage("Fingerprint registration failed.")
         End Try
+        BSSDK.BS_CloseInternalUDP(udpHandle)
 
         ASPxPopupControl1.ShowOnPageLoad = False
 
+    End Sub
+
+    Private Sub ShowMessage(ByVal text As String)
+        ClientScript.RegisterStartupScript(Me.GetType(), "FPMessage", "alert(" & System.Web.HttpUtility.JavaScriptStringEncode(text, True) & ");", True)
     End Sub
 End Class

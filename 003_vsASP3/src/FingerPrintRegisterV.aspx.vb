@@ -45,7 +45,7 @@ Public Class FingerPrintRegisterV
 
         If Page.IsPostBack = False Then
             ' en-US, and any code other than pt-BR or es-ES, keeps the labels from the markup.
-            Dim tmplang As String = Session("DL").ToString
+            Dim tmplang As String = Convert.ToString(Session("DL"))
 
             If tmplang = "en-US" Then
             ElseIf tmplang = "pt-BR" Then
@@ -103,13 +103,17 @@ Public Class FingerPrintRegisterV
                 ASPxLabel10.Text = "Seleccione la tarjeta que desea inscribir la huella y pulse OK.."
                 btnOkCancel.Text = "Cancelar"
             End If
-            ' The database is queried only on first load. Postbacks rebind from the session copy,
-            ' so the rows stay as first loaded.
+            ' The database is queried on first load. Postbacks rebind from the session copy, so
+            ' the rows stay as first loaded; only a missing copy is queried again.
             BindGrid()
         Else
             Try
-                DataGrid.DataSource = Session("tmpCardUser")
-                DataGrid.DataBind()
+                If Session("tmpCardUser") Is Nothing Then
+                    BindGrid()
+                Else
+                    DataGrid.DataSource = Session("tmpCardUser")
+                    DataGrid.DataBind()
+                End If
             Catch ex As Exception
 
             End Try

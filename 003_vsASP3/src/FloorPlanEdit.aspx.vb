@@ -40,7 +40,14 @@ Public Class FloorPlanEdit
     Protected WithEvents Popup As Global.DevExpress.Web.ASPxPopupControl.ASPxPopupControl
     Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
 
-    Protected Shared PlanAction As String
+    Protected Property PlanAction As String
+        Get
+            Return CStr(ViewState("PlanAction"))
+        End Get
+        Set(ByVal value As String)
+            ViewState("PlanAction") = value
+        End Set
+    End Property
     ''' <summary>
     ''' Runs before any control is created, so the culture chosen from Session("DL") applies to
     ''' captions and formats for the whole request.
@@ -140,9 +147,9 @@ Public Class FloorPlanEdit
             If iLen < 1 Then
                 Me.MapPanel.BackgroundImage.ImageUrl = "~/webimage/nophoto.jpg"
             Else
-                ' Spaces become "+" so a tag such as "Main Hall" reaches GetEMap.aspx as
-                ' "Main+Hall" and is read back with the space.
-                Me.MapPanel.BackgroundImage.ImageUrl = "~/GetEMap.aspx?TagPlan=" & Session("PlanTag").ToString().Replace(" ", "+")
+                ' The tag is URL-encoded; spaces become "+" so a tag such as "Main Hall" reaches
+                ' GetEMap.aspx as "Main+Hall" and is read back with the space.
+                Me.MapPanel.BackgroundImage.ImageUrl = "~/GetEMap.aspx?TagPlan=" & HttpUtility.UrlEncode(Session("PlanTag").ToString())
             End If
         End If
         myData.Close()
@@ -519,6 +526,7 @@ Public Class FloorPlanEdit
                     Response.Redirect("~/FloorPlanEdit.aspx")
                 End If
             Case "DelDoor"
+                Call Me.SavePlan()
                 Call Me.DeleteDoor(Me.cboObject.Text)
                 Response.Redirect("~/FloorPlanEdit.aspx")
             Case "AddZone"
@@ -531,6 +539,7 @@ Public Class FloorPlanEdit
                     Response.Redirect("~/FloorPlanEdit.aspx")
                 End If
             Case "DelZone"
+                Call Me.SavePlan()
                 Call Me.DeleteZone(Me.cboObject.Text)
                 Response.Redirect("~/FloorPlanEdit.aspx")
             Case "AddCam"
@@ -544,6 +553,7 @@ Public Class FloorPlanEdit
                     Response.Redirect("~/FloorPlanEdit.aspx")
                 End If
             Case "DelCam"
+                Call Me.SavePlan()
                 Call Me.DeleteCam(Me.cboObject.Text, Me.cboObject.Value)
                 Response.Redirect("~/FloorPlanEdit.aspx")
             Case "AddOutput"
@@ -556,6 +566,7 @@ Public Class FloorPlanEdit
                     Response.Redirect("~/FloorPlanEdit.aspx")
                 End If
             Case "DelOutput"
+                Call Me.SavePlan()
                 Call Me.DeleteOutput(Me.cboObject.Text)
                 Response.Redirect("~/FloorPlanEdit.aspx")
             Case "AddInput"
@@ -568,6 +579,7 @@ Public Class FloorPlanEdit
                     Response.Redirect("~/FloorPlanEdit.aspx")
                 End If
             Case "DelInput"
+                Call Me.SavePlan()
                 Call Me.DeleteInput(Me.cboObject.Text)
                 Response.Redirect("~/FloorPlanEdit.aspx")
         End Select
@@ -812,13 +824,14 @@ Public Class FloorPlanEdit
     End Sub
     Private Sub DeleteDoor(ByVal tagname As String)
         Dim StrSQL As String = ""
-        StrSQL = "Delete From FloorPlan Where TagName = @TagName"
+        StrSQL = "Delete From FloorPlan Where TagName = @TagName And PlanTag = @PlanTag"
         Dim sqlCmd As SqlCommand
         Dim sql As SqlConnection
         sql = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         sql.Open()
         sqlCmd = New SqlCommand(StrSQL, sql)
         sqlCmd.Parameters.AddWithValue("@TagName", If(tagname, ""))
+        sqlCmd.Parameters.AddWithValue("@PlanTag", "" & Session("PlanTag"))
         sqlCmd.ExecuteNonQuery()
         sqlCmd.Dispose()
         sql.Close()
@@ -849,8 +862,8 @@ Public Class FloorPlanEdit
     End Sub
     Private Sub DeleteCam(ByVal camname As String, ByVal camserver As String)
         Dim StrSQL As String = ""
-        ' A camera row is removed only when both name and server match.
-        StrSQL = "Delete From CamPlan Where CamName = @CamName AND CamServer = @CamServer"
+        ' A camera row is removed from this plan only when both name and server match.
+        StrSQL = "Delete From CamPlan Where CamName = @CamName AND CamServer = @CamServer AND PlanTag = @PlanTag"
         Dim sqlCmd As SqlCommand
         Dim sql As SqlConnection
         sql = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
@@ -858,6 +871,7 @@ Public Class FloorPlanEdit
         sqlCmd = New SqlCommand(StrSQL, sql)
         sqlCmd.Parameters.AddWithValue("@CamName", If(camname, ""))
         sqlCmd.Parameters.AddWithValue("@CamServer", If(camserver, ""))
+        sqlCmd.Parameters.AddWithValue("@PlanTag", "" & Session("PlanTag"))
         sqlCmd.ExecuteNonQuery()
         sqlCmd.Dispose()
         sql.Close()

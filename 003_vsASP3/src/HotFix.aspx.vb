@@ -8,16 +8,17 @@ Partial Class HotFix
         Try
             Dim cmd As SqlCommand
             Dim sqlstr As String = ""
-            Dim conn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+            Using conn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             conn.Open()
 
             sqlstr = "ALTER TABLE Map ALTER COLUMN Map_02 image"
             cmd = New SqlCommand(sqlstr, conn)
-            If cmd.ExecuteNonQuery() > 0 Then
+            If cmd.ExecuteNonQuery() <> 0 Then
                 Response.Write("Successfull Update Floor Map ")
             End If
             cmd.Dispose()
             conn.Close()
+            End Using
         Catch Ex As Exception
             Response.Write("Update Done ! ")
         End Try

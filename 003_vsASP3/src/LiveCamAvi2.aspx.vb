@@ -16,10 +16,10 @@ Partial Public Class LiveCamA
 
         ipos = Request.Url.ToString.IndexOf("?")
         If ipos > 0 Then
-            Dim SQLConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+            Using SQLConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             SQLConn.Open()
             Dim SQLcmd As SqlCommand = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", SQLConn)
-            SQLcmd.Parameters.AddWithValue("@CamName", Request.Params("CamID").ToString)
+            SQLcmd.Parameters.AddWithValue("@CamName", Convert.ToString(Request.Params("CamID")))
             Dim dr As SqlDataReader = SQLcmd.ExecuteReader()
             If dr.Read Then
                 SIP = dr("Table11_02").ToString
@@ -27,10 +27,11 @@ Partial Public Class LiveCamA
                 SCAMID = dr("Table16_03").ToString
                 SID = dr("Table11_05").ToString
                 SPASS = dr("Table11_06").ToString
-                SCAMNAME = Request.Params("CamID").ToString
+                SCAMNAME = Convert.ToString(Request.Params("CamID"))
             End If
             dr.Close()
             SQLConn.Close()
+            End Using
         Else
             If Not Cache("SIP") = "" Then
                 SIP = Cache("SIP")
@@ -53,9 +54,9 @@ Partial Public Class LiveCamA
         End If
         txt = "<script language='javascript'>"
         txt += "avigilon.m_portno='" & SPORT & "';"
-        txt += "avigilon.m_userName='" & SID & "';"
-        txt += "avigilon.m_password='" & SPASS & "';"
-        txt += "avigilon.m_ipaddress='" & SIP & "';"
+        txt += "avigilon.m_userName='" & HttpUtility.JavaScriptStringEncode(SID) & "';"
+        txt += "avigilon.m_password='" & HttpUtility.JavaScriptStringEncode(SPASS) & "';"
+        txt += "avigilon.m_ipaddress='" & HttpUtility.JavaScriptStringEncode(SIP) & "';"
         txt += "avigilon.m_CameraID='" & SCAMID & "' ;"
         txt += "<" & "/script>"
         Me.Page.RegisterClientScriptBlock("SetVar2", txt)

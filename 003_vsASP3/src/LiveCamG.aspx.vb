@@ -62,8 +62,9 @@ Partial Class LiveCamG
             sqlCon = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             mySQL = "select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamID"
             sqlCon.Open()
+            Try
             sqlCmd = New SqlCommand(mySQL, sqlCon)
-            sqlCmd.Parameters.AddWithValue("@CamID", Request.Params("CamID").ToString)
+            sqlCmd.Parameters.AddWithValue("@CamID", Convert.ToString(Request.Params("CamID")))
 
             sqlRd = sqlCmd.ExecuteReader()
             If sqlRd.Read() Then
@@ -72,10 +73,12 @@ Partial Class LiveCamG
                 sCamID = CInt((sqlRd("Table16_03")).ToString)
                 sID = (sqlRd("Table11_05")).ToString
                 sPassword = (sqlRd("Table11_06")).ToString
-                sCamName = (Request.Params("CamID").ToString)
+                sCamName = Convert.ToString(Request.Params("CamID"))
             End If
             sqlRd.Close()
+            Finally
             sqlCon.Close()
+            End Try
         Else
 
             If Not Cache("SIP") = "" Then

@@ -23,11 +23,10 @@ Public Partial Class LiveCamN
         SCamName = "CAM1_1"
         l_index = Request.Url.ToString.IndexOf("?")
         If l_index > 0 Then
-            Dim myConn As SqlConnection      '宣告一個資料庫連結
-            myConn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))    '設定資料庫連結電腦與資料庫
+            Using myConn As SqlConnection = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))    '宣告並設定資料庫連結電腦與資料庫
             myConn.Open()  '開啟這個資料庫連結
             Dim myCmd As SqlCommand = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamID", myConn) '要執行的SQL字串
-            myCmd.Parameters.AddWithValue("@CamID", Request.Params("CamID").ToString)
+            myCmd.Parameters.AddWithValue("@CamID", If(Request.Params("CamID"), ""))
             Dim myRS As SqlDataReader
             myRS = myCmd.ExecuteReader()
             If myRS.Read() Then '讀取資料
@@ -36,11 +35,11 @@ Public Partial Class LiveCamN
                 SCamID = myRS("Table16_03").ToString
                 SAccount = myRS("Table11_05").ToString
                 SPass = myRS("Table11_06").ToString
-                SCamName = Request.Params("CamID").ToString
+                SCamName = If(Request.Params("CamID"), "")
 
             End If
             myRS.Close()
-            myConn.Close()
+            End Using
         Else
             If Not Cache("SIP") = "" Then
                 SIP = Cache("SIP")

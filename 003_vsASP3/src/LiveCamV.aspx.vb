@@ -11,10 +11,10 @@ Partial Public Class LiveCamV
         Dim ind As Integer = Request.Url.ToString.IndexOf("?")
         If Not Page.IsPostBack Then
             If ind > 0 Then
-                Dim scon As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using scon As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 scon.Open()
                 Dim cmduser As New SqlCommand("select *,'tcp://' + Table11_02 + ':' + Table11_04 as aURL from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamID", scon)
-                cmduser.Parameters.AddWithValue("@CamID", Request.Params("CamID").ToString)
+                cmduser.Parameters.AddWithValue("@CamID", Convert.ToString(Request.Params("CamID")))
                 Dim drd As SqlDataReader
                 drd = cmduser.ExecuteReader
                 If drd.Read Then
@@ -32,6 +32,7 @@ Partial Public Class LiveCamV
                 End If
                 drd.Close()
                 scon.Close()
+                End Using
 
                 GUID.Value = GetGuid()
                 hURL.Value = Cache("SIP")

@@ -9,7 +9,7 @@ Partial Public Class LiveCam_ExacqVision
     Protected CameraName As String
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim conn As SqlConnection
+        Dim conn As SqlConnection = Nothing
         Dim cmd As SqlCommand
         Try
             If Not Page.IsPostBack Then
@@ -45,7 +45,9 @@ Partial Public Class LiveCam_ExacqVision
                 End If
             End If
         Catch ex As Exception
-
+            Throw
+        Finally
+            If conn IsNot Nothing Then conn.Close()
         End Try
 
     End Sub

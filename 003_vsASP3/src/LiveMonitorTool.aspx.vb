@@ -132,10 +132,9 @@ Partial Public Class LiveMonitorTool
             Dim RdrUsr As SqlDataReader = cmd.ExecuteReader
 
             If RdrUsr.Read Then
-                ' A DBNull controller or card number throws here, and the catch leaves every ByRef
-                ' value as passed in.
-                LastAssignController = RdrUsr("TrController")
-                LastAssignPointNo = RdrUsr("CardNo")
+                ' A DBNull controller or card number reads as an empty string.
+                LastAssignController = RdrUsr("TrController").ToString
+                LastAssignPointNo = RdrUsr("CardNo").ToString
                 LastTriggerName = RdrUsr("TrName").ToString
                 TrCode = RdrUsr("TrCode").ToString
                 IsAcknowledged = RdrUsr("IsAcknowledged").ToString

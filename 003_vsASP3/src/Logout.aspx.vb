@@ -9,10 +9,11 @@ Partial Public Class Logout
             Dim u As New Utility
             u.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "System Logout", "Logout", "Logout")
             u = Nothing
-            Session("Username") = ""
-            Session("DAction") = ""
         Catch ex As Exception
 
+        Finally
+            Session("Username") = ""
+            Session("DAction") = ""
         End Try
 
         Response.Redirect("Login.aspx")

@@ -71,6 +71,7 @@ Partial Class PlayCam_ExacqVision
                 txtDateTimeTo.Text = Request.Params("DayTo").ToString & "/" & Request.Params("MonthTo").ToString & "/" & Request.Params("YearTo").ToString & " " & Request.Params("HourTo").ToString & ":" & Request.Params("MinTo").ToString & ":" & Request.Params("SecTo").ToString
             End If
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 

@@ -19,6 +19,6 @@ Partial Public Class TestFacility
 
 
     Protected Sub ASPxButton3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ASPxButton3.Click
-        Response.Write(Session("AA"))
+        Response.Write(Server.HtmlEncode(Convert.ToString(Session("AA"))))
     End Sub
 End Class

@@ -66,7 +66,7 @@ Partial Public Class Falco
         If Not ret = 0 Then
             Response.Write(errDesc)
         Else
-            Response.Write("Card No : " & carddb.CardNo & " , PIN NO : " & CInt(carddb.PinNo) & " , TIME ZONE : " & carddb.AccessTimeZone & " , CARD STATUS : " & carddb.CardStatus & " , MODE : " & carddb.Mode & " Deleted. ")
+            Response.Write("Card No : " & carddb.CardNo & " Deleted. ")
             Response.Write(carddb.AccessTimeZone)
         End If
 
@@ -88,10 +88,10 @@ Partial Public Class Falco
             _retVal = falco.FalcoGetIOInputParameter("192.168.0.129", 2003, 0, CShort(i), _inputParamters, errdesc)
 
             If Not _retVal = 0 Then
-                MsgBox("Fail To download : " + errdesc, MsgBoxStyle.Information, _retVal)
+                Response.Write("Fail To download : " + errdesc)
             Else
 
-                MsgBox("Successfull upload > InputID=" & CInt((_inputParamters.InputID)) & "? InputType=" & CInt(_inputParamters.InputType))
+                Response.Write("Successfull upload > InputID=" & CInt((_inputParamters.InputID)) & "? InputType=" & CInt(_inputParamters.InputType))
 
             End If
             Runtime.InteropServices.Marshal.ReleaseComObject(falco)
@@ -120,6 +120,7 @@ Partial Public Class Falco
             _retVal = falco.FalcoSetIOInputParameter("192.168.0.129", 2003, 0, _inputParamters, errdesc)
 
             If Not _retVal = 0 Then
+                Response.Write("Fail To Set IO Input Parameter : " + errdesc)
             Else
 
             End If
@@ -136,9 +137,9 @@ Partial Public Class Falco
 
         ret = cmdResetInput.FalcoClearIOInputParameter("192.168.0.129", 2003, 0, errDesc)
         If ret = 0 Then
-            MsgBox("IO Input Parameter Reset ! ")
+            Response.Write("IO Input Parameter Reset ! ")
         Else
-            MsgBox("Fail To Reset IO Input Parameter : " + errDesc, MsgBoxStyle.Information, ret)
+            Response.Write("Fail To Reset IO Input Parameter : " + errDesc)
         End If
         Runtime.InteropServices.Marshal.ReleaseComObject(cmdResetInput)
     End Sub
@@ -176,12 +177,12 @@ Partial Public Class Falco
         _ret = cmdSetCardDb64.FalcoSetCardDb64("192.168.0.250", "2003", 0, carddb64, strError)
         If Not _ret = 0 Then
 
-            MsgBox("Fail to set card to controller !!! " & vbCr & strError)
+            Response.Write("Fail to set card to controller !!! " & vbCr & strError)
 
 
         Else
 
-            MsgBox("Success Install card no : " & (1))
+            Response.Write("Success Install card no : " & (1))
 
 
         End If

@@ -22,10 +22,10 @@ Partial Class testMykad
         '   The ProcessorId property of a CPU.
 
         ' Create Management Object searcher
-        Dim searcher As ManagementObjectSearcher = New ManagementObjectSearcher("SELECT ProcessorId FROM Win32_Processor")
+        Using searcher As ManagementObjectSearcher = New ManagementObjectSearcher("SELECT ProcessorId FROM Win32_Processor")
 
         ' Define a collection for the results
-        Dim information As ManagementObjectCollection = searcher.Get()
+        Using information As ManagementObjectCollection = searcher.Get()
         Dim infos As Management.ManagementObject
         Dim sTempID As String = ""
         For Each infos In information
@@ -34,6 +34,8 @@ Partial Class testMykad
 
         ' Return CPU ID
         Return sTempID
+        End Using
+        End Using
     End Function
 
     Private Function psDecrypt(ByVal sQueryString As String) As String

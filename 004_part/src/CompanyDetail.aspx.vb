@@ -35,14 +35,17 @@ Partial Class CompanyDetail
         Dim strStaffWhere As String = ""
         Dim cmd As SqlCommand
         Dim sqlconn As SqlConnection
+        Dim trans As SqlTransaction
 
         ' Removes every row so the insert below leaves exactly one profile row, the one ShowData
         ' reads.
         strStaffWhere = "Delete From Table41"
 
         sqlconn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Try
         sqlconn.Open()
-        cmd = New SqlCommand(strStaffWhere, sqlconn)
+        trans = sqlconn.BeginTransaction()
+        cmd = New SqlCommand(strStaffWhere, sqlconn, trans)
         cmd.ExecuteNonQuery()
         cmd.Dispose()
 
@@ -61,7 +64,7 @@ Partial Class CompanyDetail
 
         ' Placeholders map to Table41_01 to Table41_10 in the same order that ShowData reads them
         ' back.
-        cmd = New SqlCommand(strStaffWhere, sqlconn)
+        cmd = New SqlCommand(strStaffWhere, sqlconn, trans)
         cmd.Parameters.AddWithValue("@Company", txtCompany.Text)
         cmd.Parameters.AddWithValue("@Roc", txtRoc.Text)
         cmd.Parameters.AddWithValue("@Phone", txtPhone.Text)
@@ -74,7 +77,11 @@ Partial Class CompanyDetail
         cmd.Parameters.AddWithValue("@Add4", txtAdd4.Text)
         cmd.ExecuteNonQuery()
         cmd.Dispose()
+        trans.Commit()
         sqlconn.Close()
+        Finally
+        sqlconn.Dispose()
+        End Try
 
         ' The audit is written only after both statements succeed. Session("Username") must be set
         ' here.

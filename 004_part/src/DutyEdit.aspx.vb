@@ -15,12 +15,13 @@ Partial Public Class ShiftOrganizerEdit
         Dim Conn As New SqlConnection(ConfigurationManager.AppSettings.Item("ConnStr"))
 
         Dim Sqlstring As String
+        Dim Tran As SqlTransaction = Nothing
 
 
         Try
 
-            ' Each statement below runs and commits on its own. If the insert batch throws after
-            ' the delete has run, that month is left with no schedule rows.
+            ' The duty statements run and commit on their own. The schedule delete and insert batch
+            ' share one transaction, so a failing insert leaves the month's old rows in place.
             Conn.Open()
             '' Insert or Update DutyTable
             If Session("DutyAction") = "Add" Then
@@ -59,7 +60,8 @@ Partial Public Class ShiftOrganizerEdit
              " AND aMonth=@Month"
             ' The month's rows are deleted first, so a day cleared in the form leaves no row. The
             ' schedule is replaced, not merged.
-            Cmd = New SqlCommand(Sqlstring, Conn)
+            Tran = Conn.BeginTransaction()
+            Cmd = New SqlCommand(Sqlstring, Conn, Tran)
             Cmd.Parameters.AddWithValue("@DutyID", Session("DutyID"))
             ' The year is passed as the combo's display text.
             Cmd.Parameters.AddWithValue("@Year", cboYear.Text)
@@ -398,7 +400,7 @@ Partial Public Class ShiftOrganizerEdit
             ' An empty string means no day was selected. No command is sent, and the month stays
             ' empty after the delete above.
             If Not Sqlstring = "" Then
-                Cmd = New SqlCommand(Sqlstring, Conn)
+                Cmd = New SqlCommand(Sqlstring, Conn, Tran)
                 ' These three names are shared by all INSERT statements in the batch, so each is
                 ' added only once.
                 Cmd.Parameters.AddWithValue("@DutyID", Session("DutyID"))
@@ -410,11 +412,13 @@ Partial Public Class ShiftOrganizerEdit
                 Cmd.ExecuteNonQuery()
                 Cmd.Dispose()
             End If
+            Tran.Commit()
             ' The success and error alerts use the same key "SetVar". Only one of them is
             ' registered per request, because the success call is the last statement in the Try.
             Page.RegisterClientScriptBlock("SetVar", "<script>alert('Record Successfull Updated !');</script>")
 
         Catch ex As Exception
+            If Tran IsNot Nothing AndAlso Tran.Connection IsNot Nothing Then Tran.Rollback()
             ' This makes the message fit inside a single-quoted JavaScript string. Backslashes are
             ' escaped first so the ones added for quotes are not doubled; for example, can't
             ' becomes can\'t. CR and LF become spaces because a raw line break would end the

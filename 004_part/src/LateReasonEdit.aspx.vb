@@ -86,8 +86,11 @@ Partial Class LateReasonEdit
         If isEdit Then
             cmd.Parameters.AddWithValue("@ID", Session("aID"))
         End If
-        cmd.ExecuteNonQuery()
-        oConn.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            oConn.Close()
+        End Try
         ' Clears the mode so reopening this page without choosing an action redirects home.
         Session("DeptAction") = ""
         Session("aID") = ""

@@ -118,10 +118,13 @@ Partial Public Class LateReasonView
             Session("DeptAction") = ""
             conn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             conn.Open()
-            cmd = New SqlCommand("Delete From LateReasontbl Where LateReasonID=@ID", conn)
-            cmd.Parameters.AddWithValue("@ID", DelID)
-            cmd.ExecuteNonQuery()
-            conn.Close()
+            Try
+                cmd = New SqlCommand("Delete From LateReasontbl Where LateReasonID=@ID", conn)
+                cmd.Parameters.AddWithValue("@ID", DelID)
+                cmd.ExecuteNonQuery()
+            Finally
+                conn.Close()
+            End Try
 
             ' The redirect reloads the list without the deleted row.
             Response.Redirect("LateReasonView.aspx")

@@ -43,6 +43,7 @@ Partial Public Class ManualEntryEdit
                         Response.Redirect("~/Default.aspx")
                 End Select
             End If
+        Catch ex As System.Threading.ThreadAbortException
         Catch ex As Exception
             Session("Error") = ex.Message.ToString
             Response.Redirect("~/info.aspx")
@@ -51,7 +52,7 @@ Partial Public Class ManualEntryEdit
     Protected Sub ShowData()
         Dim mySQL As String
         Dim cmd As SqlCommand
-        Dim conn As New System.Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using conn As New System.Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         conn.Open()
         mySQL = "Select * from ManualEntrytbl WHere ManualEntryID=@aID"
         cmd = New SqlCommand(mySQL, conn)
@@ -72,12 +73,13 @@ Partial Public Class ManualEntryEdit
         End If
         rsH.Close()
         conn.Close()
+        End Using
     End Sub
     Protected Sub LoadCard()
         Dim myDesc As String
         Dim mySQL As String
         Dim cmd As SqlCommand
-        Dim conn As New System.Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using conn As New System.Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         conn.Open()
         '-------------------------
         cboCardName.Items.Clear()
@@ -135,6 +137,7 @@ Partial Public Class ManualEntryEdit
         rs.Close()
 
         conn.Close()
+        End Using
     End Sub
 
     Protected Sub cboCardName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboCardName.SelectedIndexChanged
@@ -195,7 +198,7 @@ Partial Public Class ManualEntryEdit
             mySQL += "@ManualEntry15)"
         End If
 
-        Dim conn As New System.Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using conn As New System.Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         conn.Open()
         Dim cmd As New SqlCommand(mySQL, conn)
         ' The date is sent as the control's text, so its format follows the culture set in
@@ -215,6 +218,7 @@ Partial Public Class ManualEntryEdit
         End If
         cmd.ExecuteNonQuery()
         conn.Close()
+        End Using
 
         ' The mode and ID are cleared so that returning here without choosing again does not
         ' reopen the old record.

@@ -185,13 +185,14 @@ Partial Public Class ManualEntryView
             objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             objConn.Open()
 
-
-            objCmd = New SqlCommand("Delete From ManualEntrytbl" & _
-                                " Where ManualEntryID=@ManualEntryID", objConn)
-            objCmd.Parameters.AddWithValue("@ManualEntryID", strID)
-            objCmd.ExecuteNonQuery()
-
-            objConn.Close()
+            Try
+                objCmd = New SqlCommand("Delete From ManualEntrytbl" & _
+                                    " Where ManualEntryID=@ManualEntryID", objConn)
+                objCmd.Parameters.AddWithValue("@ManualEntryID", strID)
+                objCmd.ExecuteNonQuery()
+            Finally
+                objConn.Close()
+            End Try
 
             Response.Redirect("ManualEntryView.aspx")
         End If

@@ -133,6 +133,7 @@ Partial Public Class ShiftOrganizer
 
             objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             objConn.Open()
+            Try
 
 
             objCmd = New SqlCommand("Delete From DutyTable" & _
@@ -140,7 +141,9 @@ Partial Public Class ShiftOrganizer
             objCmd.Parameters.AddWithValue("@DutyID", strID)
             objCmd.ExecuteNonQuery()
 
-            objConn.Close()
+            Finally
+                objConn.Close()
+            End Try
 
             ' Redirecting reloads the list, so the grid no longer shows the deleted shift.
             Response.Redirect("ShiftOrganizer.aspx")

@@ -61,9 +61,9 @@ Partial Public Class ShiftOrganizerEdit
             End If
             SQLReader.Close()
         Catch ex As System.Exception
-            ' Any failure, such as the database being unreachable, returns "1" rather than an
-            ' empty string. Callers cannot tell an error apart from a duty whose ID is 1.
-            GetDutyID = "1"
+            ' Any failure, such as the database being unreachable, returns an empty string, the
+            ' same as when no duty has this name.
+            GetDutyID = ""
         Finally
             SQLConn.Close()
 
@@ -116,6 +116,7 @@ Partial Public Class ShiftOrganizerEdit
   
     Protected Sub ShowData()
         Dim SQLConn As New System.Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Try
         SQLConn.Open()
         Dim admin_command As System.Data.SqlClient.SqlCommand
         Dim strSQL As String
@@ -323,7 +324,9 @@ Partial Public Class ShiftOrganizerEdit
 
         End While
         SQLReader.Close()
+        Finally
         SQLConn.Close()
+        End Try
     End Sub
 
 End Class

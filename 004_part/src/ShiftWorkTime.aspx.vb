@@ -110,10 +110,13 @@ Partial Class ShiftWorkTime
 
             sqlconn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             sqlconn.Open()
-            cmd = New SqlCommand("Delete From DutyWorkTime Where WorkTimeID=@WorkTimeID", sqlconn)
-            cmd.Parameters.AddWithValue("@WorkTimeID", Action)
-            cmd.ExecuteNonQuery()
-            sqlconn.Close()
+            Try
+                cmd = New SqlCommand("Delete From DutyWorkTime Where WorkTimeID=@WorkTimeID", sqlconn)
+                cmd.Parameters.AddWithValue("@WorkTimeID", Action)
+                cmd.ExecuteNonQuery()
+            Finally
+                sqlconn.Close()
+            End Try
             ' Redirects to reload the list without the deleted row.
             Response.Redirect("ShiftWorkTime.aspx")
         End If

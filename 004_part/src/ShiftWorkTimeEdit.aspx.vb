@@ -152,12 +152,14 @@ Partial Public Class ShiftWorkTimeEdit
             strSQLStatement = strSQLStatement & "TimeIn,TimeOut,LunchIn,LunchOut,BreakIn,BreakOut)"
             strSQLStatement = strSQLStatement & "VALUES (@WorkTimeName,@WorkTimeDesc,@GracePeriod_In,@GracePeriod_Out,@Min_Lapse_Hour,@MinOT,@OverTime,"
             strSQLStatement = strSQLStatement & "@TimeIn,@TimeOut,@LunchIn,@LunchOut,@BreakIn,@BreakOut)"
-
+        Else
+            Response.Redirect("~/Default.aspx")
+            Exit Sub
         End If
 
         oSQLConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         oSQLConn.Open()
-
+        Try
         SQL = New SqlCommand(strSQLStatement, oSQLConn)
         SQL.Parameters.AddWithValue("@WorkTimeName", txtWorkTimeName.Text)
         SQL.Parameters.AddWithValue("@WorkTimeDesc", txtDesc.Text)
@@ -178,8 +180,9 @@ Partial Public Class ShiftWorkTimeEdit
             SQL.Parameters.AddWithValue("@WorkTimeID", Session("DutyID"))
         End If
         SQL.ExecuteNonQuery()
-
-        oSQLConn.Close()
+        Finally
+            oSQLConn.Close()
+        End Try
 
         ' Clearing the action makes a later direct visit to this page fall to the redirect in
         ' Page_Load.

@@ -57,6 +57,7 @@ Partial Public Class WorkTimeEdit
         Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
         conn.Open()
+        Try
         Dim myCmd As New SqlCommand("Select * from Systemtbl WHere SystemID=@SysID", conn)
         myCmd.Parameters.AddWithValue("@SysID", Session("SysID"))
 
@@ -158,7 +159,9 @@ Partial Public Class WorkTimeEdit
 
         End If
         dr.Close()
+        Finally
         conn.Close()
+        End Try
 
     End Sub
 
@@ -467,6 +470,7 @@ Partial Public Class WorkTimeEdit
         Dim conn1 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
         conn1.Open()
+        Try
         myCmd1.Connection = conn1
         myCmd1.CommandText = SQLStr
         ' @SysID is added only for Edit, because the INSERT has no matching placeholder.
@@ -474,7 +478,9 @@ Partial Public Class WorkTimeEdit
             myCmd1.Parameters.AddWithValue("@SysID", Session("SysID"))
         End If
         myCmd1.ExecuteNonQuery()
+        Finally
         conn1.Close()
+        End Try
 
         ' The session action and ID are cleared so that reopening this page without a new action
         ' goes to the home page instead of repeating the edit.

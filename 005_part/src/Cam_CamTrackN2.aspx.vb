@@ -15,6 +15,8 @@ Partial Public Class Cam_CamTrackN2
         str1 = ""
 
 
+        Try
+
         tconn.Open()
 
         Dim Tmcmd As SqlCommand
@@ -40,7 +42,7 @@ Partial Public Class Cam_CamTrackN2
 
         TmMyConn.Close()
 
-        ' LastDateTime must already be cached; ToString on a missing entry throws.
+        ' A missing LastDateTime entry reads as an empty string.
         TrdateTimeLast = Convert.ToString(Cache("LastDateTime"))
 
         If TrDateTime <> TrdateTimeLast Then
@@ -52,8 +54,10 @@ Partial Public Class Cam_CamTrackN2
 
         End If
 
-        tconn.Close()
-        tconn.Dispose()
+        Finally
+            tconn.Close()
+            tconn.Dispose()
+        End Try
 
 
     End Sub

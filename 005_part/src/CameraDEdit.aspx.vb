@@ -59,7 +59,7 @@ Partial Class CameraDEdit
 
     End Sub
     Protected Sub LoadCamServer()
-        Dim cn As SqlConnection
+        Dim cn As SqlConnection = Nothing
         Dim cmd As SqlCommand
         Dim dr As SqlDataReader
 
@@ -78,7 +78,8 @@ Partial Class CameraDEdit
 
             cn.Close()
 
-        Catch ex As Exception
+        Finally
+            If cn IsNot Nothing Then cn.Close()
         End Try
     End Sub
 
@@ -111,15 +112,18 @@ Partial Class CameraDEdit
         End If
 
         cn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        cn.Open()
+        Try
+            cn.Open()
 
-        cmd = New SqlCommand(sSQL, cn)
-        cmd.Parameters.AddWithValue("@CamServer", cboCamServer.Text)
-        cmd.Parameters.AddWithValue("@CameraName", If(txtCameraName.Text, ""))
-        cmd.Parameters.AddWithValue("@aID", Convert.ToString(Cache("aID")))
-        cmd.Parameters.AddWithValue("@aID2", Convert.ToString(Cache("aID2")))
-        cmd.ExecuteNonQuery()
-        cn.Close()
+            cmd = New SqlCommand(sSQL, cn)
+            cmd.Parameters.AddWithValue("@CamServer", cboCamServer.Text)
+            cmd.Parameters.AddWithValue("@CameraName", If(txtCameraName.Text, ""))
+            cmd.Parameters.AddWithValue("@aID", Convert.ToString(Session("aID")))
+            cmd.Parameters.AddWithValue("@aID2", Convert.ToString(Session("aID2")))
+            cmd.ExecuteNonQuery()
+        Finally
+            cn.Close()
+        End Try
         Cache("CamAction") = ""
         Cache("aID") = ""
         Cache("aID2") = ""

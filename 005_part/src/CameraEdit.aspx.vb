@@ -99,14 +99,17 @@ Partial Public Class CameraEdit
         End If
         Dim ConnStr As String = System.Configuration.ConfigurationManager.AppSettings("ConnStr")
         Dim objConn As New SqlClient.SqlConnection(ConnStr)
-        objConn.Open()
-        Dim ObjCmd As New SqlClient.SqlCommand(strSQL, objConn)
-        ObjCmd.Parameters.AddWithValue("@CamServer", cboCamServer.Text)
-        ObjCmd.Parameters.AddWithValue("@Camera", cboCamera.Text)
-        ObjCmd.Parameters.AddWithValue("@aID", CStr(Session("aID")) & "")
-        ObjCmd.Parameters.AddWithValue("@aID2", CStr(Session("aID2")) & "")
-        ObjCmd.ExecuteNonQuery()
-        objConn.Close()
+        Try
+            objConn.Open()
+            Dim ObjCmd As New SqlClient.SqlCommand(strSQL, objConn)
+            ObjCmd.Parameters.AddWithValue("@CamServer", cboCamServer.Text)
+            ObjCmd.Parameters.AddWithValue("@Camera", cboCamera.Text)
+            ObjCmd.Parameters.AddWithValue("@aID", CStr(Session("aID")) & "")
+            ObjCmd.Parameters.AddWithValue("@aID2", CStr(Session("aID2")) & "")
+            ObjCmd.ExecuteNonQuery()
+        Finally
+            objConn.Close()
+        End Try
         Session("CamAction") = ""
         Session("aID") = ""
         Session("aID2") = ""
@@ -119,9 +122,9 @@ Partial Public Class CameraEdit
 
 
     Protected Sub LoadCamServer()
+        Dim ConnStr As String = System.Configuration.ConfigurationManager.AppSettings("ConnStr")
+        Dim objConn As New SqlClient.SqlConnection(ConnStr)
         Try
-            Dim ConnStr As String = System.Configuration.ConfigurationManager.AppSettings("ConnStr")
-            Dim objConn As New SqlClient.SqlConnection(ConnStr)
             objConn.Open()
             cboCamServer.Items.Clear()
             Dim objCommand As SqlClient.SqlCommand
@@ -135,7 +138,8 @@ Partial Public Class CameraEdit
             Loop
             objMyDR.Close()
             objConn.Close()
-        Catch ex As Exception
+        Finally
+            objConn.Close()
         End Try
     End Sub
 

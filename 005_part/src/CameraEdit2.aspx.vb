@@ -58,6 +58,7 @@ Partial Public Class CameraEdit2
 
     Protected Sub ShowData()
         Dim mySqlConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Try
         mySqlConnection.Open()
         Dim mySqlCommand As New SqlCommand("Select * from Table16 WHere Table16_01=@aID AND Table16_02=@aID2", mySqlConnection)
         mySqlCommand.Parameters.AddWithValue("@aID", Convert.ToString(Cache("aID")))
@@ -70,7 +71,9 @@ Partial Public Class CameraEdit2
             cboCamera.Text = myDataReader.Item("Table16_02").ToString
         End If
         myDataReader.Close()
+        Finally
         mySqlConnection.Close()
+        End Try
         If cboCamServer.Text <> "" Then
             If ConfigurationManager.AppSettings("CamServer") = "M" Then
                 LoadMilestoneCamera()
@@ -101,6 +104,7 @@ Partial Public Class CameraEdit2
             sSQL &= "@CameraId)"
         End If
         Dim mySqlConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Try
         mySqlConnection.Open()
 
         mySqlCommand = New SqlCommand(sSQL, mySqlConnection)
@@ -110,7 +114,9 @@ Partial Public Class CameraEdit2
         mySqlCommand.Parameters.AddWithValue("@aID", Convert.ToString(Cache("aID")))
         mySqlCommand.Parameters.AddWithValue("@aID2", Convert.ToString(Cache("aID2")))
         mySqlCommand.ExecuteNonQuery()
+        Finally
         mySqlConnection.Close()
+        End Try
 
         Cache("CamAction") = ""
         Cache("aID") = ""
@@ -140,16 +146,14 @@ Partial Public Class CameraEdit2
             End If
             myDataReader.Close()
             Return sCheck
-        Catch ex As Exception
-
         Finally
             mySqlConnection.Close()
         End Try
     End Function
 
     Protected Sub LoadCamServer()
+        Dim mySqlConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Try
-            Dim mySqlConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             mySqlConnection.Open()
 
             cboCamServer.Items.Clear()
@@ -162,9 +166,10 @@ Partial Public Class CameraEdit2
 
             End While
             myDataReader.Close()
-            mySqlConnection.Close()
         Catch ex As Exception
-
+            lblMessage.Text = "Unable to load the server list."
+        Finally
+            mySqlConnection.Close()
         End Try
 
     End Sub
@@ -175,6 +180,7 @@ Partial Public Class CameraEdit2
         Dim User As String = ""
         Dim Password As String = ""
         Dim mySqlConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Try
         mySqlConnection.Open()
         Dim mySqlCommand As New SqlCommand("Select * from Table11 Where Table11_01=@Server", mySqlConnection)
         mySqlCommand.Parameters.AddWithValue("@Server", If(cboCamServer.Text, ""))
@@ -186,17 +192,21 @@ Partial Public Class CameraEdit2
             Password = myDataReader.Item("Table11_06").ToString
         End If
         myDataReader.Close()
+        Finally
         mySqlConnection.Close()
+        End Try
         Try
             _systemInfo = New SystemInfo(CamServer, User, Password, AuthenticationType.Basic)
             If SystemInfo.IsConnected Then
                 For Each cam As Camera In SystemInfo.Cameras
                     cboCamera.Items.Add(cam.ToString, cam.Id)
                 Next
+            Else
+                lblMessage.Text = "Unable to connect to the camera server."
             End If
 
         Catch ex As Exception
-
+            lblMessage.Text = "Unable to load the camera list."
         End Try
     End Sub
 

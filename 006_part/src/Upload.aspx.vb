@@ -169,19 +169,21 @@ Partial Public Class Upload
     Protected Function GetCardNo(ByVal CardName As String) As String
         Dim CardNo As String
 
-        Dim cn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using cn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         cn.Open()
 
         CardNo = ""
 
         Dim cmd As New SqlCommand("select CardNo from CardDB Where Name=@Name", cn)
         cmd.Parameters.AddWithValue("@Name", If(CardName, ""))
-        Dim sdr As SqlDataReader = cmd.ExecuteReader
+        Using sdr As SqlDataReader = cmd.ExecuteReader
         If sdr.Read Then
             CardNo = sdr.Item("CardNo").ToString
         End If
         sdr.Close()
+        End Using
         cn.Close()
+        End Using
 
         Return CardNo
     End Function
@@ -189,19 +191,21 @@ Partial Public Class Upload
     Protected Function GetCardNoV(ByVal CardName As String) As String
         Dim CardNo As String
 
-        Dim cn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using cn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         cn.Open()
 
         CardNo = ""
 
         Dim cmd As New SqlCommand("select CardNo from VisitorDetails Where Name=@Name", cn)
         cmd.Parameters.AddWithValue("@Name", If(CardName, ""))
-        Dim sdr As SqlDataReader = cmd.ExecuteReader
+        Using sdr As SqlDataReader = cmd.ExecuteReader
         If sdr.Read Then
             CardNo = sdr.Item("CardNo").ToString
         End If
         sdr.Close()
+        End Using
         cn.Close()
+        End Using
 
         Return CardNo
     End Function
@@ -273,19 +277,21 @@ Partial Public Class Upload
     Protected Function GetIP(ByVal TagName As String) As String
         Dim IP As String
 
-        Dim cn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using cn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         cn.Open()
 
         IP = ""
 
         Dim cmd As New SqlCommand("select Controller_01 from Controller Where TagName=@TagName", cn)
         cmd.Parameters.AddWithValue("@TagName", If(TagName, ""))
-        Dim sdr As SqlDataReader = cmd.ExecuteReader
+        Using sdr As SqlDataReader = cmd.ExecuteReader
         If sdr.Read Then
             IP = sdr.Item("Controller_01").ToString
         End If
         sdr.Close()
+        End Using
         cn.Close()
+        End Using
 
         Return IP
     End Function
@@ -296,19 +302,21 @@ Partial Public Class Upload
     Protected Function GetDOORID(ByVal TagName As String) As String
         Dim DOORID As String
 
-        Dim cn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using cn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         cn.Open()
 
         DOORID = ""
 
         Dim cmd As New SqlCommand("select Controller_02 from Controller Where TagName=@TagName", cn)
         cmd.Parameters.AddWithValue("@TagName", If(TagName, ""))
-        Dim sdr As SqlDataReader = cmd.ExecuteReader
+        Using sdr As SqlDataReader = cmd.ExecuteReader
         If sdr.Read Then
             DOORID = sdr.Item("Controller_02").ToString
         End If
         sdr.Close()
+        End Using
         cn.Close()
+        End Using
 
         Return DOORID
     End Function

@@ -31,6 +31,7 @@ Partial Public Class UploadStatus
         Dt = Session("DController")
         ' An empty controller table skips the loop and still stores an empty result table with
         ' both columns.
+        Try
         For i As Integer = 0 To Dt.Rows.Count - 1
             Dim tagname As String
             ipAdd = Dt.Rows(i).Item("IP")
@@ -57,14 +58,14 @@ Partial Public Class UploadStatus
                 Dim Temp As NetFalcoLibrary.NetFalco.nRackAccessParameter
                 ' Each reachable controller gets its own connection, which is opened and closed
                 ' inside this iteration.
-                Dim cn2 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using cn2 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 cn2.Open()
                 Dim rb As Integer
                 ' One parameter object is reused for every RackAccess row of this controller.
                 Temp = New NetFalcoLibrary.NetFalco.nRackAccessParameter()
                 Dim sqlquery2 As String = "select * from RackAccess"
                 Dim cmd2 As New SqlCommand(sqlquery2, cn2)
-                Dim odr2 As SqlDataReader = cmd2.ExecuteReader()
+                Using odr2 As SqlDataReader = cmd2.ExecuteReader()
 
                 Do While odr2.Read() = True
                     ' A separate NetFalco object is created for each row and disposed right after
@@ -118,7 +119,9 @@ Partial Public Class UploadStatus
 
                 Loop
                 odr2.Close()
+                End Using
                 cn2.Close()
+                End Using
             Else
                 ' The timestamp comes from the web server's clock, formatted with the current
                 ' culture.
@@ -130,8 +133,10 @@ Partial Public Class UploadStatus
             End If
         Next
 
+        Finally
         ' The one client serves every controller above, so it is released only after the loop.
         Runtime.InteropServices.Marshal.ReleaseComObject(nFalcoClass)
+        End Try
         ' Replaces any earlier result held in the session.
         Session("DResult") = result
     End Sub
@@ -154,6 +159,7 @@ Partial Public Class UploadStatus
         Dim Dt As DataTable
         sMessage = ""
         Dt = Session("DController")
+        Try
         For i As Integer = 0 To Dt.Rows.Count - 1
             Dim tagname As String
             ipAdd = Dt.Rows(i).Item("IP")
@@ -173,13 +179,13 @@ Partial Public Class UploadStatus
             End If
 
             If isTemasOK = True Then
-                Dim cn2 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using cn2 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 cn2.Open()
                 Dim Temp As New TorteRix.LiftAccessRangeStruct
                 ' LiftID is compared as text, so only the exact values '00' and '01' are left out.
                 Dim sqlquery2 As String = "select * from LiftAccess Where LiftID<>'00' AND LiftID<>'01'"
                 Dim cmd2 As New SqlCommand(sqlquery2, cn2)
-                Dim odr2 As SqlDataReader = cmd2.ExecuteReader()
+                Using odr2 As SqlDataReader = cmd2.ExecuteReader()
                 Do While odr2.Read() = True
                     ' A nonzero return means failure here. The failure row carries the tag name
                     ' and message but not the LiftID.
@@ -224,7 +230,9 @@ Partial Public Class UploadStatus
 
                 Loop
                 odr2.Close()
+                End Using
                 cn2.Close()
+                End Using
             Else
                 dsNS = result.NewRow()
                 dsNS("Log") = GetLocalResourceObject("String99").ToString + tagname + " <<" + DateTime.Now.ToString + ">>"
@@ -233,7 +241,9 @@ Partial Public Class UploadStatus
             End If
         Next
 
+        Finally
         Runtime.InteropServices.Marshal.ReleaseComObject(nFalcoClass)
+        End Try
         Session("DResult") = result
     End Sub
 
@@ -256,6 +266,7 @@ Partial Public Class UploadStatus
         Dim Dt As DataTable
         sMessage = ""
         Dt = Session("DController")
+        Try
         For i As Integer = 0 To Dt.Rows.Count - 1
             Dim tagname As String
             ipAdd = Dt.Rows(i).Item("IP")
@@ -275,12 +286,12 @@ Partial Public Class UploadStatus
             End If
 
             If isTemasOK = True Then
-                Dim cn2 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using cn2 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 cn2.Open()
                 Dim Temp As New TorteRix.HolidayTimesetStruct
                 Dim sqlquery2 As String = "select * from Holiday"
                 Dim cmd2 As New SqlCommand(sqlquery2, cn2)
-                Dim odr2 As SqlDataReader = cmd2.ExecuteReader()
+                Using odr2 As SqlDataReader = cmd2.ExecuteReader()
                 Do While odr2.Read() = True
                     ' The same Temp structure is passed for every holiday row of this controller.
                     Dim xIRet As Integer = nFalcoClass.FalcoQuickGetHolidayTimeSet(ipAdd, 2003, Val(Dt.Rows(i)("DOORID")), Val(odr2("HolNo").ToString), Temp, sMessage)
@@ -313,7 +324,9 @@ Partial Public Class UploadStatus
 
                 Loop
                 odr2.Close()
+                End Using
                 cn2.Close()
+                End Using
             Else
                 dsNS = result.NewRow()
                 dsNS("Log") = GetLocalResourceObject("String99").ToString + tagname + " <<" + DateTime.Now.ToString + ">>"
@@ -322,7 +335,9 @@ Partial Public Class UploadStatus
             End If
         Next
 
+        Finally
         Runtime.InteropServices.Marshal.ReleaseComObject(nFalcoClass)
+        End Try
         Session("DResult") = result
     End Sub
 End Class

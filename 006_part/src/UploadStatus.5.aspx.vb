@@ -29,6 +29,7 @@ Partial Public Class UploadStatus
         DTController = Session("DController")
         ' Session("DController") must hold a DataTable with IP, TagName and DOORID columns. If it
         ' is missing, the loop throws before any row is logged.
+        Try
         For i As Integer = 0 To DTController.Rows.Count - 1
             Dim IP As String
             Dim TagName As String
@@ -52,14 +53,14 @@ Partial Public Class UploadStatus
             If IsConnected Then
                 ' Each reachable controller gets its own connection and query, which are closed
                 ' once the reader is exhausted.
-                Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 conn.Open()
                 Dim TZ As TorteRix.TimezoneStruct = Nothing
                 ' Assigning the structure to Object boxes it. The member reads on vnil below are
                 ' late-bound, so a misspelt field compiles and fails only when that branch runs.
                 Dim vnil As Object = TZ
                 Dim cmd As New SqlCommand("select * from TimeZone ", conn)
-                Dim dr As SqlDataReader = cmd.ExecuteReader
+                Using dr As SqlDataReader = cmd.ExecuteReader
                 While dr.Read
                     With FingerClient
                         ' Zone numbers come from the database, not the device. Every TimeZone row
@@ -123,7 +124,9 @@ Partial Public Class UploadStatus
                 End While
 
                 dr.Close()
+                End Using
                 conn.Close()
+                End Using
             Else
                 DRowDResult = DResult.NewRow
                 ' The timestamp is the server's local time when the probe failed.
@@ -133,9 +136,11 @@ Partial Public Class UploadStatus
             End If
 
         Next i
+        Finally
         ' The client serves every controller in the loop, so it is released only after the last
         ' one.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FingerClient)
+        End Try
         ' This replaces any log left in the session by an earlier run.
         Session("DResult") = DResult
     End Sub
@@ -156,6 +161,7 @@ Partial Public Class UploadStatus
         Dim Msg As String = ""
         Dim DTController As DataTable
         DTController = Session("DController")
+        Try
         For i As Integer = 0 To DTController.Rows.Count - 1
             Dim IP As String
             Dim TagName As String
@@ -174,12 +180,12 @@ Partial Public Class UploadStatus
                 IsConnected = True
             End If
             If IsConnected Then
-                Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 conn.Open()
                 Dim TS As TorteRix.TimesetStruct = Nothing
                 Dim vnil As Object = TS
                 Dim cmd As New SqlCommand("select * from TimeSet", conn)
-                Dim dr As SqlDataReader = cmd.ExecuteReader
+                Using dr As SqlDataReader = cmd.ExecuteReader
                 While dr.Read
                     With FingerClient
                         If .FalcoQuickGetTimeset(IP, 2003, Val(DTController.Rows(i)("DOORID")), Val(dr("TSNo").ToString), vnil, Msg) <> 0 Then
@@ -249,7 +255,9 @@ Partial Public Class UploadStatus
                     End With
                 End While
                 dr.Close()
+                End Using
                 conn.Close()
+                End Using
             Else
                 DRowDResult = DResult.NewRow
                 DRowDResult("Log") = Me.GetLocalResourceObject("String99").ToString & TagName & " <<" & DateTime.Now.ToString & ">>"
@@ -257,7 +265,9 @@ Partial Public Class UploadStatus
                 DResult.Rows.Add(DRowDResult)
             End If
         Next i
+        Finally
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FingerClient)
+        End Try
         Session("DResult") = DResult
     End Sub
 
@@ -277,6 +287,7 @@ Partial Public Class UploadStatus
         Dim Msg As String = ""
         Dim DTController As DataTable
         DTController = Session("DController")
+        Try
         For i As Integer = 0 To DTController.Rows.Count - 1
             Dim IP As String
             Dim TagName As String
@@ -358,8 +369,10 @@ Partial Public Class UploadStatus
                 DResult.Rows.Add(DRowDResult)
             End If
         Next i
+        Finally
         ' Released only after the loop, because every controller shares this client.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FingerClient)
+        End Try
         Session("DResult") = DResult
 
     End Sub

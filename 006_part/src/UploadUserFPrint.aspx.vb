@@ -55,6 +55,7 @@ Partial Public Class UploadStatus
 
         ' One controller per row. A controller that fails the probe adds one failure row and is
         ' never queried for cards.
+        Try
         For a As Integer = 0 To ListCtrl.Rows.Count - 1       ' RA.controller
             Dim ControllerIP As String
             Dim ControllerName As String
@@ -103,6 +104,7 @@ Partial Public Class UploadStatus
                 cmd.Parameters.AddWithValue("@To", strTo & "")
                 ' The reader keeps the connection open while each controller call runs, one card
                 ' at a time.
+                Try
                 rs = cmd.ExecuteReader()
                 While rs.Read = True
                     Dim Card As Integer
@@ -169,8 +171,10 @@ Partial Public Class UploadStatus
                     dr1.Item("Status") = ""
                     Result.Rows.Add(dr1)
                 End If
-                rs.Close()
-                cn.Close()
+                Finally
+                    If rs IsNot Nothing Then rs.Close()
+                    cn.Close()
+                End Try
             Else
                 dr1 = Result.NewRow
                 dr1.Item("Log") = Me.GetLocalResourceObject("String99").ToString & ControllerName & " <<" & Date.Now.ToString & ">>"
@@ -178,8 +182,10 @@ Partial Public Class UploadStatus
                 Result.Rows.Add(dr1)
             End If
         Next
-        ' Reached only after every controller is done; cNetFalco must not be used after this.
+        Finally
+        ' Runs after every controller, or when the loop fails; cNetFalco must not be used after this.
         Runtime.InteropServices.Marshal.ReleaseComObject(cNetFalco)
+        End Try
         Session("DResult") = Result
     End Sub
     ''' <summary>
@@ -225,6 +231,7 @@ Partial Public Class UploadStatus
 
         ' One controller per row. A controller that fails the probe adds one failure row and is
         ' never queried for cards.
+        Try
         For a As Integer = 0 To ListCtrl.Rows.Count - 1       ' RA.controller
             Dim ControllerIP As String
             Dim ControllerName As String
@@ -269,6 +276,7 @@ Partial Public Class UploadStatus
                 cmd = New SqlCommand(query, cn)
                 cmd.Parameters.AddWithValue("@From", From & "")
                 cmd.Parameters.AddWithValue("@To", strTo & "")
+                Try
                 rs = cmd.ExecuteReader()
                 While rs.Read = True
                     Dim Card As Integer
@@ -326,8 +334,10 @@ Partial Public Class UploadStatus
                     dr1.Item("Status") = ""
                     Result.Rows.Add(dr1)
                 End If
-                rs.Close()
-                cn.Close()
+                Finally
+                    If rs IsNot Nothing Then rs.Close()
+                    cn.Close()
+                End Try
             Else
                 dr1 = Result.NewRow
                 dr1.Item("Log") = Me.GetLocalResourceObject("String99").ToString & ControllerName & " <<" & Date.Now.ToString & ">>"
@@ -335,8 +345,10 @@ Partial Public Class UploadStatus
                 Result.Rows.Add(dr1)
             End If
         Next
-        ' Reached only after every controller is done; cNetFalco must not be used after this.
+        Finally
+        ' Runs after every controller, or when the loop fails; cNetFalco must not be used after this.
         Runtime.InteropServices.Marshal.ReleaseComObject(cNetFalco)
+        End Try
         Session("DResult") = Result
     End Sub
 
@@ -360,6 +372,7 @@ Partial Public Class UploadStatus
         Dim dr_connected As Boolean = False
 
         ListCtrl = Session("DController")
+        Try
         For a As Integer = 0 To ListCtrl.Rows.Count - 1       ' RA.controller
             Dim ControllerIP As String
             Dim ControllerName As String
@@ -401,6 +414,7 @@ Partial Public Class UploadStatus
                 cmd = New SqlCommand(query, cn)
                 cmd.Parameters.AddWithValue("@From", From & "")
                 cmd.Parameters.AddWithValue("@To", strTo & "")
+                Try
                 rs = cmd.ExecuteReader
                 While rs.Read = True
                     Dim Card As Integer
@@ -439,8 +453,10 @@ Partial Public Class UploadStatus
                         Result.Rows.Add(dr)
                     End If
                 End While
-                rs.Close()
-                cn.Close()
+                Finally
+                    If rs IsNot Nothing Then rs.Close()
+                    cn.Close()
+                End Try
 
             Else
                 dr = Result.NewRow
@@ -449,9 +465,10 @@ Partial Public Class UploadStatus
                 Result.Rows.Add(dr)
             End If
         Next
-
-        ' Released once after all controllers; cNetFalco must not be used after this.
+        Finally
+        ' Released once, after all controllers or a failure; cNetFalco must not be used after this.
         Runtime.InteropServices.Marshal.ReleaseComObject(cNetFalco)
+        End Try
         Session("DResult") = Result
     End Sub
 End Class

@@ -52,7 +52,7 @@ Partial Class Report_AlarmReport
             dTo = Format(dt.AddDays(1), "yyyy-MM-dd")
 
             sqlstring = "SELECT * FROM (SELECT Table40_01 as TagName,Table40_02 as Remark,Table40_05 As UserName,Table40_06 As AlarmID,CONVERT(datetime, Table40_04, 120) AS AKTIME, CONVERT(datetime, Table40_03, 111) AS AKTransactionTime,[Transaction] FROM Table40 LEFT join tbltransaction on table40.table40_06 like tbltransaction.ID) AS AlarmTable"
-            sqlstring &= " Where AKTransactionTime Between @dFrom AND @dTo"
+            sqlstring &= " Where AKTransactionTime >= @dFrom AND AKTransactionTime < @dTo"
 
             DA = New SqlDataAdapter(sqlstring, cn)
             DA.SelectCommand.Parameters.AddWithValue("@dFrom", dFrom)
@@ -63,7 +63,7 @@ Partial Class Report_AlarmReport
             Session("RAlarmList") = ds
             cn.Close()
 
-            report = New AlarmReport(CType(Session("RAlarmList"), DataSet), Session("DL").ToString)
+            report = New AlarmReport(CType(Session("RAlarmList"), DataSet), If(Session("DL") <> "", Session("DL").ToString, "en-US"))
             ReportViewer1.Report = report
 
         Catch ex As Exception

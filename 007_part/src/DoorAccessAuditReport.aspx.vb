@@ -37,6 +37,7 @@ Partial Class Report_DoorAccessAuditReport
                 End If
 
         Catch ex As Exception
+            Response.Write(ex.Message.ToString)
         Finally
             cnsearch.Close()
         End Try
@@ -61,6 +62,7 @@ Partial Class Report_DoorAccessAuditReport
 
             Dim cn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             cn.Open()
+            Try
 
             Dim da As New SqlClient.SqlDataAdapter(strsql, cn)
             da.SelectCommand.Parameters.AddWithValue("@DoorName", If(cboController.Text, ""))
@@ -72,7 +74,9 @@ Partial Class Report_DoorAccessAuditReport
 
             DataGrid.DataSource = Session("DoorCard")
             DataGrid.DataBind()
+            Finally
             cn.Close()
+            End Try
 
 
         Catch ex As Exception

@@ -21,16 +21,19 @@ Partial Class RGroupCard
     Protected Sub LoadDept()
         Dim Conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Dim Cmd As SqlCommand
+        Dim DR As SqlDataReader = Nothing
         Conn.Open()
-        cboDepartment.Items.Clear()
-        Cmd = New SqlCommand("Select * from Departmenttbl Order By DepartmentDescription", Conn)
-        Dim DR As SqlDataReader
-        DR = Cmd.ExecuteReader
-        While DR.Read
-            cboDepartment.Items.Add(DR("DepartmentDescription").ToString, DR("DepartmenID").ToString)
-        End While
-        DR.Close()
-        Conn.Close()
+        Try
+            cboDepartment.Items.Clear()
+            Cmd = New SqlCommand("Select * from Departmenttbl Order By DepartmentDescription", Conn)
+            DR = Cmd.ExecuteReader
+            While DR.Read
+                cboDepartment.Items.Add(DR("DepartmentDescription").ToString, DR("DepartmenID").ToString)
+            End While
+        Finally
+            If DR IsNot Nothing Then DR.Close()
+            Conn.Close()
+        End Try
     End Sub
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not Page.IsPostBack Then

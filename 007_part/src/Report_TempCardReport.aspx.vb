@@ -47,7 +47,7 @@ Partial Public Class Report_TempCardReport
             ' chosen. The parameter is supplied either way.
             If chk2.Checked = True Then
                 If Not cboDepartment.Text = "" Then
-                    SelectString = SelectString & " AND StaffDepartment = @StaffDepartment"
+                    SelectString = "SELECT * FROM (" & SelectString & ") AS CardRows WHERE StaffDepartment = @StaffDepartment"
                 End If
             End If
 
@@ -57,7 +57,7 @@ Partial Public Class Report_TempCardReport
             CardAdapter.Fill(DS, "RCard")
             Session("RCard") = DS
             myConnection.Close()
-            Dim GrantCardReports As New TempCardReport(Session("RCard"), Session("DL").ToString)
+            Dim GrantCardReports As New TempCardReport(Session("RCard"), If(Session("DL") = "", "en-US", Session("DL").ToString))
             Me.ReportViewer1.Report = GrantCardReports
         Catch ex As Exception
             Session("Error") = ex.Message.ToString
@@ -69,16 +69,20 @@ Partial Public Class Report_TempCardReport
     Protected Sub LoadDept()
         Dim MyConnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Dim Mycommand As SqlCommand
+        Dim Myreader As SqlDataReader = Nothing
         MyConnect.Open()
-        cboDepartment.Items.Clear()
-        Mycommand = New SqlCommand("Select * from Departmenttbl Order By DepartmentDescription", MyConnect)
-        Dim Myreader As SqlDataReader = Mycommand.ExecuteReader()
-        While Myreader.Read()
-            ' The item text is the description and the value is DepartmenID. The filter reads
-            ' Text, so it matches on the description.
-            cboDepartment.Items.Add(Myreader("DepartmentDescription").ToString, Myreader("DepartmenID").ToString)
-        End While
-        Myreader.Close()
-        MyConnect.Close()
+        Try
+            cboDepartment.Items.Clear()
+            Mycommand = New SqlCommand("Select * from Departmenttbl Order By DepartmentDescription", MyConnect)
+            Myreader = Mycommand.ExecuteReader()
+            While Myreader.Read()
+                ' The item text is the description and the value is DepartmenID. The filter reads
+                ' Text, so it matches on the description.
+                cboDepartment.Items.Add(Myreader("DepartmentDescription").ToString, Myreader("DepartmenID").ToString)
+            End While
+        Finally
+            If Myreader IsNot Nothing Then Myreader.Close()
+            MyConnect.Close()
+        End Try
     End Sub
 End Class

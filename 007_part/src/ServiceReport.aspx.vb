@@ -94,23 +94,25 @@ Partial Public Class Report_ServiceReport
     Protected Sub LoadDept()
         Try
             Dim cnnStr As String = ConfigurationManager.AppSettings("ConnStr")
-            Dim cnn As New SqlClient.SqlConnection(cnnStr)
+            Using cnn As New SqlClient.SqlConnection(cnnStr)
             cnn.Open()
 
             Dim cmd As SqlCommand
             cboDepartment.Items.Clear()
             cmd = New SqlCommand("Select * from Departmenttbl", cnn)
-            Dim dr As SqlDataReader = cmd.ExecuteReader
+            Using dr As SqlDataReader = cmd.ExecuteReader
             While dr.Read
                 ' Each item shows the description and carries the ID. The report filter matches on
                 ' the description text.
                 cboDepartment.Items.Add(dr("DepartmentDescription").ToString, dr("DepartmenID").ToString)
             End While
             dr.Close()
+            End Using
             cnn.Close()
+            End Using
        
         Catch ex As Exception
-
+            Response.Write(ex.Message.ToString)
         End Try
     End Sub
 
@@ -209,9 +211,8 @@ Partial Public Class Report_ServiceReport
   
             cnn.Close()
 
-            ' The report type is passed as "0" or "1". A missing Session("DL") throws here and
-            ' ends in the redirect below.
-            Dim rpt As New ServiceReport(CType(Session("ServiceReport"), DataSet), Session("DL").ToString, CStr(cboReportType.SelectedIndex))
+            ' The report type is passed as "0" or "1". A missing Session("DL") falls back to en-US.
+            Dim rpt As New ServiceReport(CType(Session("ServiceReport"), DataSet), If(Session("DL") <> "", Session("DL").ToString, "en-US"), CStr(cboReportType.SelectedIndex))
             ReportViewer1.Report = rpt
 
         Catch ex As Exception

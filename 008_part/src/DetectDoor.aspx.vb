@@ -73,14 +73,17 @@ Partial Public Class DetectDoor
         Dim UT As New Utility()
 
         UT.UseSDK()
-        ' "AddExt" lists only names containing "D" and checks registration against door id 1; any
-        ' other action lists all controllers against door id 0.
-        If Session("DoorAction") = "AddExt" Then
-            LoadControllerExt()
-        Else
-            LoadController()
-        End If
-        UT.ReleaseSDK()
+        Try
+            ' "AddExt" lists only names containing "D" and checks registration against door id 1; any
+            ' other action lists all controllers against door id 0.
+            If Session("DoorAction") = "AddExt" Then
+                LoadControllerExt()
+            Else
+                LoadController()
+            End If
+        Finally
+            UT.ReleaseSDK()
+        End Try
 
         UT = Nothing
 
@@ -104,9 +107,10 @@ Partial Public Class DetectDoor
         aColumns(0) = objDT.Columns("IP")
         objDT.PrimaryKey = aColumns
 
+        Dim MCSDK As TorteRix.FalcoCommandClient = Nothing
         Try
 
-            Dim MCSDK As TorteRix.FalcoCommandClient = New TorteRix.FalcoCommandClient
+            MCSDK = New TorteRix.FalcoCommandClient
             Dim szIPAddr, szMac, szName As String
 
             Dim iTmp2 As Integer
@@ -171,8 +175,10 @@ Partial Public Class DetectDoor
             ' The table is kept in session for the postback rebinding in Page_Load.
             Session("DetectedController") = objDT
             System.Runtime.InteropServices.Marshal.ReleaseComObject(MCSDK)
+            MCSDK = Nothing
             lblNote.Text = iTmp1 & Me.GetLocalResourceObject("String3").ToString
         Catch ex As Exception
+            If MCSDK IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(MCSDK)
             Session("Error") = (ex.Message.ToString & " <Detect Door>")
             Response.Redirect("~/info.aspx")
         End Try
@@ -203,10 +209,11 @@ Partial Public Class DetectDoor
         aColumns(0) = objDT.Columns("IP")
         objDT.PrimaryKey = aColumns
 
+        Dim MCSDK As TorteRix.FalcoCommandClient = Nothing
         Try
 
             Dim lRes As Integer
-            Dim MCSDK As TorteRix.FalcoCommandClient = New TorteRix.FalcoCommandClient
+            MCSDK = New TorteRix.FalcoCommandClient
             Dim szTmp1 As String
             Dim szIPAddr, szMac, szName As String
 
@@ -280,8 +287,10 @@ Partial Public Class DetectDoor
 
             Session("DetectedController") = objDT
             System.Runtime.InteropServices.Marshal.ReleaseComObject(MCSDK)
+            MCSDK = Nothing
             lblNote.Text = iTmp1 & Me.GetLocalResourceObject("String3").ToString
         Catch ex As Exception
+            If MCSDK IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(MCSDK)
             Session("Error") = (ex.Message.ToString & " <Detect Door>")
             Response.Redirect("~/info.aspx")
         End Try
@@ -310,21 +319,23 @@ Partial Public Class DetectDoor
     Protected Function CheckIP(ByVal ip As String, ByVal doorid As String) As Boolean
         CheckIP = True
         Dim myConnection As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        myConnection.Open()
-        Dim myCommand As SqlCommand = New SqlCommand("Select Controller_01 from Controller WHERE Controller_01=@ip AND Controller_02=@doorid", myConnection)
-        myCommand.Parameters.AddWithValue("@ip", If(ip, CObj(DBNull.Value)))
-        myCommand.Parameters.AddWithValue("@doorid", If(doorid, CObj(DBNull.Value)))
-        Dim myReader As SqlDataReader
-        myReader = myCommand.ExecuteReader
+        Dim myReader As SqlDataReader = Nothing
+        Try
+            myConnection.Open()
+            Dim myCommand As SqlCommand = New SqlCommand("Select Controller_01 from Controller WHERE Controller_01=@ip AND Controller_02=@doorid", myConnection)
+            myCommand.Parameters.AddWithValue("@ip", If(ip, CObj(DBNull.Value)))
+            myCommand.Parameters.AddWithValue("@doorid", If(doorid, CObj(DBNull.Value)))
+            myReader = myCommand.ExecuteReader
 
-        If myReader.Read() Then
-            CheckIP = True
-        Else
-            CheckIP = False
-        End If
-
-        myReader.Close()
-        myConnection.Close()
+            If myReader.Read() Then
+                CheckIP = True
+            Else
+                CheckIP = False
+            End If
+        Finally
+            If myReader IsNot Nothing Then myReader.Close()
+            myConnection.Close()
+        End Try
     End Function
 
     Protected Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -109,6 +109,7 @@ Public Partial Class FingerprintDevice
             objUT = New Utility
             Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             conn.Open()
+            Try
             Dim list As List(Of Object)
             list = DataGrid.GetSelectedFieldValues(New String() {"Table43_02"})
             Dim result As StringBuilder = New StringBuilder(list(0).ToString())
@@ -128,11 +129,13 @@ Public Partial Class FingerprintDevice
                 Next
             End If
             objUT = Nothing
-            conn.Close()
+            Finally
+                conn.Close()
+            End Try
             ' Redirect reloads the list from the database.
             Response.Redirect("Fingerprintdevice.aspx")
         Else
-            Select Case Session("DL").ToString()
+            Select Case If(Session("DL"), "en-US").ToString()
                 Case "en-US"
                     lblError.Text = "No record selected for delete."
                 Case "pt-BR"
@@ -214,7 +217,7 @@ Public Partial Class FingerprintDevice
         End Try
         ' FocusedRowIndex is -1 when no row has focus.
         If Val(DataGrid.FocusedRowIndex) = -1 Then
-            Select Case Session("DL").ToString()
+            Select Case If(Session("DL"), "en-US").ToString()
                 Case "en-US"
 
                     lblError.Text = "No record can be edited."
@@ -239,7 +242,7 @@ Public Partial Class FingerprintDevice
 
         End Try
         If Val(DataGrid.FocusedRowIndex) = -1 Then
-            Select Case Session("DL").ToString()
+            Select Case If(Session("DL"), "en-US").ToString()
                 Case "en-US"
                     lblError.Text = "No record selected for delete."
                 Case "pt-BR"

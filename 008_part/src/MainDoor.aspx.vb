@@ -124,11 +124,16 @@ Partial Public Class MainDoor
 
     Protected Sub ASPxButton1_Click(sender As Object, e As EventArgs) Handles ASPxButton1.Click
         Popup.ShowOnPageLoad = False
+        Dim UA As New Utility
+        If UA.CheckAccess(Session("Role").ToString, "DoorController", "Delete") = False Then
+            Response.Redirect("~/SystemAccessInfo.aspx")
+        End If
         If DataGrid.Selection.Count > 0 Then
 
             Dim U As New Utility
             Dim Cn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             Cn.Open()
+            Try
             Dim values As List(Of Object) = DataGrid.GetSelectedFieldValues("TagName")
             Dim DeviceNameDel As New StringBuilder(values(0).ToString())
             Dim I As Integer
@@ -173,7 +178,9 @@ Partial Public Class MainDoor
             End If
             U = Nothing
 
-            Cn.Close()
+            Finally
+                Cn.Close()
+            End Try
             Response.Redirect("MainDoor.aspx")
         Else
             lblError.Text = GetLocalResourceObject("String3").ToString
@@ -251,7 +258,7 @@ Partial Public Class MainDoor
                 Exit Sub
             End If
         Catch ex As Exception
-
+            Exit Sub
         End Try
         Session("DoorAction") = "Add"
         Response.Redirect("DetectDoor.aspx")
@@ -273,7 +280,7 @@ Partial Public Class MainDoor
                 Exit Sub
             End If
         Catch ex As Exception
-
+            Exit Sub
         End Try
         Session("DoorAction") = "AddExt"
         Response.Redirect("DetectDoor.aspx")
@@ -288,7 +295,7 @@ Partial Public Class MainDoor
                 Exit Sub
             End If
         Catch ex As Exception
-
+            Exit Sub
         End Try
         If CheckControllerCount() = False Then
             Response.Write("<script>")
@@ -312,7 +319,7 @@ Partial Public Class MainDoor
                 Exit Sub
             End If
         Catch ex As Exception
-
+            Exit Sub
         End Try
         If Val(DataGrid.FocusedRowIndex) = -1 Then
             lblError.Text = GetLocalResourceObject("String3").ToString
@@ -332,7 +339,7 @@ Partial Public Class MainDoor
                 Exit Sub
             End If
         Catch ex As Exception
-
+            Exit Sub
         End Try
         If Val(DataGrid.FocusedRowIndex) = -1 Then
             lblError.Text = GetLocalResourceObject("String2").ToString
@@ -355,7 +362,7 @@ Partial Public Class MainDoor
                 Exit Sub
             End If
         Catch ex As Exception
-
+            Exit Sub
         End Try
         If Val(DataGrid.FocusedRowIndex) = -1 Then
             lblError.Text = GetLocalResourceObject("String3").ToString

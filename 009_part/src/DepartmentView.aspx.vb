@@ -149,10 +149,13 @@ Public Class DepartmentView
 
         Conn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Conn.Open()
-        Cmd = New SqlCommand("Delete From Departmenttbl Where DepartmenID=@ID", Conn)
-        Cmd.Parameters.AddWithValue("@ID", SQLstr)
-        Cmd.ExecuteNonQuery()
-        Conn.Close()
+        Try
+            Cmd = New SqlCommand("Delete From Departmenttbl Where DepartmenID=@ID", Conn)
+            Cmd.Parameters.AddWithValue("@ID", SQLstr)
+            Cmd.ExecuteNonQuery()
+        Finally
+            Conn.Close()
+        End Try
 
         ' Redirecting reloads the list without the deleted row.
         Response.Redirect("DepartmentView.aspx")

@@ -50,10 +50,10 @@ Partial Class GuardTour_GTAlarmLogFilter
     Protected Sub LoadRoute()
         cboRoute.Items.Clear()
 
+        Dim myDataReader As SqlDataReader = Nothing
+        Dim myConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Dim myCommand As SqlCommand
         Try
-            Dim myDataReader As SqlDataReader
-            Dim myConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-            Dim myCommand As SqlCommand
             myConnection.Open()
 
 
@@ -68,7 +68,10 @@ Partial Class GuardTour_GTAlarmLogFilter
             myConnection.Close()
 
         Catch myerror As Exception
-
+            Throw
+        Finally
+            If myDataReader IsNot Nothing Then myDataReader.Close()
+            myConnection.Close()
         End Try
 
     End Sub

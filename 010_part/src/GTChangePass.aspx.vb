@@ -20,8 +20,8 @@ Partial Class GuardTour_GTChangePass
             Exit Sub
         End If
 
+        Dim objConn As SqlConnection = Nothing
         Try
-            Dim objConn As SqlConnection
             Dim objCommand As SqlCommand
             Dim strSql As String
 
@@ -40,13 +40,15 @@ Partial Class GuardTour_GTChangePass
             Response.Redirect("GTTransactionList.aspx")
         Catch ex As Exception
             lblMsg.Text = ex.Message.ToString
+        Finally
+            If objConn IsNot Nothing Then objConn.Close()
         End Try
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         If Not Page.IsPostBack Then
-            txtID.Text = Session("GTUsername").ToString
+            txtID.Text = CStr("" & Session("GTUsername"))
             lblMsg.Text = ""
 
         End If

@@ -60,10 +60,13 @@ Partial Class GuardTour_GTEventView
             Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
             objConn.Open()
-            Dim objCommand As New SqlCommand("Delete From GTEventCode Where EventID=@EventID", objConn)
-            objCommand.Parameters.AddWithValue("@EventID", strDeleteKey)
-            objCommand.ExecuteNonQuery()
-            objConn.Close()
+            Try
+                Dim objCommand As New SqlCommand("Delete From GTEventCode Where EventID=@EventID", objConn)
+                objCommand.Parameters.AddWithValue("@EventID", strDeleteKey)
+                objCommand.ExecuteNonQuery()
+            Finally
+                objConn.Close()
+            End Try
 
             Response.Redirect("GTEventView.aspx")
 

@@ -125,6 +125,7 @@ Partial Public Class GuardTour_GTRouteList
 
         Dim objconn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objconn.Open()
+        Try
         Dim s As String = ""
 
         Dim da As SqlDataAdapter
@@ -179,7 +180,7 @@ Partial Public Class GuardTour_GTRouteList
                 cpmin = "CPMin" & i
                 ' A blank CP column is skipped, so later checkpoints still get their slot number
                 ' and chain on from the last filled one.
-                If Not ds.Tables(0).Rows(0)(cp) = "" Then
+                If Not ds.Tables(0).Rows(0)(cp).ToString() = "" Then
                     s &= " INSERT INTO GTRouteProcess(RouteID,TrDate,[Location],[CheckPoint],StartTime,EndTime,RealEndTime,AllowedTravelTime,Status) Values ("
 
                     s &= "@RouteID,"
@@ -212,7 +213,9 @@ Partial Public Class GuardTour_GTRouteList
 
         End If
 
-        objconn.Close()
+        Finally
+            objconn.Close()
+        End Try
     End Sub
 
     Protected Sub DataGridRoute_CustomColumnDisplayText(ByVal sender As Object, ByVal e As ASPxGridViewColumnDisplayTextEventArgs) Handles DataGridRoute.CustomColumnDisplayText

@@ -59,11 +59,14 @@ Partial Class GuardTour_GTRouteView
             Dim strDeleteKey As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, New String() {"RouteID"}).ToString()
             Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
-            objConn.Open()
-            Dim objCommand As New SqlCommand("Delete From GTRoute Where RouteID=@RouteID", objConn)
-            objCommand.Parameters.AddWithValue("@RouteID", strDeleteKey)
-            objCommand.ExecuteNonQuery()
-            objConn.Close()
+            Try
+                objConn.Open()
+                Dim objCommand As New SqlCommand("Delete From GTRoute Where RouteID=@RouteID", objConn)
+                objCommand.Parameters.AddWithValue("@RouteID", strDeleteKey)
+                objCommand.ExecuteNonQuery()
+            Finally
+                objConn.Close()
+            End Try
 
             Response.Redirect("GTRouteView.aspx")
 

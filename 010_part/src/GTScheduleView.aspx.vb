@@ -60,12 +60,14 @@ Partial Class GuardTour_GTScheduleView
             Dim cm As SqlCommand
 
             cn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-            cn.Open()
-            cm = New SqlCommand("Delete From GTTimeSchedule Where SchID=@SchID", cn)
-            cm.Parameters.AddWithValue("@SchID", ItemID)
-            cm.ExecuteNonQuery()
-
-            cn.Close()
+            Try
+                cn.Open()
+                cm = New SqlCommand("Delete From GTTimeSchedule Where SchID=@SchID", cn)
+                cm.Parameters.AddWithValue("@SchID", ItemID)
+                cm.ExecuteNonQuery()
+            Finally
+                cn.Close()
+            End Try
             Response.Redirect("GTScheduleView.aspx")
         End If
     End Sub

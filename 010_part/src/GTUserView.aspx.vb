@@ -51,12 +51,12 @@ Partial Class GuardTour_GTUserView
         End If
 
         Dim ActiveID As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "ID").ToString
-        Dim conn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
-        conn.Open()
-        Dim cmd As New SqlCommand("Delete From GTUser Where ID=@ID", conn)
-        cmd.Parameters.AddWithValue("@ID", ActiveID)
-        cmd.ExecuteNonQuery()
-        conn.Close()
+        Using conn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+            conn.Open()
+            Dim cmd As New SqlCommand("Delete From GTUser Where ID=@ID", conn)
+            cmd.Parameters.AddWithValue("@ID", ActiveID)
+            cmd.ExecuteNonQuery()
+        End Using
         ' Reloads the page so the grid no longer lists the deleted user.
         Response.Redirect("GTUserView.aspx")
     End Sub

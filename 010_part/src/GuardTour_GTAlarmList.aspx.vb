@@ -104,6 +104,7 @@ Partial Class GuardTour_GTAlarmList
         End If
 
         Dim cn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+        Dim ackFailed As Boolean = False
 
         Try
             cn.Open()
@@ -116,17 +117,20 @@ Partial Class GuardTour_GTAlarmList
             cmd.ExecuteNonQuery()
 
         Catch myException As Exception
-            ' Do nothing
+            ' Keep the popup open and tell the user the acknowledgement was not saved.
+            ackFailed = True
+            Popup2.ShowOnPageLoad = True
+            ClientScript.RegisterStartupScript(Me.GetType(), "AckError", "alert('The alarm could not be acknowledged. Please try again.');", True)
+            Return
         Finally
             cn.Close()
 
-            ' The log entry is written in Finally, so it is recorded even when the update above
-            ' threw and was ignored.
-            If txtID.Text = "ALL" Then
+            ' The log entry is written in Finally, and only when the update above succeeded.
+            If Not ackFailed AndAlso txtID.Text = "ALL" Then
                 Dim objUtil As New Utility
                 objUtil.InsertGTTransaction(Format(DateTime.Now, "yyyy/MM/dd"), Format(DateTime.Now, "HH:mm:ss"), Session("GTUsername"), "ALL Alarm", txtRouteID.Text, txtCheckPoint.Text, "Aknowledge Alarm", "", "")
                 objUtil = Nothing
-            Else
+            ElseIf Not ackFailed Then
                 Dim objUtil As New Utility
                 objUtil.InsertGTTransaction(Format(DateTime.Now, "yyyy/MM/dd"), Format(DateTime.Now, "HH:mm:ss"), Session("GTUsername"), txtEvent.Text, txtRouteID.Text, txtCheckPoint.Text, "Aknowledge Alarm", "", "")
                 objUtil = Nothing

@@ -29,14 +29,16 @@ Partial Class GroupAP
 
             '********** Check User Access Level **********
             Dim CL As New Utility
-            ' Response.Redirect ends the request with a ThreadAbortException, which the runtime
-            ' raises again after the empty Catch, so a denied user still leaves the page.
+            ' Response.Redirect ends the request with a ThreadAbortException, which the first
+            ' Catch passes on, so a denied user still leaves the page.
             If Session("Role") Is Nothing OrElse CL.CheckAccess(Session("Role").ToString, "GlobalAntipassback", "Edit") = False Then
                 Response.Redirect("~/SystemAccessInfo.aspx")
             End If
 
+        Catch ex As ThreadAbortException
+            Throw
         Catch ex As Exception
-
+            Response.Redirect("~/SystemAccessInfo.aspx")
         End Try
         Try
 
@@ -107,12 +109,14 @@ Partial Class GroupAP
         End If
 
         C = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Try
         C.Open()
+        Dim tr As SqlTransaction = C.BeginTransaction()
         ' Every controller now in this group is reset to '0' before the selected ones are written
         ' back, so controllers unticked in the grid leave the group. Without this step they would
         ' keep the old group number.
         strLog = "Update Controller Set Controller_03='0',Controller_07='0',AntiPBTZ=0 Where Controller_07=@GroupNo"
-        Dim sqlcmd As New SqlCommand(strLog, C)
+        Dim sqlcmd As New SqlCommand(strLog, C, tr)
         sqlcmd.Parameters.AddWithValue("@GroupNo", If(cboGroupNo.Text, ""))
         sqlcmd.ExecuteNonQuery()
 
@@ -121,14 +125,17 @@ Partial Class GroupAP
             For I = 0 To myArrayList.Count - 1
                 'Add Tag to selected group
                 strLog = "Update Controller Set Controller_03=@GroupNo, Controller_07=@GroupNo,AntiPBTZ=1 Where TagName=@TagName"
-                Dim sqlcmd1 As New SqlCommand(strLog, C)
+                Dim sqlcmd1 As New SqlCommand(strLog, C, tr)
                 sqlcmd1.Parameters.AddWithValue("@GroupNo", If(cboGroupNo.Text, ""))
                 sqlcmd1.Parameters.AddWithValue("@TagName", myArrayList(I).ToString())
                 sqlcmd1.ExecuteNonQuery()
             Next I
         End If
 
-        C.Close()
+        tr.Commit()
+        Finally
+            C.Close()
+        End Try
 
         Dim CL As New Utility
 

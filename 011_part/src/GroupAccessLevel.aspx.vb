@@ -188,6 +188,7 @@ Partial Public Class GroupAccessLevel
             End If
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -236,6 +237,7 @@ Partial Public Class GroupAccessLevel
 
 
             Catch ex As Exception
+                Throw
             Finally
                 objConn.Close()
             End Try
@@ -338,8 +340,10 @@ Partial Public Class GroupAccessLevel
         Next
 
 
+        Dim objTrans As SqlTransaction = objConn.BeginTransaction()
+        Try
         sSQL = "DELETE FROM AccessNoTmptbl Where AccessNoCardDBTmp=@GroupNo"
-        objCmd = New SqlCommand(sSQL, objConn)
+        objCmd = New SqlCommand(sSQL, objConn, objTrans)
         objCmd.Parameters.AddWithValue("@GroupNo", If(CStr(cboGroupNo.Value), ""))
         objCmd.ExecuteNonQuery()
 
@@ -360,16 +364,23 @@ Partial Public Class GroupAccessLevel
                     sSQL = sSQL & "@TZNo,"
 
                     sSQL = sSQL & "@Desc)"
-                    objCmd3 = New SqlCommand(sSQL, objConn)
+                    objCmd3 = New SqlCommand(sSQL, objConn, objTrans)
                     objCmd3.Parameters.AddWithValue("@GroupNo", If(CStr(cboGroupNo.Value), ""))
                     objCmd3.Parameters.AddWithValue("@Controller", DataGrid.Items(bb2).Cells(1).Text.ToString)
                     objCmd3.Parameters.AddWithValue("@TZNo", comboID1.SelectedValue)
-                    objCmd3.Parameters.AddWithValue("@Desc", txtDesc.Text.Replace("'", ""))
+                    objCmd3.Parameters.AddWithValue("@Desc", txtDesc.Text)
                     objCmd3.ExecuteNonQuery()
 
                 End If
             Next
         End If
+
+        objTrans.Commit()
+        Catch ex As Exception
+            objTrans.Rollback()
+            objConn.Close()
+            Throw
+        End Try
 
         objConn.Close()
 

@@ -125,6 +125,8 @@ Public Class GroupDeleteCard
 
         Catch ex As Exception
 
+            Throw
+
         Finally
 
             conn.Close()
@@ -174,18 +176,20 @@ Public Class GroupDeleteCard
         strSQL = "DELETE FROM Table42"
 
         conn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Dim tran As SqlTransaction = Nothing
 
         Try
 
             conn.Open()
+            tran = conn.BeginTransaction()
 
-            conCommand = New SqlCommand(strSQL, conn)
+            conCommand = New SqlCommand(strSQL, conn, tran)
             conCommand.ExecuteNonQuery()
 
 
             'insert Group table42
             Dim _ListBorrow As List(Of Object) = DataGrid.GetSelectedFieldValues("TagName")
-            Dim _str As New System.Text.StringBuilder(_ListBorrow(0).ToString)
+            Dim _str As New System.Text.StringBuilder(If(_ListBorrow.Count > 0, _ListBorrow(0).ToString, ""))
             Dim _value As DataSet = Session("DControllerList")
             Dim _iCount As Integer
             Dim _jCount As Integer
@@ -204,7 +208,7 @@ Public Class GroupDeleteCard
 
                             strSQL = "INSERT INTO Table42(Table42_01)"
                             strSQL = strSQL + "VALUES (@TagName)"
-                            _ToTable42 = New SqlCommand(strSQL, conn)
+                            _ToTable42 = New SqlCommand(strSQL, conn, tran)
                             _ToTable42.Parameters.AddWithValue("@TagName", _value.Tables(0).Rows(j).Item("TagName").ToString)
                             _ToTable42.ExecuteNonQuery()
 
@@ -215,7 +219,12 @@ Public Class GroupDeleteCard
                 Next
             End If
 
+            tran.Commit()
+
         Catch ex As Exception
+
+            If tran IsNot Nothing Then tran.Rollback()
+            Throw
 
         Finally
 

@@ -56,6 +56,7 @@ Partial Public Class GroupTransaction
     Protected Sub LoadInfo()
         ChkBoxEvent.Items.Clear()
         chkboxController.Items.Clear()
+        Dim SqlCon As SqlConnection = Nothing
         Try
             Dim SqlStr As String
             Dim SqlCmd1 As SqlCommand
@@ -64,7 +65,6 @@ Partial Public Class GroupTransaction
             Dim SqlCmd4 As SqlCommand
             Dim SqlCmd5 As SqlCommand
             Dim SDR As SqlDataReader
-            Dim SqlCon As SqlConnection
             SqlCon = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             SqlCon.Open()
 
@@ -87,7 +87,7 @@ Partial Public Class GroupTransaction
             SqlStr = ""
             ' Each language keeps its event names in its own table. Value is the event code and
             ' Text is the translated name.
-            Select Case Session("DL").ToString
+            Select Case If(Session("DL"), "en-US").ToString
                 Case "en-US"
                     SqlStr = "Select TRANSACTIONS,TrCode_01,Code from TrCode Order By TRANSACTIONS"
                     SqlCmd2 = New SqlCommand(SqlStr, SqlCon)
@@ -160,6 +160,10 @@ Partial Public Class GroupTransaction
             SqlCon.Close()
         Catch ex As Exception
 
+        Finally
+            If SqlCon IsNot Nothing Then
+                SqlCon.Close()
+            End If
         End Try
     End Sub
     Protected Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
@@ -173,6 +177,7 @@ Partial Public Class GroupTransaction
         Dim SqlCon As SqlConnection
         SqlCon = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         SqlCon.Open()
+        Try
         Dim SqlStr, TValue, CName As String
         Dim SqlCmd1 As SqlCommand
         Dim SqlCmd2 As SqlCommand
@@ -201,7 +206,7 @@ Partial Public Class GroupTransaction
             Else
                 TValue = "NULL"
             End If
-            Select Case Session("DL").ToString
+            Select Case If(Session("DL"), "en-US").ToString
                 Case "en-US"
                     SqlStr = "UPDATE TrCode set "
                     SqlStr = SqlStr & "TrCode_01 = @TValue Where TRANSACTIONS=@CName"
@@ -221,7 +226,9 @@ Partial Public Class GroupTransaction
             SqlCmd2.Parameters.AddWithValue("@CName", CName)
             SqlCmd2.ExecuteNonQuery()
         Next
-        SqlCon.Close()
+        Finally
+            SqlCon.Close()
+        End Try
     End Sub
 
     Protected Sub btnView_Click(sender As Object, e As EventArgs) Handles btnView.Click

@@ -158,11 +158,14 @@ Public Class LiftAccessView
 
         sqlConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
-        sqlConn.Open()
-        sqlComm = New SqlCommand("Delete From LiftAccess Where LiftID=@LiftID", sqlConn)
-        sqlComm.Parameters.AddWithValue("@LiftID", LiftID_Temp)
-        sqlComm.ExecuteNonQuery()
-        sqlConn.Close()
+        Try
+            sqlConn.Open()
+            sqlComm = New SqlCommand("Delete From LiftAccess Where LiftID=@LiftID", sqlConn)
+            sqlComm.Parameters.AddWithValue("@LiftID", LiftID_Temp)
+            sqlComm.ExecuteNonQuery()
+        Finally
+            sqlConn.Close()
+        End Try
 
         ' Redirecting reloads the list without the deleted row and clears the focused row.
         Response.Redirect("LiftAccessView.aspx")

@@ -58,7 +58,7 @@ Public Class MasterLiftAccess
     End Sub
     ''' <summary>
     ''' Lists every lift-mode controller, ticks those already in group No and preselects their
-    ''' access level. Any error is swallowed and the grid keeps its previous state.
+    ''' access level. Any error is passed on to the caller.
     ''' </summary>
     Public Sub BindGrid(ByVal No As String)
         objDT = New DataTable("CardAccess")
@@ -133,7 +133,7 @@ Public Class MasterLiftAccess
                 cmbTZ.Text = objDT.Rows(y).Item("TZ").ToString()
             Next y
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -154,6 +154,7 @@ Public Class MasterLiftAccess
                 End While
                 r.Close()
             Catch ex As Exception
+                Throw
             Finally
                 cnn.Close()
             End Try
@@ -163,14 +164,16 @@ Public Class MasterLiftAccess
 
     ''' <summary>
     ''' Saving replaces the whole group: every row for the group is deleted, then one row is
-    ''' inserted per checked controller. A failure partway leaves only the rows inserted so far.
+    ''' inserted per checked controller, in one transaction, so a failure partway keeps the old rows.
     ''' </summary>
     Protected Sub BtnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnEdit.Click
         Dim sSQL As String = "DELETE FROM Table18 Where Table18_02=@GroupNo"
 
         Dim cnn As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         cnn.Open()
-        Dim comm As SqlCommand = New SqlCommand(sSQL, cnn)
+        Dim trans As SqlTransaction = cnn.BeginTransaction()
+        Try
+        Dim comm As SqlCommand = New SqlCommand(sSQL, cnn, trans)
         comm.Parameters.AddWithValue("@GroupNo", If(cboGroupNo.Text, ""))
         comm.ExecuteNonQuery()
 
@@ -191,18 +194,24 @@ Public Class MasterLiftAccess
                     sSQL = sSQL & "@TagName,"
                     sSQL = sSQL & "@TZ,"
                     sSQL = sSQL & "@Desc)"
-                    tmpcmd = New SqlCommand(sSQL, cnn)
+                    tmpcmd = New SqlCommand(sSQL, cnn, trans)
                     tmpcmd.Parameters.AddWithValue("@GroupNo", If(cboGroupNo.Text, ""))
                     tmpcmd.Parameters.AddWithValue("@TagName", If(strTagName, ""))
                     tmpcmd.Parameters.AddWithValue("@TZ", If(strTZ, ""))
-                    ' Single quotes are removed from the description before it is stored.
-                    tmpcmd.Parameters.AddWithValue("@Desc", txtDesc.Text.Replace("'", ""))
+                    tmpcmd.Parameters.AddWithValue("@Desc", txtDesc.Text)
                     tmpcmd.ExecuteNonQuery()
                 Else
                     strFound = "False"
                 End If
             Next j
         End If
+
+        trans.Commit()
+        Catch ex As Exception
+            trans.Rollback()
+            cnn.Close()
+            Throw
+        End Try
 
         cnn.Close()
 

@@ -150,11 +150,14 @@ Partial Public Class RackAccess
         Session("DAction") = ""
 
         Conx = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Conx.Open()
-        CmdX = New SqlCommand("Delete From RackAccess Where LiftID=@LiftID", Conx)
-        CmdX.Parameters.AddWithValue("@LiftID", SQL)
-        CmdX.ExecuteNonQuery()
-        Conx.Close()
+        Try
+            Conx.Open()
+            CmdX = New SqlCommand("Delete From RackAccess Where LiftID=@LiftID", Conx)
+            CmdX.Parameters.AddWithValue("@LiftID", SQL)
+            CmdX.ExecuteNonQuery()
+        Finally
+            Conx.Close()
+        End Try
         ' Redirecting reloads the grid without the deleted row.
         Response.Redirect("RackAccess.aspx")
 

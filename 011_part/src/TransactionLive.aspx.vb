@@ -51,6 +51,7 @@ Partial Class TransactionLive
             DataGrid.DataSource = objDs
             DataGrid.DataBind()
         Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("TransactionLive.BindGrid: " & ex.ToString())
             Return
         End Try
     End Sub
@@ -69,7 +70,7 @@ Partial Class TransactionLive
         Dim dr As SqlDataReader
 
         If (StrUni = "") Then Exit Sub
-        Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         cmd = New SqlCommand("Select * from Table11", objConn)
         dr = cmd.ExecuteReader
@@ -101,6 +102,7 @@ Partial Class TransactionLive
         End If
         dr.Close()
         objConn.Close()
+        End Using
 
         Response.Write("<script>")
         Response.Write("window.open('../LiveCam.aspx','_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')")
@@ -122,7 +124,7 @@ Partial Class TransactionLive
 
 
         If (StrUni = "") Then Exit Sub
-        Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
 
         cmd2 = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", objConn)
@@ -161,12 +163,13 @@ Partial Class TransactionLive
             Cache.Item("SPORT") = ""
             Cache.Item("SCAMID") = ""
             Cache.Item("SID") = ""
-            Cache.Item("SPASS") = "'"
+            Cache.Item("SPASS") = ""
         End If
 
         dr.Close()
 
         objConn.Close()
+        End Using
 
         StrPath = "http://"
         strPort = Request.ServerVariables("SERVER_PORT")
@@ -189,7 +192,7 @@ Partial Class TransactionLive
 
 
         If (StrUni = "") Then Exit Sub
-        Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
 
         cmd2 = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", objConn)
@@ -227,6 +230,7 @@ Partial Class TransactionLive
         dr.Close()
 
         objConn.Close()
+        End Using
 
         StrScript = "<script>window.open('../LiveCamD.aspx','_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')</script>"
         Page.RegisterClientScriptBlock("SetLive", StrScript)
@@ -246,7 +250,7 @@ Partial Class TransactionLive
         Dim cmd As SqlCommand
         Dim dr As SqlDataReader
 
-        Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         cmd = New SqlCommand("Select * from Table11", objConn)
         dr = cmd.ExecuteReader
@@ -262,6 +266,7 @@ Partial Class TransactionLive
 
         objConn.Close()
         objConn.Dispose()
+        End Using
 
 
         _systemInfo = New VideoOS.Sdk.SystemInformation.SystemInfo(ServerAddress, UserName, Password, _
@@ -289,7 +294,7 @@ Partial Class TransactionLive
         Cache.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
 
 
-        Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         Dim cmd2 As New SqlCommand("Select * from Controller where UnitNo=@UnitNo", objConn)
         cmd2.Parameters.AddWithValue("@UnitNo", StrUni)
@@ -348,6 +353,7 @@ Partial Class TransactionLive
         dr.Close()
 
         objConn.Close()
+        End Using
 
         Response.Write("<script>")
         Response.Write("window.open('../CamWatch.aspx','_blank')")
@@ -365,7 +371,7 @@ Partial Class TransactionLive
         Cache.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
 
 
-        Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
 
         Dim cmd2 As New SqlCommand("Select * from Controller where UnitNo=@UnitNo", objConn)
@@ -419,6 +425,7 @@ Partial Class TransactionLive
         dr.Close()
 
         objConn.Close()
+        End Using
         Dim StrPath As String = "http://"
         Dim strPort As String
         Dim StrScript As String
@@ -441,7 +448,7 @@ Partial Class TransactionLive
         Cache.Item("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
         Cache.Item("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
-        Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         Dim cmd2 As New SqlCommand("Select * from Controller where UnitNo=@UnitNo", objConn)
         cmd2.Parameters.AddWithValue("@UnitNo", StrUni)
@@ -453,6 +460,7 @@ Partial Class TransactionLive
         dr.Close()
 
         objConn.Close()
+        End Using
 
         Response.Write("<script>")
         Response.Write("window.open('../CamPlayBack.aspx','_blank')")
@@ -471,7 +479,7 @@ Partial Class TransactionLive
         Cache.Item("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
         Cache.Item("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
-        Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         Dim cmd2 As New SqlCommand("Select * from Controller where UnitNo=@UnitNo", objConn)
         cmd2.Parameters.AddWithValue("@UnitNo", StrUni)
@@ -483,6 +491,7 @@ Partial Class TransactionLive
         dr.Close()
 
         objConn.Close()
+        End Using
         Dim StrPath As String = "http://"
         Dim strPort As String
         Dim StrScript As String
@@ -505,7 +514,7 @@ Partial Class TransactionLive
         Cache.Item("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
         Cache.Item("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
-        Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         Dim cmd2 As New SqlCommand("Select * from Controller where UnitNo=@UnitNo", objConn)
         cmd2.Parameters.AddWithValue("@UnitNo", StrUni)
@@ -522,6 +531,7 @@ Partial Class TransactionLive
         dr.Close()
 
         objConn.Close()
+        End Using
 
         Response.Write("<script>")
         Response.Write("window.open('../CamPlayBackD.aspx','_blank')")

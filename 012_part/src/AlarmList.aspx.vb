@@ -215,7 +215,7 @@ Partial Class AlarmList
                 Sql = Sql & "@UserName,"
                 Sql = Sql & "@AckID)"
                 Dim myCommand2 As SqlClient.SqlCommand = New SqlClient.SqlCommand(Sql, myConnection)
-                myCommand2.Parameters.AddWithValue("@Note", txtAckNote.Text.Replace("'", ""))
+                myCommand2.Parameters.AddWithValue("@Note", txtAckNote.Text)
                 myCommand2.Parameters.AddWithValue("@TrDateTime", txtAckDateTime.Text)
                 myCommand2.Parameters.AddWithValue("@AckDateTime", Format(Now, "yyyy-MM-dd HH:mm:ss "))
                 myCommand2.Parameters.AddWithValue("@UserName", Session("Username").ToString)
@@ -231,7 +231,7 @@ Partial Class AlarmList
                 Sql = Sql & "@AckID)"
                 Dim myCommand2 As SqlClient.SqlCommand = New SqlClient.SqlCommand(Sql, myConnection)
                 myCommand2.Parameters.AddWithValue("@Door", txtAckDoor.Text)
-                myCommand2.Parameters.AddWithValue("@Note", txtAckNote.Text.Replace("'", ""))
+                myCommand2.Parameters.AddWithValue("@Note", txtAckNote.Text)
                 myCommand2.Parameters.AddWithValue("@TrDateTime", txtAckDateTime.Text)
                 myCommand2.Parameters.AddWithValue("@AckDateTime", Format(Now, "yyyy-MM-dd HH:mm:ss "))
                 myCommand2.Parameters.AddWithValue("@UserName", Session("Username").ToString)
@@ -240,7 +240,8 @@ Partial Class AlarmList
             End If
 
         Catch ex As Exception
-
+            Response.Write("<script>alert('Acknowledge failed ! ');<" & "/script>")
+            Exit Sub
         Finally
             myConnection.Close()
         End Try
@@ -808,13 +809,13 @@ Partial Class AlarmList
             Try
                 Dim wFrom = CDate(Cache("wTime")).AddSeconds(-10)
                 Dim wTo = CDate(Cache("wTime")).AddSeconds(10)
-                wURL = "'PlayCam_ExacqVision.aspx?ServerName=" & Cache("SIP") & "&LoginID=" & Cache("SID") & "&LoginPwd=" & Cache("SPASS") & "&CamID=" & Cache("SCAMID") & "&CamName=" & Cache("wCamName") & "&DoorName=" & Cache("wDoor") & "&DoorIP=" & Cache("wDoor") & "&CardName=" & Cache("wName") & "&CardNo=" & Cache("wCardNo") & "&TrxType=" & Cache("wTransaction") & "&DayFrom=" & Format(wFrom, "dd") & "&MonthFrom=" & Format(wFrom, "MM") & "&YearFrom=" & Format(wFrom, "yyyy") & "&HourFrom=" & Format(wFrom, "HH") & "&MinFrom=" & Format(wFrom, "mm") & "&SecFrom=" & Format(wFrom, "ss") & "&DayTo=" & Format(wTo, "dd") & "&MonthTo=" & Format(wTo, "MM") & "&YearTo=" & Format(wTo, "yyyy") & "&HourTo=" & Format(wTo, "HH") & "&MinTo=" & Format(wTo, "mm") & "&SecTo=" & Format(wTo, "ss") & "' " & ""
+                wURL = "'PlayCam_ExacqVision.aspx?ServerName=" & JsUrl(Cache("SIP")) & "&LoginID=" & JsUrl(Cache("SID")) & "&LoginPwd=" & JsUrl(Cache("SPASS")) & "&CamID=" & JsUrl(Cache("SCAMID")) & "&CamName=" & JsUrl(Cache("wCamName")) & "&DoorName=" & JsUrl(Cache("wDoor")) & "&DoorIP=" & JsUrl(Cache("wDoor")) & "&CardName=" & JsUrl(Cache("wName")) & "&CardNo=" & JsUrl(Cache("wCardNo")) & "&TrxType=" & JsUrl(Cache("wTransaction")) & "&DayFrom=" & Format(wFrom, "dd") & "&MonthFrom=" & Format(wFrom, "MM") & "&YearFrom=" & Format(wFrom, "yyyy") & "&HourFrom=" & Format(wFrom, "HH") & "&MinFrom=" & Format(wFrom, "mm") & "&SecFrom=" & Format(wFrom, "ss") & "&DayTo=" & Format(wTo, "dd") & "&MonthTo=" & Format(wTo, "MM") & "&YearTo=" & Format(wTo, "yyyy") & "&HourTo=" & Format(wTo, "HH") & "&MinTo=" & Format(wTo, "mm") & "&SecTo=" & Format(wTo, "ss") & "' " & ""
 
                 Dim script As String
                 script = "<script>window.open(" & wURL & ",'_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')" & "<" & "/script>"
                 Page.RegisterClientScriptBlock("SetPB", script)
             Catch ex As Exception
-
+                Response.Write("<script>alert('Invalid transaction time for playback ! ');<" & "/script>")
             End Try
         End If
 
@@ -942,10 +943,14 @@ Partial Class AlarmList
             Popup2.ShowOnPageLoad = True
 
         Catch ex As Exception
-
+            lblerrlogin.Text = "Database error, please try again."
         Finally
             myConnection.Close()
         End Try
     End Sub
+
+    Private Function JsUrl(ByVal value As Object) As String
+        Return HttpUtility.JavaScriptStringEncode(HttpUtility.UrlEncode(Convert.ToString(value)))
+    End Function
 
 End Class

@@ -421,10 +421,10 @@ Public Class ControlPanel
                 hp2.Text = "Nivel de Acesso"
                 lb2.Text = "Configurar Nivel Acesso do Sistema"
 
-                hp3.Text = "Configurar Horario"
+                hp3.Text = "Zona de Horario"
                 lb3.Text = "Adicionar, Editar ou Apagar Zona Horario"
 
-                hp4.Text = "Zona de Horario"
+                hp4.Text = "Configurar Horario"
                 lb4.Text = "Adicionar, Editar ou Apagar Config Horario"
 
                 hp5.Text = "Banco de Dados de Cartoes"
@@ -650,6 +650,9 @@ Public Class ControlPanel
 
                 hp18.Text = "กลุ่มไฟล์อะลาร์ม"
                 lb18.Text = "กลุ่มไฟล์อะลาร์ม"
+
+                hp201.Text = "ระดับการเข้าแร็ค"
+                lb201.Text = "ระดับการเข้าแร็ค"
 
                 hp19.Text = "ฟลอร์แพลน"
                 lb19.Text = "เพิ่มฟลอร์แพลน, แก้ไขและลบฟลอร์แพลน"

@@ -111,8 +111,11 @@ Partial Class EditAppUserType
         myCommand.Parameters.AddWithValue("@Desc", Me.txtDesc.Text)
         myCommand.Parameters.AddWithValue("@UserID", Convert.ToString(Session("UserID")))
 
-        myCommand.ExecuteNonQuery()
-        myConnection.Close()
+        Try
+            myCommand.ExecuteNonQuery()
+        Finally
+            myConnection.Close()
+        End Try
 
         ' Clearing the action makes a later direct visit to this page go to Default.aspx.
         Session("DAction") = ""

@@ -63,50 +63,59 @@ Partial Public Class FloorPlan
             Dim objConnection As SqlConnection
             objConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             objConnection.Open()
+            Dim objTrans As SqlTransaction = Nothing
+            Try
+            objTrans = objConnection.BeginTransaction()
 
             Dim objCommand As SqlCommand
 
-            objCommand = New SqlCommand("Delete From Map Where PlanTag=@PlanTag", objConnection)
+            objCommand = New SqlCommand("Delete From Map Where PlanTag=@PlanTag", objConnection, objTrans)
             objCommand.Parameters.AddWithValue("@PlanTag", strID)
             objCommand.ExecuteNonQuery()
             objCommand.Dispose()
 
-            objCommand = New SqlCommand("Delete From ZonePlan Where PlanTag=@PlanTag", objConnection)
+            objCommand = New SqlCommand("Delete From ZonePlan Where PlanTag=@PlanTag", objConnection, objTrans)
             objCommand.Parameters.AddWithValue("@PlanTag", strID)
             objCommand.ExecuteNonQuery()
             objCommand.Dispose()
 
-            objCommand = New SqlCommand("Delete From FloorPlan Where PlanTag=@PlanTag", objConnection)
+            objCommand = New SqlCommand("Delete From FloorPlan Where PlanTag=@PlanTag", objConnection, objTrans)
             objCommand.Parameters.AddWithValue("@PlanTag", strID)
             objCommand.ExecuteNonQuery()
             objCommand.Dispose()
 
-            objCommand = New SqlCommand("Delete From CamPlan Where PlanTag=@PlanTag", objConnection)
+            objCommand = New SqlCommand("Delete From CamPlan Where PlanTag=@PlanTag", objConnection, objTrans)
             objCommand.Parameters.AddWithValue("@PlanTag", strID)
             objCommand.ExecuteNonQuery()
             objCommand.Dispose()
 
-            objCommand = New SqlCommand("Delete From InputPlan Where PlanTag=@PlanTag", objConnection)
+            objCommand = New SqlCommand("Delete From InputPlan Where PlanTag=@PlanTag", objConnection, objTrans)
             objCommand.Parameters.AddWithValue("@PlanTag", strID)
             objCommand.ExecuteNonQuery()
             objCommand.Dispose()
 
-            objCommand = New SqlCommand("Delete From OutputPlan Where PlanTag=@PlanTag", objConnection)
+            objCommand = New SqlCommand("Delete From OutputPlan Where PlanTag=@PlanTag", objConnection, objTrans)
             objCommand.Parameters.AddWithValue("@PlanTag", strID)
             objCommand.ExecuteNonQuery()
             objCommand.Dispose()
 
-            objCommand = New SqlCommand("Delete From tblIOInput Where TagName=@PlanTag", objConnection)
+            objCommand = New SqlCommand("Delete From tblIOInput Where TagName=@PlanTag", objConnection, objTrans)
             objCommand.Parameters.AddWithValue("@PlanTag", strID)
             objCommand.ExecuteNonQuery()
             objCommand.Dispose()
 
-            objCommand = New SqlCommand("Delete From tblIOOutput Where TagName=@PlanTag", objConnection)
+            objCommand = New SqlCommand("Delete From tblIOOutput Where TagName=@PlanTag", objConnection, objTrans)
             objCommand.Parameters.AddWithValue("@PlanTag", strID)
             objCommand.ExecuteNonQuery()
             objCommand.Dispose()
 
-            objConnection.Close()
+            objTrans.Commit()
+            Catch
+                If objTrans IsNot Nothing Then objTrans.Rollback()
+                Throw
+            Finally
+                objConnection.Close()
+            End Try
             Response.Redirect("FloorPlan.aspx")
         End If
     End Sub

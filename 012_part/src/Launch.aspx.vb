@@ -26,6 +26,8 @@ Partial Public Class Launch
             Dim srReader As SqlDataReader
             Dim Conn As SqlConnection
             Conn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+            srReader = Nothing
+            Try
             Conn.Open()
             SQL = "Select tblGlobalUtility_11 from tblGlobalUtility"
             cmd = New SqlCommand(SQL, Conn)
@@ -38,8 +40,10 @@ Partial Public Class Launch
             Else
                 txtDesc.Text = "C:\\Inetpub\\wwwroot\\MinonoWeb\\Falcotime.mdb"
             End If
-            srReader.Close()
-            Conn.Close()
+            Finally
+                If srReader IsNot Nothing Then srReader.Close()
+                Conn.Close()
+            End Try
         End If
 
     End Sub
@@ -59,9 +63,9 @@ Partial Public Class Launch
         newPath.Replace("\\", "\")
         newPath.Replace("\", "\\")
 
+        Dim oMainConn As SqlConnection = Nothing
         Try
 
-            Dim oMainConn As SqlConnection
             oMainConn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
 
 
@@ -74,8 +78,10 @@ Partial Public Class Launch
             oMainConn.Close()
 
         Catch ex As Exception
-
-
+            lblMessage.Text = "The file directory could not be saved."
+            Exit Sub
+        Finally
+            If oMainConn IsNot Nothing Then oMainConn.Close()
         End Try
         Response.Redirect("~/Main.aspx")
     End Sub

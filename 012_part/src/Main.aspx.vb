@@ -984,6 +984,7 @@ Partial Public Class Main
                 sScript = "<script>window.open(" & sScript & ",'_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')</script>"
                 Me.Page.RegisterClientScriptBlock("SetPB", sScript)
             Catch ex As Exception
+                lblError.Text = "Invalid transaction time ."
             End Try
 
         End If
@@ -1074,7 +1075,7 @@ Partial Public Class Main
 
             Cn.Close()
             Response.Write("<script>")
-            Response.Write("window.open('CamPlayBackD.aspx?Lang=" & Session("DL").ToString & "','_blank')")
+            Response.Write("window.open('CamPlayBackD.aspx?Lang=" & Convert.ToString(Session("DL")) & "','_blank')")
             Response.Write("</script>")
 
         End If

@@ -224,6 +224,7 @@ Partial Public Class SystemConfig
 
         Catch ex As Exception
             no = 0
+            Throw
         Finally
             objConn.Close()
         End Try
@@ -235,6 +236,7 @@ Partial Public Class SystemConfig
         Dim objCmd As SqlClient.SqlCommand
         Dim objConn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
 
+        Try
         objConn.Open()
         objCmd = New SqlCommand("Select * from Table39", objConn)
 
@@ -267,8 +269,7 @@ Partial Public Class SystemConfig
 
 
             txtSmtpUserName.Text = objReader(11).ToString
-            txtSmtpPass.Text = objReader(12).ToString
-            txtSmtpPass.Attributes.Add("value", objReader(12).ToString)
+            txtSmtpPass.Text = String.Empty
 
             If objReader(13).ToString = "TRUE" Then
                 chkSendEmail.Checked = True
@@ -320,7 +321,9 @@ Partial Public Class SystemConfig
         End If
 
         objReader.Close()
-        objConn.Close()
+        Finally
+            objConn.Close()
+        End Try
 
     End Sub
 
@@ -426,7 +429,7 @@ Partial Public Class SystemConfig
 
 
         strExec &= "Table39_12 = @Table39_12,"
-        strExec &= "Table39_13 = @Table39_13,"
+        strExec &= "Table39_13 = CASE WHEN @Table39_13 = '' THEN Table39_13 ELSE @Table39_13 END,"
 
         strExec &= "Table39_14 = @Table39_14,"
 
@@ -467,6 +470,7 @@ Partial Public Class SystemConfig
 
         objConn = New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
+        Try
 
         objCmd = New SqlCommand(strExec, objConn)
         objCmd.Parameters.AddWithValue("@Table39_01", "" & txtfc1.Text)
@@ -505,7 +509,9 @@ Partial Public Class SystemConfig
         objCmd.Parameters.AddWithValue("@Table39_35", "" & cboFingerPrint.Text)
         objCmd.Parameters.AddWithValue("@Table39_36", "" & IIf(chkSMTPSSL.Checked, "TRUE", "FALSE"))
         objCmd.ExecuteNonQuery()
-        objConn.Close()
+        Finally
+            objConn.Close()
+        End Try
 
         msg = ""
         If Session("DL") = "pt-BR" Then

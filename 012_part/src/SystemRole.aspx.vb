@@ -158,6 +158,10 @@ Public Class SystemRole
     Protected WithEvents BtnEdit As Global.DevExpress.Web.ASPxEditors.ASPxButton
     Protected WithEvents ASPxButton1 As Global.DevExpress.Web.ASPxEditors.ASPxButton
 
+    ' Connection and transaction shared by RegisterUser while SaveUser runs.
+    Private mySaveCn As SqlClient.SqlConnection
+    Private mySaveTx As SqlClient.SqlTransaction
+
     ''' <summary>
     ''' Runs before the page's controls are created. The culture set here therefore decides which
     ''' role names LoadSystemUser adds and which resources render. A session without "DL" compares
@@ -209,18 +213,20 @@ Public Class SystemRole
         Dim mycn As New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
         mycn.Open()
+        Dim mytx As SqlClient.SqlTransaction = mycn.BeginTransaction()
+        mySaveCn = mycn
+        mySaveTx = mytx
+        Try
         ' The delete runs first so the inserts below never add a second row for the same role,
         ' module and function. ShowData applies rows in read order, and the query has no ORDER BY.
         ' With duplicates, whichever row happens to be read last would win.
-        Dim mycommand As New SqlClient.SqlCommand("Delete From Table14 Where Table14_01=@sysuser", mycn)
+        Dim mycommand As New SqlClient.SqlCommand("Delete From Table14 Where Table14_01=@sysuser", mycn, mytx)
         ' Nothing becomes an empty string, so the delete always has a value to match.
         mycommand.Parameters.AddWithValue("@sysuser", If(cboUser.Text, ""))
         mycommand.ExecuteNonQuery()
-        mycn.Close()
 
-        ' Each call opens its own connection, and no transaction wraps them. If one insert throws,
-        ' the role keeps only the rows written so far. ShowData then shows every missing pair
-        ' unticked, because DisableAll runs before the stored rows are applied.
+        ' Each call uses the connection and transaction opened above. If one insert throws,
+        ' the transaction is rolled back and the role keeps its previous rows.
         RegisterUser(myUser, "ReaderBitConfiguration", "Update", chkUpdateRB.Checked)
 
         RegisterUser(myUser, "DoorController", "Add", chkAddDC.Checked)
@@ -344,6 +350,13 @@ Public Class SystemRole
         RegisterUser(myUser, "Other", "ViewTransactionReport", chkViewReport.Checked)
         RegisterUser(myUser, "Other", "DeleteTransaction", chkDeleteReport.Checked)
 
+        mytx.Commit()
+        Finally
+            mySaveTx = Nothing
+            mySaveCn = Nothing
+            mycn.Close()
+        End Try
+
     End Sub
 
     ''' <summary>
@@ -354,9 +367,13 @@ Public Class SystemRole
         Dim mycn As SqlClient.SqlConnection
         Dim sqlstr As String = ""
         sqlstr = "INSERT INTO Table14(Table14_01,Table14_02,Table14_03,Table14_04) VALUES (@sysuser,@sysmod,@sysfunc,@boolselect)"
-        mycn = New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        mycn.Open()
-        Dim mycommand As New SqlClient.SqlCommand(sqlstr, mycn)
+        If mySaveTx IsNot Nothing Then
+            mycn = mySaveCn
+        Else
+            mycn = New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+            mycn.Open()
+        End If
+        Dim mycommand As New SqlClient.SqlCommand(sqlstr, mycn, mySaveTx)
         ' If() maps Nothing to an empty string, so no parameter is ever given Nothing as its
         ' value.
         mycommand.Parameters.AddWithValue("@sysuser", If(sysuser, ""))
@@ -366,7 +383,9 @@ Public Class SystemRole
         ' ShowData parses back.
         mycommand.Parameters.AddWithValue("@boolselect", CStr(BoolSelect))
         mycommand.ExecuteNonQuery()
-        mycn.Close()
+        If mySaveTx Is Nothing Then
+            mycn.Close()
+        End If
     End Sub
 
     ''' <summary>
@@ -378,12 +397,8 @@ Public Class SystemRole
         myUser = e.Parameter.ToString
         If e.Parameter.ToString = "Enterprise System Admin" Or e.Parameter.ToString = "Admin de Sistema Global" Or e.Parameter.ToString = "Admin. de Sistema de la Empresa" Then
         End If
-        ' Errors are swallowed. A failed load leaves the boxes as far as ShowData got: all
-        ' unticked, then only the rows applied before the failure.
-        Try
-            ShowData(myUser)
-        Catch ex As Exception
-        End Try
+        ' Errors are passed on to the client, so a failed load does not render partial boxes.
+        ShowData(myUser)
     End Sub
 
     ''' <summary>
@@ -1286,12 +1301,8 @@ Public Class SystemRole
             ' Index 0 is the top admin role, so the first view always shows every box ticked.
             cboUser.SelectedIndex = 0
 
-            Try
-                ' Load errors are swallowed. The page then renders with whatever ShowData set
-                ' before it failed.
-                ShowData(cboUser.Text)
-            Catch ex As Exception
-            End Try
+            ' Load errors are passed on, so the page does not render partial boxes.
+            ShowData(cboUser.Text)
         End If
 
     End Sub

@@ -292,11 +292,14 @@ Partial Class SystemRoleUser
         Session("DAction") = ""
 
         myConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        myConnection.Open()
-        myCommand = New SqlCommand("Delete From Table15 Where Table15_01=@UserID", myConnection)
-        myCommand.Parameters.AddWithValue("@UserID", sqlstr)
-        myCommand.ExecuteNonQuery()
-        myConnection.Close()
+        Try
+            myConnection.Open()
+            myCommand = New SqlCommand("Delete From Table15 Where Table15_01=@UserID", myConnection)
+            myCommand.Parameters.AddWithValue("@UserID", sqlstr)
+            myCommand.ExecuteNonQuery()
+        Finally
+            myConnection.Close()
+        End Try
         ' Redirecting to this page rebinds the grid without the deleted row.
         Response.Redirect("SystemRoleUser.aspx")
 

@@ -289,6 +289,7 @@ Partial Public Class fingerprintUtility
                     objZk.BatchUpdate(MachMode)
                     objZk.RefreshData(MachMode)
                     objZk.EnableDevice(MachMode, True)
+                    If blnPing Then objZk.Disconnect()
 
                 End If
 

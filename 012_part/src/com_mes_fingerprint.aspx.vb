@@ -18,7 +18,7 @@ Partial Class fingerprintUtility
     ''' reporter; when it is Nothing the work runs without progress or cancellation.
     ''' </summary>
     Public Sub ClearTemplateSuprema(Optional ByRef e As Object = Nothing)
-        Dim iRet, selected_device, ix, iy As Integer
+        Dim iRet, selected_device, ix, iy, udpHandle As Integer
         Dim ip_address As String
         Dim port As String
         Dim DeviceSerial As String
@@ -92,13 +92,14 @@ Partial Class fingerprintUtility
         Try
             iRet = BSSDK.BS_InitSDK()
             If iRet <> 0 Then
-                Return
+                Exit Try
             End If
 
-            iRet = BSSDK.BS_OpenInternalUDP(m_Handle)
+            iRet = BSSDK.BS_OpenInternalUDP(udpHandle)
             If iRet <> 0 Then
-                Return
+                Exit Try
             End If
+            bRet = True
 
             For iy = 0 To ChkBoxController.Items.Count - 1
                 ' Cancellation is checked before each item, so a terminal already being erased
@@ -188,6 +189,9 @@ Partial Class fingerprintUtility
         Catch ex2 As Exception
 
         End Try
+        If bRet Then
+            BSSDK.BS_CloseInternalUDP(udpHandle)
+        End If
         If Not (e Is Nothing) Then
             e.UpdateProgress(0, "")
         End If

@@ -74,6 +74,10 @@ Public Class BSSDK
         Return BS_SUCCESS
     End Function
 
+    Public Shared Function BS_CloseInternalUDP(ByVal handle As Integer) As Integer
+        Return BS_SUCCESS
+    End Function
+
     Public Shared Function BS_OpenSocket(ByVal ipAddr As String, ByVal port As Integer, ByRef handle As Integer) As Integer
         Dim host As String = If(ipAddr, "").Trim().ToLowerInvariant()
         If host = "localhost" OrElse host = "::1" Then host = "127.0.0.1"

@@ -187,7 +187,7 @@ Partial Class fingerprintUtility
 
                     ' bConnected is not set in this method. The loop only polls it once a second
                     ' for up to 30 seconds and then carries on either way.
-                    If bConnected = True Then
+                    If bConnected = True OrElse bActive = 0 Then
                         Exit For
                     End If
                 Next
@@ -460,12 +460,18 @@ Partial Class fingerprintUtility
             Catch ex As Exception
                 ' Any exception ends the whole run. The server started above is stopped here as
                 ' well.
+                If e IsNot Nothing Then
+                    e.UpdateProgress(98, ex.Message)
+                    Threading.Thread.Sleep(1000)
+                    e.UpdateProgress(0, "")
+                End If
                 If objUCSAPICOM IsNot Nothing Then
                     objUCSAPICOM.ServerStop()
                 End If
                 objUCSAPICOM = Nothing
             End Try
         End If
+        Con.Close()
 
     End Sub
 End Class

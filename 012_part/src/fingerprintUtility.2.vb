@@ -5,7 +5,7 @@ Partial Public Class fingerprintUtility
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
     Protected Function GetCardName(ByVal CardN As String) As String
-        Dim mConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using mConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
         mConn.Open()
         GetCardName = ""
@@ -21,9 +21,10 @@ Partial Public Class fingerprintUtility
         End If
         MR.Close()
         mConn.Close()
+        End Using
     End Function
     Protected Function GetCardPin(ByVal CardN As String) As String
-        Dim mConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using mConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
         mConn.Open()
         Dim mPin As String = ""
@@ -41,12 +42,13 @@ Partial Public Class fingerprintUtility
         MR.Close()
         mConn.Close()
         Return mPin
+        End Using
     End Function
     Protected Function GetCardFPMode(ByVal CardN As String) As Integer
         Dim mCmd As SqlCommand
         Dim MR As SqlDataReader
 
-        Dim mConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using mConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         mConn.Open()
 
         mCmd = New SqlCommand("select FPMode from CardDB Where CardNo=@CardNo", mConn)
@@ -63,12 +65,13 @@ Partial Public Class fingerprintUtility
         mConn.Close()
 
         Return mFPMode
+        End Using
     End Function
     Protected Function GetCardFPUserID(ByVal CardN As String) As Int64
         Dim mCmd As SqlCommand
         Dim MR As SqlDataReader
 
-        Dim mConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        Using mConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         mConn.Open()
 
         mCmd = New SqlCommand("select UserID from CardDB Where CardNo=@CardNo", mConn)
@@ -87,6 +90,7 @@ Partial Public Class fingerprintUtility
         mConn.Close()
 
         Return mFPMode
+        End Using
     End Function
 
 End Class

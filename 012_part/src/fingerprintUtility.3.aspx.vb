@@ -216,6 +216,7 @@ Partial Public Class fingerprintUtility
                     End If
                 End If
 
+                If blnConnectionStatus Then objZkeeper.Disconnect()
                 objZkeeper = Nothing
             End If
 
@@ -229,8 +230,11 @@ Partial Public Class fingerprintUtility
             sqlQuery = ""
             sqlQuery = " Delete from Table47"
             objCmd = New SqlClient.SqlCommand(sqlQuery, objConn)
-            objCmd.ExecuteNonQuery()
-            objConn.Close()
+            Try
+                objCmd.ExecuteNonQuery()
+            Finally
+                objConn.Close()
+            End Try
             BindGrid()
         End If
 

@@ -97,6 +97,7 @@ Partial Class fingerprintUtility
             ' The connection string comes from the ConnStr appSetting.
             myConnection = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             myConnection.Open()
+            Try
 
             commandStr = ""
             myDS2 = New DataSet
@@ -270,6 +271,7 @@ Partial Class fingerprintUtility
                             ' This runs whenever the connection succeeded, after both the success
                             ' and the failure branch of DeleteEnrollData.
                             axCZKEM1.DelUserTmp(1, savedEnrollNumber, 1)
+                            axCZKEM1.Disconnect()
                         End If
                         axCZKEM1 = Nothing
                     Next
@@ -295,7 +297,9 @@ Partial Class fingerprintUtility
             If e IsNot Nothing Then
                 e.UpdateProgress(0, "")
             End If
+            Finally
             myConnection.Close()
+            End Try
 
         End If
 

@@ -143,7 +143,7 @@ Partial Public Class fingerprintUtility
 
                 End If
                 System.Threading.Thread.Sleep(1000)
-                If bConnected = True Then
+                If bConnected = True OrElse bActive = 0 Then
                     Exit For
                 End If
             Next iloop
@@ -176,11 +176,14 @@ Partial Public Class fingerprintUtility
                     System.Threading.Thread.Sleep(1000)
                     e.UpdateProgress(0, "")
                 End If
+                ' Server stop
+                objUCSAPICOM.ServerStop()
+                objUCSAPICOM = Nothing
                 Exit Sub
             End If
 
             For xlocCheckbox = 0 To ChkBoxController.Items.Count - 1
-                If e.IsStopped Then
+                If Not (e Is Nothing) AndAlso e.IsStopped Then
                     e.UpdateProgress(0, "")
                     Exit For
                 End If
@@ -230,7 +233,7 @@ Partial Public Class fingerprintUtility
                         ' afterwards so the next device waits again.
                         For iloop = 1 To 60
                             System.Threading.Thread.Sleep(1000)
-                            If bEventGetAllUser = True Then
+                            If bEventGetAllUser = True OrElse bActive = 0 Then
                                 Exit For
                             End If
                         Next iloop
@@ -298,9 +301,8 @@ Partial Public Class fingerprintUtility
 
                         If saveDB = True Then
                             If UCase(System.Configuration.ConfigurationManager.AppSettings("EnableVirdi34bit")) = "YES" Then
-                                ' The card number is the hex-parsed RFID, the same value shown in
-                                ' column Table47_01 above.
-                                UpdateTmp(Format(CLng("&H" & bstrVirdiRFID), "0000000000"), 0, bstrFIR, CStr(objDTFingerUser.Rows(iloop).Item("UserName")))
+                                ' The card number is the value shown in column Table47_01 above.
+                                UpdateTmp(CStr(objDtrow.Item("Table47_01")), 0, bstrFIR, CStr(objDTFingerUser.Rows(iloop).Item("UserName")))
                             Else
                                 UpdateTmp(Format(Val(objDTFingerUser.Rows(iloop).Item("UserID")), "0000000000"), 0, bstrFIR, CStr(objDTFingerUser.Rows(iloop).Item("UserName")))
                             End If
@@ -323,7 +325,12 @@ Partial Public Class fingerprintUtility
             End If
         Catch ex As Exception
             ' Server stop
-            objUCSAPICOM.ServerStop()
+            If objUCSAPICOM IsNot Nothing Then
+                Try
+                    objUCSAPICOM.ServerStop()
+                Catch
+                End Try
+            End If
             objUCSAPICOM = Nothing
             If Not (e Is Nothing) Then
                 e.UpdateProgress(0, ex.Message.ToString)
@@ -368,12 +375,15 @@ Partial Public Class fingerprintUtility
 
         cn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         cn.Open()
+        Try
         cm = New SqlCommand(sqlstr, cn)
         ' Values go in as parameters, never concatenated into the SQL text.
         cm.Parameters.AddWithValue("@tmp", tmp)
         cm.Parameters.AddWithValue("@cardno", cardno)
         cm.ExecuteNonQuery()
+        Finally
         cn.Close()
+        End Try
 
     End Sub
 

@@ -127,7 +127,7 @@ Partial Public Class fingerprintUtility
                     End If
 
                     Sleep(1000)
-                    If bConnected Then
+                    If bConnected OrElse bActive = 0 Then
                         Exit For
                     End If
                 Next
@@ -173,6 +173,7 @@ Partial Public Class fingerprintUtility
                         ' non-numeric ID becomes 0. No result comes back from this call. Success
                         ' is only seen through bDeleteAllFinger during the wait below, which gives
                         ' each terminal up to 30 seconds.
+                        bDeleteAllFinger = False
                         objTerminalUserData.DeleteAllUserFromTerminal(0, Val(TerminalID))
                         For k As Integer = 1 To 30
                             ' Stopping only ends this wait. The check at the top of the device
@@ -183,7 +184,7 @@ Partial Public Class fingerprintUtility
                             End If
 
                             Sleep(1000)
-                            If bDeleteAllFinger Then
+                            If bDeleteAllFinger OrElse bActive = 0 Then
                                 Exit For
                             End If
                         Next
@@ -236,7 +237,12 @@ Partial Public Class fingerprintUtility
             Catch ex As Exception
                 ' The exception is not rethrown, so the database erase below still runs after a
                 ' terminal failure.
-                objUCSAPICOM.ServerStop()
+                If objUCSAPICOM IsNot Nothing Then
+                    Try
+                        objUCSAPICOM.ServerStop()
+                    Catch
+                    End Try
+                End If
                 objUCSAPICOM = Nothing
             End Try
             ' The erase sits inside the Else branch, so it never runs when no device was selected.
@@ -244,13 +250,16 @@ Partial Public Class fingerprintUtility
             If chkDelete.Checked Then
                 Dim EQuery As String = ""
                 Dim ConnErase As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-                ConnErase.Open()
+                Try
+                    ConnErase.Open()
 
-                ' Removes every row of Table47, with no filter by the selected terminals.
-                EQuery = " Delete from Table47"
-                Dim cmdErase As New SqlCommand(EQuery, ConnErase)
-                cmdErase.ExecuteNonQuery()
-                ConnErase.Close()
+                    ' Removes every row of Table47, with no filter by the selected terminals.
+                    EQuery = " Delete from Table47"
+                    Dim cmdErase As New SqlCommand(EQuery, ConnErase)
+                    cmdErase.ExecuteNonQuery()
+                Finally
+                    ConnErase.Close()
+                End Try
 
                 BindGrid()
             End If

@@ -31,6 +31,7 @@ Partial Public Class DownloadStatus
         Dim dt As New DataTable("DResult")
         dt.Columns.Add("Log", GetType(String))
         dt.Columns.Add("Status", GetType(String))
+        Try
 
         ' The audit entry is written before any database read or controller call, so it is
         ' recorded even if the download later fails.
@@ -467,9 +468,11 @@ Partial Public Class DownloadStatus
             DBConnection.Close()
         End If
 
+        Finally
         ' The COM proxy is released once, after every branch. objLift must not be used after this
         ' line.
         Marshal.ReleaseComObject(objLift)
+        End Try
 
         ' The result table goes to the session for the page to show. It is empty when no
         ' controller matched or GroupBy had an unknown value.

@@ -47,9 +47,14 @@ Partial Public Class DownloadCustomDataVisitor
             LoadCbo()
         Else
             Try
-                DataGrid.DataSource = Session("tmpCardUser")
-                DataGrid.DataBind()
+                If Session("tmpCardUser") Is Nothing Then
+                    BindCardVisitor()
+                Else
+                    DataGrid.DataSource = Session("tmpCardUser")
+                    DataGrid.DataBind()
+                End If
             Catch ex As Exception
+                lblMessage.Text = ex.Message
             End Try
         End If
 
@@ -150,7 +155,7 @@ Partial Public Class DownloadCustomDataVisitor
         ' A reversed range is swapped before saving, so StartCardNo is never above EndCardNo;
         ' start 500 with end 100 is stored as 100 to 500. The card name is stored unchanged in
         ' both cases.
-        If Val(cboStartCardNo.Text) > CDbl(cboEndCardNo.Text) Then
+        If Val(cboStartCardNo.Text) > Val(cboEndCardNo.Text) Then
             Session("StartCardNo") = cboEndCardNo.Text
             Session("EndCardNo") = cboStartCardNo.Text
             Session("CardName") = cboCardName.Text

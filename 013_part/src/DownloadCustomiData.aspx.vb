@@ -116,12 +116,16 @@ Partial Class DownloadCustomiData
 
         Else
             ' The grid is bound in code, so on a postback it is given the cached set again instead
-            ' of querying the database.
+            ' of querying the database; only a missing set is queried again.
             Try
-                DataGrid.DataSource = Session("tmpCardUser")
-                DataGrid.DataBind()
+                If Session("tmpCardUser") Is Nothing Then
+                    BindGrid()
+                Else
+                    DataGrid.DataSource = Session("tmpCardUser")
+                    DataGrid.DataBind()
+                End If
             Catch ex As Exception
-
+                lblMessage.Text = ex.Message
             End Try
         End If
     End Sub
@@ -242,7 +246,7 @@ Partial Class DownloadCustomiData
             ' The comparison is numeric, so "0100" and "99" compare as 100 and 99. A reversed
             ' range is swapped so the stored start is never above the end. For example, start 500
             ' and end 100 are saved as 100 to 500.
-            If Val(cboStartCardNo.Text) > CDbl(cboEndCardNo.Text) Then
+            If Val(cboStartCardNo.Text) > Val(cboEndCardNo.Text) Then
                 Session("StartCardNo") = cboEndCardNo.Text
                 Session("EndCardNo") = cboStartCardNo.Text
                 Session("CardName") = cboCardName.Text

@@ -55,6 +55,7 @@ Partial Public Class DownloadStatus
         ' because ToString on a missing session value throws.
         Util.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Download\Card", "Download Utility", "Download Temporary Card No " & Session("OriCardNo").ToString & " to All Controller")
         Util = Nothing
+        Try
         If UCase(System.Configuration.ConfigurationManager.AppSettings("TempCardAsVisitorCard")) = "YES" Then
             strSQL = "SELECT CardNo,Status,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01,NonExpired,ExpiryDate FROM CardDB Where CardNo = @CardNo"
         Else
@@ -192,6 +193,7 @@ Partial Public Class DownloadStatus
                                 ElseIf UCase(System.Configuration.ConfigurationManager.AppSettings("TempCardAsMixCard")) = "YES" Then
                                     CardData.CardNo = iNewCard
                                     CardData.PinNo = Val(ds.Tables("Card").Rows(iCount)("PinCardNo").ToString)
+                                    CardData.DualCardGID = Val(ds.Tables("Card").Rows(iCount)("DualCardGroup").ToString)
 
                                     If ds.Tables("Card").Rows(iCount)("Status") = True Then
                                         CardData.AccessTimeZone = GetAccessLevelTZ(ds.Tables("Controller").Rows(i)("TagName").ToString, ds.Tables("Card").Rows(iCount)("AccessLevel").ToString)
@@ -389,13 +391,15 @@ Partial Public Class DownloadStatus
             Next
         End If
 
-        ' These lines run only if nothing above throws. An exception skips the COM release and
-        ' leaves Session("DResult") holding the previous result.
+        ' These lines run only if nothing above throws. An exception leaves Session("DResult")
+        ' holding the previous result; the COM client is released either way.
         conn.Close()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoCmd)
         ' The page reads this table for display, with one row per reachable controller per card
         ' sent, or one String9 row per unreachable controller.
         Session("DResult") = DT
+        Finally
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoCmd)
+        End Try
     End Sub
 
 

@@ -43,6 +43,7 @@ Partial Public Class DownloadStatus
 
         Dim FalcoCommand As FalcoCommandClient
         FalcoCommand = New FalcoCommandClientClass()
+        Try
         Dim iRet_Code As Integer = 0
         Dim bConnect As Boolean = False
         Dim pErrorDescription As String = ""
@@ -290,10 +291,12 @@ Partial Public Class DownloadStatus
             End If
         Next
 
+        Finally
         ' Released once, after all controllers, so FalcoCommand must not be used past this point.
-        ' If any call in the loop throws, this release and the session update are skipped, and
-        ' Session("DResult") keeps its previous contents.
+        ' If any call in the loop throws, it is still released, but the session update is skipped
+        ' and Session("DResult") keeps its previous contents.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoCommand)
+        End Try
 
         ' Replaces any earlier result table. An empty controller table stores an empty result
         ' table.
@@ -321,6 +324,7 @@ Partial Public Class DownloadStatus
 
         Dim FalcoCommand As FalcoCommandClient
         FalcoCommand = New FalcoCommandClientClass()
+        Try
         Dim iRet_Code As Integer = 0
         Dim bConnect As Boolean = False
         Dim pErrorDescription As String = ""
@@ -373,6 +377,7 @@ Partial Public Class DownloadStatus
                 ' Opened only for controllers that answered the probe, and closed at the end of
                 ' that branch.
                 Dim Conn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+                Try
                 Conn.Open()
                 Dim Command As New SqlCommand("Select * from Controller WHere TagName = @TagName", Conn)
                 Command.Parameters.AddWithValue("@TagName", TagName)
@@ -526,7 +531,9 @@ Partial Public Class DownloadStatus
                     End If
                 End If
                 Read.Close()
+                Finally
                 Conn.Close()
+                End Try
             Else
                 row = ResultTable.NewRow()
                 row("Log") = GetLocalResourceObject("String9").ToString & TagName & " <<" & DateTime.Now.ToString & ">>"
@@ -534,7 +541,9 @@ Partial Public Class DownloadStatus
                 ResultTable.Rows.Add(row)
             End If
         Next
+        Finally
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoCommand)
+        End Try
         ' Replaces any earlier result table in the session.
         Session("DResult") = ResultTable
 

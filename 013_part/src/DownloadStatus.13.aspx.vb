@@ -34,6 +34,7 @@ Partial Public Class DownloadStatus
 		oResult.Columns.Add("Log", GetType(String))
 		oResult.Columns.Add("Status", GetType(String))
 		FalcoClient = New FalcoCommandClient
+		Try
 		Dim iResult As Integer = 0
 		Dim bConnectStatus As Boolean = False
 		Dim ErrMsg As String = ""
@@ -93,6 +94,7 @@ Partial Public Class DownloadStatus
 
 
 				sCnx.Open()
+				Try
 				' Only the first row with this TagName is used. With no row, no command is sent
 				' and no log row is added for this controller.
 				sCmd = New SqlCommand("Select * from Controller WHere TagName = @TagName", sCnx)
@@ -144,9 +146,9 @@ Partial Public Class DownloadStatus
 					DoorParam_64.OutDualCard_Tz = Val(dReader("DualCardOutTZ").ToString())
 					DoorParam_64.GAPGin = Val(dReader("Controller_07").ToString())
 					DoorParam_64.Fcode1 = FCode1 'Facility Code
-					DoorParam_64.Fcode2 = FCode1
-					DoorParam_64.Fcode3 = FCode1
-					DoorParam_64.Fcode4 = FCode1
+					DoorParam_64.Fcode2 = FCode2
+					DoorParam_64.Fcode3 = FCode3
+					DoorParam_64.Fcode4 = FCode4
 					DoorParam_64.FireGID = Val(dReader("Controller_13").ToString())
 					DoorParam_64.OutputOffset = Val(dReader("RackOutputControl").ToString()) 'Output Offset
 					DoorParam_64.RackID = Val(dReader("RackID").ToString())
@@ -177,9 +179,11 @@ Partial Public Class DownloadStatus
 
 				End If
 
+				Finally
 				' Closed for each controller, whether or not a row was found.
-				dReader.Close()
+				If dReader IsNot Nothing Then dReader.Close()
 				sCnx.Close()
+				End Try
 
 			Else
 				'Log Connectivity
@@ -191,9 +195,11 @@ Partial Public Class DownloadStatus
 
 		Next
 
+		Finally
 		' FalcoClient is released once, after all controllers; it must not be used after this
 		' line.
 		Marshal.ReleaseComObject(FalcoClient)
+		End Try
 		Session("DResult") = oResult
 
 	End Sub
@@ -212,6 +218,7 @@ Partial Public Class DownloadStatus
 		oResult.Columns.Add("Log", GetType(String))
 		oResult.Columns.Add("Status", GetType(String))
 		FalcoClient = New FalcoCommandClient
+		Try
 		Dim iResult As Integer = 0
 		Dim bConnectStatus As Boolean = False
 		Dim ErrMsg As String = ""
@@ -264,6 +271,7 @@ Partial Public Class DownloadStatus
 				Dim ErrorMessage As String = ""
 
 				sCnx.Open()
+				Try
 				sCmd = New SqlCommand("Select * from Controller WHere TagName = @TagName", sCnx)
 				sCmd.Parameters.AddWithValue("@TagName", sTagname)
 				dReader = sCmd.ExecuteReader()
@@ -373,8 +381,10 @@ Partial Public Class DownloadStatus
 
 				End If
 
-				dReader.Close()
+				Finally
+				If dReader IsNot Nothing Then dReader.Close()
 				sCnx.Close()
+				End Try
 
 			Else
 				'Log Connectivity
@@ -386,7 +396,9 @@ Partial Public Class DownloadStatus
 
 		Next
 
+		Finally
 		Marshal.ReleaseComObject(FalcoClient)
+		End Try
 		Session("DResult") = oResult
 
 	End Sub
@@ -402,6 +414,7 @@ Partial Public Class DownloadStatus
 		oResult.Columns.Add("Log", GetType(String))
 		oResult.Columns.Add("Status", GetType(String))
 		FalcoClient = New FalcoCommandClient
+		Try
 		Dim iResult As Integer = 0
 		Dim bConnectStatus As Boolean = False
 		Dim ErrMsg As String = ""
@@ -463,7 +476,9 @@ Partial Public Class DownloadStatus
 
 		Next
 
+		Finally
 		Marshal.ReleaseComObject(FalcoClient)
+		End Try
 		Session("DResult") = oResult
 
 	End Sub

@@ -32,6 +32,7 @@ Partial Public Class DownloadStatus
         DownResult.Columns.Add("Status", GetType(String))
 
         [lib] = New FalcoCommandClientClass
+        Try
         ErrNo = 0
         stat = False
         ErrMsg = ""
@@ -104,8 +105,10 @@ Partial Public Class DownloadStatus
             End If
         Next
 
+        Finally
         ' One client serves every controller in the loop and is released once, after the last one.
         Marshal.ReleaseComObject([lib])
+        End Try
 
         ' Replaces any earlier result, so only the latest download run in this session is kept.
         Session("DResult") = DownResult
@@ -129,6 +132,7 @@ Partial Public Class DownloadStatus
         DownResult.Columns.Add("Status", GetType(String))
 
         [lib] = New FalcoCommandClientClass
+        Try
         ErrNo = 0
         stat = False
         ErrMsg = ""
@@ -187,7 +191,9 @@ Partial Public Class DownloadStatus
             End If
         Next
 
+        Finally
         Marshal.ReleaseComObject([lib])
+        End Try
 
         Session("DResult") = DownResult
     End Sub
@@ -209,6 +215,7 @@ Partial Public Class DownloadStatus
         DownResult.Columns.Add("Status", GetType(String))
 
         [lib] = New FalcoCommandClientClass
+        Try
         ErrNo = 0
         stat = False
         ErrMsg = ""
@@ -267,7 +274,9 @@ Partial Public Class DownloadStatus
             End If
         Next
 
+        Finally
         Marshal.ReleaseComObject([lib])
+        End Try
 
         Session("DResult") = DownResult
     End Sub
@@ -289,6 +298,7 @@ Partial Public Class DownloadStatus
         DownResult.Columns.Add("Status", GetType(String))
 
         [lib] = New FalcoCommandClientClass
+        Try
         ErrNo = 0
         stat = False
         ErrMsg = ""
@@ -347,7 +357,9 @@ Partial Public Class DownloadStatus
             End If
         Next
 
+        Finally
         Marshal.ReleaseComObject([lib])
+        End Try
 
         Session("DResult") = DownResult
     End Sub
@@ -369,6 +381,7 @@ Partial Public Class DownloadStatus
         DownResult.Columns.Add("Status", GetType(String))
 
         [lib] = New FalcoCommandClientClass
+        Try
         ErrNo = 0
         stat = False
         ErrMsg = ""
@@ -399,7 +412,7 @@ Partial Public Class DownloadStatus
                 ' A new connection and query run for each reachable controller, so every
                 ' controller receives the whole AlarmHoliday table. The result grid gets one row
                 ' per holiday per controller: 3 reachable controllers and 4 holidays give 12 rows.
-                Dim sqlConnlift As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using sqlConnlift As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 sqlConnlift.Open()
                 ' One struct is reused for every row. The four fields below are reassigned on each
                 ' Read, so no value from the previous holiday carries over.
@@ -435,6 +448,7 @@ Partial Public Class DownloadStatus
 
                 rdCmdAlarmHoliday.Close()
                 sqlConnlift.Close()
+                End Using
             Else
                 data = DownResult.NewRow()
                 data("Log") = Me.GetLocalResourceObject("String9").ToString() & dt1 & " <<" & DateTime.Now.ToString & ">>"
@@ -443,7 +457,9 @@ Partial Public Class DownloadStatus
             End If
         Next
 
+        Finally
         Marshal.ReleaseComObject([lib])
+        End Try
 
         Session("DResult") = DownResult
     End Sub
@@ -465,6 +481,7 @@ Partial Public Class DownloadStatus
         DownResult.Columns.Add("Status", GetType(String))
 
         [lib] = New FalcoCommandClientClass
+        Try
         ErrNo = 0
         stat = False
         ErrMsg = ""
@@ -492,7 +509,7 @@ Partial Public Class DownloadStatus
             End If
 
             If stat = True Then
-                Dim sqlConnlift As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using sqlConnlift As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 sqlConnlift.Open()
                 Dim currLiftAccess As New TorteRix.LiftAccessRangeStruct()
                 ' The filter compares LiftID as text, so only rows stored exactly as '00' or '01'
@@ -539,6 +556,7 @@ Partial Public Class DownloadStatus
 
                 rdCmdLiftAccess.Close()
                 sqlConnlift.Close()
+                End Using
             Else
                 data = DownResult.NewRow()
                 data("Log") = Me.GetLocalResourceObject("String9").ToString() & dt1 & " <<" & DateTime.Now.ToString & ">>"
@@ -547,7 +565,9 @@ Partial Public Class DownloadStatus
             End If
         Next
 
+        Finally
         Marshal.ReleaseComObject([lib])
+        End Try
 
         Session("DResult") = DownResult
     End Sub

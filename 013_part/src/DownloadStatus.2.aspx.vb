@@ -213,10 +213,12 @@ Partial Class DownloadStatus
 
 
         Catch ex As Exception
-
+            ASPxTimerAccess.Enabled = True
+            Exit Sub
         End Try
+        Dim util As Utility = Nothing
         Try
-            Dim util As New Utility
+            util = New Utility
             util.UseSDK()
             Dim StartTime = Date.Now
             Select Case Session("DA")
@@ -365,7 +367,7 @@ Partial Class DownloadStatus
                 Try
                     If Session("DA222") = "CDC" Then
 
-                        Dim DelSql = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                        Using DelSql As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         Dim DepartmentCmd As SqlCommand
                         DelSql.Open()
                         DepartmentCmd = New SqlCommand()
@@ -377,10 +379,12 @@ Partial Class DownloadStatus
                         DepartmentCmd.CommandText = "Delete From Table47 Where Table47_01 In (" & AddInParameters(DepartmentCmd, CStr(Session("RecordIDDelete")) & "") & ")"
                         DepartmentCmd.ExecuteNonQuery()
                         DelSql.Close()
+                        End Using
                         ASPxTimerCIC.Enabled = True
                     End If
                 Catch ex As Exception
-                    RedirectTimer.Enabled = True
+                    Session("Error") = ex.Message.ToString & " <Download>"
+                    ASPxTimerErr.Enabled = True
                 End Try
 
             ElseIf Session("DA") = "CITC" Then
@@ -389,7 +393,7 @@ Partial Class DownloadStatus
                 Try
                     If Session("DA222") = "CDTC" Then
                         Dim insertSql As String = ""
-                        Dim DelSql = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                        Using DelSql As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         Dim cmd As SqlCommand
                         Dim insCmd As SqlCommand = Nothing
                         DelSql.Open()
@@ -419,10 +423,12 @@ Partial Class DownloadStatus
                             cmd.ExecuteNonQuery()
                         End If
                         DelSql.Close()
+                        End Using
                         ASPxTimerCITC.Enabled = True
                     End If
                 Catch ex As Exception
-                    RedirectTimer.Enabled = True
+                    Session("Error") = ex.Message.ToString & " <Download>"
+                    ASPxTimerErr.Enabled = True
                 End Try
 
             ElseIf Session("DA") = "CITAC" Then
@@ -431,7 +437,7 @@ Partial Class DownloadStatus
                 Try
                     If Session("DA222") = "CDTAC" Then
                         Dim insertSql As String = ""
-                        Dim DelSql = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                        Using DelSql As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         Dim cmd As SqlCommand
                         Dim insCmd As SqlCommand = Nothing
                         DelSql.Open()
@@ -460,17 +466,19 @@ Partial Class DownloadStatus
                             cmd.ExecuteNonQuery()
                         End If
                         DelSql.Close()
+                        End Using
                         ASPxTimerCITAC.Enabled = True
                     End If
                 Catch ex As Exception
-                    RedirectTimer.Enabled = True
+                    Session("Error") = ex.Message.ToString & " <Download>"
+                    ASPxTimerErr.Enabled = True
                 End Try
 
             ElseIf Session("DA") = "VDC" Then
                 Try
                     If Session("DA222") = "VDC" Then
                         Dim insertSql As String = ""
-                        Dim DelSql = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                        Using DelSql As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         Dim cmd As SqlCommand
                         DelSql.Open()
                         cmd = New SqlCommand("Select * from VisitorDetails Where CardNo=@CardNo", DelSql)
@@ -490,10 +498,12 @@ Partial Class DownloadStatus
                             cmd.ExecuteNonQuery()
                         End If
                         DelSql.Close()
+                        End Using
                         ASPxTimerVDC.Enabled = True
                     End If
                 Catch ex As Exception
-                    RedirectTimer.Enabled = True
+                    Session("Error") = ex.Message.ToString & " <Download>"
+                    ASPxTimerErr.Enabled = True
                 End Try
             Else
                 RedirectTimer.Enabled = True
@@ -501,6 +511,11 @@ Partial Class DownloadStatus
         Catch ex As Exception
             Session("Error") = ex.Message.ToString & " <Download>"
             ASPxTimerErr.Enabled = True
+            If util IsNot Nothing Then
+                util.ReleaseSDK()
+                util = Nothing
+            End If
+            Application("FALCODOWNLOAD") = "False"
         End Try
 
     End Sub

@@ -25,6 +25,7 @@ Partial Public Class DownloadStatus
         dtResult.Columns.Add("Log", GetType(System.String))
         dtResult.Columns.Add("Status", GetType(System.String))
         FalcoCmd = New FalcoCommandClient
+        Try
         ' The result table is only published to Session("DResult") at the end. Until then,
         ' progress is the only sign of which controller is being worked on.
         Dim dt As DataTable = Session("DController")
@@ -182,8 +183,12 @@ Partial Public Class DownloadStatus
                 dtResult.Rows.Add(RowResult)
             End If
         Next
+        Finally
+        If sqlReader IsNot Nothing Then sqlReader.Close()
+        If SqlConn IsNot Nothing Then SqlConn.Close()
         ' One COM client serves all controllers and is released once, after the last one.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoCmd)
+        End Try
         ' This replaces any earlier result table, so a page showing results sees only this run.
         Session("DResult") = dtResult
     End Sub
@@ -205,6 +210,7 @@ Partial Public Class DownloadStatus
         dtResult.Columns.Add("Log", GetType(System.String))
         dtResult.Columns.Add("Status", GetType(System.String))
         FalcoCmd = New FalcoCommandClient
+        Try
         Dim dt As DataTable = Session("DController")
         For i = 0 To dt.Rows.Count - 1
             Dim ReaderIP As String = dt.Rows(i).Item("IP")
@@ -266,7 +272,11 @@ Partial Public Class DownloadStatus
                 dtResult.Rows.Add(RowResult)
             End If
         Next
+        Finally
+        If sqlReader IsNot Nothing Then sqlReader.Close()
+        If SqlConn IsNot Nothing Then SqlConn.Close()
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoCmd)
+        End Try
         Session("DResult") = dtResult
     End Sub
 
@@ -287,6 +297,7 @@ Partial Public Class DownloadStatus
         dtResult.Columns.Add("Log", GetType(System.String))
         dtResult.Columns.Add("Status", GetType(System.String))
         FalcoCmd = New FalcoCommandClient
+        Try
         Dim dt As DataTable = Session("DController")
         For i = 0 To dt.Rows.Count - 1
             Dim ReaderIP As String = dt.Rows(i).Item("IP")
@@ -311,6 +322,7 @@ Partial Public Class DownloadStatus
                 comm = New SqlCommand("select * from tblIOInput Where TagName=@TagName", SqlConn)
                 comm.Parameters.AddWithValue("@TagName", ReaderCOMTName)
                 sqlReader = comm.ExecuteReader()
+                Dim bSetFailed As Boolean = False
                 While sqlReader.Read = True
                     ' Input points are stored starting at 1 and sent one lower. InputPoint 1 goes
                     ' out as InputID 0, and an empty value becomes -1.
@@ -321,16 +333,21 @@ Partial Public Class DownloadStatus
                     dcp.Parameter = 0
                     dcp.TimeZone = Val(sqlReader.Item("TZNo").ToString)
                     With FalcoCmd
-                        ' The return code of each input send is not recorded anywhere.
                         If .FalcoSetIOInputParameter(ReaderIP, 2003, Val(dt.Rows(i).Item("DOORID")), dcp, ReplyBuf) <> 0 Then
+                            bSetFailed = True
                         End If
                     End With
                 End While
-                ' Written once per reachable controller after the loop, whatever the individual
-                ' sends returned. It is also written when no tblIOInput rows matched the TagName.
+                ' Written once per reachable controller after the loop: a failure if any input send
+                ' was refused. A controller with no matching tblIOInput rows counts as a success.
                 RowResult = dtResult.NewRow()
-                RowResult("Log") = "Successfull download I/O Input Parameter to " & ReaderCOMTName
-                RowResult("Status") = Me.GetLocalResourceObject("String8").ToString()
+                If bSetFailed Then
+                    RowResult("Log") = "Fail to download I/O Input Parameter to " & ReaderCOMTName
+                    RowResult("Status") = Me.GetLocalResourceObject("String6").ToString()
+                Else
+                    RowResult("Log") = "Successfull download I/O Input Parameter to " & ReaderCOMTName
+                    RowResult("Status") = Me.GetLocalResourceObject("String8").ToString()
+                End If
                 dtResult.Rows.Add(RowResult)
                 Dim AuditLogCls As New Utility
                 AuditLogCls.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Download\IO Input Parameter", "Download Utility", RowResult.Item("Log").ToString)
@@ -344,7 +361,11 @@ Partial Public Class DownloadStatus
                 dtResult.Rows.Add(RowResult)
             End If
         Next
+        Finally
+        If sqlReader IsNot Nothing Then sqlReader.Close()
+        If SqlConn IsNot Nothing Then SqlConn.Close()
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoCmd)
+        End Try
         Session("DResult") = dtResult
     End Sub
 End Class

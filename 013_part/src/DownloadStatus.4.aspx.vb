@@ -26,6 +26,7 @@ Partial Public Class DownloadStatus
         ' Expects a DataTable with IP, TagName and DOORID columns. If the session entry is
         ' missing, .Rows throws; an empty table stores an empty result.
         Dim dTblConfig As DataTable = CType(Session("DController"), DataTable)
+        Try
         For intIndex As Integer = 0 To dTblConfig.Rows.Count - 1
             ' A DBNull IP or TagName cannot convert to String and throws, ending the whole run.
             Dim sIP As String = dTblConfig.Rows(intIndex).Item("IP")
@@ -47,7 +48,7 @@ Partial Public Class DownloadStatus
                 bSuccess = True
             End If
             If bSuccess Then
-                Dim oConnection As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+                Using oConnection As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 oConnection.Open()
                 ' Reads every output row whose TagName matches this controller and sends one set
                 ' call per row.
@@ -55,6 +56,7 @@ Partial Public Class DownloadStatus
                 oCmd.Parameters.AddWithValue("@TagName", points)
                 Dim oDataReader As SqlDataReader
                 oDataReader = oCmd.ExecuteReader()
+                Dim bSetFailed As Boolean = False
                 While oDataReader.Read()
                     Dim IOoutputParams As IOIndOutputParameterStruct
                     ' OutputPoint is stored 1-based and the controller takes a 0-based ID, so
@@ -65,20 +67,27 @@ Partial Public Class DownloadStatus
                     IOoutputParams.aConfig = 0
                     With client
                         If .FalcoSetIOOutputParameter(sIP, 2003, Val(dTblConfig.Rows(intIndex).Item("DOORID")), IOoutputParams, sErrMessage) <> 0 Then
+                            bSetFailed = True
                         End If
                     End With
                 End While
-                ' One success row is added per reachable controller, including one with no
-                ' matching tblIOOutput rows.
+                ' One result row is added per reachable controller; one with no matching
+                ' tblIOOutput rows counts as a success.
                 thisRow = dt.NewRow()
-                thisRow.Item("Log") = "Successfull download I/O Output Parameter to " & points
-                thisRow.Item("Status") = Me.GetLocalResourceObject("String8").ToString
+                If bSetFailed Then
+                    thisRow.Item("Log") = "Fail to download I/O Output Parameter to " & points
+                    thisRow.Item("Status") = Me.GetLocalResourceObject("String6").ToString
+                Else
+                    thisRow.Item("Log") = "Successfull download I/O Output Parameter to " & points
+                    thisRow.Item("Status") = Me.GetLocalResourceObject("String8").ToString
+                End If
                 dt.Rows.Add(thisRow)
                 Dim oAuditTrial As New Utility
                 oAuditTrial.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Download\IO Output Parameter", "Download Utility", thisRow.Item("Log").ToString)
                 oAuditTrial = Nothing
                 oDataReader.Close()
                 oConnection.Close()
+                End Using
             Else
                 thisRow = dt.NewRow()
                 ' Unreachable controllers get a timestamped failure row and no audit-trail entry.
@@ -87,8 +96,10 @@ Partial Public Class DownloadStatus
                 dt.Rows.Add(thisRow)
             End If
         Next
+        Finally
         ' Released once, after the loop, so a single COM client serves every controller.
         Marshal.ReleaseComObject(client)
+        End Try
         ' Replaces any earlier result table with the rows from this run.
         Session("DResult") = dt
     End Sub ' DownloadIOOutputConfig
@@ -102,6 +113,7 @@ Partial Public Class DownloadStatus
         dt.Columns.Add("Status", GetType(String))
         Dim client As FalcoCommandClient
         client = New TorteRix.FalcoCommandClientClass()
+        Try
 
         Dim ret As Integer = 0
         Dim bSuccess As Boolean = False
@@ -176,7 +188,9 @@ Partial Public Class DownloadStatus
                 dt.Rows.Add(thisRow)
             End If
         Next
+        Finally
         Marshal.ReleaseComObject(client)
+        End Try
         Session("DResult") = dt
     End Sub ' DownloadActivateIOOutput
     ''' <summary>
@@ -189,6 +203,7 @@ Partial Public Class DownloadStatus
         dt.Columns.Add("Status", GetType(String))
         Dim client As FalcoCommandClient
         client = New TorteRix.FalcoCommandClientClass()
+        Try
 
         Dim ret As Integer = 0
         Dim bSuccess As Boolean = False
@@ -255,7 +270,9 @@ Partial Public Class DownloadStatus
                 dt.Rows.Add(thisRow)
             End If
         Next
+        Finally
         Marshal.ReleaseComObject(client)
+        End Try
         Session("DResult") = dt
     End Sub ' DownloadDeActivateIOOutput
 

@@ -34,6 +34,7 @@ Partial Public Class DownloadStatus
 
         Dim Command As TorteRix.FalcoCommandClient
         Command = New TorteRix.FalcoCommandClientClass()
+        Try
         Dim errCode, i As Integer
         errCode = 0
         Dim bConnected As Boolean = False
@@ -73,7 +74,7 @@ Partial Public Class DownloadStatus
                 ' The code below fills AlarmPin entries 0 through 9, so the object must expose at
                 ' least ten of them.
                 Dim port3 As New NetFalcoLibrary.NetFalco.nAlarmParameter(10)
-                Dim sqlcon3 As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+                Using sqlcon3 As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 sqlcon3.Open()
                 Dim sqlstr3 = "Select * from AlarmPoints WHERE Type='Input' AND Controller = @Controller"
 
@@ -248,6 +249,7 @@ Partial Public Class DownloadStatus
 
                 sqlrd3.Close()
                 sqlcon3.Close()
+                End Using
                 Dim errstatus3 As New NetFalcoLibrary.NetFalco()
                 ' A return of zero is treated as success. Any other value is logged with the
                 ' failure text.
@@ -283,9 +285,11 @@ Partial Public Class DownloadStatus
                 DResults.Rows.Add(DRow)
             End If
         Next
+        Finally
         ' The COM client is released once, after every controller has been processed, and is
         ' reused by all calls in the loop.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(Command)
+        End Try
         ' This replaces any earlier result table in the session, with one row per controller in
         ' DController order.
         Session("DResult") = DResults
@@ -306,6 +310,7 @@ Partial Public Class DownloadStatus
 
         Dim Command As TorteRix.FalcoCommandClient
         Command = New TorteRix.FalcoCommandClientClass()
+        Try
         Dim errCode, i As Integer
         errCode = 0
         Dim bConnected As Boolean = False
@@ -365,7 +370,9 @@ Partial Public Class DownloadStatus
                 DResults.Rows.Add(DRow)
             End If
         Next
+        Finally
         System.Runtime.InteropServices.Marshal.ReleaseComObject(Command)
+        End Try
         Session("DResult") = DResults
 
     End Sub
@@ -383,6 +390,7 @@ Partial Public Class DownloadStatus
 
         Dim Command As TorteRix.FalcoCommandClient
         Command = New TorteRix.FalcoCommandClientClass()
+        Try
         Dim errCode, i As Integer
         errCode = 0
         Dim bConnected As Boolean = False
@@ -443,7 +451,9 @@ Partial Public Class DownloadStatus
                 DResults.Rows.Add(DRow)
             End If
         Next
+        Finally
         System.Runtime.InteropServices.Marshal.ReleaseComObject(Command)
+        End Try
         Session("DResult") = DResults
 
     End Sub

@@ -20,6 +20,7 @@ Partial Public Class DownloadStatus
         Dim TagName As String
         ' Requires Session("DController") to hold a table with IP, TagName and DOORID columns. An
         ' empty table skips the loop and stores an empty DResult.
+        Try
         For i = 0 To dtb.Rows.Count - 1
             IPAddress = dtb.Rows(i).Item("IP")
             TagName = dtb.Rows(i).Item("TagName")
@@ -77,10 +78,12 @@ Partial Public Class DownloadStatus
                 dt.Rows.Add(rows)
             End If
         Next
+        Finally
         ' One client serves all controllers and is released once after the loop. An exception
-        ' inside the loop skips this release and the Session write below, which leaves any earlier
-        ' DResult in place.
+        ' inside the loop still releases it but skips the Session write below, which leaves any
+        ' earlier DResult in place.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(objFalco)
+        End Try
         ' Replaces the whole result table from any previous run rather than appending to it.
         Session("DResult") = dt
     End Sub
@@ -102,6 +105,7 @@ Partial Public Class DownloadStatus
         Dim rows As DataRow
         Dim IPAddress As String
         Dim TagName As String
+        Try
         For i = 0 To dtb.Rows.Count - 1
             IPAddress = dtb.Rows(i).Item("IP")
             TagName = dtb.Rows(i).Item("TagName")
@@ -148,7 +152,9 @@ Partial Public Class DownloadStatus
                 dt.Rows.Add(rows)
             End If
         Next
+        Finally
         System.Runtime.InteropServices.Marshal.ReleaseComObject(objFalco)
+        End Try
         Session("DResult") = dt
     End Sub
 
@@ -169,6 +175,7 @@ Partial Public Class DownloadStatus
         Dim rows As DataRow
         Dim IPAddress As String
         Dim TagName As String
+        Try
         For i = 0 To dtb.Rows.Count - 1
             IPAddress = dtb.Rows(i).Item("IP")
             TagName = dtb.Rows(i).Item("TagName")
@@ -408,7 +415,9 @@ Partial Public Class DownloadStatus
                 dt.Rows.Add(rows)
             End If
         Next
+        Finally
         System.Runtime.InteropServices.Marshal.ReleaseComObject(objFalco)
+        End Try
         Session("DResult") = dt
     End Sub
 End Class

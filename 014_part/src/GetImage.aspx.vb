@@ -8,7 +8,7 @@ Partial Class Card_GetImage
 
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim sRec As SqlDataReader
+        Dim sRec As SqlDataReader = Nothing
         Dim cnt As SqlConnection
         Dim strQuery As String
         Dim cmd As SqlCommand
@@ -17,6 +17,7 @@ Partial Class Card_GetImage
         sCardNo = Request.Params("CardNo")
 
         cnt = New SqlConnection(AppSettings("ConnStr"))
+        Try
         cnt.Open()
         strQuery = "Select photo from CardDB WHere CardNo=@CardNo"
 
@@ -33,13 +34,16 @@ Partial Class Card_GetImage
                 Response.Clear()
                 Response.ContentType = "Image/JPEG"
                 Response.BinaryWrite(CType(sRec("Photo"), Byte()))
+                Response.End()
             End If
         Else
             sRec.Close()
             cnt.Close()
             Exit Sub
         End If
-        sRec.Close()
-        cnt.Close()
+        Finally
+            If sRec IsNot Nothing Then sRec.Close()
+            cnt.Close()
+        End Try
     End Sub
 End Class

@@ -13,6 +13,7 @@ Partial Class Card_GetVImage
 
         TheCardNo = Request.Params("CardNo")
         Conn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+        Try
         Conn.Open()
 
         Command = New SqlCommand("Select photo from VisitorDetails WHere CardNo=@CardNo", Conn)
@@ -28,13 +29,16 @@ Partial Class Card_GetVImage
                 Response.Clear()
                 Response.ContentType = "Image/JPEG"
                 Response.BinaryWrite(CType(DataRead("Photo"), Byte()))
+                Response.End()
 
 
             End If
         End If
 
-        DataRead.Close()
-        Conn.Close()
+        Finally
+            If DataRead IsNot Nothing Then DataRead.Close()
+            Conn.Close()
+        End Try
 
 
     End Sub

@@ -190,12 +190,16 @@ Public Class TemporaryCardAccessEdit
             End Select
         Else
             ' On postback the grid is rebound from the DataSet cached by BindGrid, so paging and
-            ' the focused row work without querying again.
+            ' the focused row work without querying again; only a missing set is queried again.
             Try
-                DataGridClient.DataSource = Session("tmpCardUserAccess")
-                DataGridClient.DataBind()
+                If Session("tmpCardUserAccess") Is Nothing Then
+                    BindGrid()
+                Else
+                    DataGridClient.DataSource = Session("tmpCardUserAccess")
+                    DataGridClient.DataBind()
+                End If
             Catch ex As Exception
-
+                lblMessage.Text = ex.Message
             End Try
 
         End If
@@ -231,6 +235,7 @@ Public Class TemporaryCardAccessEdit
         Dim objReader As SqlDataReader
 
         sqlConnection1.Open()
+        Try
 
         ' If no row matches Session("TempCardID"), the fields keep their defaults.
         cmd = New SqlCommand("Select * from tblTempAccessLevel WHere ID=@ID", sqlConnection1)
@@ -261,8 +266,10 @@ Public Class TemporaryCardAccessEdit
 
         End If
 
-        objReader.Close()
-        sqlConnection1.Close()
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
+            sqlConnection1.Close()
+        End Try
 
     End Sub
 
@@ -341,9 +348,9 @@ Public Class TemporaryCardAccessEdit
             Exit Sub
         End If
 
-        ' Only adds are checked: each card may have one temporary access row. An edit skips the
-        ' check so the row can keep its own card number.
-        If Session("DAction") = "Add" Then
+        ' Every save other than an edit is checked: each card may have one temporary access row.
+        ' An edit skips the check so the row can keep its own card number.
+        If Not Session("DAction") = "Edit" Then
             If CheckTempOriCardNo(txtOriCardNo.Text) = True Then
                 If Session("DL") = "pt-BR" Then
                     lblMessage.Text = "* No se permite Acceso temporal. Este usuario ya aplican el acceso temporal previamente!"
@@ -387,23 +394,25 @@ Public Class TemporaryCardAccessEdit
 
         sqlConnection1 = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         sqlConnection1.Open()
+        Try
         cmd = New SqlCommand(strSQL, sqlConnection1)
         ' Card numbers are stored padded to ten digits, so "1234" becomes "0000001234".
         ' CheckTempOriCardNo pads the same way so that the two match.
         cmd.Parameters.AddWithValue("@OriCardNo", Format(Val(txtOriCardNo.Text), "0000000000"))
         cmd.Parameters.AddWithValue("@TempAccessLevel", Convert.ToString(cboTempAccessLevel.Value))
         cmd.Parameters.AddWithValue("@ExpiryDate", applydate)
-        ' Apostrophes are removed from the free-text fields before they are saved.
-        cmd.Parameters.AddWithValue("@StaffName", txtName.Text.Replace("'", ""))
-        cmd.Parameters.AddWithValue("@StaffNRIC", txtIC.Text.Replace("'", ""))
-        cmd.Parameters.AddWithValue("@StaffDepartment", txtDepartment.Text.Replace("'", ""))
-        cmd.Parameters.AddWithValue("@Remark", txtRemark.Text.Replace("'", ""))
+        cmd.Parameters.AddWithValue("@StaffName", txtName.Text)
+        cmd.Parameters.AddWithValue("@StaffNRIC", txtIC.Text)
+        cmd.Parameters.AddWithValue("@StaffDepartment", txtDepartment.Text)
+        cmd.Parameters.AddWithValue("@Remark", txtRemark.Text)
         If Session("DAction") = "Edit" Then
             ' @ID is added only for edits because the INSERT text does not use it.
             cmd.Parameters.AddWithValue("@ID", Session("TempCardID"))
         End If
         cmd.ExecuteNonQuery()
-        sqlConnection1.Close()
+        Finally
+            sqlConnection1.Close()
+        End Try
 
         ' After a save, this popup asks whether to send the change to the door controllers.
         ' btnOKOK and btnCCC handle the answer, and the row is already saved in either case.

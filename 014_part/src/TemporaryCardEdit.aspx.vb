@@ -144,11 +144,16 @@ Partial Class TemporaryCardEdit
             Try
                 ' On postback the grid is rebound from the dataset cached in the session. This
                 ' lets FocusedRowIndex and GetRowValues read the same rows without a new query. If
-                ' the session has expired, the error is ignored and the grid stays empty.
-                DataGridClient.DataSource = Session("tmpCardUser")
-                DataGridClient.DataBind()
+                ' the session has lost the dataset, the grid is queried again.
+                If Session("tmpCardUser") Is Nothing Then
+                    BindGrid()
+                Else
+                    DataGridClient.DataSource = Session("tmpCardUser")
+                    DataGridClient.DataBind()
+                End If
 
             Catch ex As Exception
+                lblMessage.Text = ex.Message
             End Try
 
         End If
@@ -180,6 +185,7 @@ Partial Class TemporaryCardEdit
         Dim cmd As SqlCommand
 
         cn.Open()
+        Try
         ' The record to edit is identified by Session("TempCardID"). If no row matches, the fields
         ' keep their defaults.
         SQLString = "Select * from tblTempCard WHere ID=@ID"
@@ -212,7 +218,9 @@ Partial Class TemporaryCardEdit
         End If
 
         dr.Close()
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
     Protected Sub btnLUOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLUOk.Click
@@ -301,9 +309,9 @@ Partial Class TemporaryCardEdit
             SetFocus(txtOriCardNo)
 
         Else
-            ' The clash checks run only when DAction is exactly "Add". In Edit mode the temp card
+            ' The clash checks run whenever DAction is not "Edit". In Edit mode the temp card
             ' number cannot be changed, because its box is disabled on load.
-            If Session("DAction") = "Add" Then
+            If Not Session("DAction") = "Edit" Then
 
                 ' The checks run in this order: the staff card already has a temp card, the number
                 ' is already a temp card, the number is a staff card, then the number is held by a
@@ -393,6 +401,7 @@ Partial Class TemporaryCardEdit
             cn = New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
             cn.Open()
+            Try
             cmd = New SqlCommand(SQLString, cn)
             ' Val followed by a ten-zero format normalises card numbers, so "1234" is stored as
             ' "0000001234". The Check functions pad the same way so that their lookups match the
@@ -400,17 +409,17 @@ Partial Class TemporaryCardEdit
             cmd.Parameters.AddWithValue("@OriCardNo", Format(Val(txtOriCardNo.Text), "0000000000"))
             cmd.Parameters.AddWithValue("@TempCardNo", Format(Val(txtTempCardNo.Text), "0000000000"))
             cmd.Parameters.AddWithValue("@ExpiryDate", ExpiredDate)
-            ' Apostrophes are removed from stored text, so "it's" is saved as "its".
-            cmd.Parameters.AddWithValue("@StaffName", txtName.Text.Replace("'", ""))
-            cmd.Parameters.AddWithValue("@StaffNRIC", txtIC.Text.Replace("'", ""))
-            cmd.Parameters.AddWithValue("@StaffDepartment", txtDepartment.Text.Replace("'", ""))
-            cmd.Parameters.AddWithValue("@Remark", txtRemark.Text.Replace("'", ""))
+            cmd.Parameters.AddWithValue("@StaffName", txtName.Text)
+            cmd.Parameters.AddWithValue("@StaffNRIC", txtIC.Text)
+            cmd.Parameters.AddWithValue("@StaffDepartment", txtDepartment.Text)
+            cmd.Parameters.AddWithValue("@Remark", txtRemark.Text)
             If Session("DAction") = "Edit" Then
                 cmd.Parameters.AddWithValue("@ID", Session("TempCardID"))
             End If
             cmd.ExecuteNonQuery()
-
-            cn.Close()
+            Finally
+                cn.Close()
+            End Try
 
             ' Shows the "download to controller?" prompt. Its OK button stores the card values in
             ' the session and redirects to the download page.
@@ -575,6 +584,8 @@ Partial Class TemporaryCardEdit
 
         Catch ex As Exception
             CheckVisitorCardNo = False
+            If dr IsNot Nothing Then dr.Close()
+            If cn IsNot Nothing Then cn.Close()
         End Try
     End Function
 

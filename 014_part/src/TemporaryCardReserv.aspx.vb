@@ -126,7 +126,7 @@ Public Class TemporaryCardReserv
                 Me.DataGrid.DataBind()
             End If
         Catch ex As Exception
-
+            lblError.Text = "* Unable to load the reserved card list."
         End Try
     End Sub
     ''' <summary>
@@ -228,14 +228,17 @@ Public Class TemporaryCardReserv
 
             Dim objConn As New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             objConn.Open()
-            Dim cmd As New SqlClient.SqlCommand(strSql, objConn)
-            ' Val then Format stores every card as ten zero-padded digits. For example, "42"
-            ' becomes "0000000042".
-            cmd.Parameters.AddWithValue("@CardNo", Format((Val(TxtCardNo.Text)), "0000000000"))
-            ' The INSERT text never references @OldCardNo. On add it stays an empty string.
-            cmd.Parameters.AddWithValue("@OldCardNo", strOldCardNo)
-            cmd.ExecuteNonQuery()
-            objConn.Close()
+            Try
+                Dim cmd As New SqlClient.SqlCommand(strSql, objConn)
+                ' Val then Format stores every card as ten zero-padded digits. For example, "42"
+                ' becomes "0000000042".
+                cmd.Parameters.AddWithValue("@CardNo", Format((Val(TxtCardNo.Text)), "0000000000"))
+                ' The INSERT text never references @OldCardNo. On add it stays an empty string.
+                cmd.Parameters.AddWithValue("@OldCardNo", strOldCardNo)
+                cmd.ExecuteNonQuery()
+            Finally
+                objConn.Close()
+            End Try
         Else
             ' Rejects a reversed range before anything is inserted.
             If Val(TxtCardNo.Text) > Val(txtCardNo2.Text) Then
@@ -306,7 +309,12 @@ Public Class TemporaryCardReserv
         Session("CardReservAction") = "Edit"
         ' Edit works on the focused row, while delete works on the checked selection. These can be
         ' different rows.
-        Me.TxtCardNo.Text = Me.DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+        Dim focusedCardNo As Object = Me.DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo")
+        If focusedCardNo Is Nothing Then
+            lblMessage.Text = "No record selected to edit !"
+            Exit Sub
+        End If
+        Me.TxtCardNo.Text = focusedCardNo.ToString
         lblMessage.Text = ""
         lblto.Visible = False
         lblEndCard.Visible = False
@@ -356,8 +364,11 @@ Public Class TemporaryCardReserv
                     cmd.Parameters.AddWithValue("@CardNo" & i, selectedData(i).ToString)
                 Next
 
-                cmd.ExecuteNonQuery()
-                objConn.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    objConn.Close()
+                End Try
                 ' Redirecting loads the page as a first request, so Page_Load requeries through
                 ' BindGrid and the selection is cleared.
                 Response.Redirect("TemporaryCardReserv.aspx")

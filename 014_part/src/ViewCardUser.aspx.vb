@@ -106,6 +106,7 @@ Partial Class CardUserView
                 DataGrid.DataBind()
             End If
         Catch ex As Exception
+            lblError.Text = "* Unable to load the card list. Please try again later."
 
         End Try
     End Sub
@@ -127,7 +128,9 @@ Partial Class CardUserView
         Try
             Dim sdk As New Utility
             sdk.UseSDK()
-            Dim oSDK As New TorteRix.FalcoCommandClient
+            Dim oSDK As TorteRix.FalcoCommandClient = Nothing
+            Try
+            oSDK = New TorteRix.FalcoCommandClient
             oSDK.ResetControllerCount()
             ' Controllers answer the broadcast, and the sleep gives them time to reply before the
             ' count is read.
@@ -151,10 +154,12 @@ Partial Class CardUserView
                 oSDK.FalcoQuickClearVisitorCardDb(szIP, CInt("2003"), 0, CInt(Val(cardno)), sMessage)
 
             Next
-            ' The COM proxy is released before the SDK is released.
-            Runtime.InteropServices.Marshal.ReleaseComObject(oSDK)
-            sdk.ReleaseSDK()
-            sdk = Nothing
+            Finally
+                ' The COM proxy is released before the SDK is released.
+                If oSDK IsNot Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(oSDK)
+                sdk.ReleaseSDK()
+                sdk = Nothing
+            End Try
         Catch Ex As Exception
 
         End Try

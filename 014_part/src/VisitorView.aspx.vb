@@ -96,7 +96,7 @@ Partial Public Class VisitorView
         Try
 
             Dim UtilClass As New Utility
-            Dim objSDK_Falco As TorteRix.FalcoCommandClient
+            Dim objSDK_Falco As TorteRix.FalcoCommandClient = Nothing
             Dim ControllerSN As String
             Dim ControllerName As String
             Dim ControllerIP As String
@@ -106,6 +106,7 @@ Partial Public Class VisitorView
             Dim m_cardno As Long
 
             UtilClass.UseSDK()
+            Try
             objSDK_Falco = New TorteRix.FalcoCommandClientClass()
 
             objSDK_Falco.ResetControllerCount()
@@ -135,10 +136,12 @@ Partial Public Class VisitorView
                 End If
             Next
 
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objSDK_Falco)
+            Finally
+                If objSDK_Falco IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objSDK_Falco)
 
-            UtilClass.ReleaseSDK()
-            UtilClass = Nothing
+                UtilClass.ReleaseSDK()
+                UtilClass = Nothing
+            End Try
         Catch ex As Exception
             Session("Error") = ex.Message.ToString
             Response.Redirect("~/info.aspx")

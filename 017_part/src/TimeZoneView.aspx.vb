@@ -103,11 +103,14 @@ Partial Public Class TimeZoneView
         Dim TZNo As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TZNo").ToString
         Session("TZAction") = ""
         Dim ConnReader As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        ConnReader.Open()
-        Dim CMDDelete As New SqlCommand("Delete From TimeZone Where TZNo=@TZNo", ConnReader)
-        CMDDelete.Parameters.AddWithValue("@TZNo", TZNo)
-        CMDDelete.ExecuteNonQuery()
-        ConnReader.Close()
+        Try
+            ConnReader.Open()
+            Dim CMDDelete As New SqlCommand("Delete From TimeZone Where TZNo=@TZNo", ConnReader)
+            CMDDelete.Parameters.AddWithValue("@TZNo", TZNo)
+            CMDDelete.ExecuteNonQuery()
+        Finally
+            ConnReader.Close()
+        End Try
         Response.Redirect("TimeZoneView.aspx")
     End Sub
 
@@ -228,7 +231,7 @@ Partial Public Class TimeZoneView
                 TS7Reader.Close()
 
             Catch ex As Exception
-
+                Throw
             Finally
                 ConnReader.Close()
             End Try
@@ -274,7 +277,7 @@ Partial Public Class TimeZoneView
                 Response.Redirect("~/SystemAccessInfo.aspx")
             End If
         Catch ex As Exception
-
+            Response.Redirect("~/SystemAccessInfo.aspx")
         End Try
         Session("TZAction") = "Add"
         Response.Redirect("EditTimeZone.aspx")
@@ -288,7 +291,7 @@ Partial Public Class TimeZoneView
                 Response.Redirect("~/SystemAccessInfo.aspx")
             End If
         Catch ex As Exception
-
+            Response.Redirect("~/SystemAccessInfo.aspx")
         End Try
 
         If Val(DataGrid.FocusedRowIndex) = -1 Then

@@ -172,10 +172,13 @@ Partial Public Class HolidayTableView
 
         cnx = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         cnx.Open()
-        cmd = New SqlClient.SqlCommand("Delete From Holiday Where HolNo=@HolNo", cnx)
-        cmd.Parameters.AddWithValue("@HolNo", CmdString)
-        cmd.ExecuteNonQuery()
-        cnx.Close()
+        Try
+            cmd = New SqlClient.SqlCommand("Delete From Holiday Where HolNo=@HolNo", cnx)
+            cmd.Parameters.AddWithValue("@HolNo", CmdString)
+            cmd.ExecuteNonQuery()
+        Finally
+            cnx.Close()
+        End Try
 
 
         ' The script asks whether to push the deletion to the field controller. Yes goes to the

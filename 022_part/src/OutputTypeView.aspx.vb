@@ -153,10 +153,13 @@ Partial Class OutputTypeView
 
             myConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             myConn.Open()
-            myCommand = New SqlCommand("Delete From tblIOOutputType Where OutputTypeID=@ID", myConn)
-            myCommand.Parameters.AddWithValue("@ID", ID)
-            myCommand.ExecuteNonQuery()
-            myConn.Close()
+            Try
+                myCommand = New SqlCommand("Delete From tblIOOutputType Where OutputTypeID=@ID", myConn)
+                myCommand.Parameters.AddWithValue("@ID", ID)
+                myCommand.ExecuteNonQuery()
+            Finally
+                myConn.Close()
+            End Try
 
             ' The redirect reloads the list as a plain request, so a refresh does not repeat the
             ' delete.

@@ -1,5 +1,5 @@
 ' SQL Server stand-in: the TDS 7.4 side (pre-login without encryption, login, SQL batches,
-' RPC for sp_executesql and stored procedures, result sets, row counts and errors).
+' RPC for sp_executesql and stored procedures, transactions, result sets, row counts and errors).
 Imports System.IO
 Imports System.Net.Sockets
 Imports System.Numerics
@@ -40,6 +40,8 @@ Public Class TdsSession
     Private PacketSize As Integer = 4096
     Private Eng As Engine
     Private PacketId As Integer
+    Private Reset As Boolean
+    Private TranId As Long
     Private Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}   ' Latin1_General_CI_AS
     Friend Shared ReadOnly Epoch As New DateTime(1900, 1, 1)
 
@@ -68,11 +70,14 @@ Public Class TdsSession
                 Dim type As Integer
                 Dim msg = ReadMessage(type)
                 If msg Is Nothing Then Exit Do
+                ' a pooled connection that is reset rolls back what its last user left open
+                If Reset AndAlso TranId <> 0 Then Transaction(8, Nothing)
                 Select Case type
                     Case &H12 : PreLogin()
                     Case &H10 : Login(msg)
                     Case &H1 : Batch(msg)
                     Case &H3 : Rpc(msg)
+                    Case &HE : Transaction(BitConverter.ToUInt16(msg, SkipHeaders(msg)), New TdsWriter)
                     Case &H6
                         Dim w As New TdsWriter
                         WriteDone(w, &HFD, &H20, 0, 0)
@@ -111,6 +116,7 @@ Public Class TdsSession
             Dim h = ReadExact(8)
             If h Is Nothing Then Return Nothing
             type = h(0)
+            If ms.Length = 0 Then Reset = (h(1) And &H18) <> 0
             Dim len = (CInt(h(2)) << 8) Or h(3)
             Dim body = ReadExact(len - 8)
             If body Is Nothing Then Return Nothing
@@ -251,6 +257,31 @@ Public Class TdsSession
             err = AsError(ex, name)
         End Try
         Respond(results, err, True)
+    End Sub
+
+    ' Transaction manager request: begin (5), commit (7) or rollback (8) on the session's connection;
+    ' the answer is the transaction's ENVCHANGE (8, 9 or 10) with its descriptor. w Nothing: no answer.
+    Private Sub Transaction(kind As Integer, w As TdsWriter)
+        Dim sql = If(kind = 5, "BEGIN TRANSACTION", If(kind = 7, "COMMIT TRANSACTION", If(kind = 8, "ROLLBACK TRANSACTION", "")))
+        Dim err As TSqlError = Nothing
+        Try
+            If sql = "" Then Throw New TSqlError(50000, "Transaction request " & kind & " is not supported by the SQL Server stand-in.")
+            Eng.ExecuteBatch(sql, Nothing, New List(Of StmtResult))
+        Catch ex As Exception
+            err = AsError(ex, sql)
+        End Try
+        Dim id = TranId
+        If err Is Nothing Then TranId = If(kind = 5, 1, 0)
+        If w Is Nothing Then Return
+        If err Is Nothing Then
+            w.U8(&HE3) : w.U16(11) : w.U8(If(kind = 5, 8, kind + 2))
+            If kind = 5 Then w.U8(8) : w.I64(TranId) : w.U8(0) Else w.U8(0) : w.U8(8) : w.I64(id)
+            WriteDone(w, &HFD, 0, 0, 0)
+        Else
+            WriteError(w, err)
+            WriteDone(w, &HFD, 2, 0, 0)
+        End If
+        Send(w)
     End Sub
 
     Private Shared Function AsError(ex As Exception, sql As String) As TSqlError

@@ -126,7 +126,7 @@ Partial Public Class FingerprintDeviceEdit
         If txtDeviceName.Text = "" Then
             ' Only en-US and pt-BR have messages; any other language leaves the label unchanged
             ' but still stops the save.
-            Select Case Session("DL").ToString
+            Select Case If(Session("DL"), "en-US").ToString
                 Case "en-US"
                     lblMessage.Text = "Please enter the Device Name !"
                 Case "pt-BR"
@@ -136,7 +136,7 @@ Partial Public Class FingerprintDeviceEdit
             Exit Sub
         End If
         If txtDeviceIP.Text = "" Then
-            Select Case Session("DL").ToString
+            Select Case If(Session("DL"), "en-US").ToString
                 Case "en-US"
                     lblMessage.Text = "Please enter the Device IP Address !"
                 Case "pt-BR"
@@ -146,7 +146,7 @@ Partial Public Class FingerprintDeviceEdit
             Exit Sub
         End If
         If txtDevicePort.Text = "" Then
-            Select Case Session("DL").ToString
+            Select Case If(Session("DL"), "en-US").ToString
                 Case "en-US"
                     lblMessage.Text = "Please enter the Device Port No !"
                 Case "pt-BR"
@@ -156,7 +156,7 @@ Partial Public Class FingerprintDeviceEdit
             Exit Sub
         End If
         If CheckIP(txtDeviceIP.Text, txtDeviceName.Text) Then
-            Select Case Session("DL").ToString
+            Select Case If(Session("DL"), "en-US").ToString
                 Case "en-US"
                     lblMessage.Text = "Duplicate record detected. This IP address already used by other devices !"
                 Case "pt-BR"

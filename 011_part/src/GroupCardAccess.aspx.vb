@@ -231,7 +231,9 @@ Partial Class GroupCardAccess
         Dim SQLCmd As SqlCommand
         SQLConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         SQLConn.Open()
-        SQLCmd = New SqlCommand(StrSQL, SQLConn)
+        Dim SQLTrans As SqlTransaction = SQLConn.BeginTransaction()
+        Try
+        SQLCmd = New SqlCommand(StrSQL, SQLConn, SQLTrans)
         SQLCmd.Parameters.AddWithValue("@GroupNo", If(cboGroupNo.Value, ""))
         SQLCmd.ExecuteNonQuery()
 
@@ -252,17 +254,17 @@ Partial Class GroupCardAccess
                             StrSQL += "@TagName,"
                             StrSQL += "@TZNo,"
                             StrSQL += "@Desc)"
-                            SQLCmd = New SqlCommand(StrSQL, SQLConn)
+                            SQLCmd = New SqlCommand(StrSQL, SQLConn, SQLTrans)
                             SQLCmd.Parameters.AddWithValue("@GroupNo", If(cboGroupNo.Value, ""))
                             SQLCmd.Parameters.AddWithValue("@TagName", objDT.Rows(i).Item("TagName").ToString)
                             SQLCmd.Parameters.AddWithValue("@TZNo", objDT.Rows(i).Item("TZ").ToString)
-                            ' Apostrophes are stripped from the stored description.
-                            SQLCmd.Parameters.AddWithValue("@Desc", txtDesc.Text.Replace("'", ""))
+                            SQLCmd.Parameters.AddWithValue("@Desc", txtDesc.Text)
                             SQLCmd.ExecuteNonQuery()
                         End If
                     Next
                 Next
             End If
+            SQLTrans.Commit()
             SQLConn.Close()
             Dim LogUtil As Utility = New Utility
             ' The audit entry shows the group number padded to two digits.
@@ -282,7 +284,15 @@ Partial Class GroupCardAccess
             XStr = XStr & " }"
             XStr = XStr & "</script>"
             Response.Write(XStr)
+        Else
+            SQLTrans.Commit()
+            SQLConn.Close()
         End If
+        Catch ex As Exception
+            If SQLTrans.Connection IsNot Nothing Then SQLTrans.Rollback()
+            SQLConn.Close()
+            Throw
+        End Try
     End Sub
 
     Protected Sub cboGroupNo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboGroupNo.SelectedIndexChanged

@@ -122,19 +122,27 @@ Partial Public Class GroupCardTrack
         Dim MySQL As String = "UPDATE CardDB set CardDB_08=NULL"
         Dim myConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         myConn.Open()
-        Dim myCM As New SqlCommand(MySQL, myConn)
+        Dim myTrans As SqlTransaction = myConn.BeginTransaction()
+        Try
+        Dim myCM As New SqlCommand(MySQL, myConn, myTrans)
         myCM.ExecuteNonQuery()
         Dim SelectedCardNo As List(Of Object) = DataGrid.GetSelectedFieldValues("CardNo")
         If SelectedCardNo.Count > 0 Then
             For iCount As Integer = 0 To SelectedCardNo.Count - 1
                 MySQL = "UPDATE CardDB set CardDB_08=@UserID Where CardNo=@CardNo"
-                Dim myCM1 As New SqlCommand(MySQL, myConn)
+                Dim myCM1 As New SqlCommand(MySQL, myConn, myTrans)
                 ' Appending "" turns a missing combo text into an empty string.
                 myCM1.Parameters.AddWithValue("@UserID", cboSystemUser.Text & "")
                 myCM1.Parameters.AddWithValue("@CardNo", SelectedCardNo(iCount).ToString)
                 myCM1.ExecuteNonQuery()
             Next
         End If
+        myTrans.Commit()
+        Catch ex As Exception
+            myTrans.Rollback()
+            myConn.Close()
+            Throw
+        End Try
         myConn.Close()
 
     End Sub

@@ -181,6 +181,7 @@ Partial Public Class IOInputConfig
         Dim cmd As SqlCommand
         Dim dbConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         dbConnection.Open()
+        Try
 
         If DataGrid1.Items.Count > 0 Then
             For inc As Integer = 0 To DataGrid1.Items.Count - 1
@@ -200,15 +201,16 @@ Partial Public Class IOInputConfig
                 cmd.Parameters.AddWithValue("@InputType", cboInputTypeGrid.SelectedValue)
                 cmd.Parameters.AddWithValue("@OutputTriggerGroup", cboOTGGrid.SelectedValue)
                 cmd.Parameters.AddWithValue("@TZNo", cboTimezoneGrid.SelectedValue)
-                ' Apostrophes are removed from the name before it is stored.
-                cmd.Parameters.AddWithValue("@InputName", txtNameGrid.Text.Replace("'", ""))
+                cmd.Parameters.AddWithValue("@InputName", txtNameGrid.Text)
                 ' IOID comes from the text of cell 0, so that column must render the raw IOID.
                 cmd.Parameters.AddWithValue("@IOID", DataGrid1.Items(inc).Cells(0).Text.ToString)
                 cmd.ExecuteNonQuery()
                 cmd.Dispose()
             Next
         End If
-        dbConnection.Close()
+        Finally
+            dbConnection.Close()
+        End Try
 
         ' The download offer appears only after every row has been updated; an error partway
         ' leaves the earlier rows saved and no popup.

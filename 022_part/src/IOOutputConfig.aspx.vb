@@ -196,6 +196,7 @@ Partial Class IOOutputConfig
         Dim aOutputType As DropDownList
         aConnect = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         aConnect.Open()
+        Try
         If DataGrid1.Items.Count > 0 Then
             For I As Integer = 0 To DataGrid1.Items.Count - 1
                 aOutputType = DataGrid1.Items(I).FindControl("cboOutputType")
@@ -209,15 +210,16 @@ Partial Class IOOutputConfig
                 aCommand = New SqlCommand(aSQLString, aConnect)
                 aCommand.Parameters.AddWithValue("@OutputTypeID", aOutputType.SelectedValue)
                 aCommand.Parameters.AddWithValue("@TZNo", aTimeZone.Text)
-                ' Apostrophes are removed from the name before saving.
-                aCommand.Parameters.AddWithValue("@OutputName", aOutputName.Text.Replace("'", ""))
+                aCommand.Parameters.AddWithValue("@OutputName", aOutputName.Text)
                 ' The first grid cell holds the row's IOID, which picks the row to update.
                 aCommand.Parameters.AddWithValue("@IOID", DataGrid1.Items(I).Cells(0).Text.ToString)
                 aCommand.ExecuteNonQuery()
                 aCommand.Dispose()
             Next
         End If
-        aConnect.Close()
+        Finally
+            aConnect.Close()
+        End Try
         ' After saving, a popup asks whether to send the settings to the controller. OK opens the
         ' download page and Cancel reloads the grid.
         Popup.ShowOnPageLoad = True

@@ -251,8 +251,11 @@ Partial Public Class OutputTriggerEdit
             ' Both branches get this parameter. The INSERT text never refers to it, so it has no
             ' effect there.
             SQLCmd.Parameters.AddWithValue("@OTGNo", Convert.ToString(Session("OTGNo")))
-            SQLCmd.ExecuteNonQuery()
-            SQLConn.Close()
+            Try
+                SQLCmd.ExecuteNonQuery()
+            Finally
+                SQLConn.Close()
+            End Try
             ' Clearing the action and number here means a reload of this page falls to the Case
             ' Else in Page_Load and leaves for Default.aspx, rather than saving the same record
             ' again.

@@ -148,8 +148,11 @@ Partial Class OutputTypeEdit
             ' @OTNo is the key the row was loaded with. Only the UPDATE refers to it; the INSERT
             ' leaves it unused.
             sqlCmd.Parameters.AddWithValue("@OTNo", CStr(Session("OTNo")))
-            sqlCmd.ExecuteNonQuery()
-            con.Close()
+            Try
+                sqlCmd.ExecuteNonQuery()
+            Finally
+                con.Close()
+            End Try
 
             ' The keys are cleared once the row is written. The popup then lets the user send the
             ' types to the controller or go back to the list.

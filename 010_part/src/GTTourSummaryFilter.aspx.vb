@@ -22,12 +22,13 @@ Public Class GuardTour_GTTourSummaryFilter
     Protected Sub LoadRoute()
         ' Cleared first so that calling this again does not list each route twice.
         Me.cboRoute.Items.Clear()
+        Dim r1 As SqlDataReader = Nothing
+        Dim mycon As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Try
-            Dim mycon As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             mycon.Open()
 
             Dim mycmd As New SqlCommand("Select * from GTRoute ", mycon)
-            Dim r1 As SqlDataReader = mycmd.ExecuteReader()
+            r1 = mycmd.ExecuteReader()
             While r1.Read
                 ' The text is the ID padded to four digits, a tab, then the description; the value
                 ' is the raw ID. For example, ID 7 shows as "0007".
@@ -37,7 +38,10 @@ Public Class GuardTour_GTTourSummaryFilter
             r1.Close()
             mycon.Close()
         Catch ex As Exception
-
+            Throw
+        Finally
+            If r1 IsNot Nothing Then r1.Close()
+            mycon.Close()
         End Try
     End Sub
 

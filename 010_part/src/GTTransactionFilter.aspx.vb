@@ -50,11 +50,10 @@ Partial Class GuardTour_GTTransactionFilter
     End Sub
     Protected Sub LoadRoute()
         cboRoute.Items.Clear()
+        Dim oCommand As SqlCommand
+        Dim oDR As SqlDataReader = Nothing
+        Dim oDBConnect As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         Try
-            Dim oCommand As SqlCommand
-            Dim oDR As SqlDataReader
-            Dim oDBConnect As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
-
             oDBConnect.Open()
             oCommand = New SqlCommand("Select * from GTRoute ", oDBConnect)
             oDR = oCommand.ExecuteReader
@@ -65,7 +64,10 @@ Partial Class GuardTour_GTTransactionFilter
             oDR.Close()
             oDBConnect.Close()
         Catch ex As Exception
-
+            Throw
+        Finally
+            If oDR IsNot Nothing Then oDR.Close()
+            oDBConnect.Close()
         End Try
 
     End Sub

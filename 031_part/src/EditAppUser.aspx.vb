@@ -250,7 +250,7 @@ Partial Public Class EditAppUser
 
         Dim sqlcom As SqlCommand = New SqlCommand(sqlStr, objConn)
         sqlcom.Parameters.AddWithValue("@UserID", userIdValue)
-        sqlcom.Parameters.AddWithValue("@Passwd", txtPass.Text.Replace("'", ""))
+        sqlcom.Parameters.AddWithValue("@Passwd", txtPass.Text)
         sqlcom.Parameters.AddWithValue("@Role", txtRole.SelectedItem.Text)
         sqlcom.Parameters.AddWithValue("@RoleLevel", roleLevel)
 

@@ -26,6 +26,7 @@ Partial Public Class DownloadStatus
         DResult.Columns.Add("Log", GetType(String))
         DResult.Columns.Add("Status", GetType(String))
         Dim NFL As New TorteRix.FalcoCommandClient
+        Try
         Dim ResultCode As Integer = 0
         Dim result As Boolean = False
         Dim ErrMsg As String = ""
@@ -55,7 +56,7 @@ Partial Public Class DownloadStatus
                 result = True
             End If
             If result = True Then
-                Dim ConnToDB As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using ConnToDB As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 ConnToDB.Open()
                 ' One instance is reused for every row; each field set below is overwritten on
                 ' every pass, so those values never carry over from the previous lift.
@@ -102,6 +103,7 @@ Partial Public Class DownloadStatus
                 Loop
                 dr.Close()
                 ConnToDB.Close()
+                End Using
             Else
                 drNew = DResult.NewRow
                 ' An unreachable controller gets a single line stamped with the server's current
@@ -111,9 +113,11 @@ Partial Public Class DownloadStatus
                 DResult.Rows.Add(drNew)
             End If
         Next
+        Finally
         ' NFL is a COM object shared by all controllers, so it is released only after the loop
         ' ends.
         Runtime.InteropServices.Marshal.ReleaseComObject(NFL)
+        End Try
         ' Replaces the results of any earlier download in this session; this is the table the page
         ' shows.
         Session("DResult") = DResult
@@ -130,6 +134,7 @@ Partial Public Class DownloadStatus
         DResult.Columns.Add("Log", GetType(String))
         DResult.Columns.Add("Status", GetType(String))
         Dim NFL As New TorteRix.FalcoCommandClient
+        Try
         Dim ResultCode As Integer = 0
         Dim result As Boolean = False
         Dim ErrMsg As String = ""
@@ -205,7 +210,9 @@ Partial Public Class DownloadStatus
                 DResult.Rows.Add(drNew)
             End If
         Next
+        Finally
         Runtime.InteropServices.Marshal.ReleaseComObject(NFL)
+        End Try
 
         Session("DResult") = DResult
 
@@ -222,6 +229,7 @@ Partial Public Class DownloadStatus
         DResult.Columns.Add("Log", GetType(String))
         DResult.Columns.Add("Status", GetType(String))
         Dim NFL As New TorteRix.FalcoCommandClient
+        Try
         Dim ResultCode As Integer = 0
         Dim result As Boolean = False
         Dim ErrMsg As String = ""
@@ -249,7 +257,7 @@ Partial Public Class DownloadStatus
                 ' Runs once per controller before any holiday row is sent; moving it after the
                 ' loop would act on the rows just written.
                 NFL.FalcoClearHolidayTimeSet(IP, 2003, Val(dtController.Rows(x)("DOORID")), ErrMsg)
-                Dim ConnToDB As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using ConnToDB As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 ConnToDB.Open()
                 Dim THolidayTimeset As New TorteRix.HolidayTimesetStruct
                 Dim cmd As New SqlCommand("select * from Holiday", ConnToDB)
@@ -285,6 +293,7 @@ Partial Public Class DownloadStatus
                 Loop
                 dr.Close()
                 ConnToDB.Close()
+                End Using
             Else
                 drNew = DResult.NewRow
                 drNew("Log") = Me.GetLocalResourceObject("String9").ToString & TagName & " <<" & DateTime.Now.ToString & ">>"
@@ -292,7 +301,9 @@ Partial Public Class DownloadStatus
                 DResult.Rows.Add(drNew)
             End If
         Next
+        Finally
         Runtime.InteropServices.Marshal.ReleaseComObject(NFL)
+        End Try
         Session("DResult") = DResult
     End Sub
 #End Region
@@ -307,6 +318,7 @@ Partial Public Class DownloadStatus
         DResult.Columns.Add("Log", GetType(String))
         DResult.Columns.Add("Status", GetType(String))
         Dim NFL As New TorteRix.FalcoCommandClient
+        Try
         Dim ResultCode As Integer = 0
         Dim result As Boolean = False
         Dim ErrMsg As String = ""
@@ -331,7 +343,7 @@ Partial Public Class DownloadStatus
                 result = True
             End If
             If result = True Then
-                Dim ConnToDB As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using ConnToDB As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 ConnToDB.Open()
                 Dim TTimeZone As New TorteRix.TimezoneStruct
                 ' TTimeZone only supplies the starting value. The fields are set and sent through
@@ -375,6 +387,7 @@ Partial Public Class DownloadStatus
                 Loop
                 dr.Close()
                 ConnToDB.Close()
+                End Using
             Else
                 drNew = DResult.NewRow
                 drNew("Log") = Me.GetLocalResourceObject("String9").ToString & TagName & " <<" & DateTime.Now.ToString & ">>"
@@ -382,7 +395,9 @@ Partial Public Class DownloadStatus
                 DResult.Rows.Add(drNew)
             End If
         Next
+        Finally
         Runtime.InteropServices.Marshal.ReleaseComObject(NFL)
+        End Try
         Session("DResult") = DResult
     End Sub
 #End Region

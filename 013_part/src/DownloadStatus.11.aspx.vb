@@ -24,6 +24,7 @@ Partial Class DownloadStatus
         Dim dt As New DataTable("DResult")
         dt.Columns.Add("Log", GetType(String))
         dt.Columns.Add("Status", GetType(String))
+        Try
         Dim sSQLstr As String
         Dim sConn As SqlConnection
         Dim CardDataAdaptor, ControllerDataAdaptor As SqlDataAdapter
@@ -228,9 +229,11 @@ Partial Class DownloadStatus
         End If
 
         sConn.Close()
+        Finally
         ' Releasing the COM client here frees it at once instead of waiting for garbage
         ' collection.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(objFalco)
+        End Try
 
         ' The result page reads the log table from the session under this key.
         Session("DResult") = dt

@@ -19,6 +19,7 @@ Partial Public Class DownloadStatus
         DResult.Columns.Add("Status", GetType(String))
 
         Dim FC As New TorteRix.FalcoCommandClient
+        Try
         Dim FRet As Integer = 0
         Dim IsSuccess As Boolean = False
 
@@ -54,7 +55,7 @@ Partial Public Class DownloadStatus
             End If
 
             If IsSuccess = True Then
-                Dim con1 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                Using con1 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 con1.Open()
 
                 Dim TS As TorteRix.TimesetStruct = New TorteRix.TimesetStruct
@@ -112,6 +113,7 @@ Partial Public Class DownloadStatus
                 End While
                 dr.Close()
                 con1.Close()
+                End Using
             Else
                 DRow = DResult.NewRow
                 DRow.Item("Log") = Me.GetLocalResourceObject("String9").ToString + FTagName + " <<" + DateTime.Now.ToString + ">>"
@@ -120,9 +122,11 @@ Partial Public Class DownloadStatus
             End If
         Next
 
+        Finally
         ' The client is released only after all controllers are processed. An exception inside the
-        ' loop skips this and the session update below.
+        ' loop still releases it but skips the session update below.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FC)
+        End Try
         ' Replaces any earlier result table in the session with this run's rows.
         Session("DResult") = DResult
     End Sub
@@ -137,6 +141,7 @@ Partial Public Class DownloadStatus
         DResult.Columns.Add("Status", GetType(String))
 
         Dim FC As New TorteRix.FalcoCommandClient
+        Try
         Dim FRet As Integer = 0
         Dim IsSuccess As Boolean = False
 
@@ -194,7 +199,9 @@ Partial Public Class DownloadStatus
             End If
         Next
 
+        Finally
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FC)
+        End Try
         Session("DResult") = DResult
     End Sub
 

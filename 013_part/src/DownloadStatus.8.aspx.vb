@@ -31,6 +31,7 @@ Partial Class DownloadStatus
 
         ' One client serves every controller in every branch and is released once at the end.
         FalcoCmd = New TorteRix.FalcoCommandClientClass
+        Try
         DReport = New DataTable("DResult")
         DReport.Columns.Add("Log", GetType(String))
         DReport.Columns.Add("Status", GetType(String))
@@ -743,9 +744,11 @@ Partial Class DownloadStatus
                 SConnect.Close()
         End Select
 
+        Finally
         ' Drops the COM reference now rather than waiting for garbage collection; FalcoCmd must
         ' not be used after this.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoCmd)
+        End Try
 
         ' The display side reads the report from Session("DResult"); this replaces any earlier
         ' result.

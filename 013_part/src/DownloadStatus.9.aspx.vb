@@ -24,6 +24,7 @@ Partial Class DownloadStatus
         Dim ErrMsg As String
         tb.Columns.Add("Log", GetType(System.String))
         tb.Columns.Add("Status", GetType(System.String))
+        Try
 
         ' Each branch writes its audit entry, where it has one, before any query runs, so the
         ' entry exists even if nothing reaches a controller.
@@ -820,9 +821,11 @@ Partial Class DownloadStatus
                 End If
                 GarnetorConnection.Close()
         End Select
+        Finally
         ' The client is used for every controller and card above, so it is released only after all
         ' branches finish.
         Marshal.ReleaseComObject(MinonoCommand)
+        End Try
         ' The result table replaces any earlier one only when the whole method completes.
         Session("DResult") = tb
     End Sub

@@ -14,6 +14,7 @@ Partial Public Class DownloadStatus
         result.Columns.Add("Log", GetType(System.String))
         result.Columns.Add("Status", GetType(System.String))
         Dim commandClient As FalcoCommandClient = New FalcoCommandClientClass
+        Try
         Dim result_code As Integer = 0
         Dim status As Boolean = False
         Dim newResult As String = ""
@@ -188,9 +189,11 @@ Partial Public Class DownloadStatus
             End If
 
         Next
-        ' The COM client is released once, after all doors. An exception inside the loop leaves it
-        ' unreleased and leaves Session("DResult") without this run's results.
+        Finally
+        ' The COM client is released once, after all doors. An exception inside the loop still
+        ' releases it but leaves Session("DResult") without this run's results.
         Marshal.ReleaseComObject(commandClient)
+        End Try
 
         ' One row per step and per card, holding the text in Log and the outcome in Status.
         Session("DResult") = result
@@ -205,6 +208,7 @@ Partial Public Class DownloadStatus
         result.Columns.Add("Log", GetType(System.String))
         result.Columns.Add("Status", GetType(System.String))
         Dim commandClient As FalcoCommandClient = New FalcoCommandClientClass
+        Try
         Dim result_code As Integer = 0
         Dim status As Boolean = False
         Dim newResult As String = ""
@@ -307,7 +311,9 @@ Partial Public Class DownloadStatus
             End If
 
         Next
+        Finally
         Marshal.ReleaseComObject(commandClient)
+        End Try
 
         Session("DResult") = result
     End Sub

@@ -80,8 +80,8 @@ Public Class BreakReport
 
         Dim cn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         Dim sText As String = ""
-        ' If the connection or query fails, the error is discarded and the top margin keeps its
-        ' designer text.
+        ' If the connection or query fails, the error is discarded and the top margin is hidden,
+        ' as for an empty name.
         Try
             cn.Open()
             Dim SQL As String = "Select table41_01 from table41"
@@ -105,6 +105,7 @@ Public Class BreakReport
             End If
 
         Catch ex As Exception
+            Me.TopMargin.Visible = False
         Finally
             ' Runs on failure too, so the connection is always closed.
             cn.Close()

@@ -53,8 +53,8 @@ Public Class CardReport
                 xrTableCell4.Text = "Placa Veic"
             Case "zh-CN"
         End Select
-        ' Any exception here is swallowed, so the top margin then keeps its designer visibility
-        ' and text.
+        ' Any exception here is swallowed, and the top margin is then hidden, as for an empty
+        ' name.
         Dim conn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         Dim lCompName As String = ""
         Try
@@ -75,6 +75,7 @@ Public Class CardReport
                 Me.lblHeaderCompanyName.Text = lCompName
             End If
         Catch ex As Exception
+            Me.TopMargin.Visible = False
         Finally
             conn.Close()
         End Try

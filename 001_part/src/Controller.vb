@@ -62,8 +62,8 @@ Partial Public Class Controller
 
         Dim sCompanyName As String = ""
         Dim conn2 As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        ' Any database failure is swallowed here, so the top margin keeps its designer text and
-        ' the report still builds.
+        ' Any database failure is swallowed here, so the top margin is hidden and the report
+        ' still builds.
         Try
             conn2.Open()
             Dim strSQL2 As String = "Select table41_01 from table41"
@@ -82,6 +82,7 @@ Partial Public Class Controller
                 lblHeaderCompanyName.Text = sCompanyName
             End If
         Catch ex As Exception
+            TopMargin.Visible = False
         Finally
             conn2.Close()
         End Try

@@ -113,6 +113,7 @@ Public Class DailyComplete
             End If
 
         Catch ex As Exception
+            TopMargin.Visible = False
         Finally
             conn.Close()
         End Try

@@ -102,6 +102,7 @@ Public Class DailyEarlyOut
                 lblHeaderCompanyName.Text = sVal
             End If
         Catch ex As Exception
+            TopMargin.Visible = False
         Finally
             ' This runs even when Open throws, so the connection is always closed.
             oConn.Close()

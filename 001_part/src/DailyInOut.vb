@@ -79,8 +79,7 @@ Public Class DailyInOut
         Dim dtStr As String = ""
         Dim strSQL As String
 
-        ' If any step fails, the error is dropped. TopMargin keeps its designer visibility and the
-        ' label keeps its designer text.
+        ' If any step fails, the error is dropped and TopMargin is hidden, as for an empty name.
         Try
             conn.Open()
             ' Only the first column of the first row is read. Any further rows are ignored.
@@ -105,6 +104,7 @@ Public Class DailyInOut
             End If
 
         Catch ex As Exception
+            Me.TopMargin.Visible = False
         Finally
             ' Runs on success and on error, so the connection is closed before the constructor
             ' returns.
@@ -189,6 +189,7 @@ Public Class DailyInOut
             End If
 
         Catch ex As Exception
+            Me.TopMargin.Visible = False
         Finally
             conn.Close()
         End Try

@@ -107,6 +107,7 @@ Public Class DailyLateness
             End If
 
         Catch ex As Exception
+            Me.TopMargin.Visible = False
         Finally
             myConnection.Close()
         End Try

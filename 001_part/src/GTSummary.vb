@@ -164,7 +164,7 @@ Public Class GTSummary
 
 
         Catch ex As Exception
-
+            TopMargin.Visible = False
         Finally
             ' Runs on every path, including when Open failed.
             conn.Close()

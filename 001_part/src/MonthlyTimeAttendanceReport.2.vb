@@ -173,7 +173,7 @@ Partial Public Class MonthlyTimeAttendanceReport
         Dim strCompany As String = ""
         connection = New System.Data.SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         ' Any failure while reading the company name is swallowed, so the report still builds and
-        ' TopMargin keeps whatever visibility the designer gave it.
+        ' TopMargin is hidden, as for an empty name.
         Try
             connection.Open()
 
@@ -198,7 +198,7 @@ Partial Public Class MonthlyTimeAttendanceReport
                 lblHeaderCompanyName.Text = strCompany
             End If
         Catch ex As Exception
-
+            TopMargin.Visible = False
         Finally
             ' Runs on both paths, so the connection is released even when the query throws.
             connection.Close()

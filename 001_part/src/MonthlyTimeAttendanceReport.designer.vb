@@ -1129,7 +1129,7 @@ Partial Public Class MonthlyTimeAttendanceReport
         Me.Bands.AddRange(New DevExpress.XtraReports.UI.Band() {Me.Detail, Me.PageHeader, Me.PageFooter, Me.GroupHeader1, Me.GroupFooter1, Me.TopMargin})
         Me.Landscape = True
         Me.Margins = New System.Drawing.Printing.Margins(30, 0, 50, 0)
-        Me.PageHeight = 1169
+        Me.PageHeight = 827
         Me.PageWidth = 1169
         Me.PaperKind = System.Drawing.Printing.PaperKind.Custom
         CType(Me.xrTable2, System.ComponentModel.ISupportInitialize).EndInit()

@@ -57,7 +57,7 @@ Public Class ServiceReport
                 Me.lblHeaderCompanyName.Text = CompanyName
             End If
         Catch ex As Exception
-
+            Me.TopMargin.Visible = False
         Finally
             SQLConn.Close()
         End Try

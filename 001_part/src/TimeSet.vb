@@ -85,8 +85,7 @@ Public Class TimeSet
             End If
             Objdr.Close()
 
-            ' Any exception before this point skips the visibility change, so the margin keeps its
-            ' designer state.
+            ' Any exception before this point hides the margin in the Catch below.
             If m_Info = "" Then
                 TopMargin.Visible = False
             Else
@@ -95,7 +94,7 @@ Public Class TimeSet
             End If
 
         Catch ex As Exception
-
+            TopMargin.Visible = False
         Finally
             ' Runs even when Open failed, since Close on an unopened connection does not throw.
             objConn.Close()

@@ -60,7 +60,7 @@ Partial Public Class rTransactionReport
             End If
 
         Catch ex As Exception
-
+            Me.TopMargin.Visible = False
         Finally
             sqlConn.Close()
 

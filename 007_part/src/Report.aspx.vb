@@ -1396,13 +1396,16 @@ Partial Public Class Report
         conn.Open()
 
         Dim sqlstr As String
-        sqlstr = Session("ADSQL").ToString
-
-        Dim oDas As New SqlDataAdapter(sqlstr, conn)
         Dim oDs As New DataSet
+        Try
+            sqlstr = Session("ADSQL").ToString
 
-        oDas.Fill(oDs, "TCard")
-        conn.Close()
+            Dim oDas As New SqlDataAdapter(sqlstr, conn)
+
+            oDas.Fill(oDs, "TCard")
+        Finally
+            conn.Close()
+        End Try
 
         Session("JOAttReport") = oDs
 

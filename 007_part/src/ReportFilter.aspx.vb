@@ -38,21 +38,24 @@ Partial Public Class Report_ReportFilter
             cboDateTo.Value = Date.Today
             Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             conn.Open()
-            cboDoor.Items.Clear()
-            cboDoor.Items.Add(GetLocalResourceObject("String3").ToString, "")
-            Dim dr As SqlDataReader = New SqlCommand("Select TagName from Controller Order By TagName", conn).ExecuteReader
-            While dr.Read
-                cboDoor.Items.Add(dr("TagName").ToString, dr("TagName").ToString)
-            End While
-            dr.Close()
-            cboDepartment.Items.Clear()
-            cboDepartment.Items.Add(GetLocalResourceObject("String3").ToString, "")
-            dr = New SqlCommand("Select DepartmenID, DepartmentDescription from Departmenttbl Order By DepartmentDescription", conn).ExecuteReader
-            While dr.Read
-                cboDepartment.Items.Add(dr("DepartmentDescription").ToString, dr("DepartmenID").ToString)
-            End While
-            dr.Close()
-            conn.Close()
+            Try
+                cboDoor.Items.Clear()
+                cboDoor.Items.Add(GetLocalResourceObject("String3").ToString, "")
+                Dim dr As SqlDataReader = New SqlCommand("Select TagName from Controller Order By TagName", conn).ExecuteReader
+                While dr.Read
+                    cboDoor.Items.Add(dr("TagName").ToString, dr("TagName").ToString)
+                End While
+                dr.Close()
+                cboDepartment.Items.Clear()
+                cboDepartment.Items.Add(GetLocalResourceObject("String3").ToString, "")
+                dr = New SqlCommand("Select DepartmenID, DepartmentDescription from Departmenttbl Order By DepartmentDescription", conn).ExecuteReader
+                While dr.Read
+                    cboDepartment.Items.Add(dr("DepartmentDescription").ToString, dr("DepartmenID").ToString)
+                End While
+                dr.Close()
+            Finally
+                conn.Close()
+            End Try
             cboDoor.SelectedIndex = 0
             cboDepartment.SelectedIndex = 0
             cboReport.SelectedIndex = 0

@@ -37,9 +37,8 @@ Partial Public Class TimeZoneReport
             ' Every load queries again and replaces the stored copy.
             Session("TZ") = mydataseta
             SConnAO.Close()
-            ' Unlike InitializeCulture, a missing DL throws here, and the catch sends the user to
-            ' the info page.
-            Dim report1 As New TimeZone(CType(Session("TZ"), DataSet), Session("DL").ToString)
+            ' As in InitializeCulture, a missing DL falls back to en-US.
+            Dim report1 As New TimeZone(CType(Session("TZ"), DataSet), If(Not Session("DL") = "", Session("DL").ToString(), "en-US"))
             report1.CreateDocument()
             ReportViewer1.Report = report1
         Catch ex As Exception

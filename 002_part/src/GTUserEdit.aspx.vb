@@ -17,7 +17,7 @@ Partial Class GuardTour_GTUserEdit
 
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Not Page.IsPostBack Then
-            lblMode.Text = Request.Params("Mode").ToString
+            lblMode.Text = Server.HtmlEncode(Request.Params("Mode").ToString)
             Select Case Request.Params("Mode").ToString
                 Case "Edit"
                     txtID.Enabled = False
@@ -33,6 +33,7 @@ Partial Class GuardTour_GTUserEdit
         Dim oCmd As SqlCommand
         Dim oConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         oConn.Open()
+        Try
         oCmd = New SqlCommand("Select * from GTUser where ID=@ID", oConn)
         oCmd.Parameters.AddWithValue("@ID", Request.Params("ID").ToString)
         Dim oRs As SqlDataReader
@@ -44,7 +45,9 @@ Partial Class GuardTour_GTUserEdit
             lblHeaderModule.Text = "System User : " & oRs("UserID").ToString & " &nbsp;&nbsp;"
         End If
         oRs.Close()
-        oConn.Close()
+        Finally
+            oConn.Close()
+        End Try
     End Sub
     Protected Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         If SaveData() Then
@@ -83,6 +86,7 @@ Partial Class GuardTour_GTUserEdit
         Dim oCmd As SqlCommand
         Dim oConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         oConn.Open()
+        Try
         oCmd = New SqlCommand(sSql, oConn)
         oCmd.Parameters.AddWithValue("@UserID", txtID.Text.Replace("'", ""))
         oCmd.Parameters.AddWithValue("@Password", txtPass.Text)
@@ -91,7 +95,9 @@ Partial Class GuardTour_GTUserEdit
         End If
         oCmd.Parameters.AddWithValue("@AccessLevel", If(cboAccessLevel.Text, ""))
         oCmd.ExecuteNonQuery()
-        oConn.Close()
+        Finally
+            oConn.Close()
+        End Try
         Return True
     End Function
     Protected Sub ASPxMenu2_ItemClick(ByVal source As Object, ByVal e As DevExpress.Web.ASPxMenu.MenuItemEventArgs) Handles ASPxMenu2.ItemClick

@@ -50,6 +50,7 @@ Public Class EditTimeZone
         Dim mycmd As SqlCommand
         Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
+        Try
         txtMonday.Items.Clear()
         txtTuesday.Items.Clear()
         txtWednesday.Items.Clear()
@@ -84,28 +85,34 @@ Public Class EditTimeZone
             End If
         End While
         myData.Close()
+        Finally
         objConn.Close()
+        End Try
     End Sub
     Protected Function GetNextNo() As String
         Dim mycmd As SqlCommand
         Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
+        Dim ret As String = "0"
+        Try
         mycmd = New SqlCommand("Select Max(TZNo) from TimeZone", objConn)
         Dim myData As SqlDataReader = mycmd.ExecuteReader()
-        Dim ret As String = "0"
         If myData.Read Then
             ' Max over an empty table returns NULL, whose text is "", and Val gives 0, so the
             ' first number is 1. A maximum of 07 gives 8.
             ret = Val(myData.Item(0).ToString) + 1
         End If
         myData.Close()
+        Finally
         objConn.Close()
+        End Try
         Return ret
     End Function
     Protected Sub ShowData()
         Dim mycmd As SqlCommand
         Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
+        Try
         mycmd = New SqlCommand("Select * from TimeZone WHere TZNo=@TZNo", objConn)
         mycmd.Parameters.AddWithValue("@TZNo", Convert.ToString(Session("TZNo")))
         Dim myData As SqlDataReader = mycmd.ExecuteReader()
@@ -135,7 +142,9 @@ Public Class EditTimeZone
             End If
         End If
         myData.Close()
+        Finally
         objConn.Close()
+        End Try
     End Sub
 
     Protected Sub BtnEdit_Click(sender As Object, e As EventArgs) Handles BtnEdit.Click
@@ -201,8 +210,11 @@ Public Class EditTimeZone
         ' Only the UPDATE refers to @OldTZNo, which keeps the row key from the session even though
         ' TZNo is rewritten as well.
         mycmd.Parameters.AddWithValue("@OldTZNo", Convert.ToString(Session("TZNo")))
-        mycmd.ExecuteNonQuery()
-        objConn.Close()
+        Try
+            mycmd.ExecuteNonQuery()
+        Finally
+            objConn.Close()
+        End Try
         Session("TZAction") = ""
         Session("TZNo") = ""
         ' The confirmation popup opens when this response loads.
@@ -214,6 +226,7 @@ Public Class EditTimeZone
         Dim mycmd As SqlCommand
         Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
+        Try
         Dim myData As SqlDataReader = Nothing
 
         If Session("TZAction") = "Edit" Then
@@ -232,7 +245,9 @@ Public Class EditTimeZone
         If Not (myData Is Nothing) Then
             myData.Close()
         End If
+        Finally
         objConn.Close()
+        End Try
         Return ret
     End Function
 

@@ -219,8 +219,11 @@ Partial Class CamServerEdit
             objcmd.Parameters.AddWithValue("@LoginID", txtLoginID.Text)
             objcmd.Parameters.AddWithValue("@Password", txtPassword.Text)
             objcmd.Parameters.AddWithValue("@aID", Session("aID") & "")
-            objcmd.ExecuteNonQuery()
-            objconn.Close()
+            Try
+                objcmd.ExecuteNonQuery()
+            Finally
+                objconn.Close()
+            End Try
 
             Session("CamAction") = ""
             Session("aID") = ""

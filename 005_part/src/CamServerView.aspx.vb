@@ -182,6 +182,7 @@ Public Class CamServerView
 
         Dim sConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         sConn.Open()
+        Try
         Dim cmd1 As New SqlCommand("Delete From table11 Where Table11_01=@ID", sConn)
         cmd1.Parameters.AddWithValue("@ID", id)
         cmd1.ExecuteNonQuery()
@@ -190,7 +191,9 @@ Public Class CamServerView
         cmd.Parameters.AddWithValue("@ID", id)
         cmd.ExecuteNonQuery()
 
-        sConn.Close()
+        Finally
+            sConn.Close()
+        End Try
 
         Response.Redirect("CamServerView.aspx")
     End Sub

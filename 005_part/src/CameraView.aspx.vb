@@ -310,8 +310,11 @@ Public Class CameraView
         objCmd = New SqlCommand(aSQL, objconn)
         objCmd.Parameters.AddWithValue("@ID", aID)
         objCmd.Parameters.AddWithValue("@ID2", aID2)
-        objCmd.ExecuteNonQuery()
-        objconn.Close()
+        Try
+            objCmd.ExecuteNonQuery()
+        Finally
+            objconn.Close()
+        End Try
 
         Response.Redirect("CameraView.aspx")
 
@@ -393,15 +396,18 @@ Public Class CameraView
         objConn.Open()
 
         objCmd = New SqlCommand(strSQL, objConn)
-        objCmd.Parameters.AddWithValue("@Server", Me.cboCamServer.Text.Replace("'", ""))
+        objCmd.Parameters.AddWithValue("@Server", Me.cboCamServer.Text)
         objCmd.Parameters.AddWithValue("@Name", Me.txtCameraName.Text.Replace("'", ""))
         objCmd.Parameters.AddWithValue("@CamID", Convert.ToString(Me.txtCamID.Value))
         If Session("CamAction") = "Edit" Then
             objCmd.Parameters.AddWithValue("@OldServer", Me.DataGrid.GetRowValues(Me.DataGrid.FocusedRowIndex, "Table16_01").ToString)
             objCmd.Parameters.AddWithValue("@OldCamID", CStr(VB.Val(Me.DataGrid.GetRowValues(Me.DataGrid.FocusedRowIndex, "Table16_03").ToString)))
         End If
-        objCmd.ExecuteNonQuery()
-        objConn.Close()
+        Try
+            objCmd.ExecuteNonQuery()
+        Finally
+            objConn.Close()
+        End Try
 
         Me.PopupControlCamera.ShowOnPageLoad = False
 
@@ -578,15 +584,18 @@ Public Class CameraView
         objConn.Open()
 
         objCmd = New SqlCommand(strSQL, objConn)
-        objCmd.Parameters.AddWithValue("@Server", Me.cboCamServerVerint.Text.Replace("'", ""))
+        objCmd.Parameters.AddWithValue("@Server", Me.cboCamServerVerint.Text)
         objCmd.Parameters.AddWithValue("@Name", Me.cboCamVerint.Text.Replace("'", ""))
         objCmd.Parameters.AddWithValue("@CamID", Convert.ToString(Me.cboCamVerint.Value))
         If Session("CamAction") = "Edit" Then
             objCmd.Parameters.AddWithValue("@OldServer", Me.DataGrid.GetRowValues(Me.DataGrid.FocusedRowIndex, "Table16_01").ToString)
             objCmd.Parameters.AddWithValue("@OldCamID", CStr(VB.Val(Me.DataGrid.GetRowValues(Me.DataGrid.FocusedRowIndex, "Table16_03").ToString)))
         End If
-        objCmd.ExecuteNonQuery()
-        objConn.Close()
+        Try
+            objCmd.ExecuteNonQuery()
+        Finally
+            objConn.Close()
+        End Try
 
         Me.PopupVerint.ShowOnPageLoad = False
 
@@ -712,15 +721,18 @@ Public Class CameraView
         objConn.Open()
 
         objCmd = New SqlCommand(strSQL, objConn)
-        objCmd.Parameters.AddWithValue("@Server", Me.cboCamServerExacq.Text.Replace("'", ""))
+        objCmd.Parameters.AddWithValue("@Server", Me.cboCamServerExacq.Text)
         objCmd.Parameters.AddWithValue("@Name", Me.cboCamExacq.Text.Replace("'", ""))
         objCmd.Parameters.AddWithValue("@CamID", Convert.ToString(Me.cboCamExacq.Value))
         If Session("CamAction") = "Edit" Then
             objCmd.Parameters.AddWithValue("@OldServer", Me.DataGrid.GetRowValues(Me.DataGrid.FocusedRowIndex, "Table16_01").ToString)
             objCmd.Parameters.AddWithValue("@OldCamID", CStr(VB.Val(Me.DataGrid.GetRowValues(Me.DataGrid.FocusedRowIndex, "Table16_03").ToString)))
         End If
-        objCmd.ExecuteNonQuery()
-        objConn.Close()
+        Try
+            objCmd.ExecuteNonQuery()
+        Finally
+            objConn.Close()
+        End Try
 
         Me.PopupVerint.ShowOnPageLoad = False
 

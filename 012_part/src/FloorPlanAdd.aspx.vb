@@ -78,7 +78,7 @@ Partial Public Class FloorPlanAdd
         ' Apostrophes are removed before saving, so the stored tag can differ from
         ' txtPlanTag.Text.
         sqlComm.Parameters.AddWithValue("@PlanTag", txtPlanTag.Text.Replace("'", ""))
-        sqlComm.Parameters.AddWithValue("@MapDesc", TxtPlanDesc.Text.Replace("'", ""))
+        sqlComm.Parameters.AddWithValue("@MapDesc", TxtPlanDesc.Text)
         sqlComm.Parameters.AddWithValue("@Map01", Date.Now.ToString("dd MMM yyyy hh:mm:ss"))
         sqlComm.Parameters.AddWithValue("@OldPlanTag", Convert.ToString(Session("PlanTag")))
         sqlComm.ExecuteNonQuery()

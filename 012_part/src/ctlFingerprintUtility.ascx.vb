@@ -14,7 +14,7 @@ Partial Public Class fingerprintUtility
         ' where readers were selected.
         Dim Conn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         Conn.Open()
-        Dim resultCode As Integer
+        Dim resultCode, udpHandle As Integer
         Dim idx As Integer
         Dim selectCount As Integer = 0
         Dim progress As Integer = 0
@@ -112,10 +112,9 @@ Partial Public Class fingerprintUtility
                 Exit Sub
             End If
 
-            ' A UDP open failure exits without the final UpdateProgress(0, ""), so the last
-            ' message stays shown.
-            resultCode = BSSDK.BS_OpenInternalUDP(m_Handle)
+            resultCode = BSSDK.BS_OpenInternalUDP(udpHandle)
             If resultCode <> 0 Then
+                If Not (e Is Nothing) Then Call e.UpdateProgress(0, "")
                 Exit Sub
             End If
             For idx = 0 To ChkBoxController.Items.Count - 1
@@ -330,6 +329,7 @@ Partial Public Class fingerprintUtility
 
                 End If
             Next
+            BSSDK.BS_CloseInternalUDP(udpHandle)
             If Not (e Is Nothing) Then
                 Call e.UpdateProgress(0, "")
             End If

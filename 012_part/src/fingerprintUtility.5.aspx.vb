@@ -159,7 +159,7 @@ Partial Public Class fingerprintUtility
 
                 End If
                 Thread.Sleep(1000)
-                If bConnected = True Then
+                If bConnected = True OrElse bActive = 0 Then
                     Exit For
                 End If
             Next
@@ -167,7 +167,7 @@ Partial Public Class fingerprintUtility
             For i1 As Integer = 0 To ChkBoxController.Items.Count - 1
                 ' Checking cancel here ends the device loop. The inner loops' Exit For leaves only
                 ' their own loop.
-                If e.IsStopped Then
+                If Not e Is Nothing AndAlso e.IsStopped Then
                     e.UpdateProgress(0, "")
                     Exit For
                 End If
@@ -199,7 +199,7 @@ Partial Public Class fingerprintUtility
                     End If
 
                     For i As Integer = 0 To DS_User.Tables("Template").Rows.Count - 1
-                        If e.IsStopped Then
+                        If Not e Is Nothing AndAlso e.IsStopped Then
                             e.UpdateProgress(0, "")
                             Exit For
                         End If
@@ -231,13 +231,13 @@ Partial Public Class fingerprintUtility
                         ' Waits up to 30 seconds per card per device. For example, 10 cards on 2
                         ' unanswering devices take about 600 seconds.
                         For TryConnect As Integer = 1 To 30
-                            If e.IsStopped Then
+                            If Not e Is Nothing AndAlso e.IsStopped Then
                                 e.UpdateProgress(0, "")
                                 Exit For
                             End If
 
                             Thread.Sleep(1000)
-                            If bDeleteAllFinger = True Then
+                            If bDeleteAllFinger = True OrElse bActive = 0 Then
                                 Exit For
                             End If
                         Next
@@ -307,7 +307,12 @@ Partial Public Class fingerprintUtility
         Catch ex As Exception
             ' Any exception stops the server and is not reported. If it happens before the
             ' database step, no rows are deleted.
-            objUCSAPICOM.ServerStop()
+            If objUCSAPICOM IsNot Nothing Then
+                Try
+                    objUCSAPICOM.ServerStop()
+                Catch
+                End Try
+            End If
             objUCSAPICOM = Nothing
         End Try
         ' Clears the bar whether the run finished, was cancelled or failed.

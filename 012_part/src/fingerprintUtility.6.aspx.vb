@@ -17,7 +17,7 @@ Partial Public Class fingerprintUtility
     ''' reported and no stop request is checked.
     ''' </summary>
     Public Sub UploadTmpSuprema(ByVal saveDB As Boolean, Optional ByRef e As Object = Nothing)
-        Dim i, go As Integer
+        Dim i, go, udpHandle As Integer
         Dim prg As Integer = 0
         Dim pos As String
         Dim ip As String
@@ -57,9 +57,9 @@ Partial Public Class fingerprintUtility
         ' Any nonzero result ends the method with no message, and the grid is not rebound.
         Dim ret As Integer = BS_InitSDK   '/ / Initializes .
         If (ret <> 0) Then
-
+            If Not e Is Nothing Then e.UpdateProgress(0, "")
         Else
-            ret = BS_OpenInternalUDP(m_Handle)
+            ret = BS_OpenInternalUDP(udpHandle)
             If (ret <> 0) Then
                 If Not e Is Nothing Then
                     prg += 5
@@ -105,6 +105,7 @@ Partial Public Class fingerprintUtility
                         Thread.Sleep(1000)
                         e.UpdateProgress(0, "")
                     End If
+                    BS_CloseInternalUDP(udpHandle)
                     Exit Sub
                 End If
 
@@ -287,6 +288,7 @@ Partial Public Class fingerprintUtility
                         End If
                     End If
                 Next
+                BS_CloseInternalUDP(udpHandle)
 
                 If Not e Is Nothing Then
                     e.UpdateProgress(0, "")

@@ -166,7 +166,7 @@ Partial Public Class fingerprintUtility
             For i = 0 To ChkBoxController.Items.Count - 1
                 If ChkBoxController.Items(i).Selected Then
                     ''check screen
-                    If e.IsStopped Then
+                    If Not e Is Nothing AndAlso e.IsStopped Then
                         e.UpdateProgress(0, "")
                         Exit For
                     End If
@@ -213,7 +213,7 @@ Partial Public Class fingerprintUtility
 
                         For j = 0 To Ds.Tables("Template").Rows.Count - 1
 
-                            If CBool(e.IsStopped) Then
+                            If Not e Is Nothing AndAlso CBool(e.IsStopped) Then
                                 Try
                                     objXControl.Disconnect()
                                 Catch ex As Exception

@@ -252,7 +252,7 @@ Public Class DoorTests
         Assert.Equal("Please enter the department code.", Text(b, "lblMessage"))
         b.Click(b.Name("BtnEdit"), Form(b, "txtCode", code, "txtDesc", "Dept's desc"))
         Assert.EndsWith("Department/DepartmentView.aspx", b.Url)
-        Assert.Equal("Depts desc", CStr(Db.Scalar("SELECT departmentdescription FROM departmenttbl WHERE departmentcode = @p0", code)))
+        Assert.Equal("Dept's desc", CStr(Db.Scalar("SELECT departmentdescription FROM departmenttbl WHERE departmentcode = @p0", code)))
         ClickOnRow(b, code, "BtnEdit")
         Assert.Equal(code, b.Value(b.Name("txtCode")))
         b.Click(b.Name("BtnEdit"), Form(b, "txtDesc", "Renamed"))

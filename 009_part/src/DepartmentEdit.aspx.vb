@@ -90,15 +90,17 @@ Public Class DepartmentEdit
         Conn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Conn.Open()
         Cmd = New SqlCommand(SQLstr, Conn)
-        ' Apostrophes are removed before saving, so "O'Neil" is stored as "ONeil".
-        Cmd.Parameters.AddWithValue("@Code", txtCode.Text.Replace("'", ""))
-        Cmd.Parameters.AddWithValue("@Desc", txtDesc.Text.Replace("'", ""))
+        Cmd.Parameters.AddWithValue("@Code", txtCode.Text)
+        Cmd.Parameters.AddWithValue("@Desc", txtDesc.Text)
         ' The insert statement has no @ID, so the parameter is added only for an update.
         If DeptID IsNot Nothing Then
             Cmd.Parameters.AddWithValue("@ID", DeptID)
         End If
-        Cmd.ExecuteNonQuery()
-        Conn.Close()
+        Try
+            Cmd.ExecuteNonQuery()
+        Finally
+            Conn.Close()
+        End Try
 
         ' Clearing the action means a reload of this page goes to Default.aspx instead of
         ' repeating the save.

@@ -77,12 +77,17 @@ Partial Public Class TransactionFilter
                 End If
 
                 ' Postbacks rebind from the DataSet cached in Session("tmpCardUser"). That holds
-                ' card users or visitors, depending on which bind ran last.
-                DataGrid.DataSource = Session("tmpCardUser")
-                DataGrid.DataBind()
+                ' card users or visitors, depending on which bind ran last; a missing set is
+                ' queried again for the chosen card type.
+                If Session("tmpCardUser") Is Nothing Then
+                    cboCardType_SelectedIndexChanged(sender, e)
+                Else
+                    DataGrid.DataSource = Session("tmpCardUser")
+                    DataGrid.DataBind()
+                End If
 
             Catch ex As Exception
-
+                lblMessage.Text = ex.Message
             End Try
 
 

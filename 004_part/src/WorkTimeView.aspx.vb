@@ -128,8 +128,11 @@ Partial Public Class WorkTimeView
                 conn.Open()
                 cmd = New SqlCommand("Delete From Systemtbl Where SystemID=@ID", conn)
                 cmd.Parameters.AddWithValue("@ID", DelID)
-                cmd.ExecuteNonQuery()
-                conn.Close()
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    conn.Close()
+                End Try
 
                 ' The redirect reloads the list without the deleted row.
                 Response.Redirect("WorkTimeView.aspx")

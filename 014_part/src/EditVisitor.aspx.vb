@@ -485,8 +485,9 @@ Partial Class EditVisitor
         myconnection.Close()
 
 
+        Dim myFalco As FalcoCommandClient = Nothing
         Try
-            Dim myFalco As New FalcoCommandClient
+            myFalco = New FalcoCommandClient
             myFalco.ResetControllerCount()
             myFalco.FalcoBroadcastGetNetworkParameter("255.255.255.255", 32767, "")
             System.Threading.Thread.Sleep(1000)
@@ -537,9 +538,10 @@ Partial Class EditVisitor
                 controllerIP = GetControllerIP(myadapter2.Tables("AccessNo").Rows(i)("AccessControllerTmp").ToString)
                 myFalco.FalcoQuickSetVisitorCardDb(controllerIP, ("2003"), (doorid), Falco, ReturnMessage)
             Next
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(myFalco)
         Catch ex As Exception
 
+        Finally
+            If myFalco IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(myFalco)
         End Try
 
     End Sub

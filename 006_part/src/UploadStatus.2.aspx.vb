@@ -33,6 +33,7 @@ Partial Public Class UploadStatus
         Dim cn As DataTable = Session("DController")
         Dim drow2 As DataRow
 
+        Try
         For i As Integer = 0 To cn.Rows.Count - 1
 
             IP = cn.Rows(i)("IP")
@@ -95,9 +96,11 @@ Partial Public Class UploadStatus
                 dTable.Rows.Add(drow2)
             End If
         Next
+        Finally
         ' A single proxy instance serves every controller in the loop and is released once
         ' afterwards.
         Marshal.ReleaseComObject(cf)
+        End Try
         ' Each run replaces the session result with a new table, so earlier results are not kept.
         Session("DResult") = dTable
     End Sub
@@ -118,6 +121,7 @@ Partial Public Class UploadStatus
         Dim cn As DataTable = Session("DController")
         Dim drow2 As DataRow
 
+        Try
         For i As Integer = 0 To cn.Rows.Count - 1
 
             IP = cn.Rows(i)("IP")
@@ -183,7 +187,9 @@ Partial Public Class UploadStatus
             End If
         Next
 
+        Finally
         Marshal.ReleaseComObject(cf)
+        End Try
         Session("DResult") = dTable
     End Sub
 
@@ -219,6 +225,7 @@ Partial Public Class UploadStatus
         Dim cn As DataTable = Session("DController")
 
 
+        Try
         For i As Integer = 0 To cn.Rows.Count - 1
             Dim armed, antipassback, inputstate, outputstate As Byte
             Dim code As Byte
@@ -396,7 +403,9 @@ Partial Public Class UploadStatus
             End If
         Next
 
+        Finally
         Marshal.ReleaseComObject(cf)
+        End Try
         ' Both session tables are replaced together, so DPoint always matches the DResult of the
         ' same run.
         Session("DResult") = dTable

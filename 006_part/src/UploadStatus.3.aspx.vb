@@ -32,6 +32,7 @@ Partial Class UploadStatus
         Dim myDtb As System.Data.DataTable = Session("DController")
         Dim intI As Integer = 0
 
+        Try
         For intI = 0 To myDtb.Rows.Count - 1
             Dim ip As String
             Dim tagName As String
@@ -209,8 +210,10 @@ Partial Class UploadStatus
             End If
         Next intI
 
+        Finally
         ' One COM client is reused for every controller and released only after the loop.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(oFC)
+        End Try
 
         ' This replaces any earlier result in the session. The display side reads the Log and
         ' Status columns from it.
@@ -237,6 +240,7 @@ Partial Class UploadStatus
         Dim myDtb As System.Data.DataTable = Session("DController")
         Dim intI As Integer = 0
 
+        Try
         For intI = 0 To myDtb.Rows.Count - 1
             Dim ip As String
             Dim tagName As String
@@ -519,8 +523,10 @@ Partial Class UploadStatus
             End If
         Next intI
 
-        ' The COM client is released once, after all controllers are done.
+        Finally
+        ' The COM client is released once, when the loop ends.
         System.Runtime.InteropServices.Marshal.ReleaseComObject(oFC)
+        End Try
 
         ' This replaces any earlier result in the session, in the same shape as the hardware
         ' upload.

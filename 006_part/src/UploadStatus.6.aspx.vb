@@ -36,6 +36,7 @@ Partial Public Class UploadStatus
         Dim cn As DataTable = Session("DController")
         Dim drow2 As DataRow
 
+        Try
         For i As Integer = 0 To cn.Rows.Count - 1
             Dim IP As String = cn.Rows(i)("IP")
             Dim TagName As String = cn.Rows(i)("TagName")
@@ -78,10 +79,10 @@ Partial Public Class UploadStatus
                             dTable.Rows.Add(drow2)
                         End If
                     Case "AlarmHoliday"
-                        Dim cn2 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                        Using cn2 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         cn2.Open()
                         Dim cmd2 As New SqlCommand("select * from AlarmHoliday", cn2)
-                        Dim odr2 As SqlDataReader = cmd2.ExecuteReader()
+                        Using odr2 As SqlDataReader = cmd2.ExecuteReader()
                         Do While odr2.Read() = True
                             Dim Temp As New TorteRix.HolidayTimesetStruct
                             ret = cf.FalcoQuickGetAlarmHolidayTimeSet(IP, 2003, Val(cn.Rows(i)("DOORID")), Val(odr2("HolNo").ToString), Temp, sRes)
@@ -111,7 +112,9 @@ Partial Public Class UploadStatus
                             End If
                         Loop
                         odr2.Close()
+                        End Using
                         cn2.Close()
+                        End Using
                     Case "CP"
                         Dim dp As New DoorParameterStruct
                         ret = cf.FalcoGetDoorParameter(IP, 2003, Val(cn.Rows(i)("DOORID")), dp, sRes)
@@ -221,7 +224,9 @@ Partial Public Class UploadStatus
             End If
         Next
 
+        Finally
         Marshal.ReleaseComObject(cf)
+        End Try
         Session("DResult") = dTable
     End Sub
 End Class

@@ -297,6 +297,7 @@ Partial Public Class UploadStatus
 
         Dim SockProxy As New FalcoCommandClient
 
+        Try
         For C = 0 To DController.Rows.Count - 1
             DR = DResult.NewRow
             DR("Log") = DController.Rows(C).Item("TagName").ToString() & " <<" & DateTime.Now.ToString & ">>"
@@ -335,7 +336,9 @@ Partial Public Class UploadStatus
             Next
         Next
 
+        Finally
         System.Runtime.InteropServices.Marshal.ReleaseComObject(SockProxy)
+        End Try
         Session("DResult") = DResult
         Session("DPoint") = DPoint
     End Sub
@@ -365,6 +368,7 @@ Partial Public Class UploadStatus
         Dim sLift As String
         Dim sFloorID As String
 
+        Try
         For i As Integer = 0 To DController.Rows.Count - 1
             sZoneID = DController.Rows(i)("IP")
             sLift = DController.Rows(i)("TagName")
@@ -413,7 +417,9 @@ Partial Public Class UploadStatus
             End If
         Next
 
+        Finally
         System.Runtime.InteropServices.Marshal.ReleaseComObject(SockProxy)
+        End Try
         Session("DResult") = DResult
         Session("DPoint") = DPoint
     End Sub

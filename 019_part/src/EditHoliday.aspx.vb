@@ -127,8 +127,11 @@ Partial Public Class EditHoliday
         comm.Parameters.AddWithValue("@MM", Format(Val(txtMonth.Text), "00"))
         comm.Parameters.AddWithValue("@DD", Format(Val(txtDay.Text), "00"))
         comm.Parameters.AddWithValue("@Desc", txtDesc.Text)
-        comm.ExecuteNonQuery()
-        conn.Close()
+        Try
+            comm.ExecuteNonQuery()
+        Finally
+            conn.Close()
+        End Try
         Session("HolidayAction") = ""
         Session("HolNo") = ""
         ' The popup asks whether to send the holidays to the controllers.

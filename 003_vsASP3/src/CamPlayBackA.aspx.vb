@@ -50,9 +50,9 @@ Partial Public Class CamPlayBackA
 
         txt = "<script language='javascript'>"
         txt += "avigilon.m_portno='" & SPORT & "';"
-        txt += "avigilon.m_userName='" & SID & "';"
-        txt += "avigilon.m_password='" & SPASS & "';"
-        txt += "avigilon.m_ipaddress='" & SIP & "';"
+        txt += "avigilon.m_userName='" & HttpUtility.JavaScriptStringEncode(SID) & "';"
+        txt += "avigilon.m_password='" & HttpUtility.JavaScriptStringEncode(SPASS) & "';"
+        txt += "avigilon.m_ipaddress='" & HttpUtility.JavaScriptStringEncode(SIP) & "';"
         txt += "avigilon.m_CameraID='" & SCAMID & "' ;"
         txt += "avigilon.RecordedDateTime='" & Cache("wTime") & "';"
         txt += "<" & "/script>"

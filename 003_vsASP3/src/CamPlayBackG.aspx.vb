@@ -60,6 +60,7 @@ Partial Public Class CamPlayBackG
             Dim conn2 As SqlConnection
             Dim sqlcmd2 As SqlCommand
             conn2 = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+            Try
             conn2.Open()
             sqlcmd2 = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", conn2)
             sqlcmd2.Parameters.AddWithValue("@CamName", sCamName)
@@ -73,7 +74,9 @@ Partial Public Class CamPlayBackG
                 sReadCamID = dr2("Table16_03").ToString()
             End If
             dr2.Close()
+            Finally
             conn2.Close()
+            End Try
 
             Dim ScriptStmt As String
             ScriptStmt = "<script language='javascript'>"

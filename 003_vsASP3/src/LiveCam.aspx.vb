@@ -22,7 +22,7 @@ Partial Public Class LiveCamD
                 ' here is where your query goes. Im choosing a query string 
                 Dim myCommand3 As SqlClient.SqlCommand = _
                     New SqlClient.SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamID", myConnection3)
-                myCommand3.Parameters.AddWithValue("@CamID", Request.Params("CamID").ToString)
+                myCommand3.Parameters.AddWithValue("@CamID", Convert.ToString(Request.Params("CamID")))
 
                 Dim myReader3 As SqlClient.SqlDataReader
 
@@ -35,7 +35,7 @@ Partial Public Class LiveCamD
                     Cache("DFServerPort") = myReader3.Item("Table11_03").ToString
                     Cache("SID") = myReader3.Item("Table11_05").ToString
                     Cache("SPASS") = myReader3.Item("Table11_06").ToString
-                    Cache("SCAMNAME") = Request.Params("CamID").ToString
+                    Cache("SCAMNAME") = Convert.ToString(Request.Params("CamID"))
                 End If
 
                 myReader3.Close()

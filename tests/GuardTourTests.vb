@@ -202,6 +202,12 @@ Public Class GuardTourTests
         Dim row = RowOf(b, desc & " B")
         b.Click(b.Name("btnOkDelete"), New Dictionary(Of String, String) From {{b.Name("DataGrid$FR"), row}})
         Assert.Equal(0L, Count("SELECT count(*) FROM gteventcode WHERE eventid=@p0", id))
+
+        ' an apostrophe in the description is kept
+        b = LoggedIn("GTEventEdit.aspx?Mode=New")
+        b.Click(b.Name("btnSave"), Form(b, "txtEventDesc", desc & " O'Neil"))
+        Assert.Equal(1L, Count("SELECT count(*) FROM gteventcode WHERE eventdesc=@p0", desc & " O'Neil"))
+        Db.Execute("DELETE FROM gteventcode WHERE eventdesc=@p0", desc & " O'Neil")
     End Sub
 
     <Fact>

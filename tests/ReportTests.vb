@@ -160,6 +160,9 @@ Public Class ReportTests
         b.Click(b.Name("BtnEdit"), Form(b, "cboCardName", card, "cboCardNo", card, "cboDate", Format(monday.AddDays(3), "yyyy/MM/dd"), "StartHour", "17", "StartMinute", "30", "cboTransaction", "CI", "cboReason", CStr(reason), "txtRemark", "clock-out " & card))
         Assert.EndsWith("ManualEntryView.aspx", b.Url)
         Assert.Equal("17:30:00", CStr(Db.Scalar("SELECT trtime FROM manualentrytbl WHERE cardno = @p0", card)))
+        ' the save cleared the mode: the edit page opened again goes to the start page
+        b.Get(Browser.Site & "TimeAttendance/ManualEntryEdit.aspx")
+        Assert.EndsWith("/Default.aspx", b.Url)
         ' Thursday had only a clock-in: with the manual clock-out it is complete
         Dim r = RunReport("1", card, monday)
         Assert.Contains(Format(monday.AddDays(3), "yyyy-MM-dd"), Text(r))
@@ -271,8 +274,13 @@ Public Class ReportTests
     Public Sub AlarmReport_ShowsTodaysAcknowledgedAlarm()
         Dim remark = "alarm " & Unique()
         Db.Execute("INSERT INTO table40 (table40_01, table40_02, table40_03, table40_04, table40_05, table40_06) VALUES ('DoorA', @p0, to_char(now(), 'YYYY/MM/DD'), to_char(now(), 'YYYY-MM-DD HH24:MI:SS'), 'admin', '0')", remark)
+        ' an alarm of tomorrow is not in today's report
+        Dim tomorrow = "alarm " & Unique()
+        Db.Execute("INSERT INTO table40 (table40_01, table40_02, table40_03, table40_04, table40_05, table40_06) VALUES ('DoorA', @p0, to_char(now() + interval '1 day', 'YYYY/MM/DD'), to_char(now() + interval '1 day', 'YYYY-MM-DD HH24:MI:SS'), 'admin', '0')", tomorrow)
         Dim b = LoggedIn("Report/AlarmReport.aspx")
+        Db.Execute("DELETE FROM table40 WHERE table40_02 = @p0", tomorrow)
         Assert.Contains(remark, Text(b))
+        Assert.DoesNotContain(tomorrow, Text(b))
     End Sub
 
     <Fact>
@@ -315,6 +323,15 @@ Public Class ReportTests
         Db.Execute("INSERT INTO tbltempcard (oricardno, tempcardno, registerdate, expirydate, staffname, staffdepartment) VALUES (@p0, '0000000001', now(), now() + interval '1 day', @p1, 'X')", card, "Temp " & card)
         Dim b = LoggedIn("Report/TempCardReport.aspx")
         Assert.Contains(card, Text(b))
+        ' the department filter holds for the returned cards too
+        Dim dept = Db.Scalar("INSERT INTO departmenttbl (departmentcode, departmentdescription) VALUES (@p0, @p1) RETURNING departmenid", "T" & card, "Temp dept " & card)
+        Db.Execute("UPDATE tbltempcard SET staffdepartment = @p0 WHERE oricardno = @p1", "Temp dept " & card, card)
+        Dim old = Unique()
+        Db.Execute("INSERT INTO tbltempcardhistory (oricardno, tempcardno, registerdate, expirydate, staffname, staffdepartment) VALUES (@p0, '0000000002', now(), now(), @p1, 'X')", old, "Old " & old)
+        b.Get(Browser.Site & "Report/TempCardReport.aspx")
+        b.Click(b.Name("btnOk"), Form(b, "chk2", "on", "cboDepartment", CStr(dept)))
+        Assert.Contains(card, Text(b))
+        Assert.DoesNotContain(old, Text(b))
     End Sub
 
     <Fact>

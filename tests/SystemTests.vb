@@ -61,6 +61,14 @@ Public Class SystemTests
         Assert.Contains("href=""AuditTrial.aspx""", b.Html)
         Assert.Contains("href=""Report/ControllerReport.aspx""", b.Html)
         Assert.Contains("href=""Report/ReportFilter.aspx""", b.Html)
+        ' in Portuguese each of the time zone and time set links bears its own caption
+        Dim p As New Browser()
+        p.Get(Browser.Site & "Login.aspx")
+        p.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", p.Name("cboLanguage")}, {"__EVENTARGUMENT", ""}, {p.Name("cboLanguage"), "pt-BR"}})
+        p.Click(p.Name("btnLogin"), Form(p, "txtUserName", "admin", "txtPass", "admin"))
+        p.Get(Browser.Site & "ControlPanel.aspx")
+        Assert.Matches("<a [^>]*id=""[^""]*_hp3"" href=""TimeZone/TimeZoneView.aspx""[^>]*>Zona de Horario</a>", p.Html)
+        Assert.Matches("<a [^>]*id=""[^""]*_hp4"" href=""TimeSet/TimeSet.aspx""[^>]*>Configurar Horario</a>", p.Html)
     End Sub
 
     <Fact>
@@ -143,16 +151,22 @@ Public Class SystemTests
     Public Sub SystemConfigRefusesANonNumericFacilityCodeAndSavesTheSettings()
         Dim old = DbText("SELECT Table39_01 || '|' || COALESCE(Table39_10, '') || '|' || COALESCE(Table39_15, '') FROM Table39").Split("|"c)
         Dim server = Unique("smtp")
+        Dim oldPass = DbText("SELECT COALESCE(Table39_13, '') FROM Table39"), pass = Unique("pw")
         Try
+            ' the stored SMTP password is not written into the page, and a save with the box left
+            ' blank keeps it
+            Db.Execute("UPDATE Table39 SET Table39_13 = @p0", pass)
             Dim b = LoggedIn("SystemConfig.aspx")
+            Assert.DoesNotContain(pass, b.Html)
             b.Click(b.Name("BtnSave"), Form(b, "txtfc1", "abc", "txtSMTPServer", server))
             Assert.Equal("Facility Code no must be in numeric format !", Message(b, "lblMessage"))
             Assert.Equal(old(1), DbText("SELECT COALESCE(Table39_10, '') FROM Table39"))
             b.Click(b.Name("BtnSave"), Form(b, "txtfc1", "12", "txtSMTPServer", server, "txtEmail1", server & "@example.com"))
             Assert.Contains("Download/Download.aspx?DA=DDP", b.Html)
             Assert.Equal("12|" & server & "|" & server & "@example.com", DbText("SELECT Table39_01 || '|' || Table39_10 || '|' || Table39_15 FROM Table39"))
+            Assert.Equal(pass, DbText("SELECT Table39_13 FROM Table39"))
         Finally
-            Db.Execute("UPDATE Table39 SET Table39_01 = @p0, Table39_10 = @p1, Table39_15 = @p2", old(0), old(1), old(2))
+            Db.Execute("UPDATE Table39 SET Table39_01 = @p0, Table39_10 = @p1, Table39_15 = @p2, Table39_13 = @p3", old(0), old(1), old(2), oldPass)
         End Try
     End Sub
 
@@ -226,6 +240,12 @@ Public Class SystemTests
         b.Get(Browser.Site & "FloorPlanEdit.aspx")
         b.Click(b.Name("BtnSave"), Form(b, "DOOR" & id & "$Top", "120", "DOOR" & id & "$Left", "240"))
         Assert.Equal("1|120|240", DbText("SELECT COUNT(*) || '|' || MAX(DoorX) || '|' || MAX(DoorY) FROM FloorPlan WHERE PlanTag = @p0", tag))
+        ' deleting the door from this plan leaves it on another plan
+        Dim other = Unique("P")
+        Db.Execute("INSERT INTO FloorPlan (TagName, DoorX, DoorY, Type, Workstation, PlanTag) VALUES (@p0, 0, 0, 0, '0', @p1)", door, other)
+        b.Click(b.Name("btnDelDoor"))
+        b.Click(b.Name("btnOkObject"), Form(b, "cboObject", door))
+        Assert.Equal("0|1", DbText("SELECT COUNT(*) FILTER (WHERE PlanTag = @p0) || '|' || COUNT(*) FILTER (WHERE PlanTag = @p1) FROM FloorPlan WHERE TagName = @p2", tag, other, door))
     End Sub
 
     <Fact>

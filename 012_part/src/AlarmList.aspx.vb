@@ -809,7 +809,7 @@ Partial Class AlarmList
             Try
                 Dim wFrom = CDate(Cache("wTime")).AddSeconds(-10)
                 Dim wTo = CDate(Cache("wTime")).AddSeconds(10)
-                wURL = "'PlayCam_ExacqVision.aspx?ServerName=" & JsUrl(Cache("SIP")) & "&LoginID=" & JsUrl(Cache("SID")) & "&LoginPwd=" & JsUrl(Cache("SPASS")) & "&CamID=" & JsUrl(Cache("SCAMID")) & "&CamName=" & JsUrl(Cache("wCamName")) & "&DoorName=" & JsUrl(Cache("wDoor")) & "&DoorIP=" & JsUrl(Cache("wDoor")) & "&CardName=" & JsUrl(Cache("wName")) & "&CardNo=" & JsUrl(Cache("wCardNo")) & "&TrxType=" & JsUrl(Cache("wTransaction")) & "&DayFrom=" & Format(wFrom, "dd") & "&MonthFrom=" & Format(wFrom, "MM") & "&YearFrom=" & Format(wFrom, "yyyy") & "&HourFrom=" & Format(wFrom, "HH") & "&MinFrom=" & Format(wFrom, "mm") & "&SecFrom=" & Format(wFrom, "ss") & "&DayTo=" & Format(wTo, "dd") & "&MonthTo=" & Format(wTo, "MM") & "&YearTo=" & Format(wTo, "yyyy") & "&HourTo=" & Format(wTo, "HH") & "&MinTo=" & Format(wTo, "mm") & "&SecTo=" & Format(wTo, "ss") & "' " & ""
+                wURL = "'PlayCam_ExacqVision.aspx?ServerName=" & Main.QueryValue(Cache("SIP")) & "&LoginID=" & Main.QueryValue(Cache("SID")) & "&LoginPwd=" & Main.QueryValue(Cache("SPASS")) & "&CamID=" & Main.QueryValue(Cache("SCAMID")) & "&CamName=" & Main.QueryValue(Cache("wCamName")) & "&DoorName=" & Main.QueryValue(Cache("wDoor")) & "&DoorIP=" & Main.QueryValue(Cache("wDoor")) & "&CardName=" & Main.QueryValue(Cache("wName")) & "&CardNo=" & Main.QueryValue(Cache("wCardNo")) & "&TrxType=" & Main.QueryValue(Cache("wTransaction")) & "&DayFrom=" & Format(wFrom, "dd") & "&MonthFrom=" & Format(wFrom, "MM") & "&YearFrom=" & Format(wFrom, "yyyy") & "&HourFrom=" & Format(wFrom, "HH") & "&MinFrom=" & Format(wFrom, "mm") & "&SecFrom=" & Format(wFrom, "ss") & "&DayTo=" & Format(wTo, "dd") & "&MonthTo=" & Format(wTo, "MM") & "&YearTo=" & Format(wTo, "yyyy") & "&HourTo=" & Format(wTo, "HH") & "&MinTo=" & Format(wTo, "mm") & "&SecTo=" & Format(wTo, "ss") & "' " & ""
 
                 Dim script As String
                 script = "<script>window.open(" & wURL & ",'_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')" & "<" & "/script>"
@@ -948,9 +948,5 @@ Partial Class AlarmList
             myConnection.Close()
         End Try
     End Sub
-
-    Private Function JsUrl(ByVal value As Object) As String
-        Return HttpUtility.JavaScriptStringEncode(HttpUtility.UrlEncode(Convert.ToString(value)))
-    End Function
 
 End Class

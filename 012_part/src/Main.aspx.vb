@@ -1214,7 +1214,7 @@ Partial Public Class Main
     End Sub
 
 
-    Private Function QueryValue(ByVal value As Object) As String
+    Friend Shared Function QueryValue(ByVal value As Object) As String
         Return System.Web.HttpUtility.UrlEncode(Convert.ToString(value)).Replace("'", "%27")
     End Function
 

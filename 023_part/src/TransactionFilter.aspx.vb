@@ -57,8 +57,8 @@ Partial Public Class TransactionFilter
             ' them.
             cboStartCardNo.Value = "0000000000"
             cboEndCardNo.Value = "9999999999"
-            ' LoadInfo reads Session("DL").ToString(). If DL is missing, the empty Catch leaves
-            ' ChkBoxEvent with no items.
+            ' LoadInfo reads Session("DL").ToString(). If DL is missing, the Catch shows the error
+            ' and leaves ChkBoxEvent with no items.
             Call LoadCompany()
             Call LoadInfo()
             StartDate.Value = Date.Now
@@ -137,9 +137,9 @@ Partial Public Class TransactionFilter
 
     Protected Sub LoadCompany()
         Me.cboCompany.Items.Clear()
+        Dim cn3 As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Try
             Dim cmd As SqlCommand
-            Dim cn3 As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             cn3.Open()
             cmd = New SqlCommand("Select DISTINCT CardDB_09 from CardDB ", cn3)
             Dim dr As SqlDataReader
@@ -152,17 +152,19 @@ Partial Public Class TransactionFilter
 
             End While
             dr.Close()
-            cn3.Close()
         Catch ex As Exception
+            lblMessage.Text = ex.Message
+        Finally
+            cn3.Close()
         End Try
     End Sub
 
 
     Protected Sub LoadAL()
         Me.cboGroupNo.Items.Clear()
+        Dim cn3 As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Try
             Dim cmd As SqlCommand
-            Dim cn3 As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             cn3.Open()
             cmd = New SqlCommand("Select DISTINCT AccessNoCardDBtmp from AccessNoTmptbl ", cn3)
             Dim dr As SqlDataReader
@@ -171,18 +173,20 @@ Partial Public Class TransactionFilter
                 cboGroupNo.Items.Add(dr.Item("AccessNoCardDBtmp").ToString())
             End While
             dr.Close()
-            cn3.Close()
         Catch ex As Exception
+            lblMessage.Text = ex.Message
+        Finally
+            cn3.Close()
         End Try
     End Sub
 
     Protected Sub LoadInfo()
 
         ChkBoxEvent.Items.Clear()
+        Dim conn As SqlConnection
+        conn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Try
             Dim sql As String = ""
-            Dim conn As SqlConnection
-            conn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             Dim com As SqlCommand
             Dim dr As SqlDataReader
             conn.Open()
@@ -257,9 +261,10 @@ Partial Public Class TransactionFilter
                     dr.Close()
             End Select
 
-            conn.Close()
         Catch ex As Exception
-
+            lblMessage.Text = ex.Message
+        Finally
+            conn.Close()
         End Try
     End Sub
 
@@ -291,7 +296,7 @@ Partial Public Class TransactionFilter
             dr.Close()
 
         Catch ex As Exception
-
+            lblMessage.Text = ex.Message
         Finally
             conn.Close()
         End Try
@@ -388,6 +393,7 @@ Partial Public Class TransactionFilter
 
             Dim cn3 As New Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             cn3.Open()
+            Try
             Dim cmd As SqlCommand
             Dim controllerCount As Integer = 0
             ' Each row returned is one controller in the chosen access group. These are OR'd into
@@ -412,8 +418,9 @@ Partial Public Class TransactionFilter
                 TGroup = " AND (" & TGroup & ")"
             End If
             dr.Close()
+            Finally
             cn3.Close()
-
+            End Try
 
         End If
 
@@ -468,8 +475,8 @@ Partial Public Class TransactionFilter
 
         sqlnew = sqlnew + TransactionList + ControllerList
 
-        ' The TrDateTime sort is added unless the text already contains "Order".
-        If sqlnew.ToString().Contains("Order") Then
+        ' The TrDateTime sort is added unless the text already ends with it.
+        If sqlnew.ToString().EndsWith(" Order by TrDateTime") Then
         Else
             sqlnew = sqlnew + " Order by TrDateTime"
         End If

@@ -131,10 +131,13 @@ Partial Public Class TransactionViewer
             Dim scmd As SqlCommand
             Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             sconn.Open()
-            scmd = New SqlCommand("Delete From tblTransaction Where ID=@ID", sconn)
-            scmd.Parameters.AddWithValue("@ID", strID)
-            scmd.ExecuteNonQuery()
-            sconn.Close()
+            Try
+                scmd = New SqlCommand("Delete From tblTransaction Where ID=@ID", sconn)
+                scmd.Parameters.AddWithValue("@ID", strID)
+                scmd.ExecuteNonQuery()
+            Finally
+                sconn.Close()
+            End Try
             Response.Redirect("TransactionViewer.aspx")
         End If
     End Sub
@@ -170,6 +173,7 @@ Partial Public Class TransactionViewer
         Dim scmd As SqlCommand
         Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         sconn.Open()
+        Try
         scmd = New SqlCommand("Select * from Table11", sconn)
         Dim srd As SqlDataReader
         srd = scmd.ExecuteReader
@@ -179,8 +183,10 @@ Partial Public Class TransactionViewer
             strServerPass = srd.Item("Table11_06").ToString
         End If
         srd.Close()
+        Finally
         sconn.Close()
         sconn.Dispose()
+        End Try
         _systemInfo = New SystemInfo(strServerURL, strServerID, strServerPass, AuthenticationType.Windows)
         If SystemInfo.IsConnected = True Then
             Return True
@@ -210,6 +216,7 @@ Partial Public Class TransactionViewer
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
                 sconn.Open()
+                Try
                 scmd = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", sconn)
                 scmd.Parameters.AddWithValue("@UnitNo", strUnitNo)
                 Dim srd As SqlDataReader
@@ -224,7 +231,9 @@ Partial Public Class TransactionViewer
                     End If
                 End If
                 srd.Close()
+                Finally
                 sconn.Close()
+                End Try
                 Response.Write("<script>")
                 Response.Write("window.open('../CamPlayBack.aspx','_blank')")
                 Response.Write("</script>")
@@ -247,6 +256,7 @@ Partial Public Class TransactionViewer
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
                 sconn.Open()
+                Try
                 scmd = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", sconn)
                 scmd.Parameters.AddWithValue("@UnitNo", strUnitNo)
                 Dim srd As SqlDataReader
@@ -261,7 +271,9 @@ Partial Public Class TransactionViewer
                     End If
                 End If
                 srd.Close()
+                Finally
                 sconn.Close()
+                End Try
                 Dim strServer As String
                 strServer = "http://"
                 Dim strPorts As String
@@ -287,6 +299,7 @@ Partial Public Class TransactionViewer
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
                 sconn.Open()
+                Try
                 scmd = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", sconn)
                 scmd.Parameters.AddWithValue("@UnitNo", strUnitNo)
                 Dim srd As SqlDataReader
@@ -301,7 +314,9 @@ Partial Public Class TransactionViewer
                     End If
                 End If
                 srd.Close()
+                Finally
                 sconn.Close()
+                End Try
                 Dim strPB As String
 
                 strPB = "<script>window.open('../CamPlayBackA.aspx?Lang=" & Session("DL") & "','_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')" & "</script>"
@@ -326,6 +341,7 @@ Partial Public Class TransactionViewer
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
                 sconn.Open()
+                Try
                 scmd = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", sconn)
                 scmd.Parameters.AddWithValue("@UnitNo", strUnitNo)
                 Dim srd As SqlDataReader
@@ -340,7 +356,9 @@ Partial Public Class TransactionViewer
                     End If
                 End If
                 srd.Close()
+                Finally
                 sconn.Close()
+                End Try
                 Dim strPB As String
 
                 strPB = "<script>window.open('../CamPlayBackG.aspx?Lang=" & Session("DL") & "','_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')" & "</script>"
@@ -367,6 +385,7 @@ Partial Public Class TransactionViewer
                 Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
                 sconn = New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 sconn.Open()
+                Try
                 scmd = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", sconn)
                 scmd.Parameters.AddWithValue("@UnitNo", strUnitNo)
                 srd = scmd.ExecuteReader
@@ -399,7 +418,9 @@ Partial Public Class TransactionViewer
                     Cache("SPASS") = ""
                 End If
                 srd.Close()
+                Finally
                 sconn.Close()
+                End Try
 
                 Try
                     Dim fromdt As DateTime = CDate(Cache("wTime")).AddSeconds(-10)
@@ -414,7 +435,7 @@ Partial Public Class TransactionViewer
                     Me.Page.RegisterClientScriptBlock("SetPB", strPB)
 
                 Catch ex As Exception
-
+                    lblError.Text = ex.Message
                 End Try
 
             End If
@@ -440,6 +461,7 @@ Partial Public Class TransactionViewer
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
                 sconn.Open()
+                Try
                 scmd = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", sconn)
                 scmd.Parameters.AddWithValue("@UnitNo", strUnitNo)
                 Dim srd As SqlDataReader
@@ -454,7 +476,9 @@ Partial Public Class TransactionViewer
                     End If
                 End If
                 srd.Close()
+                Finally
                 sconn.Close()
+                End Try
                 Dim strPB As String
 
                 strPB = "<script>window.open('../CamPlayBackV.aspx?Lang=" & Session("DL") & "','_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')" & "</script>"
@@ -479,6 +503,7 @@ Partial Public Class TransactionViewer
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
                 sconn.Open()
+                Try
                 scmd = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", sconn)
                 scmd.Parameters.AddWithValue("@UnitNo", strUnitNo)
                 Dim srd As SqlDataReader
@@ -493,7 +518,9 @@ Partial Public Class TransactionViewer
                     End If
                 End If
                 srd.Close()
+                Finally
                 sconn.Close()
+                End Try
                 Response.Write("<script>")
                 Response.Write("window.open('../CamPlayBackD.aspx','_blank')")
                 Response.Write("</script>")

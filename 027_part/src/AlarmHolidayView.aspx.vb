@@ -128,11 +128,14 @@ Partial Public Class AlarmHolidayView
 
         MyDBConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         MyDBConn.Open()
-        MyDeleteCmd = New SqlCommand("Delete From AlarmHoliday Where HolNo=@HolNo", MyDBConn)
-        MyDeleteCmd.Parameters.AddWithValue("@HolNo", HolNo)
+        Try
+            MyDeleteCmd = New SqlCommand("Delete From AlarmHoliday Where HolNo=@HolNo", MyDBConn)
+            MyDeleteCmd.Parameters.AddWithValue("@HolNo", HolNo)
 
-        MyDeleteCmd.ExecuteNonQuery()
-        MyDBConn.Close()
+            MyDeleteCmd.ExecuteNonQuery()
+        Finally
+            MyDBConn.Close()
+        End Try
 
         ' Reloads the page so the grid shows the row removed.
         Response.Redirect("AlarmHolidayView.aspx")

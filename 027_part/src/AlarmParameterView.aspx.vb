@@ -111,6 +111,7 @@ Partial Public Class AlarmParameterView
 
             Dim SqlC As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             SqlC.Open()
+            Try
 
             ' All three tables are cleared for the same Controller value on one open connection.
             SQLcommand = New SqlCommand("Delete From AlarmParameters Where Controller=@Controller", SqlC)
@@ -128,7 +129,9 @@ Partial Public Class AlarmParameterView
             SQLcommand3.ExecuteNonQuery()
             SQLcommand3.Dispose()
 
+            Finally
             SqlC.Close()
+            End Try
             ' Redirecting reloads the list without the deleted rows, and a browser refresh cannot
             ' repeat the delete.
             Response.Redirect("AlarmParameterView.aspx")

@@ -93,17 +93,20 @@ Partial Public Class AlarmPointView
         Else
             Dim strTagName As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TagName").ToString()
             Session("APAction") = ""
-            Dim SqlConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-            SqlConn.Open()
-            Dim cmd As New SqlCommand("Delete From AlarmPoints Where TagName=@TagName", SqlConn)
-            cmd.Parameters.AddWithValue("@TagName", strTagName)
-            cmd.ExecuteNonQuery()
-            ' Zone plan rows with the same TagName are removed too, on the same open connection,
-            ' after the alarm point itself.
-            Dim cmd1 As New SqlCommand("Delete From ZonePlan Where TagName=@TagName", SqlConn)
-            cmd1.Parameters.AddWithValue("@TagName", strTagName)
-            cmd1.ExecuteNonQuery()
-            SqlConn.Close()
+            Using SqlConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                SqlConn.Open()
+                Using cmd As New SqlCommand("Delete From AlarmPoints Where TagName=@TagName", SqlConn)
+                    cmd.Parameters.AddWithValue("@TagName", strTagName)
+                    cmd.ExecuteNonQuery()
+                End Using
+                ' Zone plan rows with the same TagName are removed too, on the same open connection,
+                ' after the alarm point itself.
+                Using cmd1 As New SqlCommand("Delete From ZonePlan Where TagName=@TagName", SqlConn)
+                    cmd1.Parameters.AddWithValue("@TagName", strTagName)
+                    cmd1.ExecuteNonQuery()
+                End Using
+                SqlConn.Close()
+            End Using
             ' Redirecting reloads the page, so a browser refresh will not post the delete again.
             Response.Redirect("AlarmPointView.aspx")
         End If

@@ -88,12 +88,15 @@ Partial Public Class EditTimeSet
 
             End If
             Dim myConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
-            myConn.Open()
-            Dim myCmd As New SqlCommand(mySQL, myConn)
-            ' Both the update and the insert take the description through this one parameter.
-            myCmd.Parameters.AddWithValue("@Descr", txtDesc.Text)
-            myCmd.ExecuteNonQuery()
-            myConn.Close()
+            Try
+                myConn.Open()
+                Dim myCmd As New SqlCommand(mySQL, myConn)
+                ' Both the update and the insert take the description through this one parameter.
+                myCmd.Parameters.AddWithValue("@Descr", txtDesc.Text)
+                myCmd.ExecuteNonQuery()
+            Finally
+                myConn.Close()
+            End Try
             ' With the mode cleared, a fresh load of this page matches neither case and redirects
             ' home.
             Session.Item("TSAction") = ""

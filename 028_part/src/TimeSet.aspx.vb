@@ -126,12 +126,13 @@ Partial Class TimeSet2
         objUtility = Nothing
         strId = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TSNo").ToString
         Session("DAction") = ""
-        Dim conn As New SqlConnection(AppSettings("ConnStr"))
+        Using conn As New SqlConnection(AppSettings("ConnStr"))
         conn.Open()
         Dim cmd As New SqlCommand("Delete From TimeSet Where TSNo=@TSNo", conn)
         cmd.Parameters.AddWithValue("@TSNo", strId)
         cmd.ExecuteNonQuery()
         conn.Close()
+        End Using
         ' The redirect reloads the page so the grid is rebound without the deleted row.
         Response.Redirect("TimeSet.aspx")
     End Sub

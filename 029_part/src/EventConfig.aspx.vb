@@ -99,7 +99,7 @@ Public Class EventConfig
                 ' failure here and sends the user to info.aspx.
                 TrCode_DropDown.Text = GetTrCodeColor(strCode)
 
-                ' No stored colour, or a failed lookup, selects index 1 ("Black") instead of the
+                ' No stored colour selects index 1 ("Black") instead of the
                 ' blank item at index 0.
                 If TrCode_DropDown.Text = "" Then
                     TrCode_DropDown.SelectedIndex = 1
@@ -148,7 +148,7 @@ Public Class EventConfig
 
     End Sub
     ''' <summary>
-    ''' Returns "" when no row matches or any error occurs. Each call opens its own connection, so
+    ''' Returns "" when no row matches; a database error is passed on. Each call opens its own connection, so
     ''' loading 20 rows costs 80 queries across the four Get functions.
     ''' </summary>
     Public Function GetTrCodeColor(ByVal code As String) As String
@@ -171,8 +171,6 @@ Public Class EventConfig
 
             Dr.Close()
             TRCodeColor = strTrCodeColor
-        Catch ex As Exception
-            TRCodeColor = ""
         Finally
             Cn.Close()
         End Try
@@ -195,7 +193,7 @@ Public Class EventConfig
             Cmd.Parameters.AddWithValue("@Code", code)
             Dim Dr As Data.SqlClient.SqlDataReader = Cmd.ExecuteReader()
             ' Only the exact text "True" counts as set. NULL (which gives ""), "False", any other
-            ' text, a missing row or an exception all give False.
+            ' text or a missing row all give False. A database error is passed on.
             If Dr.Read Then
 
                 If Dr.Item(0).ToString = "" Then
@@ -210,8 +208,6 @@ Public Class EventConfig
 
             Dr.Close()
             Popup = Acesso
-        Catch ex As Exception
-            Popup = False
         Finally
             Cn.Close()
         End Try
@@ -247,8 +243,6 @@ Public Class EventConfig
 
             Dr.Close()
             Email = Acesso
-        Catch ex As Exception
-            Email = False
         Finally
             Cn.Close()
         End Try
@@ -285,8 +279,6 @@ Public Class EventConfig
 
             Dr.Close()
             sms = Acesso
-        Catch ex As Exception
-            sms = False
         Finally
             Cn.Close()
         End Try
@@ -394,11 +386,14 @@ Public Class EventConfig
                 End If
 
                 ' Redirect ends the request with a ThreadAbortException. The runtime raises that
-                ' exception again after any Catch, so the empty Catch below does not stop the
-                ' redirect.
+                ' exception again after any Catch, so the empty ThreadAbortException Catch below
+                ' does not stop the redirect.
                 Response.Redirect("~/Main.aspx")
 
+            Catch tae As System.Threading.ThreadAbortException
             Catch ex As Exception
+                Session("Error") = ex.Message.ToString
+                Response.Redirect("~/info.aspx")
             End Try
         Finally
             Cn.Close()

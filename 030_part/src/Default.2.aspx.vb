@@ -16,7 +16,7 @@ Partial Class TESTFOLDER_Default2
                 e.UpdateProgress(0)
 
                 ' Exit immediately without updating the progress status.
-                Exit While
+                Exit Sub
             End If
 
             '//////////////////////// Progressbar Status  ///////////////////////////

@@ -15,7 +15,7 @@ Partial Class TESTFOLDER_Default
                 e.UpdateProgress(0)
 
                 ' Exit immediately without updating the progress status.
-                Exit While
+                Return
             End If
 
             '//////////////////////// Progressbar Status  ///////////////////////////

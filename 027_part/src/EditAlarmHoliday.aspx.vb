@@ -163,8 +163,11 @@ Partial Class EditAlarmHoliday
         comm.Parameters.AddWithValue("@MM", txtMonth.Text)
         comm.Parameters.AddWithValue("@DD", txtDay.Text)
         comm.Parameters.AddWithValue("@Desc", txtDesc.Text)
-        comm.ExecuteNonQuery()
-        conn.Close()
+        Try
+            comm.ExecuteNonQuery()
+        Finally
+            conn.Close()
+        End Try
         Session("HolidayAction") = ""
         Session("HolNo") = ""
         Popup.ShowOnPageLoad = True

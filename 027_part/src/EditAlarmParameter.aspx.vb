@@ -329,8 +329,11 @@ Partial Public Class EditAlarmParameter
         cmd.Parameters.AddWithValue("@Controller", cboController.Text)
         cmd.Parameters.AddWithValue("@AlarmModeDesc", txtDesc.Text)
         cmd.Parameters.AddWithValue("@OldController", CStr(Session("Controller")) & "")
-        cmd.ExecuteNonQuery()
-        cnn.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            cnn.Close()
+        End Try
         ' The session is cleared only after the write succeeds. Until then, a failed save still
         ' knows which row it was editing.
         Session("APAction") = ""

@@ -294,8 +294,11 @@ Partial Public Class EditAlarmPoint
         _SqlCmd.Parameters.AddWithValue("@Desc", txtTagDesc.Text)
         ' This parameter is also added for INSERT, where the statement does not reference it.
         _SqlCmd.Parameters.AddWithValue("@OldTagName", Session("TagName") & "")
-        _SqlCmd.ExecuteNonQuery()
-        _sqlConnection.Close()
+        Try
+            _SqlCmd.ExecuteNonQuery()
+        Finally
+            _sqlConnection.Close()
+        End Try
         ' Clearing the mode means a later visit without a new action falls to the redirect in
         ' Page_Load.
         Session("APAction") = ""

@@ -49,6 +49,7 @@ Partial Public Class CamPlayBack
         conn1 = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
 
+        Try
         conn1.Open()
         cmd1 = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", conn1)
         cmd1.Parameters.AddWithValue("@CamName", sCamName)
@@ -60,7 +61,9 @@ Partial Public Class CamPlayBack
             sPassword = dr1("Table11_06").ToString()
         End If
         dr1.Close()
+        Finally
         conn1.Close()
+        End Try
 
         Dim script As String = "<script language='javascript'>var sTime = '" & JsString(Cache("wTime")) & "';" & "</script>"
         Me.Page.RegisterClientScriptBlock("email", script)

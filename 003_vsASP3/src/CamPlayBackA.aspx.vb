@@ -34,6 +34,7 @@ Partial Public Class CamPlayBackA
         txtDoor.Text = Cache("wDoor")
 
         Dim SQLConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+        Try
         SQLConn.Open()
         Dim SQLcmd As SqlCommand = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", SQLConn)
         SQLcmd.Parameters.AddWithValue("@CamName", Cache("wCamName") & "")
@@ -46,7 +47,9 @@ Partial Public Class CamPlayBackA
             SPASS = dr("Table11_06").ToString
         End If
         dr.Close()
+        Finally
         SQLConn.Close()
+        End Try
 
         txt = "<script language='javascript'>"
         txt += "avigilon.m_portno='" & SPORT & "';"

@@ -317,6 +317,14 @@ Public Class CardTests
         b.Click(b.Name("btnDelete"), Form(Field(b, "DataGrid$FR", RowOf(b, "18:00:00"))))
         b.Click(b.Name("ASPxButton4"))
         Assert.Equal(1L, DbCount("SELECT count(*) FROM tbltransaction WHERE cardno = @p0", card))
+        ' A company whose name holds "Order" is still sorted by time.
+        Dim other = NewCardNo()
+        Db.Execute("INSERT INTO carddb (cardno, name, carddb_09) VALUES (@p0, 'T', @p1)", other, "Order " & other)
+        AddTransaction(other, "2019/04/02", "18:00:00", "CO", "DOOR1")
+        AddTransaction(other, "2019/04/02", "08:00:00", "CI", "DOOR1")
+        b.Get("TransactionFilter.aspx")
+        b.Click(b.Name("btnOk"), Form(Field(b, "StartDate", "4/2/2019"), Field(b, "EndDate", "4/2/2019"), Field(b, "chkFilterByCompany", "on"), Field(b, "cboCompany", "Order " & other)))
+        Assert.InRange(b.Html.IndexOf("08:00:00"), 0, b.Html.IndexOf("18:00:00"))
     End Sub
 
     <Fact>

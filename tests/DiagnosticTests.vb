@@ -20,6 +20,14 @@ Public Class DiagnosticTests
         b.Get(Browser.Site & "TESTFOLDER/Default.aspx")
         Assert.Equal(200, b.Status)
         Assert.Contains("btnStart", b.Html)
+        ' Stop, pressed while the task runs, ends it where it stands: it is not shown as done.
+        Dim stopUrl = Regex.Match(b.Html, "fetch\('([^']+)'").Groups(1).Value
+        Dim run = Task.Run(Function() b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "btnStart"}}))
+        Threading.Thread.Sleep(3000)
+        Assert.Equal(200, b.Fetch(stopUrl))
+        Assert.True(run.Wait(TimeSpan.FromSeconds(20)))
+        Assert.DoesNotContain("The task is done!", b.Html)
+        Assert.Contains("width:0%", b.Html)
     End Sub
 
     <Fact>

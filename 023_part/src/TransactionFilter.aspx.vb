@@ -475,11 +475,8 @@ Partial Public Class TransactionFilter
 
         sqlnew = sqlnew + TransactionList + ControllerList
 
-        ' The TrDateTime sort is added unless the text already ends with it.
-        If sqlnew.ToString().EndsWith(" Order by TrDateTime") Then
-        Else
-            sqlnew = sqlnew + " Order by TrDateTime"
-        End If
+        ' No base query or filter holds a sort, so the TrDateTime sort is always added, last.
+        sqlnew = sqlnew + " Order by TrDateTime"
 
         ' TransactionViewer.aspx reads the finished query from Session("TSQL").
         Session("TSQL") = sqlnew

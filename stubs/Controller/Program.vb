@@ -1,4 +1,4 @@
-' Stands in for the door controllers that NetFalcoLibrary (021_NetFalcoLibrary/src/NetFalco.vb)
+' Stands in for the door controllers that NetFalcoLibrary (src/NetFalcoLibrary/NetFalco.vb)
 ' talks to: a plain UDP responder on 127.0.0.1:2003 (port from the first argument or
 ' CONTROLLER_PORT). It answers the library's frames as the library reads them and keeps each
 ' door's settings in memory, so what one command sets another reads back.

@@ -3,8 +3,8 @@ using System.Runtime.InteropServices;
 namespace TorteRix
 {
     // Structs the command client's members take that the files lacked. Field names and types
-    // are those the callers use (013, 006, 003 pages); the order follows the records the
-    // controllers' UDP protocol carries in NetFalcoLibrary (021).
+    // are those the callers use (Download, Upload, vsASP3 pages); the order follows the records the
+    // controllers' UDP protocol carries in NetFalcoLibrary.
 
     /// <summary>
     /// Controller clock, as FalcoSetDateTime takes it. Callers only pass it to FalcoGetDateTime.

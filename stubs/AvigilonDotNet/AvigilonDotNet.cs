@@ -1,4 +1,4 @@
-// Stand-in for the Avigilon Control Center .NET SDK (AvigilonDotNet.dll), the members StreamWindows (015) calls.
+// Stand-in for the Avigilon Control Center .NET SDK (AvigilonDotNet.dll), the members StreamWindows (AvigilonActiveXv300) calls.
 // No video server can be had here: an Nvr is a plain in-process NVR put "on the network" with Start();
 // it keeps a list of cameras, checks its user name and password, and hands out stream groups and windows.
 using System;

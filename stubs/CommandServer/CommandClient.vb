@@ -1,10 +1,10 @@
-' Stands in for the controller command server behind TorteRix's FalcoCommandClient (018): the
+' Stands in for the controller command server behind TorteRix's FalcoCommandClient: the
 ' object Mono creates for `New TorteRix.FalcoCommandClient`, called through its COM-callable
 ' wrapper (CommandServerModule registers it). Each set call keeps what was sent to that
 ' controller (address, port, door id) and answers success (0); each get call answers what was
 ' last sent there, or an empty record; clear calls drop what was kept. The link check the jobs
 ' make first (FalcoGetDateTime) and the alarm parameter read and clear go to the controller at
-' that address through NetFalcoLibrary (021), as the NetFalco jobs do: where none answers, they
+' that address through NetFalcoLibrary, as the NetFalco jobs do: where none answers, they
 ' return 1 with its error text. The firmware version is this stand-in's own. The broadcast
 ' detection lists the controllers it holds and the controller stand-in on 127.0.0.1. Members no
 ' caller uses just return. The members follow the interface's order, which is the order of the

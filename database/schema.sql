@@ -2,7 +2,7 @@
 -- schema.sql: the product's database schema for Microsoft SQL Server (T-SQL).
 --
 -- Every table and column that the application's SQL reads or writes, across
--- all parts (001 report classes and Utility, the page parts, the libraries),
+-- all projects (App_Code report classes and Utility, the page projects, the libraries),
 -- with the types the code implies:
 --   * flags the code writes and compares as the text 'TRUE'/'FALSE' (or '1'/'0'
 --     text) are character columns; flags read back as Boolean are bit;

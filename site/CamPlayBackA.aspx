@@ -3,7 +3,7 @@
 <html>
 <head runat="server"><title>Playback</title></head>
 <body>
-<!-- The viewer control (part 015); the server sets its port, login, address, camera and the recorded time. -->
+<!-- The viewer control (AvigilonActiveXv300); the server sets its port, login, address, camera and the recorded time. -->
 <object id="avigilon" classid="clsid:8AC35EF3-44B1-45C6-AEC4-CEC565BD84D3" width="800" height="600"></object>
 <form id="form1" runat="server">
 <asp:Label ID="Label5" runat="server" Text="Playback" Font-Bold="True" /> <asp:Label ID="lblSave" runat="server" Text="Save" />

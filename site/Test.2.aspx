@@ -5,7 +5,7 @@
 <html>
 <head id="Head1" runat="server"><title>Playback test</title></head>
 <body>
-<!-- The viewer control (part 015); the server sets its login, address, camera and recorded time. -->
+<!-- The viewer control (AvigilonActiveXv300); the server sets its login, address, camera and recorded time. -->
 <object id="avigilon" classid="clsid:8AC35EF3-44B1-45C6-AEC4-CEC565BD84D3" width="800" height="600"></object>
 <form id="form1" runat="server">
 <dxe:ASPxButton ID="Aspxbutton2" runat="server" Text="Play" AutoPostBack="False" />

@@ -1,5 +1,6 @@
-// Example: one public call into each library part (015, 016, 020, 025, 026), one line of output each.
-// 015 needs a display (run under xvfb-run); the COM parts stop where the COM object would be created.
+// Example: one public call into each library (AvigilonActiveXv300, DevExpress.XtraScheduler, ImageViewerLib,
+// LIVEACTIVEXLib, Interop.MediaAuthenticatorLib), one line of output each.
+// AvigilonActiveXv300 needs a display (run under xvfb-run); the COM libraries stop where the COM object would be created.
 using System;
 using System.Data;
 using System.Net;
@@ -14,22 +15,22 @@ class Program
 {
     static void Main()
     {
-        Run("015", Avigilon);
-        Run("016", Scheduler);
-        Run("020", ImageViewer);
-        Run("025", LiveActiveX);
-        Run("026", MediaAuthenticator);
+        Run("AvigilonActiveXv300", Avigilon);
+        Run("DevExpress.XtraScheduler", Scheduler);
+        Run("ImageViewerLib", ImageViewer);
+        Run("LIVEACTIVEXLib", LiveActiveX);
+        Run("Interop.MediaAuthenticatorLib", MediaAuthenticator);
     }
 
-    static void Run(string part, Func<string> example)
+    static void Run(string library, Func<string> example)
     {
         string line;
         try { line = example(); }
         catch (Exception e) { line = "FAILED: " + e; }
-        Console.WriteLine(part + ": " + line);
+        Console.WriteLine(library + ": " + line);
     }
 
-    // 015: an NVR with two cameras on 127.0.0.1:38880; the control logs in, lists them and shows one, then the other.
+    // AvigilonActiveXv300: an NVR with two cameras on 127.0.0.1:38880; the control logs in, lists them and shows one, then the other.
     static string Avigilon()
     {
         Nvr nvr = new Nvr(new IPEndPoint(IPAddress.Loopback, 38880), "admin", "secret");
@@ -54,7 +55,7 @@ class Program
             + "; live: " + control.Controls[0].Text + " (" + control.Controls.Count + " panel)";
     }
 
-    // 016: a UTC+1 zone with daylight time from the last Sunday of March to the last Sunday of October,
+    // DevExpress.XtraScheduler: a UTC+1 zone with daylight time from the last Sunday of March to the last Sunday of October,
     // and a monthly recurrence on the second Tuesday.
     static string Scheduler()
     {
@@ -73,7 +74,7 @@ class Program
             zone.GetUtcOffset(new DateTime(2024, 1, 15)), zone.GetUtcOffset(new DateTime(2024, 7, 1)), next);
     }
 
-    // 020: the sink forwards a control event to its handler; the event provider needs the ImageViewer
+    // ImageViewerLib: the sink forwards a control event to its handler; the event provider needs the ImageViewer
     // control's COM connection points, which no object here has.
     static string ImageViewer()
     {
@@ -84,7 +85,7 @@ class Program
         return "sink forwarded " + fired + "; event provider: " + CreateProvider(typeof(ImageViewerLib._DImageViewerEvents_Event));
     }
 
-    // 025: the sink forwards OnEvent(3, 7); creating the LiveActiveX control is a COM call.
+    // LIVEACTIVEXLib: the sink forwards OnEvent(3, 7); creating the LiveActiveX control is a COM call.
     static string LiveActiveX()
     {
         string fired = "";
@@ -94,7 +95,7 @@ class Program
         return "sink forwarded " + fired + "; " + CreateComObject(() => new LIVEACTIVEXLib.LiveActiveX());
     }
 
-    // 026: the sink forwards a progress event; creating MediaFingerPrintCheck is a COM call.
+    // Interop.MediaAuthenticatorLib: the sink forwards a progress event; creating MediaFingerPrintCheck is a COM call.
     static string MediaAuthenticator()
     {
         string fired = "";

@@ -1,5 +1,5 @@
-' Camera servers, cameras, card tracking and the camera viewers (part 005 and the camera pages of
-' 003), driven through the site as a user reaches them. Web.config has CamServer=M (Milestone), so
+' Camera servers, cameras, card tracking and the camera viewers (project Cam and the camera pages of
+' vsASP3), driven through the site as a user reaches them. Web.config has CamServer=M (Milestone), so
 ' the M branches run: the stand-in video server answers on 127.0.0.1 and lists "[cam1] Camera 1"
 ' and "[cam2] Camera 2". The players are the browser's; the tests check what the pages hand them.
 Public Class CameraTests

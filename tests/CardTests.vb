@@ -1,5 +1,5 @@
-' Card holders, visitors, temporary cards and the visitor and transaction reports (parts 014 and
-' 023), driven through the site as a user reaches them after logging in.
+' Card holders, visitors, temporary cards and the visitor and transaction reports (projects Card and
+' Transaction), driven through the site as a user reaches them after logging in.
 Public Class CardTests
     Private Shared ReadOnly Rnd As New Random()
 

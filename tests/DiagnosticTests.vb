@@ -1,4 +1,4 @@
-' The test and diagnostic pages (030 TESTFOLDER, and those of 003), each run as far as its code goes.
+' The test and diagnostic pages (TESTFOLDER, and those of vsASP3), each run as far as its code goes.
 Public Class DiagnosticTests
     ' Opens the page whatever it answers: some of these pages end in an error the test expects.
     Private Shared Function LoggedIn(path As String) As Browser

@@ -1,5 +1,5 @@
 ' Doors and controllers, fingerprint devices, departments, I/O points, reader bits, LCD messages and
-' the controllers' alarm parameters and points (parts 008, 009, 022, 024 and 027), driven through
+' the controllers' alarm parameters and points (projects Door, Department, IO, Hardware and Alarm), driven through
 ' the site as a user reaches them after logging in.
 ' Controllers are put in the database directly (Db.Execute).
 Public Class DoorTests
@@ -27,7 +27,7 @@ Public Class DoorTests
         Return unit
     End Function
 
-    ' ---- 008 doors and controllers ----------------------------------------------------------
+    ' ---- Door: doors and controllers --------------------------------------------------------
 
     <Fact>
     Public Sub ControllerListShowsControllersAndExportsThem()
@@ -241,7 +241,7 @@ Public Class DoorTests
         End Try
     End Sub
 
-    ' ---- 009 departments -------------------------------------------------------------------
+    ' ---- Department: departments -----------------------------------------------------------
 
     <Fact>
     Public Sub DepartmentsAreAddedEditedAndDeleted()
@@ -274,7 +274,7 @@ Public Class DoorTests
         Assert.Contains("<td>D0</td><td>208</td><td>D0</td>", b.Html)
     End Sub
 
-    ' ---- 022 I/O ---------------------------------------------------------------------------
+    ' ---- IO: I/O ---------------------------------------------------------------------------
 
     ' Opens the I/O page on the controller, chosen in the combo as its client script does (a callback).
     Private Shared Function IOPage(page As String, value As String) As Browser
@@ -392,7 +392,7 @@ Public Class DoorTests
         Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM tbliooutputgroup WHERE groupno = '97'")))
     End Sub
 
-    ' ---- 024 reader bits and LCD -----------------------------------------------------------
+    ' ---- Hardware: reader bits and LCD -----------------------------------------------------
 
     <Fact>
     Public Sub ReaderModeFillsItsBitsAndGoesToTheDownload()
@@ -457,7 +457,7 @@ Public Class DoorTests
         End Try
     End Sub
 
-    ' ---- 027 alarm parameters and points ----------------------------------------------------
+    ' ---- Alarm: alarm parameters and points -------------------------------------------------
 
     <Fact>
     Public Sub AlarmPointMovedToAControllerWhoseNumberIsTakenIsRefused()

@@ -1,4 +1,4 @@
-' Download to and upload from controllers (parts 013 and 006), driven through the site as a user
+' Download to and upload from controllers (projects Download and Upload), driven through the site as a user
 ' reaches them after logging in. Controllers go in with Db.Execute and point at 127.0.0.1, where
 ' the command server stand-in and the controller stand-in answer.
 Public Class DownloadTests

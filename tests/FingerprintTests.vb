@@ -1,5 +1,5 @@
-' Fingerprint devices: the biometric utility of part 012 (fingerprintUtility.aspx, one job
-' per brand as Table39_35 sets it, run by its progress bar) and the enrolment pages of part 003.
+' Fingerprint devices: the biometric utility of project Main (fingerprintUtility.aspx, one job
+' per brand as Table39_35 sets it, run by its progress bar) and the enrolment pages of project vsASP3.
 ' Devices go into Table43 with Db.Execute, at 127.0.0.1 on a port (or Virdi terminal id) no other
 ' test uses, so each test has its own device in the stand-ins the site process keeps.
 Public Class FingerprintTests

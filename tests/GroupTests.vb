@@ -1,7 +1,7 @@
 ' Access levels, time zones, time sets, holidays, alarms, events, lifts, racks and live views
-' (parts 011, 017, 019, 027, 028 and 029), driven through the site as a user reaches them after
+' (projects Group, TimeZone, Holiday, Alarm, TimeSet and Event), driven through the site as a user reaches them after
 ' logging in. Controllers, cards and transactions are put in the database directly (Db.Execute);
-' the pages hand over to ~/Download (013) and the hand-over is what is checked here.
+' the pages hand over to ~/Download and the hand-over is what is checked here.
 Public Class GroupTests
 
     ' Focuses the row of the text (or ticks it), then clicks the button.
@@ -60,7 +60,7 @@ Public Class GroupTests
         Db.Execute("INSERT INTO controller (tagname, ""desc"", unitno, alarmmode, liftmode, controller_03, controller_07, controller_11, antipbtz) VALUES (@p0, 'Group test door', @p1, @p2, @p3, '0', '0', 'NULL', 0)", tag, unit, alarm, lift)
     End Sub
 
-    ' ---- 017 time zones ----------------------------------------------------------------------
+    ' ---- TimeZone: time zones ----------------------------------------------------------------
 
     <Fact>
     Public Sub TimeZoneIsAddedEditedDeletedAndHandedToTheDownload()
@@ -111,7 +111,7 @@ Public Class GroupTests
         Assert.Equal(CStr(ts), Text(b, "lbl1_1"))
     End Sub
 
-    ' ---- 028 time sets -----------------------------------------------------------------------
+    ' ---- TimeSet: time sets ------------------------------------------------------------------
 
     <Fact>
     Public Sub TimeSetIsAddedEditedAndDeleted()
@@ -140,7 +140,7 @@ Public Class GroupTests
         Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM timeset WHERE tsno = @p0", no)))
     End Sub
 
-    ' ---- 019 and 027 holidays ----------------------------------------------------------------
+    ' ---- Holiday and Alarm: holidays ---------------------------------------------------------
 
     ' Adds a holiday on its list page (a second add of its number is refused), edits it, hands it
     ' to the download and deletes it; the browser holds the list page's answer to the delete.
@@ -181,7 +181,7 @@ Public Class GroupTests
         AddEditDeleteHoliday("Alarm/AlarmHolidayView.aspx", "alarmholiday", "txtTimeZone", "01", "AlarmHoliday")
     End Sub
 
-    ' ---- 027 alarms --------------------------------------------------------------------------
+    ' ---- Alarm: alarms -----------------------------------------------------------------------
 
     <Fact>
     Public Sub AlarmParametersAndPointsAreAddedEditedAndDeleted()
@@ -259,7 +259,7 @@ Public Class GroupTests
         Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM table40 WHERE table40_06 = @p0", id)))
     End Sub
 
-    ' ---- 029 event configuration -------------------------------------------------------------
+    ' ---- Event: event configuration ----------------------------------------------------------
 
     <Fact>
     Public Sub EventConfigSavesColoursAndAlarmFlags()
@@ -278,7 +278,7 @@ Public Class GroupTests
         End Try
     End Sub
 
-    ' ---- 011 access levels and groups --------------------------------------------------------
+    ' ---- Group: access levels and groups -----------------------------------------------------
 
     <Fact>
     Public Sub AccessLevelIsSavedAndAnIdenticalLevelIsRefused()
@@ -447,7 +447,7 @@ Public Class GroupTests
         End Try
     End Sub
 
-    ' ---- 011 lifts and racks -----------------------------------------------------------------
+    ' ---- Group: lifts and racks --------------------------------------------------------------
 
     <Theory>
     <InlineData("LiftAccessView", "liftaccess", "DLAC")>

@@ -1,4 +1,4 @@
-' The guard tour (parts 002 and 010, pages under GuardTour/), driven through the site as a guard
+' The guard tour (projects GuardTour and GuardTourViews, pages under GuardTour/), driven through the site as a guard
 ' tour user reaches it: GTLogin, then the pages of its master page menu.
 Public Class GuardTourTests
     Private Shared ReadOnly Rnd As New Random()

@@ -1,4 +1,4 @@
-' Time attendance (part 004) and the reports (part 007 with the 001 report classes and the
+' Time attendance (project TimeAttendance) and the reports (project Report with the App_Code report classes and the
 ' report procedures of database/schema.sql), driven through the site as a user reaches them after
 ' logging in. A report test puts its own rows in and checks they show in the report viewer.
 Public Class ReportTests

@@ -1,5 +1,5 @@
 ' The configuration menu, system settings, roles and their permissions, system users,
-' the alarm list, the audit trail, floor plans, the licence page and badges (parts 012, 003, 031),
+' the alarm list, the audit trail, floor plans, the licence page and badges (projects Main, vsASP3, User),
 ' driven through the site as a user reaches them after logging in.
 Public Class SystemTests
     Private Shared Function Unique(prefix As String) As String

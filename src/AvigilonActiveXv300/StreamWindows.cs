@@ -225,7 +225,7 @@ namespace AvigilonActiveXv300
         {
             IEntityCamera camera = null;
             uint cid = 0;
-            cid = uint.Parse(_m_CameraID.ToString());
+            cid = uint.Parse(_m_CameraID);
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Live);
             ImagePanel imagePanel1 = NewImagePanel();
@@ -260,7 +260,7 @@ namespace AvigilonActiveXv300
         {
             IEntityCamera camera = null;
             uint cid = 0;
-            cid = uint.Parse(_m_CameraID.ToString());
+            cid = uint.Parse(_m_CameraID);
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Recorded);
             ImagePanel imagePanel1 = NewImagePanel();
@@ -304,7 +304,7 @@ namespace AvigilonActiveXv300
             }
             IEntityCamera camera = null;
             uint cid = 0;
-            cid = uint.Parse(_m_CameraID.ToString());
+            cid = uint.Parse(_m_CameraID);
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Live);
 
@@ -353,7 +353,7 @@ namespace AvigilonActiveXv300
             }
             IEntityCamera camera = null;
             uint cid = 0;
-            cid = uint.Parse(_m_CameraID.ToString());
+            cid = uint.Parse(_m_CameraID);
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Recorded);
             ImagePanel imagePanel1 = NewImagePanel();
@@ -397,7 +397,7 @@ namespace AvigilonActiveXv300
             }
             IEntityCamera camera = null;
             uint cid = 0;
-            cid = uint.Parse(_m_CameraID.ToString());
+            cid = uint.Parse(_m_CameraID);
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Recorded);
             ImagePanel imagePanel1 = NewImagePanel();
@@ -451,7 +451,7 @@ namespace AvigilonActiveXv300
             }
             IEntityCamera camera = null;
             uint cid = 0;
-            cid = uint.Parse(_m_CameraID.ToString());
+            cid = uint.Parse(_m_CameraID);
             camera = (IEntityCamera)m_nvr.GetEntityByLogicalId(cid);
             m_streamGroup = acc.CreateStreamGroup(PlaybackMode.PlaybackMode_Live);
 

@@ -26,7 +26,7 @@ namespace ImageViewerLib {
             // handler was removed. If it throws, both fields stay null, so the next add tries the
             // lookup again.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref id, out pLocalVar);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pLocalVar;
+            this.m_ConnectionPoint = pLocalVar;
             // One list holds the sinks for every event type, so its Count is the total number of
             // live subscriptions, not the count for a single event.
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();

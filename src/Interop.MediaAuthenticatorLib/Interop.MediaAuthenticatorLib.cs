@@ -71,13 +71,13 @@ namespace Interop.MediaAuthenticatorLib
             System.Runtime.InteropServices.ComTypes.IConnectionPoint tempConnectionPoint = null;
             // This is the same IID as the _IMediaFingerPrintCheckEvents attribute, so
             // FindConnectionPoint returns the point that fires that interface's progress events.
-            Guid tmpguid = new Guid(0x0AC2FD9D, (short)0x232B, 0x47BC, new byte[] {
+            Guid tmpguid = new Guid(0x0AC2FD9D, 0x232B, 0x47BC, new byte[] {
                 0xAF, 0xC8, 0xD5, 0xD9, 0x0B, 0x28, 0x29, 0x79 });
 
 
             // Init runs lazily on the first add, so creating a provider makes no COM call.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref tmpguid, out tempConnectionPoint);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)tempConnectionPoint;
+            this.m_ConnectionPoint = tempConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 

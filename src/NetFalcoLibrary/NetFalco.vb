@@ -206,7 +206,7 @@ Public Class NetFalco
             threadudp.Abort()
             udpClient.Close()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -945,7 +945,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -988,7 +988,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1030,7 +1030,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1137,7 +1137,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1180,7 +1180,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1222,7 +1222,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1316,7 +1316,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1364,7 +1364,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1406,7 +1406,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1452,7 +1452,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1571,7 +1571,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1614,7 +1614,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1656,7 +1656,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1699,7 +1699,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function
@@ -1743,7 +1743,7 @@ Public Class NetFalco
             End If
             Return bolReplyReceived
         Catch ex As Exception
-            err = ex.Message.ToString
+            err = ex.Message
             Return False
         End Try
     End Function

@@ -24,7 +24,7 @@ namespace LIVEACTIVEXLib {
             // The connection point is looked up by the event interface's IID.
             Guid tmp_guid = new System.Guid(new byte[] { 0x73, 0x60, 0xC9, 0x3F, 0x1F, 0x0A, 0x47, 0x46, 0x96, 0x78, 0x7B, 0xA7, 0x2B, 0x49, 0x46, 0xA2 });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref tmp_guid, out pCP);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pCP));
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 

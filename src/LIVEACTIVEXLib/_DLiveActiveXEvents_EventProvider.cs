@@ -36,13 +36,13 @@ namespace LIVEACTIVEXLib {
                 if ((this.m_ConnectionPoint == null)) {
                     this.Init();
                 }
-                LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper _DLiveActiveXEvents_SinkHelper = new LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper();
+                LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper sinkHelper = new LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper();
                 int cookie = 0;
                 // Each handler gets its own sink and cookie; Unadvise needs that cookie.
-                this.m_ConnectionPoint.Advise(_DLiveActiveXEvents_SinkHelper, out cookie);
-                _DLiveActiveXEvents_SinkHelper.m_dwCookie = cookie;
-                _DLiveActiveXEvents_SinkHelper.m_OnEventDelegate = eventDelegate;
-                this.m_aEventSinkHelpers.Add(_DLiveActiveXEvents_SinkHelper);
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_OnEventDelegate = eventDelegate;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally {
                 Monitor.Exit(this);
@@ -57,13 +57,13 @@ namespace LIVEACTIVEXLib {
                 if ((this.m_aEventSinkHelpers != null)) {
                     int sinkCount = this.m_aEventSinkHelpers.Count;
                     for (int i = 0; (i < sinkCount); i = (i + 1)) {
-                        LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper _DLiveActiveXEvents_SinkHelper = ((LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
+                        LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper sinkHelper = ((LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
                         // Only the first sink whose delegate is equal is removed, so a handler
                         // added twice needs two removals.
-                        if (((_DLiveActiveXEvents_SinkHelper.m_OnEventDelegate != null) 
-                                    && _DLiveActiveXEvents_SinkHelper.m_OnEventDelegate.Equals(eventDelegate))) {
+                        if (((sinkHelper.m_OnEventDelegate != null) 
+                                    && sinkHelper.m_OnEventDelegate.Equals(eventDelegate))) {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(_DLiveActiveXEvents_SinkHelper.m_dwCookie);
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             // sinkCount was read before RemoveAt, so 1 means the last sink just
                             // went; releasing and nulling here makes the next add_OnEvent call
                             // Init again.
@@ -95,8 +95,8 @@ namespace LIVEACTIVEXLib {
                 if ((this.m_ConnectionPoint != null)) {
                     int sinkCount = this.m_aEventSinkHelpers.Count;
                     for (int i = 0; (i < sinkCount); i = (i + 1)) {
-                        LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper _DLiveActiveXEvents_SinkHelper = ((LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
-                        this.m_ConnectionPoint.Unadvise(_DLiveActiveXEvents_SinkHelper.m_dwCookie);
+                        LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper sinkHelper = ((LIVEACTIVEXLib._DLiveActiveXEvents_SinkHelper)(this.m_aEventSinkHelpers[i]));
+                        this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                     }
                     System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                     this.m_ConnectionPoint = null;

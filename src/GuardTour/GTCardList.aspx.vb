@@ -15,10 +15,10 @@ Partial Public Class GuardTour_GTCardList
     Public Sub BindGrid()
         Dim objConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Dim sSQL As String = "Select * from CardDB Where GTCard=1"
-        Dim cmd As SqlDataAdapter = New SqlDataAdapter(sSQL, objConnection)
+        Dim adapter As SqlDataAdapter = New SqlDataAdapter(sSQL, objConnection)
         Dim ds As New DataSet()
 
-        cmd.Fill(ds, "aData")
+        adapter.Fill(ds, "aData")
         DataGrid.DataSource = ds
         DataGrid.DataBind()
 

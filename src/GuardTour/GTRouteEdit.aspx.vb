@@ -235,14 +235,14 @@ Partial Public Class GuardTour_GTRouteEdit
 #End Region
 #Region "btnSave_Click"
     Protected Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        Dim bError As Boolean
+        Dim bSaved As Boolean
         '*************************
         '* Save Data 
         '*************************
-        bError = SaveData()
+        bSaved = SaveData()
         ' SaveData returns True only after the statement has run. In that case the window that
         ' opened this page is reloaded and this one closes.
-        If bError = True Then
+        If bSaved = True Then
             Page.RegisterClientScriptBlock("RefreshScr", "<script language=javascript>window.opener.location.reload();window.close();</script>")
         End If
 
@@ -479,21 +479,21 @@ Partial Public Class GuardTour_GTRouteEdit
 #Region "Menu.ItemClick"
     Protected Sub ASPxMenu2_ItemClick(ByVal source As Object, ByVal e As DevExpress.Web.ASPxMenu.MenuItemEventArgs) Handles ASPxMenu2.ItemClick
 
-        Dim bError As Boolean
+        Dim bSaved As Boolean
         ' The item names must match the Name values of the menu items in the markup.
         Select Case e.Item.Name.ToString
             ' New and Close do nothing on the server.
             Case "New"
 
             Case "Save"
-                bError = SaveData()
-                If bError = True Then
+                bSaved = SaveData()
+                If bSaved = True Then
                     Page.RegisterClientScriptBlock("RefreshScr", "<script language=javascript>window.opener.location.reload();window.close();</script>")
                 End If
             ' Save2 behaves exactly like Save.
             Case "Save2"
-                bError = SaveData()
-                If bError = True Then
+                bSaved = SaveData()
+                If bSaved = True Then
                     Page.RegisterClientScriptBlock("RefreshScr", "<script language=javascript>window.opener.location.reload();window.close();</script>")
                 End If
             Case "Close"

@@ -48,7 +48,7 @@ Partial Class GuardTour_GTChangePass
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         If Not Page.IsPostBack Then
-            txtID.Text = CStr("" & Session("GTUsername"))
+            txtID.Text = "" & Session("GTUsername")
             lblMsg.Text = ""
 
         End If

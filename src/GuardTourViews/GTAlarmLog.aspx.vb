@@ -42,9 +42,9 @@ Public Class GuardTour_GTAlarmLog
         sql = Session("GTTSQL")
 
         Dim myConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim myCommand As New SqlDataAdapter(sql, myConnection)
+        Dim myAdapter As New SqlDataAdapter(sql, myConnection)
         Dim DataSet As New DataSet()
-        myCommand.Fill(DataSet, "GTTSQL")
+        myAdapter.Fill(DataSet, "GTTSQL")
 
         Me.DataGrid.DataSource = DataSet
         Me.DataGrid.DataBind()

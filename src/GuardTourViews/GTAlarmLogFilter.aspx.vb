@@ -77,22 +77,22 @@ Partial Class GuardTour_GTAlarmLogFilter
     End Sub
 
     Protected Sub ASPxButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ASPxButton1.Click
-        Dim DateFrom, DateTo, TimeFrom, TimeTo, WhereString As String
-        WhereString = ""
+        Dim DateFrom, DateTo, TimeFrom, TimeTo, strSql As String
+        strSql = ""
         DateFrom = Format(CDate(cboDateFrom.Value), "yyyy/MM/dd")
         DateTo = Format(CDate(cboDateTo.Value), "yyyy/MM/dd")
         TimeFrom = Format(Val(txtHourFrom.Text), "00") & ":" & Format(Val(txtMinuteFrom.Text), "00") & ":" & Format(0, "00")
         TimeTo = Format(Val(txtHourTo.Text), "00") & ":" & Format(Val(txtMinuteTo.Text), "00") & ":" & Format(0, "00")
-        WhereString = "SELECT ID, TrDate, TrTime, TrDate + ' ' + TrTime AS TrDateTime, CardNo, CardName, RouteID, [Location], [CheckPoint], Status FROM GTAlarmTransaction"
-        WhereString = WhereString & " Where TrDate >= '" & DateFrom & "' AND TrDate <= '" & DateTo & "' AND TrTime >='" & TimeFrom & "' AND TrTime <='" & TimeTo & "'"
+        strSql = "SELECT ID, TrDate, TrTime, TrDate + ' ' + TrTime AS TrDateTime, CardNo, CardName, RouteID, [Location], [CheckPoint], Status FROM GTAlarmTransaction"
+        strSql = strSql & " Where TrDate >= '" & DateFrom & "' AND TrDate <= '" & DateTo & "' AND TrTime >='" & TimeFrom & "' AND TrTime <='" & TimeTo & "'"
         If chkignorecard.Checked = False Then
-            WhereString = WhereString & " AND CardNo>='" & Replace(txtCardFrom.Text, "'", "''") & "' AND CardNo<='" & Replace(txtCardTo.Text, "'", "''") & "'"
+            strSql = strSql & " AND CardNo>='" & Replace(txtCardFrom.Text, "'", "''") & "' AND CardNo<='" & Replace(txtCardTo.Text, "'", "''") & "'"
         End If
         If chkignoreroute.Checked = False Then
-            WhereString = WhereString & " AND RouteID='" & Replace(CStr(cboRoute.Value), "'", "''") & "'"
+            strSql = strSql & " AND RouteID='" & Replace(CStr(cboRoute.Value), "'", "''") & "'"
         End If
 
-        Session("GTTSQL") = WhereString
+        Session("GTTSQL") = strSql
         Response.Redirect("GTAlarmLog.aspx")
     End Sub
 

@@ -56,7 +56,7 @@ Partial Public Class GuardTour_GTRouteList
     Sub BindGridRouteProcess()
         ' -1 means no route is focused.
         If Val(DataGridRoute.FocusedRowIndex) = -1 Then Exit Sub
-        Dim remid As String = DataGridRoute.GetRowValues(DataGridRoute.FocusedRowIndex, New String() {"RouteID"}).ToString
+        Dim routeID As String = DataGridRoute.GetRowValues(DataGridRoute.FocusedRowIndex, New String() {"RouteID"}).ToString
         Dim objconn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Dim da As SqlDataAdapter
         Dim ds As DataSet
@@ -65,7 +65,7 @@ Partial Public Class GuardTour_GTRouteList
         sSqlStatement = "Select * from GTRouteProcess Where RouteID=@RouteID And TrDate='" + Format(Date.Now, "yyyy/MM/dd") + "'"
 
         da = New SqlDataAdapter(sSqlStatement, objconn)
-        da.SelectCommand.Parameters.AddWithValue("@RouteID", remid)
+        da.SelectCommand.Parameters.AddWithValue("@RouteID", routeID)
         ds = New DataSet()
         da.Fill(ds, "Transaction2")
         DataGridCP.DataSource = ds
@@ -85,7 +85,7 @@ Partial Public Class GuardTour_GTRouteList
         Dim b As Boolean = False
         Dim objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         If Val(DataGridRoute.FocusedRowIndex) = -1 Then Return False
-        Dim remid As String = DataGridRoute.GetRowValues(DataGridRoute.FocusedRowIndex, New String() {"RouteID"}).ToString
+        Dim routeID As String = DataGridRoute.GetRowValues(DataGridRoute.FocusedRowIndex, New String() {"RouteID"}).ToString
 
         Try
             objConn.Open()
@@ -99,7 +99,7 @@ Partial Public Class GuardTour_GTRouteList
             ' created.
             s = "Select * from GTRouteProcess Where RouteID=@RouteID And TrDate='" + Format(Date.Now, "yyyy/MM/dd") + "'"
             cmd = New SqlCommand(s, objConn)
-            cmd.Parameters.AddWithValue("@RouteID", remid)
+            cmd.Parameters.AddWithValue("@RouteID", routeID)
             dr = cmd.ExecuteReader
             If dr.Read Then
                 b = True
@@ -116,7 +116,7 @@ Partial Public Class GuardTour_GTRouteList
         End Try
 
         If b = False Then
-            CreateRouteProcess(remid)
+            CreateRouteProcess(routeID)
         End If
         Return b
 
@@ -252,12 +252,12 @@ Partial Public Class GuardTour_GTRouteList
     ''' </summary>
     Protected Sub ASPxButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ASPxButton1.Click
         If Val(DataGridRoute.FocusedRowIndex) = -1 Then Exit Sub
-        Dim remid As String = DataGridRoute.GetRowValues(DataGridRoute.FocusedRowIndex, New String() {"RouteID"}).ToString
+        Dim routeID As String = DataGridRoute.GetRowValues(DataGridRoute.FocusedRowIndex, New String() {"RouteID"}).ToString
 
         Dim objconn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objconn.Open()
         Dim sqlcoms As New SqlCommand("UPDATE GTROUTE SET STATUS = 'False' Where RouteID=@RouteID", objconn)
-        sqlcoms.Parameters.AddWithValue("@RouteID", remid)
+        sqlcoms.Parameters.AddWithValue("@RouteID", routeID)
         sqlcoms.ExecuteNonQuery()
         objconn.Close()
         BindGrid()
@@ -268,12 +268,12 @@ Partial Public Class GuardTour_GTRouteList
     ''' </summary>
     Protected Sub ASPxButton2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ASPxButton2.Click
         If Val(DataGridRoute.FocusedRowIndex) = -1 Then Exit Sub
-        Dim remid As String = DataGridRoute.GetRowValues(DataGridRoute.FocusedRowIndex, New String() {"RouteID"}).ToString
+        Dim routeID As String = DataGridRoute.GetRowValues(DataGridRoute.FocusedRowIndex, New String() {"RouteID"}).ToString
 
         Dim objconn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objconn.Open()
         Dim sqlcoms As New SqlCommand("UPDATE GTROUTE SET STATUS = 'True' Where RouteID=@RouteID", objconn)
-        sqlcoms.Parameters.AddWithValue("@RouteID", remid)
+        sqlcoms.Parameters.AddWithValue("@RouteID", routeID)
         sqlcoms.ExecuteNonQuery()
         objconn.Close()
         BindGrid()

@@ -29,13 +29,13 @@ Partial Class GuardTour_GTScheduleView
 
     Sub BindGrid()
         Dim MyConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim MyCommand As SqlDataAdapter
+        Dim MyAdapter As SqlDataAdapter
         Dim ds As DataSet
         Dim DBSQL As String
         DBSQL = "Select * from GTTimeSchedule"
-        MyCommand = New SqlDataAdapter(DBSQL, MyConn)
+        MyAdapter = New SqlDataAdapter(DBSQL, MyConn)
         ds = New DataSet
-        MyCommand.Fill(ds, "aData")
+        MyAdapter.Fill(ds, "aData")
         DataGrid.DataSource = ds
         DataGrid.DataBind()
         MyConn.Close()

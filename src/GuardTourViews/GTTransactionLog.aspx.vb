@@ -43,9 +43,9 @@ Partial Class GuardTour_GTTransactionLog
         Dim DBSQL As String = Session("GTTSQL")
         Dim MyConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
-        Dim MyCommand As New SqlDataAdapter(DBSQL, MyConn)
+        Dim MyAdapter As New SqlDataAdapter(DBSQL, MyConn)
         Dim ds As New DataSet
-        MyCommand.Fill(ds, "GTTSQL")
+        MyAdapter.Fill(ds, "GTTSQL")
         DataGrid.DataSource = ds
         DataGrid.DataBind()
         MyConn.Close()

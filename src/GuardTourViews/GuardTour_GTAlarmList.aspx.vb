@@ -44,8 +44,8 @@ Partial Class GuardTour_GTAlarmList
     End Sub
 
     Protected Sub ASPxButton1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ASPxButton1.Click
-        Dim intVal As Double = Val(DataGrid.FocusedRowIndex)
-        If (intVal <> -1) Then
+        Dim focusedRow As Double = Val(DataGrid.FocusedRowIndex)
+        If (focusedRow <> -1) Then
             Dim intID As Object = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "ID").ToString()
 
             'Set value to the Popup
@@ -64,10 +64,10 @@ Partial Class GuardTour_GTAlarmList
     End Sub
 
     Protected Sub ASPxButton2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ASPxButton2.Click
-        Dim intVal As Double = Val(DataGrid.FocusedRowIndex)
+        Dim focusedRow As Double = Val(DataGrid.FocusedRowIndex)
         ' Acknowledge-all still needs a focused row; with none focused (-1), the popup does not
         ' open.
-        If (intVal <> -1) Then
+        If (focusedRow <> -1) Then
             Dim intID As Object = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "ID").ToString()
 
             'Set value to the Popup

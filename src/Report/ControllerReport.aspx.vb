@@ -55,13 +55,13 @@ Partial Public Class ControllerReport
             Next
 
             SelectString = SelectString & " Order By Controller.UnitNo"
-            Dim CardAdapter As New SqlDataAdapter(SelectString, myConnection)
+            Dim ControllerAdapter As New SqlDataAdapter(SelectString, myConnection)
             Dim DS As New DataSet
-            CardAdapter.Fill(DS, "RController")
+            ControllerAdapter.Fill(DS, "RController")
             Session("RController") = DS
             myConnection.Close()
-            Dim ControllerReports As New Controller(Session("RController"), Session("DL"))
-            Me.ReportViewer1.Report = ControllerReports
+            Dim rpt As New Controller(Session("RController"), Session("DL"))
+            Me.ReportViewer1.Report = rpt
 
         Catch ex As Exception
             Session("Error") = ex.Message.ToString

@@ -26,17 +26,17 @@ Partial Public Class Report_TempCardReport
 
         Try
             Dim myConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-            Dim SelectString As String, datefrom As String, DateTooo As Date, DateToStr As String
+            Dim SelectString As String, datefrom As String, DateTo As Date, DateToStr As String
             ' A fixed yyyy-MM-dd pattern keeps the date text independent of the culture set in
             ' InitializeCulture.
             datefrom = Format(cboDateFrom.Value, "yyyy-MM-dd")
 
-            DateTooo = cboDateTo.Value
+            DateTo = cboDateTo.Value
             ' Between is inclusive and the date text means midnight, so the end is moved one day
             ' forward. A To date of the 10th becomes the 11th, which keeps registrations made
             ' later on the 10th.
-            DateTooo = DateTooo.AddDays(1)
-            DateToStr = Format(DateTooo, "yyyy-MM-dd")
+            DateTo = DateTo.AddDays(1)
+            DateToStr = Format(DateTo, "yyyy-MM-dd")
 
             ' UNION ALL needs both tables to return the same column layout, and it keeps duplicate
             ' rows.
@@ -57,8 +57,8 @@ Partial Public Class Report_TempCardReport
             CardAdapter.Fill(DS, "RCard")
             Session("RCard") = DS
             myConnection.Close()
-            Dim GrantCardReports As New TempCardReport(Session("RCard"), If(Session("DL") = "", "en-US", Session("DL").ToString))
-            Me.ReportViewer1.Report = GrantCardReports
+            Dim rpt As New TempCardReport(Session("RCard"), If(Session("DL") = "", "en-US", Session("DL").ToString))
+            Me.ReportViewer1.Report = rpt
         Catch ex As Exception
             Session("Error") = ex.Message.ToString
             Response.Redirect("~/info.aspx")

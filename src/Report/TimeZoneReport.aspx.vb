@@ -29,14 +29,14 @@ Partial Public Class TimeZoneReport
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            Dim SConnAO As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
-            Dim mySQLa As String = "SELECT * from TimeZone"
-            Dim myCommanda As New SqlDataAdapter(mySQLa, SConnAO)
-            Dim mydataseta As New DataSet()
-            myCommanda.Fill(mydataseta, "TZ")
+            Dim conn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
+            Dim sql As String = "SELECT * from TimeZone"
+            Dim adapter As New SqlDataAdapter(sql, conn)
+            Dim ds As New DataSet()
+            adapter.Fill(ds, "TZ")
             ' Every load queries again and replaces the stored copy.
-            Session("TZ") = mydataseta
-            SConnAO.Close()
+            Session("TZ") = ds
+            conn.Close()
             ' As in InitializeCulture, a missing DL falls back to en-US.
             Dim report1 As New TimeZone(CType(Session("TZ"), DataSet), If(Not Session("DL") = "", Session("DL").ToString(), "en-US"))
             report1.CreateDocument()

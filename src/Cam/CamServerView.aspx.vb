@@ -132,9 +132,9 @@ Public Class CamServerView
 
     Sub BindGrid()
         Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim cmd As New SqlDataAdapter("select * from Table11", conn)
+        Dim adapter As New SqlDataAdapter("select * from Table11", conn)
         Dim dst As New DataSet
-        cmd.Fill(dst, "CamServer")
+        adapter.Fill(dst, "CamServer")
         DataGrid.DataSource = dst
         DataGrid.DataBind()
         conn.Close()

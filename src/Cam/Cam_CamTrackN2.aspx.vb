@@ -20,7 +20,7 @@ Partial Public Class Cam_CamTrackN2
         tconn.Open()
 
         Dim Tmcmd As SqlCommand
-        Dim TmMyConn As SqlDataReader
+        Dim TmReader As SqlDataReader
 
 
         ' The newest row is chosen by highest ID, but change is detected by the date-time text.
@@ -31,16 +31,16 @@ Partial Public Class Cam_CamTrackN2
         ' null.
         Tmcmd.Parameters.AddWithValue("@CardNo", Cache("ctcardno") & "")
 
-        TmMyConn = Tmcmd.ExecuteReader
+        TmReader = Tmcmd.ExecuteReader
 
 
-        If TmMyConn.Read() Then
+        If TmReader.Read() Then
 
-            TrDateTime = TmMyConn("TrDateTime").ToString
+            TrDateTime = TmReader("TrDateTime").ToString
 
         End If
 
-        TmMyConn.Close()
+        TmReader.Close()
 
         ' A missing LastDateTime entry reads as an empty string.
         TrdateTimeLast = Convert.ToString(Cache("LastDateTime"))

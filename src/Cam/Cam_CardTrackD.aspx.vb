@@ -25,15 +25,15 @@ Partial Public Class Cam_CardTrackD
 
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim username, rs, dvrip, title, dvrs, cam1, cam2, cam3, cam4, cam5, cam6, cam7, cam8 As String
-        Dim UnitNo, UnitNo2, UnitNo3, UnitNo4, UnitNo5, UnitNo6, UnitNo7, UnitNo8, contractno As String
+        Dim username, dvrport, dvrip, title, dvrs, cam1, cam2, cam3, cam4, cam5, cam6, cam7, cam8 As String
+        Dim UnitNo, UnitNo2, UnitNo3, UnitNo4, UnitNo5, UnitNo6, UnitNo7, UnitNo8, UnitNo9 As String
         Dim bytesUser As [Byte]()
         Dim bytesPwd As [Byte]()
         Dim con As SqlConnection
         Dim command, cmd2, cmd3, cmd4, cmd5, cmd6, cmd7, cmd8, cmd9, cmd10, cmd11 As SqlCommand
         Dim reader As SqlDataReader
         Dim i As Integer
-        Dim lblStr, connStr, Control, userid, pwd, strSQL, sql As String
+        Dim lblStr, connStr, Control, userid, pwd, strSQL, objectID As String
         Dim ucam1, ucam2, ucam3, ucam4, ucam5, ucam6, ucam7, ucam8, ucam9, cardno As String
         ucam1 = ""
         ucam2 = ""
@@ -58,7 +58,7 @@ Partial Public Class Cam_CardTrackD
         If reader.Read Then
             dvrs = reader("Table11_01").ToString
             dvrip = reader("Table11_02").ToString
-            rs = reader("Table11_03").ToString
+            dvrport = reader("Table11_03").ToString
             userid = reader("Table11_05").ToString
             pwd = reader("Table11_06").ToString
         End If
@@ -121,7 +121,7 @@ Partial Public Class Cam_CardTrackD
                 Case 8
 
                     cam8 = reader("TrController").ToString
-                    contractno = reader("UnitNo").ToString
+                    UnitNo9 = reader("UnitNo").ToString
                     evlist(8) = reader("TrCode").ToString
 
             End Select
@@ -229,7 +229,7 @@ Partial Public Class Cam_CardTrackD
         reader.Close()
 
         cmd11 = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", con)
-        cmd11.Parameters.AddWithValue("@UnitNo", Format(Val(contractno), "0000"))
+        cmd11.Parameters.AddWithValue("@UnitNo", Format(Val(UnitNo9), "0000"))
         reader = cmd11.ExecuteReader()
         If reader.Read Then
             If ((evlist(8)) = "CI") Or ((evlist(8)) = "C1") Then
@@ -247,9 +247,9 @@ Partial Public Class Cam_CardTrackD
         lblStr = ""
         Control = ""
 
-        connStr = "NA:" & dvrs & ",AD:" & dvrip & ",PO:" & rs & ",US:" & _
+        connStr = "NA:" & dvrs & ",AD:" & dvrip & ",PO:" & dvrport & ",US:" & _
        System.Convert.ToBase64String(bytesUser) & ",PW:" & System.Convert.ToBase64String(bytesPwd) & ",CM:" & "1"
-        sql = "NA:" & ucam1 & ",SV:" & dvrs & ""
+        objectID = "NA:" & ucam1 & ",SV:" & dvrs & ""
         lblStr = lblStr & "Door Name :" & title & "<BR>"
         lblStr = lblStr & "<object id='jcam' classid='clsid:EAFD7012-D574-4C21-BB0B-EF6A7A96E70C' codebase='XDigiLive.OCX#6,3,0,0' width=780 height=600 align=center hspace=0 vspace=0>"
         lblStr = lblStr & "<param name='ConnectionString' value='" & connStr & "' />"
@@ -257,7 +257,7 @@ Partial Public Class Cam_CardTrackD
         lblStr = lblStr & "<param name='HideControls' value='1' />"
         lblStr = lblStr & "<param name='AutoLoadScreenStyleID' value='" & (1399) & "' />"
         lblStr = lblStr & "<param name='AutoLoadObjectType' value='" & (0) & "' />"
-        lblStr = lblStr & "<param name='AutoLoadObjectID' value='" & sql & "' />"
+        lblStr = lblStr & "<param name='AutoLoadObjectID' value='" & objectID & "' />"
         lblStr = lblStr & "</object>"
         Response.Write(lblStr)
 

@@ -148,8 +148,8 @@ Public Class CameraView
     Protected Sub BtnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEdit.Click
 
         Dim aURL As String
-        Dim aServer As String
-        Dim aMode As String
+        Dim aScheme As String
+        Dim aPort As String
 
         If VB.Val(Me.DataGrid.FocusedRowIndex) = -1 Then
             Me.lblError.Text = GetLocalResourceObject("String2").ToString
@@ -212,10 +212,10 @@ Public Class CameraView
             End If
 
 
-            aServer = "http://"
-            aMode = Request.ServerVariables("SERVER_PORT")
-            aMode = ":" & aMode
-            aURL = aServer + Request.ServerVariables("SERVER_NAME") + aMode + Request.ApplicationPath + "/Cam/CameraEdit2.aspx"
+            aScheme = "http://"
+            aPort = Request.ServerVariables("SERVER_PORT")
+            aPort = ":" & aPort
+            aURL = aScheme + Request.ServerVariables("SERVER_NAME") + aPort + Request.ApplicationPath + "/Cam/CameraEdit2.aspx"
             Page.RegisterClientScriptBlock("AAA", "<Script Language=""VBSCRIPT"">Call ViewHtml2( """ + aURL + """, false )</Script>")
 
         End If
@@ -225,8 +225,8 @@ Public Class CameraView
 
     Protected Sub BtnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAdd.Click
         Dim aURL As String
-        Dim aServer As String
-        Dim aMode As String
+        Dim aScheme As String
+        Dim aPort As String
 
         Session("CamAction") = "Add"
         Cache("CamAction") = "Add"
@@ -259,10 +259,10 @@ Public Class CameraView
             Me.PopupExacq.ShowOnPageLoad = True
 
         Else
-            aServer = "http://"
-            aMode = Request.ServerVariables("SERVER_PORT")
-            aMode = ":" & aMode
-            aURL = aServer + Request.ServerVariables("SERVER_NAME") + aMode + Request.ApplicationPath + "/Cam/CameraEdit2.aspx"
+            aScheme = "http://"
+            aPort = Request.ServerVariables("SERVER_PORT")
+            aPort = ":" & aPort
+            aURL = aScheme + Request.ServerVariables("SERVER_NAME") + aPort + Request.ApplicationPath + "/Cam/CameraEdit2.aspx"
             Page.RegisterClientScriptBlock("AAA", "<Script Language=""VBSCRIPT"">Call ViewHtml2( """ + aURL + """, false )</Script>")
 
         End If

@@ -88,7 +88,7 @@ Public Class Cam_CardTrack2
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim cn, cn1, cn2, cn3, cmd As SqlCommand
+        Dim cmdServer, cmd1, cmd2, cmd3, cmd As SqlCommand
         Dim cnn As SqlConnection
         Dim dr, dr1, dr2, dr3 As SqlDataReader
         Dim r As Integer
@@ -103,15 +103,15 @@ Public Class Cam_CardTrack2
 
         Dim sFilter As String
         Dim sController, sUnitNo, sController1, sController2, sController3 As String
-        Dim sCtUnitNo As String = ""
+        Dim sCtCardNo As String = ""
         Dim sCtUnitNo1 As String = ""
         Dim sCtUnitNo2 As String = ""
         Dim sCtUnitNo3 As String = ""
         Dim sTrCode, sTrCode1, sTrCode2, sTrCode3 As String
 
-        sCtUnitNo = ""
+        sCtCardNo = ""
         If Not Session("ctcardno") = "" Then
-            sCtUnitNo = Session("ctcardno")
+            sCtCardNo = Session("ctcardno")
         End If
 
 
@@ -119,8 +119,8 @@ Public Class Cam_CardTrack2
         cnn.Open()
 
 
-        cn = New SqlCommand("Select * from Table11", cnn)
-        dr = cn.ExecuteReader
+        cmdServer = New SqlCommand("Select * from Table11", cnn)
+        dr = cmdServer.ExecuteReader
         If dr.Read Then
             sURL = "http://" & dr.Item("Table11_02").ToString & ":" & dr.Item("Table11_03").ToString
             sID = dr.Item("Table11_05").ToString
@@ -133,7 +133,7 @@ Public Class Cam_CardTrack2
             "Where CardNo=@CardNo ORDER BY ID DESC"
 
         cmd = New SqlCommand(sFilter, cnn)
-        cmd.Parameters.AddWithValue("@CardNo", sCtUnitNo)
+        cmd.Parameters.AddWithValue("@CardNo", sCtCardNo)
         dr = cmd.ExecuteReader
 
         r = 0
@@ -163,9 +163,9 @@ Public Class Cam_CardTrack2
         Loop
         dr.Close()
 
-        cn1 = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", cnn)
-        cn1.Parameters.AddWithValue("@UnitNo", Format(Val(sUnitNo), "0000"))
-        dr1 = cn1.ExecuteReader
+        cmd1 = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", cnn)
+        cmd1.Parameters.AddWithValue("@UnitNo", Format(Val(sUnitNo), "0000"))
+        dr1 = cmd1.ExecuteReader
         If dr1.Read Then
             If sTrCode = "CI" Or sTrCode = "C1" Then
                 sCamName = dr1.Item("ExitCam").ToString
@@ -174,9 +174,9 @@ Public Class Cam_CardTrack2
             End If
         End If
         dr1.Close()
-        cn2 = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", cnn)
-        cn2.Parameters.AddWithValue("@UnitNo", Format(Val(sCtUnitNo1), "0000"))
-        dr2 = cn2.ExecuteReader
+        cmd2 = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", cnn)
+        cmd2.Parameters.AddWithValue("@UnitNo", Format(Val(sCtUnitNo1), "0000"))
+        dr2 = cmd2.ExecuteReader
         If dr2.Read Then
             If sTrCode1 = "CI" Or sTrCode1 = "C1" Then
                 sCamName2 = dr2.Item("ExitCam").ToString
@@ -186,9 +186,9 @@ Public Class Cam_CardTrack2
         End If
         dr2.Close()
 
-        cn3 = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", cnn)
-        cn3.Parameters.AddWithValue("@UnitNo", Format(Val(sCtUnitNo2), "0000"))
-        dr3 = cn3.ExecuteReader
+        cmd3 = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", cnn)
+        cmd3.Parameters.AddWithValue("@UnitNo", Format(Val(sCtUnitNo2), "0000"))
+        dr3 = cmd3.ExecuteReader
         If dr3.Read Then
             If sTrCode2 = "CI" Or sTrCode2 = "C1" Then
                 sCamName3 = dr3.Item("ExitCam").ToString

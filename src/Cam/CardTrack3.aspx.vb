@@ -26,7 +26,7 @@ Partial Class Cam_CardTrack3
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim bimgurl As String = ""
+        Dim camServerUrl As String = ""
         Dim sUserId As String = ""
         Dim sPassword As String = ""
         Dim SQL As String
@@ -94,7 +94,7 @@ Partial Class Cam_CardTrack3
         cmd1 = New SqlCommand("Select * from Table11", conn)
         reader = cmd1.ExecuteReader
         If reader.Read Then
-            bimgurl = "http://" + reader("Table11_02").ToString() + ":" + reader("Table11_03").ToString()
+            camServerUrl = "http://" + reader("Table11_02").ToString() + ":" + reader("Table11_03").ToString()
             sUserId = reader("Table11_05").ToString()
             sPassword = reader("Table11_06").ToString()
         End If
@@ -278,7 +278,7 @@ Partial Class Cam_CardTrack3
             camname = Cache("SCAMNAME")
         End If
         ScriptCommand = "<script language='javascript'>"
-        ScriptCommand &= "var Url = '" & JsString(bimgurl) & "';"
+        ScriptCommand &= "var Url = '" & JsString(camServerUrl) & "';"
         ScriptCommand &= "var sID = '" & JsString(sUserId) & "';"
         ScriptCommand &= "var sPassword = '" & JsString(sPassword) & "';"
         ScriptCommand &= "var sCamName = '" & JsString(camname) & "';"
@@ -310,16 +310,16 @@ Partial Class Cam_CardTrack3
     End Function
 
     Protected Sub ASPxCallbackPanel1_Callback(source As Object, e As CallbackEventArgsBase) Handles ASPxCallbackPanel1.Callback
-        Dim cmd10 As SqlCommand
-        Dim conn10 As SqlConnection
+        Dim cmd As SqlCommand
+        Dim conn As SqlConnection
         Dim SQL As String
         Dim strDataTemp As String = ""
         Dim strDataTemp2 As String = ""
         Dim strDataMat As String = ""
-        Dim reader10 As SqlDataReader
+        Dim reader As SqlDataReader
 
-        conn10 = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        conn10.Open()
+        conn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+        conn.Open()
 
         SQL = "SELECT TOP 1 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, "
         SQL = SQL + "TrController, TrName, IsAlarm, "
@@ -327,13 +327,13 @@ Partial Class Cam_CardTrack3
         SQL = SQL + "FROM tblTransaction Where CardNo=@CardNo"
         SQL = SQL + " ORDER BY ID DESC"
 
-        cmd10 = New SqlCommand(SQL, conn10)
-        cmd10.Parameters.AddWithValue("@CardNo", Convert.ToString(Session("ctcardno")))
-        reader10 = cmd10.ExecuteReader
-        If reader10.Read Then
-            strDataTemp = reader10("TrDateTime").ToString()
+        cmd = New SqlCommand(SQL, conn)
+        cmd.Parameters.AddWithValue("@CardNo", Convert.ToString(Session("ctcardno")))
+        reader = cmd.ExecuteReader
+        If reader.Read Then
+            strDataTemp = reader("TrDateTime").ToString()
         End If
-        reader10.Close()
+        reader.Close()
         strDataTemp2 = Convert.ToString(Session("LastDateTime"))
         If strDataTemp = strDataTemp2 Then
 
@@ -343,8 +343,8 @@ Partial Class Cam_CardTrack3
             timer.Enabled = True
         End If
 
-        conn10.Close()
-        conn10.Dispose()
+        conn.Close()
+        conn.Dispose()
 
     End Sub
 

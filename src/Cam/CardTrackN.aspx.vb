@@ -15,9 +15,9 @@ Partial Class Cam_CardTrackN
         Dim sPassword As String = "admin"
         Dim sCamName As String = "axis1"
 
-        Dim deviceTrCode As String
+        Dim deviceName As String
         Dim TrCode As String
-        Dim Controller As String
+        Dim UnitNo As String
 
         Dim cn As SqlConnection
         Dim cmd As SqlCommand
@@ -53,8 +53,8 @@ Partial Class Cam_CardTrackN
 
         dr = cmd.ExecuteReader
         If dr.Read Then
-            deviceTrCode = dr("TrController").ToString
-            Controller = dr("UnitNo").ToString
+            deviceName = dr("TrController").ToString
+            UnitNo = dr("UnitNo").ToString
             TrCode = dr("TrCode").ToString
 
 
@@ -68,7 +68,7 @@ Partial Class Cam_CardTrackN
 
         '1. Get Entry & exit device
         cmd = New SqlCommand("Select * from Controller where UnitNo=@UnitNo", cn)
-        cmd.Parameters.AddWithValue("@UnitNo", Format(Val(Controller), "0000"))
+        cmd.Parameters.AddWithValue("@UnitNo", Format(Val(UnitNo), "0000"))
 
         dr = cmd.ExecuteReader
         If dr.Read Then

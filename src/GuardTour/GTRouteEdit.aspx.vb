@@ -235,14 +235,12 @@ Partial Public Class GuardTour_GTRouteEdit
 #End Region
 #Region "btnSave_Click"
     Protected Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        Dim bSaved As Boolean
         '*************************
         '* Save Data 
         '*************************
-        bSaved = SaveData()
         ' SaveData returns True only after the statement has run. In that case the window that
         ' opened this page is reloaded and this one closes.
-        If bSaved = True Then
+        If SaveData() = True Then
             Page.RegisterClientScriptBlock("RefreshScr", "<script language=javascript>window.opener.location.reload();window.close();</script>")
         End If
 

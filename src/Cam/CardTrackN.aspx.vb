@@ -107,7 +107,7 @@ Partial Class Cam_CardTrackN
             sCamName = Cache("SCAMNAME")
         End If
 
-        Dim script, ScriptName As String
+        Dim script As String
 
 
         script = "<script language='javascript'>"
@@ -119,10 +119,9 @@ Partial Class Cam_CardTrackN
         script = script + "var sCamName = '" + JsString(sCamName) + "';"
 
         script = script + "</script>"
-        ScriptName = "SetVar"
 
 
-        Page.RegisterClientScriptBlock(ScriptName, script)
+        Page.RegisterClientScriptBlock("SetVar", script)
     End Sub
 
     Private Shared Function JsString(ByVal value As String) As String

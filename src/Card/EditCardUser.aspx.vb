@@ -188,18 +188,18 @@ Partial Public Class EditCardUser
     Protected Sub LoadDept()
         Dim SQLcmd As SqlCommand
         Dim objConn As SqlConnection
-        Dim ds As SqlDataReader
+        Dim dr As SqlDataReader
 
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         cboDepartment.Items.Clear()
         SQLcmd = New SqlCommand("Select * from Departmenttbl Order By DepartmentDescription", objConn)
-        ds = SQLcmd.ExecuteReader
-        While ds.Read()
-            cboDepartment.Items.Add(ds("DepartmentDescription").ToString, ds("DepartmenID").ToString)
+        dr = SQLcmd.ExecuteReader
+        While dr.Read()
+            cboDepartment.Items.Add(dr("DepartmentDescription").ToString, dr("DepartmenID").ToString)
         End While
         If cboDepartment.Items.Count > 0 Then cboDepartment.SelectedIndex = 0
-        ds.Close()
+        dr.Close()
         objConn.Close()
 
         If Not IsNothing(Session("DefaultDept")) Then cboDepartment.Text = Session("DefaultDept").ToString
@@ -210,28 +210,28 @@ Partial Public Class EditCardUser
     Protected Sub LoadWorkTimeMode()
         Dim SQLcmd As SqlCommand
         Dim objConn As SqlConnection
-        Dim ds As SqlDataReader
+        Dim dr As SqlDataReader
 
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         cboSystem.Items.Clear()
         cboDuty.Items.Clear()
         SQLcmd = New SqlCommand("Select * from Systemtbl", objConn)
-        ds = SQLcmd.ExecuteReader
-        While ds.Read()
-            cboSystem.Items.Add(ds("Systemtbl_01").ToString, ds("SystemID").ToString)
+        dr = SQLcmd.ExecuteReader
+        While dr.Read()
+            cboSystem.Items.Add(dr("Systemtbl_01").ToString, dr("SystemID").ToString)
         End While
         SQLcmd.Dispose()
         If cboSystem.Items.Count > 0 Then cboSystem.SelectedIndex = 0
-        ds.Close()
+        dr.Close()
 
         SQLcmd = New SqlCommand("Select * from DutyTable", objConn)
-        ds = SQLcmd.ExecuteReader
-        While ds.Read()
-            cboDuty.Items.Add(ds("Name").ToString, ds("DutyID").ToString)
+        dr = SQLcmd.ExecuteReader
+        While dr.Read()
+            cboDuty.Items.Add(dr("Name").ToString, dr("DutyID").ToString)
         End While
         If cboDuty.Items.Count > 0 Then cboDuty.SelectedIndex = 0
-        ds.Close()
+        dr.Close()
 
         objConn.Close()
 
@@ -241,21 +241,21 @@ Partial Public Class EditCardUser
     Sub LoadAccessLvl()
         Dim objConn As SqlConnection
         Dim SQLcmd As SqlCommand
-        Dim ds As SqlDataReader
+        Dim dr As SqlDataReader
 
 
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
 
         SQLcmd = New SqlCommand("Select Distinct AccessNoCardDBTmp,AccessNoTmptbl_01,CAST(AccessNoCardDBTmp AS Int) AS SeqNo from AccessNoTmpTbl Order By SeqNo", objConn)
-        ds = SQLcmd.ExecuteReader()
-        While ds.Read()
+        dr = SQLcmd.ExecuteReader()
+        While dr.Read()
             Dim v1 As New System.Web.UI.WebControls.ListItem
-            v1.Text = ds("AccessNoCardDBTmp").ToString & " - " & ds("AccessNoTmptbl_01").ToString
-            v1.Value = ds("AccessNoCardDBTmp").ToString
+            v1.Text = dr("AccessNoCardDBTmp").ToString & " - " & dr("AccessNoTmptbl_01").ToString
+            v1.Value = dr("AccessNoCardDBTmp").ToString
             cboAccessLevel.Items.Add(v1)
         End While
-        ds.Close()
+        dr.Close()
         objConn.Close()
 
         If cboAccessLevel.Items.Count <= 0 Then
@@ -269,16 +269,16 @@ Partial Public Class EditCardUser
     Sub LoadLiftLvl()
         Dim objConn As SqlConnection
         Dim SQLcmd As SqlCommand
-        Dim ds As SqlDataReader
+        Dim dr As SqlDataReader
 
 
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
 
         SQLcmd = New SqlCommand("Select Distinct Table18_02,Table18_05 from Table18", objConn)
-        ds = SQLcmd.ExecuteReader()
+        dr = SQLcmd.ExecuteReader()
         Dim i As Integer = 0
-        While ds.Read()
+        While dr.Read()
             If i = 0 Then
                 Dim v2 As New System.Web.UI.WebControls.ListItem
                 If Session("DL") = "pt-BR" Then
@@ -290,12 +290,12 @@ Partial Public Class EditCardUser
                 cboLiftAccess.Items.Add(v2)
             End If
             Dim v1 As New System.Web.UI.WebControls.ListItem
-            v1.Text = ds("Table18_02").ToString & " - " & ds("Table18_05").ToString
-            v1.Value = ds("Table18_02").ToString
+            v1.Text = dr("Table18_02").ToString & " - " & dr("Table18_05").ToString
+            v1.Value = dr("Table18_02").ToString
             cboLiftAccess.Items.Add(v1)
             i = i + 1
         End While
-        ds.Close()
+        dr.Close()
         objConn.Close()
 
         If cboLiftAccess.Items.Count <= 0 Then
@@ -307,135 +307,135 @@ Partial Public Class EditCardUser
     Sub LoadRackLvl()
         Dim objConn As SqlConnection
         Dim SQLcmd As SqlCommand
-        Dim ds As SqlDataReader
+        Dim dr As SqlDataReader
 
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         SQLcmd = New SqlCommand("Select Distinct LiftID,Descr from RackAccess", objConn)
-        ds = SQLcmd.ExecuteReader()
-        While ds.Read()
+        dr = SQLcmd.ExecuteReader()
+        While dr.Read()
             If Session("DL") = "pt-BR" Then
-                If ds("LiftID").ToString = "00" Then
+                If dr("LiftID").ToString = "00" Then
                     Dim v1 As New System.Web.UI.WebControls.ListItem
-                    v1.Text = ds("LiftID").ToString & " - " & "Acesso Nao Permitido"
-                    v1.Value = ds("LiftID").ToString
+                    v1.Text = dr("LiftID").ToString & " - " & "Acesso Nao Permitido"
+                    v1.Value = dr("LiftID").ToString
                     cboRackAccessLevel.Items.Add(v1)
-                ElseIf ds("LiftID").ToString = "00" Then
+                ElseIf dr("LiftID").ToString = "00" Then
                     Dim v1 As New System.Web.UI.WebControls.ListItem
-                    v1.Text = ds("LiftID").ToString & " - " & "Acesso Livre 24 Hrs"
-                    v1.Value = ds("LiftID").ToString
+                    v1.Text = dr("LiftID").ToString & " - " & "Acesso Livre 24 Hrs"
+                    v1.Value = dr("LiftID").ToString
                     cboRackAccessLevel.Items.Add(v1)
                 Else
                     Dim v1 As New System.Web.UI.WebControls.ListItem
-                    v1.Text = ds("LiftID").ToString & " - " & ds("Descr").ToString
-                    v1.Value = ds("LiftID").ToString
+                    v1.Text = dr("LiftID").ToString & " - " & dr("Descr").ToString
+                    v1.Value = dr("LiftID").ToString
                     cboRackAccessLevel.Items.Add(v1)
                 End If
             ElseIf Session("DL") = "es-ES" Then
-                If ds("LiftID").ToString = "00" Then
+                If dr("LiftID").ToString = "00" Then
                     Dim v1 As New System.Web.UI.WebControls.ListItem
-                    v1.Text = ds("LiftID").ToString & " - " & "Sin acceso"
-                    v1.Value = ds("LiftID").ToString
+                    v1.Text = dr("LiftID").ToString & " - " & "Sin acceso"
+                    v1.Value = dr("LiftID").ToString
                     cboRackAccessLevel.Items.Add(v1)
-                ElseIf ds("LiftID").ToString = "00" Then
+                ElseIf dr("LiftID").ToString = "00" Then
                     Dim v1 As New System.Web.UI.WebControls.ListItem
-                    v1.Text = ds("LiftID").ToString & " - " & "Pleno acceso"
-                    v1.Value = ds("LiftID").ToString
+                    v1.Text = dr("LiftID").ToString & " - " & "Pleno acceso"
+                    v1.Value = dr("LiftID").ToString
                     cboRackAccessLevel.Items.Add(v1)
                 Else
                     Dim v1 As New System.Web.UI.WebControls.ListItem
-                    v1.Text = ds("LiftID").ToString & " - " & ds("Descr").ToString
-                    v1.Value = ds("LiftID").ToString
+                    v1.Text = dr("LiftID").ToString & " - " & dr("Descr").ToString
+                    v1.Value = dr("LiftID").ToString
                     cboRackAccessLevel.Items.Add(v1)
                 End If
             Else
                 Dim v1 As New System.Web.UI.WebControls.ListItem
-                v1.Text = ds("LiftID").ToString & " - " & ds("Descr").ToString
-                v1.Value = ds("LiftID").ToString
+                v1.Text = dr("LiftID").ToString & " - " & dr("Descr").ToString
+                v1.Value = dr("LiftID").ToString
                 cboRackAccessLevel.Items.Add(v1)
             End If
         End While
-        ds.Close()
+        dr.Close()
         objConn.Close()
     End Sub
 
     Protected Sub ShowData()
         Dim SQLcmd As SqlCommand
         Dim objConn As SqlConnection
-        Dim ds As SqlDataReader
+        Dim dr As SqlDataReader
         Dim bImage As Byte()
 
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         SQLcmd = New SqlCommand("Select * from CardDB WHere CardNo='" & Session("CardNo") & "'", objConn)
-        ds = SQLcmd.ExecuteReader
-        If ds.Read Then
-            Session("rrcName") = ds("Name").ToString
-            Session("rrcAL") = ds("AccessLevel").ToString
-            Session("rrcLAL") = ds("CardDB_01").ToString
-            Session("rrcCardNo") = ds("CardNo").ToString
-            Session("rrcActive") = ds("Status")
-            Session("rrcPinNo") = ds("PinCardNo")
-            Session("rrcByPassAP") = ds("BypassAP")
-            Session("rrcAlarmCard") = CBool(ds("AlarmCard").ToString)
-            Session("rrcGuardTour") = CBool(ds("GTCard").ToString)
-            Session("rrcNonExpired") = ds("NonExpired")
-            Session("rrcCompany") = ds("CardDB_09").ToString
-            Session("rrcIC") = ds("CardDB_10").ToString
-            Session("rrcStaffNo") = ds("Region").ToString
-            Session("rrcPosition") = ds("Title").ToString
-            Session("rrcTelNo") = ds("CardDB_14").ToString
-            Session("rrcHpNo") = ds("CardDB_15").ToString
-            Session("rrcEmail") = ds("CardDB_07").ToString
-            Session("rrcAddress") = ds("CardDB_08").ToString
-            Session("rrcWorkTimeMode") = ds("CardDB_13").ToString
-            TxtName.Text = ds("Name").ToString
-            cboAccessLevel.SelectedValue = ds("AccessLevel").ToString
-            cboDualCardGroup.SelectedIndex = Val(ds("DualCardGroup").ToString)
-            TxtCardNo.Text = ds("CardNo").ToString
-            TxtCardPinNo.Text = ds("PinCardNo").ToString
-            TxtCompany.Text = ds("CardDB_09").ToString
-            cboLiftAccess.SelectedValue = ds("CardDB_01").ToString
-            ChkAlarmCard.Checked = CBool(ds("AlarmCard").ToString)
-            chkGuardTour.Checked = CBool(ds("GTCard").ToString)
-            chkBypassAP.Checked = ds("BypassAP")
-            bImage = ds("Photo")
-            TxtVehicleNo.Text = ds("CardDB_02").ToString
-            TxtUnitNo.Text = ds("CardDB_03").ToString
-            TxtParking.Text = ds("CardDB_05").ToString
-            TxtStatus.Text = ds("CardDB_04").ToString
-            TxtIc.Text = ds("CardDB_10").ToString
-            txtStaffNo.Text = ds("Region").ToString
-            txtPosition.Text = ds("Title").ToString
-            cboRackAccessLevel.SelectedValue = ds("RackAccessLevel").ToString
-            chkActive.Checked = ds("Status")
-            TxtRemark.Text = ds("CardDB_11").ToString
-            cboDepartment.Value = ds("DepartmentID_").ToString
+        dr = SQLcmd.ExecuteReader
+        If dr.Read Then
+            Session("rrcName") = dr("Name").ToString
+            Session("rrcAL") = dr("AccessLevel").ToString
+            Session("rrcLAL") = dr("CardDB_01").ToString
+            Session("rrcCardNo") = dr("CardNo").ToString
+            Session("rrcActive") = dr("Status")
+            Session("rrcPinNo") = dr("PinCardNo")
+            Session("rrcByPassAP") = dr("BypassAP")
+            Session("rrcAlarmCard") = CBool(dr("AlarmCard").ToString)
+            Session("rrcGuardTour") = CBool(dr("GTCard").ToString)
+            Session("rrcNonExpired") = dr("NonExpired")
+            Session("rrcCompany") = dr("CardDB_09").ToString
+            Session("rrcIC") = dr("CardDB_10").ToString
+            Session("rrcStaffNo") = dr("Region").ToString
+            Session("rrcPosition") = dr("Title").ToString
+            Session("rrcTelNo") = dr("CardDB_14").ToString
+            Session("rrcHpNo") = dr("CardDB_15").ToString
+            Session("rrcEmail") = dr("CardDB_07").ToString
+            Session("rrcAddress") = dr("CardDB_08").ToString
+            Session("rrcWorkTimeMode") = dr("CardDB_13").ToString
+            TxtName.Text = dr("Name").ToString
+            cboAccessLevel.SelectedValue = dr("AccessLevel").ToString
+            cboDualCardGroup.SelectedIndex = Val(dr("DualCardGroup").ToString)
+            TxtCardNo.Text = dr("CardNo").ToString
+            TxtCardPinNo.Text = dr("PinCardNo").ToString
+            TxtCompany.Text = dr("CardDB_09").ToString
+            cboLiftAccess.SelectedValue = dr("CardDB_01").ToString
+            ChkAlarmCard.Checked = CBool(dr("AlarmCard").ToString)
+            chkGuardTour.Checked = CBool(dr("GTCard").ToString)
+            chkBypassAP.Checked = dr("BypassAP")
+            bImage = dr("Photo")
+            TxtVehicleNo.Text = dr("CardDB_02").ToString
+            TxtUnitNo.Text = dr("CardDB_03").ToString
+            TxtParking.Text = dr("CardDB_05").ToString
+            TxtStatus.Text = dr("CardDB_04").ToString
+            TxtIc.Text = dr("CardDB_10").ToString
+            txtStaffNo.Text = dr("Region").ToString
+            txtPosition.Text = dr("Title").ToString
+            cboRackAccessLevel.SelectedValue = dr("RackAccessLevel").ToString
+            chkActive.Checked = dr("Status")
+            TxtRemark.Text = dr("CardDB_11").ToString
+            cboDepartment.Value = dr("DepartmentID_").ToString
             Session("rrcDepartment") = cboDepartment.Text
-            txtTel.Text = ds("CardDB_14").ToString
-            txtHp.Text = ds("CardDB_15").ToString
-            txtEmail.Text = ds("CardDB_07").ToString
-            txtAddress.Text = ds("CardDB_08").ToString
-            cboFingerPrintMode.SelectedValue = Val(ds("FPMode").ToString)
+            txtTel.Text = dr("CardDB_14").ToString
+            txtHp.Text = dr("CardDB_15").ToString
+            txtEmail.Text = dr("CardDB_07").ToString
+            txtAddress.Text = dr("CardDB_08").ToString
+            cboFingerPrintMode.SelectedValue = Val(dr("FPMode").ToString)
 
-            If ds("CardDB_13").ToString = "" Or ds("CardDB_13").ToString = "SYSTEM" Then
+            If dr("CardDB_13").ToString = "" Or dr("CardDB_13").ToString = "SYSTEM" Then
                 rb1.Checked = True
-                cboSystem.Value = ds("EmployeeSystemID").ToString
-            ElseIf ds("CardDB_13").ToString = "DUTY" Then
+                cboSystem.Value = dr("EmployeeSystemID").ToString
+            ElseIf dr("CardDB_13").ToString = "DUTY" Then
                 rb2.Checked = True
-                cboDuty.Value = ds("EmployeeSystemID").ToString
+                cboDuty.Value = dr("EmployeeSystemID").ToString
             End If
 
             Try
-                If Trim(ds("ExpiryDate").ToString) <> Nothing Then
-                    txtDay.Text = Format(CDate(ds("ExpiryDate")).Day, "00")
-                    txtMonth.Text = Format(CDate(ds("ExpiryDate")).Month, "00")
-                    txtYear.Text = Format(CDate(ds("ExpiryDate")).Year, "0000")
-                    txtHour.Text = Format(CDate(ds("ExpiryDate")), "hh")
-                    txtMinute.Text = Format(CDate(ds("ExpiryDate")).Minute, "00")
-                    txtTimeShift.Text = Format(CDate(ds("ExpiryDate")), "tt")
+                If Trim(dr("ExpiryDate").ToString) <> Nothing Then
+                    txtDay.Text = Format(CDate(dr("ExpiryDate")).Day, "00")
+                    txtMonth.Text = Format(CDate(dr("ExpiryDate")).Month, "00")
+                    txtYear.Text = Format(CDate(dr("ExpiryDate")).Year, "0000")
+                    txtHour.Text = Format(CDate(dr("ExpiryDate")), "hh")
+                    txtMinute.Text = Format(CDate(dr("ExpiryDate")).Minute, "00")
+                    txtTimeShift.Text = Format(CDate(dr("ExpiryDate")), "tt")
                 End If
-                chkNonExpired.Checked = ds("NonExpired")
+                chkNonExpired.Checked = dr("NonExpired")
 
                 If chkNonExpired.Checked Then
                     txtDay.Enabled = False
@@ -448,7 +448,7 @@ Partial Public Class EditCardUser
                 End If
 
                 If UCase(ConfigurationManager.AppSettings("EnableVirdi34bit")) = "YES" Then
-                    txtUserID.Text = ds("UserID")
+                    txtUserID.Text = dr("UserID")
                 End If
 
             Catch ex As Exception
@@ -456,7 +456,7 @@ Partial Public Class EditCardUser
             End Try
 
         End If
-        ds.Close()
+        dr.Close()
         objConn.Close()
 
         If bImage.Length < 1 Then
@@ -1017,14 +1017,14 @@ Partial Public Class EditCardUser
             objConn = New SqlConnection(CheckFVMSConnStr)
             objConn.Open()
             SQLcmd = New SqlCommand("Select CardNo from vis_VisitorCheckInRecord WHERE CardNo='" & Val(crdno) & "' And CheckOutDateTime Is Null", objConn)
-            Dim ds As SqlDataReader
-            ds = SQLcmd.ExecuteReader
-            If ds.Read Then
+            Dim dr As SqlDataReader
+            dr = SQLcmd.ExecuteReader
+            If dr.Read Then
                 bCheck = True
             Else
                 bCheck = False
             End If
-            ds.Close()
+            dr.Close()
             objConn.Close()
         Catch ex As Exception
             bCheck = False
@@ -1040,7 +1040,7 @@ Partial Public Class EditCardUser
             Dim objConn As SqlConnection
             Dim strConnStr As String = CheckFVMSConnStr()
 
-            Dim ds As SqlDataReader
+            Dim dr As SqlDataReader
             objConn = New SqlConnection(strConnStr)
             objConn.Open()
 
@@ -1048,13 +1048,13 @@ Partial Public Class EditCardUser
             SQLcmd = New SqlCommand(strCmd, objConn)
             SQLcmd.Parameters.AddWithValue("@CompanyName", If(Companyname, ""))
 
-            ds = SQLcmd.ExecuteReader()
+            dr = SQLcmd.ExecuteReader()
 
-            If ds.Read = True Then
+            If dr.Read = True Then
                 bCheck = True
             End If
 
-            ds.Close()
+            dr.Close()
             objConn.Close()
 
             Return bCheck
@@ -1072,7 +1072,7 @@ Partial Public Class EditCardUser
             Dim SQLcmd As SqlCommand
             Dim objConn As SqlConnection
             Dim strConnStr As String = CheckFVMSConnStr()
-            Dim ds As SqlDataReader
+            Dim dr As SqlDataReader
             objConn = New SqlConnection(strConnStr)
             objConn.Open()
 
@@ -1080,12 +1080,12 @@ Partial Public Class EditCardUser
             SQLcmd = New SqlCommand(strCmd, objConn)
             SQLcmd.Parameters.AddWithValue("@ICNo", If(ICNo, ""))
 
-            ds = SQLcmd.ExecuteReader()
-            If ds.Read = True Then
+            dr = SQLcmd.ExecuteReader()
+            If dr.Read = True Then
                 bCheck = True
             End If
 
-            ds.Close()
+            dr.Close()
             objConn.Close()
             Return bCheck
         Catch ex As Exception
@@ -1102,7 +1102,7 @@ Partial Public Class EditCardUser
             Dim SQLcmd As SqlCommand
             Dim objConn As SqlConnection
             Dim strConnStr As String = CheckFVMSConnStr()
-            Dim ds As SqlDataReader
+            Dim dr As SqlDataReader
             objConn = New SqlConnection(strConnStr)
             objConn.Open()
 
@@ -1110,12 +1110,12 @@ Partial Public Class EditCardUser
             SQLcmd = New SqlCommand(strCmd, objConn)
             SQLcmd.Parameters.AddWithValue("@CompanyName", If(Companyname, ""))
 
-            ds = SQLcmd.ExecuteReader()
-            If ds.Read = True Then
-                iID = ds("ID")
+            dr = SQLcmd.ExecuteReader()
+            If dr.Read = True Then
+                iID = dr("ID")
             End If
 
-            ds.Close()
+            dr.Close()
             objConn.Close()
 
             Return iID
@@ -1134,19 +1134,19 @@ Partial Public Class EditCardUser
             Dim SQLcmd As SqlCommand
             Dim objConn As SqlConnection
 
-            Dim ds As SqlDataReader
+            Dim dr As SqlDataReader
             objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             objConn.Open()
 
             strCmd = "SELECT Max(UserID) FROM CardDB"
             SQLcmd = New SqlCommand(strCmd, objConn)
 
-            ds = SQLcmd.ExecuteReader()
-            If ds.Read = True Then
-                iID = Val(ds(0)) + 1
+            dr = SQLcmd.ExecuteReader()
+            If dr.Read = True Then
+                iID = Val(dr(0)) + 1
             End If
 
-            ds.Close()
+            dr.Close()
             objConn.Close()
 
             Return iID
@@ -1165,9 +1165,9 @@ Partial Public Class EditCardUser
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         SQLcmd = New SqlCommand("Select Table39_41 from Table39", objConn)
-        Dim ds As SqlDataReader = SQLcmd.ExecuteReader
-        If ds.Read Then
-            If ds(0).ToString = "TRUE" Then
+        Dim dr As SqlDataReader = SQLcmd.ExecuteReader
+        If dr.Read Then
+            If dr(0).ToString = "TRUE" Then
                 bCheck = True
             Else
                 bCheck = False
@@ -1175,7 +1175,7 @@ Partial Public Class EditCardUser
         Else
             bCheck = False
         End If
-        ds.Close()
+        dr.Close()
         objConn.Close()
 
         Return bCheck
@@ -1188,11 +1188,11 @@ Partial Public Class EditCardUser
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         SQLcmd = New SqlCommand("Select Table39_42 from Table39", objConn)
-        Dim ds As SqlDataReader = SQLcmd.ExecuteReader
-        If ds.Read Then
-            strConnStr = ds(0).ToString
+        Dim dr As SqlDataReader = SQLcmd.ExecuteReader
+        If dr.Read Then
+            strConnStr = dr(0).ToString
         End If
-        ds.Close()
+        dr.Close()
         objConn.Close()
 
         Return strConnStr
@@ -1206,14 +1206,14 @@ Partial Public Class EditCardUser
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         SQLcmd = New SqlCommand("Select CardNo from CardDB WHERE CardDB.CardNo='" & Format(Val(crdno), "0000000000") & "'", objConn)
-        Dim ds As SqlDataReader
-        ds = SQLcmd.ExecuteReader
-        If ds.Read Then
+        Dim dr As SqlDataReader
+        dr = SQLcmd.ExecuteReader
+        If dr.Read Then
             bCheck = True
         Else
             bCheck = False
         End If
-        ds.Close()
+        dr.Close()
         objConn.Close()
 
         Return bCheck
@@ -1227,14 +1227,14 @@ Partial Public Class EditCardUser
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         SQLcmd = New SqlCommand("Select TempCardNo from tblTempCard WHere TempCardNo='" & Format(Val(crdno), "0000000000") & "'", objConn)
-        Dim ds As SqlDataReader
-        ds = SQLcmd.ExecuteReader
-        If ds.Read Then
+        Dim dr As SqlDataReader
+        dr = SQLcmd.ExecuteReader
+        If dr.Read Then
             bCheck = True
         Else
             bCheck = False
         End If
-        ds.Close()
+        dr.Close()
         objConn.Close()
         Return bCheck
     End Function
@@ -1258,15 +1258,15 @@ Partial Public Class EditCardUser
         objConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
         SQLcmd = New SqlCommand("Select TempCardNo from tblTempCard WHere TempCardNo='" & Format(Val(crdno), "0000000000") & "'", objConn)
-        Dim ds As SqlDataReader
-        ds = SQLcmd.ExecuteReader
-        If ds.Read Then
-            If Val(ds("TempCardNo").ToString) > Integer.MaxValue Then
-                Dim i As Long = Val(ds("TempCardNo").ToString)
+        Dim dr As SqlDataReader
+        dr = SQLcmd.ExecuteReader
+        If dr.Read Then
+            If Val(dr("TempCardNo").ToString) > Integer.MaxValue Then
+                Dim i As Long = Val(dr("TempCardNo").ToString)
                 Dim bytes() As Byte = BitConverter.GetBytes(i)
                 iCardNo = BitConverter.ToInt32(bytes, 0)
             Else
-                iCardNo = Val(ds("TempCardNo").ToString)
+                iCardNo = Val(dr("TempCardNo").ToString)
             End If
 
             bTempNo = iCardNo
@@ -1275,7 +1275,7 @@ Partial Public Class EditCardUser
             bTempNo = iCardNo
             bCheck = False
         End If
-        ds.Close()
+        dr.Close()
         objConn.Close()
 
         CheckAndGetTempCardNo = bTempNo
@@ -1292,14 +1292,14 @@ Partial Public Class EditCardUser
         Try
 
             SQLcmd = New SqlCommand("Select CardNo from tblTempCardReserv WHere CardNo='" & Format(Val(crdno), "0000000000") & "'", objConn)
-            Dim ds As SqlDataReader
-            ds = SQLcmd.ExecuteReader
-            If ds.Read Then
+            Dim dr As SqlDataReader
+            dr = SQLcmd.ExecuteReader
+            If dr.Read Then
                 bCheck = True
             Else
                 bCheck = False
             End If
-            ds.Close()
+            dr.Close()
 
         Catch ex As Exception
 

@@ -304,7 +304,7 @@ Partial Class EditVisitor
         End If
 
 
-        Dim StrSql, Experrdate, Struser, str As String
+        Dim StrSql, Experrdate, ExpiryCheckDate, str As String
         Dim cmd2 As SqlCommand
         Dim con2 As SqlConnection
 
@@ -314,8 +314,8 @@ Partial Class EditVisitor
         Experrdate = txtYear.Text & txtMonth.Text & txtDay.Text & " " & txtHour.Text & ":" & txtMinute.Text & ":00 " & txtTimeShift.Text
         ' This slashed copy is parsed by CDate under the thread culture set in InitializeCulture.
         ' It is compared with midnight today, so an expiry earlier today still passes.
-        Struser = txtYear.Text & "/" & txtMonth.Text & "/" & txtDay.Text & " " & txtHour.Text & ":" & txtMinute.Text & ":00 " & txtTimeShift.Text
-        If CDate(Struser) < Now.Date Then
+        ExpiryCheckDate = txtYear.Text & "/" & txtMonth.Text & "/" & txtDay.Text & " " & txtHour.Text & ":" & txtMinute.Text & ":00 " & txtTimeShift.Text
+        If CDate(ExpiryCheckDate) < Now.Date Then
             lblMessage.Text = GetLocalResourceObject("String6").ToString & Now.Date & " ."
             SetFocus(txtMonth)
             Exit Sub
@@ -396,7 +396,7 @@ Partial Class EditVisitor
                 Dim stream As System.IO.Stream = FileUpload1.PostedFile.InputStream
                 Dim len As Integer = FileUpload1.PostedFile.ContentLength
                 Dim bytes((len + 1) - 1) As Byte
-                Dim reault As Integer = stream.Read(bytes, 0, len)
+                Dim bytesRead As Integer = stream.Read(bytes, 0, len)
                 Dim img As Byte() = bytes
                 Dim con As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 con.Open()

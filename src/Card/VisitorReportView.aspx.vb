@@ -16,18 +16,18 @@ Partial Class VisitorReportView
     Inherits System.Web.UI.Page
 
     Protected Overrides Sub InitializeCulture()
-        Dim cX As String
+        Dim lang As String
 
         ' A missing Session("DL") compares equal to "" here, so it also falls back to en-US.
         If Session("DL") <> "" Then
-            cX = Session("DL").ToString
+            lang = Session("DL").ToString
         Else
-            cX = "en-US"
+            lang = "en-US"
         End If
-        UICulture = cX
-        Culture = cX
-        System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(cX)
-        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(cX)
+        UICulture = lang
+        Culture = lang
+        System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(lang)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(lang)
         MyBase.InitializeCulture()
     End Sub
 

@@ -271,19 +271,19 @@ Partial Class GroupCardAccess
             LogUtil.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "Group\Card Access Level", "Group Card Access", "Update Card Access Level : " & Format(Val(cboGroupNo.Value), "00"))
             LogUtil = Nothing
 
-            Dim XStr As String
-            XStr = ""
-            XStr = "<script>"
+            Dim strScript As String
+            strScript = ""
+            strScript = "<script>"
             ' The resource text is placed inside single quotes in the script.
-            XStr = XStr & "var answer = confirm('" & Me.GetLocalResourceObject("String1").ToString() & "');"
-            XStr = XStr & " if (answer){"
-            XStr = XStr & "   window.location = '../Download/Download.aspx?DA=AIAL';"
-            XStr = XStr & " }"
-            XStr = XStr & " else{"
-            XStr = XStr & "   window.location = 'GroupCardAccess.aspx';"
-            XStr = XStr & " }"
-            XStr = XStr & "</script>"
-            Response.Write(XStr)
+            strScript = strScript & "var answer = confirm('" & Me.GetLocalResourceObject("String1").ToString() & "');"
+            strScript = strScript & " if (answer){"
+            strScript = strScript & "   window.location = '../Download/Download.aspx?DA=AIAL';"
+            strScript = strScript & " }"
+            strScript = strScript & " else{"
+            strScript = strScript & "   window.location = 'GroupCardAccess.aspx';"
+            strScript = strScript & " }"
+            strScript = strScript & "</script>"
+            Response.Write(strScript)
         Else
             SQLTrans.Commit()
             SQLConn.Close()

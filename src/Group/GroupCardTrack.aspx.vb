@@ -107,10 +107,10 @@ Partial Public Class GroupCardTrack
 
     Protected Sub BtnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnEdit.Click
         Try
-            Dim myutiltity As New Utility
+            Dim myUtility As New Utility
             ' Both a failed check and any exception while checking send the user to the access
             ' info page.
-            If myutiltity.CheckAccess(Session("Role").ToString, "GroupCardTrack", "Edit") = False Then
+            If myUtility.CheckAccess(Session("Role").ToString, "GroupCardTrack", "Edit") = False Then
 
                 Response.Redirect("~/SystemAccessInfo.aspx")
             End If
@@ -149,33 +149,33 @@ Partial Public Class GroupCardTrack
 
     Protected Sub btnView_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnView.Click
         Try
-            Dim myutiltity As New Utility
-            If myutiltity.CheckAccess(Session("Role").ToString, "GroupCardTrack", "View") = False Then
+            Dim myUtility As New Utility
+            If myUtility.CheckAccess(Session("Role").ToString, "GroupCardTrack", "View") = False Then
                 Response.Redirect("~/SystemAccessInfo.aspx")
             End If
         Catch ex As Exception
             Response.Redirect("~/SystemAccessInfo.aspx")
         End Try
 
-        Dim VendingName As String = ""
+        Dim strSelect As String = ""
         Try
             ' Each supported language joins its own lookup table for the transaction text. Any
             ' other language, or an error reading it, uses the untranslated Transaction column.
             If Session("DL") = "pt-BR" Then
-                VendingName = "SELECT TOP 20 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, Table05.Table05_02 AS [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive INNER JOIN Table05 ON tblTransactionLive.TrCode = Table05.Table05_01 "
+                strSelect = "SELECT TOP 20 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, Table05.Table05_02 AS [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive INNER JOIN Table05 ON tblTransactionLive.TrCode = Table05.Table05_01 "
             Else
                 If Session("DL") = "es-ES" Then
-                    VendingName = "SELECT TOP 20 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, Table02.Table02_02 AS [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive INNER JOIN Table02 ON tblTransactionLive.TrCode = Table02.Table02_01 "
+                    strSelect = "SELECT TOP 20 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, Table02.Table02_02 AS [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive INNER JOIN Table02 ON tblTransactionLive.TrCode = Table02.Table02_01 "
                 Else
                     If Session("DL") = "zh-CN" Then
-                        VendingName = "SELECT TOP 20 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, Table04.Table04_02 AS [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive INNER JOIN Table04 ON tblTransactionLive.TrCode = Table04.Table04_01 "
+                        strSelect = "SELECT TOP 20 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, Table04.Table04_02 AS [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive INNER JOIN Table04 ON tblTransactionLive.TrCode = Table04.Table04_01 "
                     Else
-                        VendingName = "SELECT TOP 20 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive"
+                        strSelect = "SELECT TOP 20 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive"
                     End If
                 End If
             End If
         Catch ex As Exception
-            VendingName = "SELECT TOP 20 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive"
+            strSelect = "SELECT TOP 20 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransactionLive"
         End Try
 
 
@@ -199,7 +199,7 @@ Partial Public Class GroupCardTrack
             WhereClause = " Where (" & WhereClause & ")"
         End If
 
-        MySQL = VendingName & WhereClause & " ORDER BY ID DESC"
+        MySQL = strSelect & WhereClause & " ORDER BY ID DESC"
 
 
         Session("TGSQL") = MySQL

@@ -188,23 +188,23 @@ Public Class GroupDeleteCard
 
 
             'insert Group table42
-            Dim _ListBorrow As List(Of Object) = DataGrid.GetSelectedFieldValues("TagName")
-            Dim _str As New System.Text.StringBuilder(If(_ListBorrow.Count > 0, _ListBorrow(0).ToString, ""))
+            Dim _SelectedTagNames As List(Of Object) = DataGrid.GetSelectedFieldValues("TagName")
+            Dim _str As New System.Text.StringBuilder(If(_SelectedTagNames.Count > 0, _SelectedTagNames(0).ToString, ""))
             Dim _value As DataSet = Session("DControllerList")
             Dim _iCount As Integer
             Dim _jCount As Integer
             Dim _ToTable42 As SqlCommand
 
-            If _ListBorrow.Count > 0 Then
+            If _SelectedTagNames.Count > 0 Then
 
 
-                For i As Integer = 0 To (_ListBorrow.Count - 1)
+                For i As Integer = 0 To (_SelectedTagNames.Count - 1)
 
                     ' A tag that appears in several controller rows is inserted once for each of
                     ' those rows.
                     For j As Integer = 0 To (_value.Tables(0).Rows.Count - 1)
 
-                        If _value.Tables(0).Rows(j).Item("TagName").ToString = _ListBorrow(i).ToString Then
+                        If _value.Tables(0).Rows(j).Item("TagName").ToString = _SelectedTagNames(i).ToString Then
 
                             strSQL = "INSERT INTO Table42(Table42_01)"
                             strSQL = strSQL + "VALUES (@TagName)"

@@ -164,7 +164,7 @@ Partial Public Class RackAccess
     End Sub
 
     Protected Sub DataGrid_CustomColumnDisplayText(sender As Object, e As ASPxGridViewColumnDisplayTextEventArgs) Handles DataGrid.CustomColumnDisplayText
-        Dim CardFF As String
+        Dim strLiftID As String
 
         ' Only the Descr text of the reserved rows is replaced, and only for pt-BR and es-ES. All
         ' other languages show the stored Descr.
@@ -175,18 +175,18 @@ Partial Public Class RackAccess
         Try
             Select Case Session("DL")
                 Case "pt-BR"
-                    CardFF = CStr(e.GetFieldValue("LiftID"))
-                    If CardFF = "00" Then
+                    strLiftID = CStr(e.GetFieldValue("LiftID"))
+                    If strLiftID = "00" Then
                         e.DisplayText = "Acesso Nao Permitido"
-                    ElseIf CardFF = "01" Then
+                    ElseIf strLiftID = "01" Then
                         e.DisplayText = "Acesso Livre 24 Hs"
                     End If
 
                 Case "es-ES"
-                    CardFF = CStr(e.GetFieldValue("LiftID"))
-                    If CardFF = "00" Then
+                    strLiftID = CStr(e.GetFieldValue("LiftID"))
+                    If strLiftID = "00" Then
                         e.DisplayText = "Sin acceso del estantes"
-                    ElseIf CardFF = "01" Then
+                    ElseIf strLiftID = "01" Then
                         e.DisplayText = "Pleno acceso del estantes"
                     End If
 

@@ -22,7 +22,7 @@ Public Class HR2000
         End If
     End Sub
     Public Sub GenerateData()
-        Dim mJob As String = ""
+        Dim strSQL As String = ""
         Dim StartD As String = Format(CDate(StartDate.Value), "yyyy/MM/dd")
         Dim mStartTime As String
         ' The end date equals the start date, so only the chosen day is searched.
@@ -33,13 +33,13 @@ Public Class HR2000
         mEndTime = Format(EndHour.Value, "00") & ":" & Format(EndMinute.Value, "00") & ":" & Format(0, "00")
 
 
-        mJob = "SELECT ID ,TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, (CASE TrCode WHEN 'C0' THEN '0' ELSE '1' END) AS TrCode2, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo ,SUBSTRING(TrDate, 9, 2) + '/' + SUBSTRING(TrDate, 6, 2) + '/' + SUBSTRING(TrDate, 1, 4) AS TrDate2 FROM tblTransaction "
+        strSQL = "SELECT ID ,TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, (CASE TrCode WHEN 'C0' THEN '0' ELSE '1' END) AS TrCode2, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo ,SUBSTRING(TrDate, 9, 2) + '/' + SUBSTRING(TrDate, 6, 2) + '/' + SUBSTRING(TrDate, 1, 4) AS TrDate2 FROM tblTransaction "
 
         ' TrDate and TrTime are compared as text, which orders correctly only because both sides
         ' are zero-padded, e.g. 8:5 becomes "08:05:00". The window is applied within a single day,
         ' so a start time later than the end time returns no rows.
-        mJob = mJob & " Where TrCode In ('CI','CO','C0','Ci') AND TrDate >= @StartDate AND TrDate <= @EndDate AND TrTime >= @StartTime AND TrTime <= @EndTime"
-        BindGrid(mJob, New SqlParameter() { _
+        strSQL = strSQL & " Where TrCode In ('CI','CO','C0','Ci') AND TrDate >= @StartDate AND TrDate <= @EndDate AND TrTime >= @StartTime AND TrTime <= @EndTime"
+        BindGrid(strSQL, New SqlParameter() { _
             New SqlParameter("@StartDate", StartD), _
             New SqlParameter("@EndDate", mEndDate), _
             New SqlParameter("@StartTime", mStartTime), _

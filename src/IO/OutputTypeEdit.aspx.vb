@@ -17,16 +17,16 @@ Partial Class OutputTypeEdit
     ''' request. A missing "DL" compares equal to "" in Visual Basic and falls back to en-US.
     ''' </summary>
     Protected Overrides Sub InitializeCulture()
-        Dim DefaultLanguage As String
+        Dim lang As String
         If Session("DL") <> "" Then
-            DefaultLanguage = Session("DL").ToString
+            lang = Session("DL").ToString
         Else
-            DefaultLanguage = "en-US"
+            lang = "en-US"
         End If
-        UICulture = DefaultLanguage
-        Culture = DefaultLanguage
-        System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(DefaultLanguage)
-        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(DefaultLanguage)
+        UICulture = lang
+        Culture = lang
+        System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(lang)
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(lang)
         MyBase.InitializeCulture()
     End Sub
 
@@ -171,7 +171,7 @@ Partial Class OutputTypeEdit
         Dim con As SqlConnection
         Dim sqlCmd As SqlCommand
         Dim dr As SqlDataReader
-        Dim DestNo As String = "0"
+        Dim NextNo As String = "0"
 
         con = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         con.Open()
@@ -179,11 +179,11 @@ Partial Class OutputTypeEdit
         sqlCmd = New SqlCommand(sqlstr, con)
         dr = sqlCmd.ExecuteReader
         If dr.Read = True Then
-            DestNo = CDbl(Val(dr(0).ToString)) + 1
+            NextNo = CDbl(Val(dr(0).ToString)) + 1
         End If
         dr.Close()
         con.Close()
-        Return DestNo
+        Return NextNo
     End Function
 
     Protected Sub ShowData()

@@ -872,22 +872,22 @@ Partial Public Class EditController
         Session("DoorIP") = ""
 
 
-        Dim stk As String
-        stk = ""
-        stk = "<script>"
-        stk = stk & "var answer = confirm('" & GetLocalResourceObject("String7").ToString() & "');"
+        Dim strScript As String
+        strScript = ""
+        strScript = "<script>"
+        strScript = strScript & "var answer = confirm('" & GetLocalResourceObject("String7").ToString() & "');"
 
-        stk = stk & " if (answer){"
-        stk = stk & "   window.location = '../Download/Download.aspx?DA=DDP';"
-        stk = stk & " }"
-        stk = stk & " else{"
-        stk = stk & "   window.location = 'MainDoor.aspx';"
-        stk = stk & " }"
+        strScript = strScript & " if (answer){"
+        strScript = strScript & "   window.location = '../Download/Download.aspx?DA=DDP';"
+        strScript = strScript & " }"
+        strScript = strScript & " else{"
+        strScript = strScript & "   window.location = 'MainDoor.aspx';"
+        strScript = strScript & " }"
 
-        stk = stk & "</script>"
+        strScript = strScript & "</script>"
 
 
-        Response.Write(stk)
+        Response.Write(strScript)
     End Sub
     Protected Function CheckIP(ByVal ip As String, ByVal doorid As String) As Boolean
 
@@ -1070,13 +1070,13 @@ Partial Public Class EditController
             u = Nothing
             Marshal.ReleaseComObject((FalcoCommandClient))
 
-            Dim stk As String
-            stk = ""
-            stk = "<script>"
-            stk = stk & "alert('" & outmsg & "');"
+            Dim strScript As String
+            strScript = ""
+            strScript = "<script>"
+            strScript = strScript & "alert('" & outmsg & "');"
 
-            stk = stk & "</script>"
-            Response.Write(stk)
+            strScript = strScript & "</script>"
+            Response.Write(strScript)
 
         Catch ex As Exception
 

@@ -72,8 +72,8 @@ Partial Public Class TimeZoneView
 
     Protected Sub ASPxButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ASPxButton1.Click
         Try
-            Dim CheckAccess As New Utility
-            Dim AccessPermission As Boolean = CheckAccess.CheckAccess(Session("Role").ToString, "TimeZone", "Delete")
+            Dim util As New Utility
+            Dim AccessPermission As Boolean = util.CheckAccess(Session("Role").ToString, "TimeZone", "Delete")
             If AccessPermission = False Then
                 Response.Redirect("~/SystemAccessInfo.aspx")
             End If
@@ -271,8 +271,8 @@ Partial Public Class TimeZoneView
 
 
         Try
-            Dim CheckAccess As New Utility
-            Dim AccessPermission As Boolean = CheckAccess.CheckAccess(Session("Role").ToString, "TimeZone", "Add")
+            Dim util As New Utility
+            Dim AccessPermission As Boolean = util.CheckAccess(Session("Role").ToString, "TimeZone", "Add")
             If AccessPermission = False Then
                 Response.Redirect("~/SystemAccessInfo.aspx")
             End If
@@ -285,8 +285,8 @@ Partial Public Class TimeZoneView
 
     Protected Sub buttonEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonEdit.Click
         Try
-            Dim CheckAccess As New Utility
-            Dim AccessPermission As Boolean = CheckAccess.CheckAccess(Session("Role").ToString, "TimeZone", "Edit")
+            Dim util As New Utility
+            Dim AccessPermission As Boolean = util.CheckAccess(Session("Role").ToString, "TimeZone", "Edit")
             If AccessPermission = False Then
                 Response.Redirect("~/SystemAccessInfo.aspx")
             End If
@@ -312,8 +312,8 @@ Partial Public Class TimeZoneView
 
     Protected Sub buttonDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonDelete.Click
         Try
-            Dim CheckAccess As New Utility
-            Dim AccessPermission As Boolean = CheckAccess.CheckAccess(Session("Role").ToString, "TimeZone", "Delete")
+            Dim util As New Utility
+            Dim AccessPermission As Boolean = util.CheckAccess(Session("Role").ToString, "TimeZone", "Delete")
             If AccessPermission = False Then
                 Response.Redirect("~/SystemAccessInfo.aspx")
             End If

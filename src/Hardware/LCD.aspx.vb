@@ -26,9 +26,9 @@ Partial Public Class LCD
         Try
 
        
-        Dim CheckAccess As New Utility
+        Dim util As New Utility
         ' A missing Session("Role") throws, and the Catch sends the user to the same access page.
-        If CheckAccess.CheckAccess(Session("Role").ToString, "LCD", "Update") = False Then
+        If util.CheckAccess(Session("Role").ToString, "LCD", "Update") = False Then
             Response.Redirect("~/SystemAccessInfo.aspx")
         End If
 

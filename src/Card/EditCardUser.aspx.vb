@@ -807,7 +807,6 @@ Partial Public Class EditCardUser
                 Dim length As Integer = FileUpload1.PostedFile.ContentLength
                 Dim Data(length) As Byte
                 Dim br As Integer = stream.Read(Data, 0, length)
-                Dim myArray As Byte() = Data
 
                 Dim conn6 As SqlConnection
                 conn6 = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
@@ -821,7 +820,7 @@ Partial Public Class EditCardUser
                 End If
 
                 Dim SqlCmd4 As SqlCommand = New SqlCommand(sql4, conn6)
-                SqlCmd4.Parameters.AddWithValue("@PIC", myArray)
+                SqlCmd4.Parameters.AddWithValue("@PIC", Data)
                 SqlCmd4.ExecuteNonQuery()
 
                 conn6.Close()

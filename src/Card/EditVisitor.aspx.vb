@@ -397,13 +397,12 @@ Partial Class EditVisitor
                 Dim len As Integer = FileUpload1.PostedFile.ContentLength
                 Dim bytes((len + 1) - 1) As Byte
                 Dim bytesRead As Integer = stream.Read(bytes, 0, len)
-                Dim img As Byte() = bytes
                 Dim con As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 con.Open()
                 Dim query As String = "UPDATE VisitorDetails SET PHOTO=@PIC WHERE CardNo=@CardNo"
                 Dim cmdw As New SqlCommand(query, con)
                 'Fill the parameter i.e. binary data with the binary array   
-                cmdw.Parameters.AddWithValue("@PIC", img)
+                cmdw.Parameters.AddWithValue("@PIC", bytes)
                 cmdw.Parameters.AddWithValue("@CardNo", Format(Val(txtCardNo.Text), "0000000000"))
                 'now execute it  
                 cmdw.ExecuteNonQuery()
@@ -461,13 +460,11 @@ Partial Class EditVisitor
         cmd.Parameters.AddWithValue("@CreatedOn", Format(Date.Now, "dd/MM/yyyy HH:mm:ss").ToString)
     End Sub
     Function StreamFile() As Byte()
-        Dim binaryData As Byte() = Nothing
         Dim fs As New FileStream("C:\\MyKadPic.jpg", FileMode.Open, FileAccess.Read)
         Dim bytes(fs.Length) As Byte
         fs.Read(bytes, 0, Convert.ToInt32(fs.Length))
         fs.Close()
-        binaryData = bytes
-        Return binaryData
+        Return bytes
     End Function
 
     Public Sub UpdateController()

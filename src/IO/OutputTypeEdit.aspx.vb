@@ -179,7 +179,7 @@ Partial Class OutputTypeEdit
         sqlCmd = New SqlCommand(sqlstr, con)
         dr = sqlCmd.ExecuteReader
         If dr.Read = True Then
-            NextNo = CDbl(Val(dr(0).ToString)) + 1
+            NextNo = Val(dr(0).ToString) + 1
         End If
         dr.Close()
         con.Close()

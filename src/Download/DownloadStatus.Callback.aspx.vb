@@ -367,18 +367,18 @@ Partial Class DownloadStatus
                 Try
                     If Session("DA222") = "CDC" Then
 
-                        Using DelSql As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-                        Dim DepartmentCmd As SqlCommand
-                        DelSql.Open()
-                        DepartmentCmd = New SqlCommand()
-                        DepartmentCmd.Connection = DelSql
-                        DepartmentCmd.CommandText = "Delete From CARDDB Where CardNo In (" & AddInParameters(DepartmentCmd, CStr(Session("RecordIDDelete")) & "") & ")"
-                        DepartmentCmd.ExecuteNonQuery()
-                        DepartmentCmd = New SqlCommand()
-                        DepartmentCmd.Connection = DelSql
-                        DepartmentCmd.CommandText = "Delete From Table47 Where Table47_01 In (" & AddInParameters(DepartmentCmd, CStr(Session("RecordIDDelete")) & "") & ")"
-                        DepartmentCmd.ExecuteNonQuery()
-                        DelSql.Close()
+                        Using DBConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                        Dim DeleteCmd As SqlCommand
+                        DBConn.Open()
+                        DeleteCmd = New SqlCommand()
+                        DeleteCmd.Connection = DBConn
+                        DeleteCmd.CommandText = "Delete From CARDDB Where CardNo In (" & AddInParameters(DeleteCmd, CStr(Session("RecordIDDelete")) & "") & ")"
+                        DeleteCmd.ExecuteNonQuery()
+                        DeleteCmd = New SqlCommand()
+                        DeleteCmd.Connection = DBConn
+                        DeleteCmd.CommandText = "Delete From Table47 Where Table47_01 In (" & AddInParameters(DeleteCmd, CStr(Session("RecordIDDelete")) & "") & ")"
+                        DeleteCmd.ExecuteNonQuery()
+                        DBConn.Close()
                         End Using
                         ASPxTimerCIC.Enabled = True
                     End If
@@ -393,17 +393,17 @@ Partial Class DownloadStatus
                 Try
                     If Session("DA222") = "CDTC" Then
                         Dim insertSql As String = ""
-                        Using DelSql As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                        Using DBConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         Dim cmd As SqlCommand
                         Dim insCmd As SqlCommand = Nothing
-                        DelSql.Open()
-                        cmd = New SqlCommand("Select * from tblTempCard Where ID=@ID", DelSql)
+                        DBConn.Open()
+                        cmd = New SqlCommand("Select * from tblTempCard Where ID=@ID", DBConn)
                         cmd.Parameters.AddWithValue("@ID", Session("TempCardID"))
                         Dim dr As SqlDataReader = cmd.ExecuteReader
                         If dr.Read Then
                             insertSql = "INSERT INTO tblTempCardHistory(OriCardNo,TempCardNo,RegisterDate,ReturnDate,ExpiryDate,StaffName,StaffNRIC,StaffDepartment,Remark)"
                             insertSql = insertSql & "VALUES (@OriCardNo,@TempCardNo,@RegisterDate,getdate(),@ExpiryDate,@StaffName,@StaffNRIC,@StaffDepartment,@Remark)"
-                            insCmd = New SqlCommand(insertSql, DelSql)
+                            insCmd = New SqlCommand(insertSql, DBConn)
                             insCmd.Parameters.AddWithValue("@OriCardNo", CStr(Session("OriCardNo")) & "")
                             insCmd.Parameters.AddWithValue("@TempCardNo", CStr(Session("TempCardNo")) & "")
                             insCmd.Parameters.AddWithValue("@RegisterDate", Format(dr("RegisterDate"), "yyyyMMdd hh:mm:ss tt"))
@@ -418,11 +418,11 @@ Partial Class DownloadStatus
                         If insertSql <> "" Then
                             insCmd.ExecuteNonQuery()
 
-                            cmd = New SqlCommand("Delete From tblTempCard Where ID=@ID", DelSql)
+                            cmd = New SqlCommand("Delete From tblTempCard Where ID=@ID", DBConn)
                             cmd.Parameters.AddWithValue("@ID", Session("TempCardID"))
                             cmd.ExecuteNonQuery()
                         End If
-                        DelSql.Close()
+                        DBConn.Close()
                         End Using
                         ASPxTimerCITC.Enabled = True
                     End If
@@ -437,17 +437,17 @@ Partial Class DownloadStatus
                 Try
                     If Session("DA222") = "CDTAC" Then
                         Dim insertSql As String = ""
-                        Using DelSql As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                        Using DBConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         Dim cmd As SqlCommand
                         Dim insCmd As SqlCommand = Nothing
-                        DelSql.Open()
-                        cmd = New SqlCommand("Select * from tblTempAccessLevel Where ID=@ID", DelSql)
+                        DBConn.Open()
+                        cmd = New SqlCommand("Select * from tblTempAccessLevel Where ID=@ID", DBConn)
                         cmd.Parameters.AddWithValue("@ID", Session("TempCardID"))
                         Dim dr As SqlDataReader = cmd.ExecuteReader
                         If dr.Read Then
                             insertSql = "INSERT INTO tblTempAccessLevelHistory(OriCardNo,TempAccessLevel,RegisterDate,ReturnDate,ExpiryDate,StaffName,StaffNRIC,StaffDepartment,Remark)"
                             insertSql = insertSql & "VALUES (@OriCardNo,@TempAccessLevel,@RegisterDate,getdate(),@ExpiryDate,@StaffName,@StaffNRIC,@StaffDepartment,@Remark)"
-                            insCmd = New SqlCommand(insertSql, DelSql)
+                            insCmd = New SqlCommand(insertSql, DBConn)
                             insCmd.Parameters.AddWithValue("@OriCardNo", CStr(Session("OriCardNo")) & "")
                             insCmd.Parameters.AddWithValue("@TempAccessLevel", CStr(Session("TempAccessLevel")) & "")
                             insCmd.Parameters.AddWithValue("@RegisterDate", Format(dr("RegisterDate"), "yyyyMMdd hh:mm:ss tt"))
@@ -461,11 +461,11 @@ Partial Class DownloadStatus
                         If insertSql <> "" Then
                             insCmd.ExecuteNonQuery()
 
-                            cmd = New SqlCommand("Delete From tblTempAccessLevel Where ID=@ID", DelSql)
+                            cmd = New SqlCommand("Delete From tblTempAccessLevel Where ID=@ID", DBConn)
                             cmd.Parameters.AddWithValue("@ID", Session("TempCardID"))
                             cmd.ExecuteNonQuery()
                         End If
-                        DelSql.Close()
+                        DBConn.Close()
                         End Using
                         ASPxTimerCITAC.Enabled = True
                     End If
@@ -478,10 +478,10 @@ Partial Class DownloadStatus
                 Try
                     If Session("DA222") = "VDC" Then
                         Dim insertSql As String = ""
-                        Using DelSql As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                        Using DBConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                         Dim cmd As SqlCommand
-                        DelSql.Open()
-                        cmd = New SqlCommand("Select * from VisitorDetails Where CardNo=@CardNo", DelSql)
+                        DBConn.Open()
+                        cmd = New SqlCommand("Select * from VisitorDetails Where CardNo=@CardNo", DBConn)
                         cmd.Parameters.AddWithValue("@CardNo", CStr(Session("StartCardNo")) & "")
                         Dim dr As SqlDataReader = cmd.ExecuteReader
                         If dr.Read Then
@@ -490,14 +490,14 @@ Partial Class DownloadStatus
                         End If
                         dr.Close()
                         If insertSql <> "" Then
-                            cmd = New SqlCommand("INSERT INTO VisitorDetailsTmp SELECT * FROM VisitorDetails where cardno = @CardNo", DelSql)
+                            cmd = New SqlCommand("INSERT INTO VisitorDetailsTmp SELECT * FROM VisitorDetails where cardno = @CardNo", DBConn)
                             cmd.Parameters.AddWithValue("@CardNo", CStr(Session("StartCardNo")) & "")
                             cmd.ExecuteNonQuery()
-                            cmd = New SqlCommand("Delete From VisitorDetails Where CardNo=@CardNo", DelSql)
+                            cmd = New SqlCommand("Delete From VisitorDetails Where CardNo=@CardNo", DBConn)
                             cmd.Parameters.AddWithValue("@CardNo", CStr(Session("StartCardNo")) & "")
                             cmd.ExecuteNonQuery()
                         End If
-                        DelSql.Close()
+                        DBConn.Close()
                         End Using
                         ASPxTimerVDC.Enabled = True
                     End If

@@ -18,7 +18,7 @@ Partial Public Class DownloadStatus
         Dim i As Integer, comm As SqlCommand, SqlConn As SqlConnection, sqlReader As SqlDataReader
         Dim FalcoCmd As FalcoCommandClient
         Dim ErrorCode As Integer = 0
-        Dim DwnFail As Boolean = False
+        Dim ControllerReachable As Boolean = False
         Dim ReplyBuf As String = ""
         Dim DateTime As DateTimeStruct
         Dim dcp As IOOutputParameterStruct
@@ -31,7 +31,7 @@ Partial Public Class DownloadStatus
         Dim dt As DataTable = Session("DController")
         For i = 0 To dt.Rows.Count - 1
             Dim ReaderIP As String = dt.Rows(i).Item("IP")
-            Dim ReaderCOMTName As String = dt.Rows(i).Item("TagName")
+            Dim ReaderTagName As String = dt.Rows(i).Item("TagName")
             ' If the resource entry is missing, GetLocalResourceObject returns Nothing and
             ' ToString throws. The exception is swallowed, so a missing label only leaves progress
             ' unchanged.
@@ -41,16 +41,15 @@ Partial Public Class DownloadStatus
 
             End Try
             ' The date/time reply is not used. A zero error code marks the controller as
-            ' reachable, and only then are settings sent. Despite its name, DwnFail is True on
-            ' success.
+            ' reachable, and only then are settings sent.
             ErrorCode = FalcoCmd.FalcoGetDateTime(ReaderIP, 2003, Val(dt.Rows(i).Item("DOORID")), DateTime, ReplyBuf)
             If ErrorCode <> 0 Then
-                DwnFail = False
+                ControllerReachable = False
             Else
-                DwnFail = True
+                ControllerReachable = True
             End If
 
-            If DwnFail = True Then
+            If ControllerReachable = True Then
                 Dim gpMask1 As Integer, gpMask2 As Integer, gpMask3 As Integer, gpMask4 As Integer
                 Dim gpMask5 As Integer, gpMask6 As Integer, gpMask7 As Integer, gpMask8 As Integer
                 SqlConn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
@@ -156,12 +155,12 @@ Partial Public Class DownloadStatus
                     With FalcoCmd
                         If .FalcoSetTriggerOutputParameter(ReaderIP, 2003, Val(dt.Rows(i).Item("DOORID")), dcp, ReplyBuf) <> 0 Then
                             RowResult = dtResult.NewRow()
-                            RowResult("Log") = "Fail to download I/O Output Trigger Group " & sqlReader.Item("GroupNo").ToString & " to " & ReaderCOMTName
+                            RowResult("Log") = "Fail to download I/O Output Trigger Group " & sqlReader.Item("GroupNo").ToString & " to " & ReaderTagName
                             RowResult("Status") = Me.GetLocalResourceObject("String6").ToString()
                             dtResult.Rows.Add(RowResult)
                         Else
                             RowResult = dtResult.NewRow()
-                            RowResult("Log") = "Successfull download I/O Output Trigger Group " & sqlReader.Item("GroupNo").ToString & " to " & ReaderCOMTName
+                            RowResult("Log") = "Successfull download I/O Output Trigger Group " & sqlReader.Item("GroupNo").ToString & " to " & ReaderTagName
                             RowResult("Status") = Me.GetLocalResourceObject("String8").ToString()
                             dtResult.Rows.Add(RowResult)
                             Dim AuditLogCls As New Utility
@@ -178,7 +177,7 @@ Partial Public Class DownloadStatus
                 ' An unreachable controller gets one failure line with the current time and no
                 ' audit entry. Nothing is sent to it.
                 RowResult = dtResult.NewRow()
-                RowResult("Log") = Me.GetLocalResourceObject("String9").ToString() & ReaderCOMTName & " <<" & System.DateTime.Now().ToString() & ">>"
+                RowResult("Log") = Me.GetLocalResourceObject("String9").ToString() & ReaderTagName & " <<" & System.DateTime.Now().ToString() & ">>"
                 RowResult("Status") = Me.GetLocalResourceObject("String6").ToString()
                 dtResult.Rows.Add(RowResult)
             End If
@@ -203,7 +202,7 @@ Partial Public Class DownloadStatus
         Dim i As Integer, comm As SqlCommand, SqlConn As SqlConnection, sqlReader As SqlDataReader
         Dim FalcoCmd As FalcoCommandClient
         Dim ErrorCode As Integer = 0
-        Dim DwnFail As Boolean = False
+        Dim ControllerReachable As Boolean = False
         Dim ReplyBuf As String = ""
         Dim DateTime As DateTimeStruct
         Dim dcp As OutputTypeParameterStruct
@@ -214,7 +213,7 @@ Partial Public Class DownloadStatus
         Dim dt As DataTable = Session("DController")
         For i = 0 To dt.Rows.Count - 1
             Dim ReaderIP As String = dt.Rows(i).Item("IP")
-            Dim ReaderCOMTName As String = dt.Rows(i).Item("TagName")
+            Dim ReaderTagName As String = dt.Rows(i).Item("TagName")
             Try
                 progress = Me.GetLocalResourceObject("String90").ToString() & " : " & dt.Rows(i).Item("TagName") & "(" & ReaderIP & ")"
             Catch ex As Exception
@@ -223,12 +222,12 @@ Partial Public Class DownloadStatus
             ' A zero error code means reachable. The date/time itself is discarded.
             ErrorCode = FalcoCmd.FalcoGetDateTime(ReaderIP, 2003, Val(dt.Rows(i).Item("DOORID")), DateTime, ReplyBuf)
             If ErrorCode <> 0 Then
-                DwnFail = False
+                ControllerReachable = False
             Else
-                DwnFail = True
+                ControllerReachable = True
             End If
 
-            If DwnFail = True Then
+            If ControllerReachable = True Then
                 SqlConn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 SqlConn.Open()
                 ' The query is not filtered by controller, so all controllers receive the same
@@ -249,12 +248,12 @@ Partial Public Class DownloadStatus
                     With FalcoCmd
                         If .FalcoSetOutputTypeParameter(ReaderIP, 2003, Val(dt.Rows(i).Item("DOORID")), dcp, ReplyBuf) <> 0 Then
                             RowResult = dtResult.NewRow()
-                            RowResult("Log") = "Fail to download I/O Output Type " & sqlReader.Item("OutputTypeID").ToString & " to " & ReaderCOMTName
+                            RowResult("Log") = "Fail to download I/O Output Type " & sqlReader.Item("OutputTypeID").ToString & " to " & ReaderTagName
                             RowResult("Status") = Me.GetLocalResourceObject("String6").ToString()
                             dtResult.Rows.Add(RowResult)
                         Else
                             RowResult = dtResult.NewRow()
-                            RowResult("Log") = "Successfull download I/O Output Type " & sqlReader.Item("OutputTypeID").ToString & " to " & ReaderCOMTName
+                            RowResult("Log") = "Successfull download I/O Output Type " & sqlReader.Item("OutputTypeID").ToString & " to " & ReaderTagName
                             RowResult("Status") = Me.GetLocalResourceObject("String8").ToString()
                             dtResult.Rows.Add(RowResult)
                             Dim AuditLogCls As New Utility
@@ -267,7 +266,7 @@ Partial Public Class DownloadStatus
                 SqlConn.Close()
             Else
                 RowResult = dtResult.NewRow()
-                RowResult("Log") = Me.GetLocalResourceObject("String9").ToString() & ReaderCOMTName & " <<" & System.DateTime.Now().ToString() & ">>"
+                RowResult("Log") = Me.GetLocalResourceObject("String9").ToString() & ReaderTagName & " <<" & System.DateTime.Now().ToString() & ">>"
                 RowResult("Status") = Me.GetLocalResourceObject("String6").ToString()
                 dtResult.Rows.Add(RowResult)
             End If
@@ -290,7 +289,7 @@ Partial Public Class DownloadStatus
         Dim i As Integer, comm As SqlCommand, SqlConn As SqlConnection, sqlReader As SqlDataReader
         Dim FalcoCmd As FalcoCommandClient
         Dim ErrorCode As Integer = 0
-        Dim DwnFail As Boolean = False
+        Dim ControllerReachable As Boolean = False
         Dim ReplyBuf As String = ""
         Dim DateTime As DateTimeStruct
         Dim dcp As IOInputParameterStruct
@@ -301,7 +300,7 @@ Partial Public Class DownloadStatus
         Dim dt As DataTable = Session("DController")
         For i = 0 To dt.Rows.Count - 1
             Dim ReaderIP As String = dt.Rows(i).Item("IP")
-            Dim ReaderCOMTName As String = dt.Rows(i).Item("TagName")
+            Dim ReaderTagName As String = dt.Rows(i).Item("TagName")
             Try
                 progress = Me.GetLocalResourceObject("String90").ToString() & " : " & dt.Rows(i).Item("TagName") & "(" & ReaderIP & ")"
             Catch ex As Exception
@@ -309,18 +308,18 @@ Partial Public Class DownloadStatus
             End Try
             ErrorCode = FalcoCmd.FalcoGetDateTime(ReaderIP, 2003, Val(dt.Rows(i).Item("DOORID")), DateTime, ReplyBuf)
             If ErrorCode <> 0 Then
-                DwnFail = False
+                ControllerReachable = False
             Else
-                DwnFail = True
+                ControllerReachable = True
             End If
 
-            If DwnFail = True Then
+            If ControllerReachable = True Then
                 SqlConn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 SqlConn.Open()
                 ' Input rows are per controller, so the query is filtered by the controller's
                 ' TagName instead of sending one shared set.
                 comm = New SqlCommand("select * from tblIOInput Where TagName=@TagName", SqlConn)
-                comm.Parameters.AddWithValue("@TagName", ReaderCOMTName)
+                comm.Parameters.AddWithValue("@TagName", ReaderTagName)
                 sqlReader = comm.ExecuteReader()
                 Dim bSetFailed As Boolean = False
                 While sqlReader.Read = True
@@ -342,10 +341,10 @@ Partial Public Class DownloadStatus
                 ' was refused. A controller with no matching tblIOInput rows counts as a success.
                 RowResult = dtResult.NewRow()
                 If bSetFailed Then
-                    RowResult("Log") = "Fail to download I/O Input Parameter to " & ReaderCOMTName
+                    RowResult("Log") = "Fail to download I/O Input Parameter to " & ReaderTagName
                     RowResult("Status") = Me.GetLocalResourceObject("String6").ToString()
                 Else
-                    RowResult("Log") = "Successfull download I/O Input Parameter to " & ReaderCOMTName
+                    RowResult("Log") = "Successfull download I/O Input Parameter to " & ReaderTagName
                     RowResult("Status") = Me.GetLocalResourceObject("String8").ToString()
                 End If
                 dtResult.Rows.Add(RowResult)
@@ -356,7 +355,7 @@ Partial Public Class DownloadStatus
                 SqlConn.Close()
             Else
                 RowResult = dtResult.NewRow()
-                RowResult("Log") = Me.GetLocalResourceObject("String9").ToString() & ReaderCOMTName & " <<" & System.DateTime.Now().ToString() & ">>"
+                RowResult("Log") = Me.GetLocalResourceObject("String9").ToString() & ReaderTagName & " <<" & System.DateTime.Now().ToString() & ">>"
                 RowResult("Status") = Me.GetLocalResourceObject("String6").ToString()
                 dtResult.Rows.Add(RowResult)
             End If

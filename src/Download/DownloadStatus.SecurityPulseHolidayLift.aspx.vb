@@ -416,7 +416,7 @@ Partial Public Class DownloadStatus
                 sqlConnlift.Open()
                 ' One struct is reused for every row. The four fields below are reassigned on each
                 ' Read, so no value from the previous holiday carries over.
-                Dim currCircadianHolidaySchedule As New TorteRix.HolidayTimesetStruct()
+                Dim currAlarmHoliday As New TorteRix.HolidayTimesetStruct()
                 Dim sqlCmdAlarmHoliday As SqlCommand = New SqlCommand("select * from AlarmHoliday", sqlConnlift)
                 Dim rdCmdAlarmHoliday As SqlDataReader = sqlCmdAlarmHoliday.ExecuteReader()
 
@@ -424,15 +424,15 @@ Partial Public Class DownloadStatus
                     ' Val reads leading digits and gives 0 for empty text. A NULL column (DBNull
                     ' gives "") or non-numeric text is therefore sent as 0 rather than raising an
                     ' error.
-                    currCircadianHolidaySchedule.HolidayNo = Val(rdCmdAlarmHoliday("HolNo").ToString)
-                    currCircadianHolidaySchedule.HolidayTimeSet = Val(rdCmdAlarmHoliday("TSNo").ToString)
-                    currCircadianHolidaySchedule.HolidayMon = Val(rdCmdAlarmHoliday("MM").ToString)
-                    currCircadianHolidaySchedule.HolidayDay = Val(rdCmdAlarmHoliday("DD").ToString)
+                    currAlarmHoliday.HolidayNo = Val(rdCmdAlarmHoliday("HolNo").ToString)
+                    currAlarmHoliday.HolidayTimeSet = Val(rdCmdAlarmHoliday("TSNo").ToString)
+                    currAlarmHoliday.HolidayMon = Val(rdCmdAlarmHoliday("MM").ToString)
+                    currAlarmHoliday.HolidayDay = Val(rdCmdAlarmHoliday("DD").ToString)
 
                     With [lib]
                         ' Each holiday row is sent in its own call. A failed row is recorded with
                         ' the library's ErrMsg, and the loop continues with the next row.
-                        If .FalcoQuickSetAlarmHolidayTimeSet(dip, 2003, Val(dt.Rows(i).Item("DOORID")), currCircadianHolidaySchedule, ErrMsg) <> 0 Then
+                        If .FalcoQuickSetAlarmHolidayTimeSet(dip, 2003, Val(dt.Rows(i).Item("DOORID")), currAlarmHoliday, ErrMsg) <> 0 Then
                             data = DownResult.NewRow()
                             data("Log") = Me.GetLocalResourceObject("String54").ToString() & dt1 & " #" & ErrMsg
                             data("Status") = Me.GetLocalResourceObject("String6").ToString()

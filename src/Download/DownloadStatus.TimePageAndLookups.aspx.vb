@@ -430,7 +430,7 @@ Partial Public Class DownloadStatus
     End Sub
 
     Public Function CheckAndGetTempCardNo(ByVal crdno As String) As Integer
-        Dim cek As Boolean = True
+        Dim TempCardFound As Boolean = True
         CheckAndGetTempCardNo = 0
         Dim FValue As Integer
 
@@ -465,12 +465,12 @@ Partial Public Class DownloadStatus
             End If
 
             CheckAndGetTempCardNo = FValue
-            cek = True
+            TempCardFound = True
         Else
             ' When no temporary card matches, the converted input is still returned. The return
             ' value alone does not tell a found card from a missing one.
             CheckAndGetTempCardNo = FValue
-            cek = False
+            TempCardFound = False
         End If
         dr.Close()
         con1.Close()

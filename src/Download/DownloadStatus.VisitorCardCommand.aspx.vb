@@ -23,7 +23,7 @@ Partial Public Class DownloadStatus
     ''' or all. Any other GroupBy value does nothing and stores an empty result table.
     ''' </summary>
     Protected Sub VCardCommand(ByVal cmd As String)
-        Dim objLift As New TorteRix.FalcoCommandClient
+        Dim FalcoCmd As New TorteRix.FalcoCommandClient
 
         Dim controller As String
         Dim dr As DataRow
@@ -68,7 +68,7 @@ Partial Public Class DownloadStatus
             If DBSet.Tables("Controller").Rows.Count <> 0 Then
                 For j As Integer = 0 To DBSet.Tables("Controller").Rows.Count - 1
 
-                    Dim liftstatus As String = ""
+                    Dim ReplyMsg As String = ""
                     Dim status As Integer = 0
                     Dim flag As Boolean = False
                     Dim CardTime As TorteRix.DateTimeStruct
@@ -85,7 +85,7 @@ Partial Public Class DownloadStatus
                     ' FalcoGetDateTime works as a reachability check. A nonzero status skips every
                     ' card for this controller and adds a single failure line instead of one line
                     ' per card.
-                    status = objLift.FalcoGetDateTime(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, 2003, DBSet.Tables("Controller").Rows(j)("Controller_02").ToString, CardTime, liftstatus)
+                    status = FalcoCmd.FalcoGetDateTime(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, 2003, DBSet.Tables("Controller").Rows(j)("Controller_02").ToString, CardTime, ReplyMsg)
 
                     If status <> 0 Then
                         flag = False
@@ -138,8 +138,8 @@ Partial Public Class DownloadStatus
                                     ' so an update is handled as delete plus insert. The status
                                     ' from the clear is overwritten by the set, so only the set
                                     ' decides the result line.
-                                    status = objLift.FalcoQuickClearVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), cardval, liftstatus)
-                                    status = objLift.FalcoQuickSetVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), vcard, liftstatus)
+                                    status = FalcoCmd.FalcoQuickClearVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), cardval, ReplyMsg)
+                                    status = FalcoCmd.FalcoQuickSetVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), vcard, ReplyMsg)
 
                                     If status <> 0 Then
                                         dr = dt.NewRow
@@ -169,8 +169,8 @@ Partial Public Class DownloadStatus
                                     ' The card is removed from the card database and then the
                                     ' visitor card database. Only the second call's status is kept
                                     ' for the result line; the first call's status is discarded.
-                                    status = objLift.FalcoQuickClearCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), intcardno, liftstatus)
-                                    status = objLift.FalcoQuickClearVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), intcardno, liftstatus)
+                                    status = FalcoCmd.FalcoQuickClearCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), intcardno, ReplyMsg)
+                                    status = FalcoCmd.FalcoQuickClearVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), intcardno, ReplyMsg)
 
                                     If status <> 0 Then
                                         dr = dt.NewRow
@@ -225,7 +225,7 @@ Partial Public Class DownloadStatus
             If DBSet.Tables("Controller").Rows.Count <> 0 Then
                 For j As Integer = 0 To DBSet.Tables("Controller").Rows.Count - 1
 
-                    Dim liftstatus As String = ""
+                    Dim ReplyMsg As String = ""
                     Dim status As Integer = 0
                     Dim flag As Boolean = False
                     Dim CardTime As TorteRix.DateTimeStruct
@@ -244,7 +244,7 @@ Partial Public Class DownloadStatus
 
                     ' In this branch the controller's address and door come from its tag, not from
                     ' Controller columns, because the rows are read from AccessNoTmptbl.
-                    status = objLift.FalcoGetDateTime(IpAddress, 2003, DoorID, CardTime, liftstatus)
+                    status = FalcoCmd.FalcoGetDateTime(IpAddress, 2003, DoorID, CardTime, ReplyMsg)
 
                     If status <> 0 Then
                         flag = False
@@ -278,8 +278,8 @@ Partial Public Class DownloadStatus
                                     vcard.Hour = Format(CDate(DBSet.Tables("Card").Rows(i)("ExpiryDate")), "HH")
                                     vcard.Min = Format(CDate(DBSet.Tables("Card").Rows(i)("ExpiryDate")).Minute, "00")
 
-                                    status = objLift.FalcoQuickClearVisitorCardDb(IpAddress, "2003", DoorID, cardval, liftstatus)
-                                    status = objLift.FalcoQuickSetVisitorCardDb(IpAddress, "2003", DoorID, vcard, liftstatus)
+                                    status = FalcoCmd.FalcoQuickClearVisitorCardDb(IpAddress, "2003", DoorID, cardval, ReplyMsg)
+                                    status = FalcoCmd.FalcoQuickSetVisitorCardDb(IpAddress, "2003", DoorID, vcard, ReplyMsg)
 
                                     If status <> 0 Then
                                         dr = dt.NewRow
@@ -302,8 +302,8 @@ Partial Public Class DownloadStatus
                                         intcardno = Val(DBSet.Tables("Card").Rows(i)("CardNo").ToString)
                                     End If
 
-                                    status = objLift.FalcoQuickClearCardDb(IpAddress, "2003", DoorID, intcardno, liftstatus)
-                                    status = objLift.FalcoQuickClearVisitorCardDb(IpAddress, "2003", DoorID, intcardno, liftstatus)
+                                    status = FalcoCmd.FalcoQuickClearCardDb(IpAddress, "2003", DoorID, intcardno, ReplyMsg)
+                                    status = FalcoCmd.FalcoQuickClearVisitorCardDb(IpAddress, "2003", DoorID, intcardno, ReplyMsg)
 
                                     If status <> 0 Then
                                         dr = dt.NewRow
@@ -369,7 +369,7 @@ Partial Public Class DownloadStatus
             If DBSet.Tables("Controller").Rows.Count <> 0 Then
                 For j As Integer = 0 To DBSet.Tables("Controller").Rows.Count - 1
 
-                    Dim liftstatus As String = ""
+                    Dim ReplyMsg As String = ""
                     Dim status As Integer = 0
                     Dim flag As Boolean = False
                     Dim CardTime As TorteRix.DateTimeStruct
@@ -381,7 +381,7 @@ Partial Public Class DownloadStatus
 
                     End Try
 
-                    status = objLift.FalcoGetDateTime(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, 2003, DBSet.Tables("Controller").Rows(j)("Controller_02").ToString, CardTime, liftstatus)
+                    status = FalcoCmd.FalcoGetDateTime(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, 2003, DBSet.Tables("Controller").Rows(j)("Controller_02").ToString, CardTime, ReplyMsg)
 
                     If status <> 0 Then
                         flag = False
@@ -415,8 +415,8 @@ Partial Public Class DownloadStatus
                                     vcard.Hour = Format(CDate(DBSet.Tables("Card").Rows(i)("ExpiryDate")), "HH")
                                     vcard.Min = Format(CDate(DBSet.Tables("Card").Rows(i)("ExpiryDate")).Minute, "00")
 
-                                    status = objLift.FalcoQuickClearVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), cardval, liftstatus)
-                                    status = objLift.FalcoQuickSetVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), vcard, liftstatus)
+                                    status = FalcoCmd.FalcoQuickClearVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), cardval, ReplyMsg)
+                                    status = FalcoCmd.FalcoQuickSetVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), vcard, ReplyMsg)
 
                                     If status <> 0 Then
                                         dr = dt.NewRow
@@ -441,8 +441,8 @@ Partial Public Class DownloadStatus
                                         intcardno = Val(DBSet.Tables("Card").Rows(i)("CardNo").ToString)
                                     End If
 
-                                    status = objLift.FalcoQuickClearCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), intcardno, liftstatus)
-                                    status = objLift.FalcoQuickClearVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), intcardno, liftstatus)
+                                    status = FalcoCmd.FalcoQuickClearCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), intcardno, ReplyMsg)
+                                    status = FalcoCmd.FalcoQuickClearVisitorCardDb(DBSet.Tables("Controller").Rows(j)("Controller_01").ToString, "2003", Val(DBSet.Tables("Controller").Rows(j)("Controller_02").ToString), intcardno, ReplyMsg)
 
                                     If status <> 0 Then
                                         dr = dt.NewRow
@@ -469,9 +469,9 @@ Partial Public Class DownloadStatus
         End If
 
         Finally
-        ' The COM proxy is released once, after every branch. objLift must not be used after this
+        ' The COM proxy is released once, after every branch. FalcoCmd must not be used after this
         ' line.
-        Marshal.ReleaseComObject(objLift)
+        Marshal.ReleaseComObject(FalcoCmd)
         End Try
 
         ' The result table goes to the session for the page to show. It is empty when no

@@ -17,7 +17,7 @@ Partial Public Class UploadStatus
     Protected Sub UploadUserCard() 'For BW
         Const ControllerPort As Integer = 2003
         Dim wfunc As Integer
-        Dim ListCtrl As DataTable
+        Dim ControllerList As DataTable
         Dim dr1 As DataRow
         Dim Result As New DataTable("DResult")
         Result.Columns.Add("Log", GetType(System.String))
@@ -51,27 +51,27 @@ Partial Public Class UploadStatus
         Dim CredentialId As String
         Dim dr_connected As Boolean = False
 
-        ListCtrl = Session("DController")
+        ControllerList = Session("DController")
 
         ' One controller per row. A controller that fails the probe adds one failure row and is
         ' never queried for cards.
         Try
-        For a As Integer = 0 To ListCtrl.Rows.Count - 1       ' RA.controller
+        For a As Integer = 0 To ControllerList.Rows.Count - 1       ' RA.controller
             Dim ControllerIP As String
             Dim ControllerName As String
-            ControllerIP = ListCtrl.Rows(a).Item("IP")
-            ControllerName = ListCtrl.Rows(a).Item("TagName")
+            ControllerIP = ControllerList.Rows(a).Item("IP")
+            ControllerName = ControllerList.Rows(a).Item("TagName")
             ' Any failure while building progress text is ignored, so it can never stop the
             ' upload.
             Try
-                progress = Me.GetLocalResourceObject("String90").ToString + " : " & ListCtrl.Rows(a).Item("TagName") & "(" & ControllerIP & ")" 'GetDateTime
+                progress = Me.GetLocalResourceObject("String90").ToString + " : " & ControllerList.Rows(a).Item("TagName") & "(" & ControllerIP & ")" 'GetDateTime
             Catch ex As Exception
 
             End Try
 
             ' Used only as a reachability probe: any nonzero result marks the controller as not
             ' connected.
-            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
+            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ControllerList.Rows(a).Item("DOORID")), DateTime, MessageDetail)
             If (Result1 <> 0) Then
                 dr_connected = False
             Else
@@ -130,7 +130,7 @@ Partial Public Class UploadStatus
                     End Try
 
                     ' Val yields 0 for a DOORID that does not begin with digits.
-                    Result1 = cNetFalco.FalcoQuickGetCardDb(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
+                    Result1 = cNetFalco.FalcoQuickGetCardDb(ControllerIP, ControllerPort, Val(ControllerList.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
                     ' A failed read logs the card with the String49 status and does not count
                     ' toward the total.
                     If Result1 <> 0 Then
@@ -195,7 +195,7 @@ Partial Public Class UploadStatus
     Protected Sub UploadUserCardExt()
         Const ControllerPort As Integer = 2003
         Dim wfunc As Integer
-        Dim ListCtrl As DataTable
+        Dim ControllerList As DataTable
         Dim dr1 As DataRow
         Dim Result As New DataTable("DResult")
         Result.Columns.Add("Log", GetType(System.String))
@@ -227,27 +227,27 @@ Partial Public Class UploadStatus
         Dim CredentialId As String
         Dim dr_connected As Boolean = False
 
-        ListCtrl = Session("DController")
+        ControllerList = Session("DController")
 
         ' One controller per row. A controller that fails the probe adds one failure row and is
         ' never queried for cards.
         Try
-        For a As Integer = 0 To ListCtrl.Rows.Count - 1       ' RA.controller
+        For a As Integer = 0 To ControllerList.Rows.Count - 1       ' RA.controller
             Dim ControllerIP As String
             Dim ControllerName As String
-            ControllerIP = ListCtrl.Rows(a).Item("IP")
-            ControllerName = ListCtrl.Rows(a).Item("TagName")
+            ControllerIP = ControllerList.Rows(a).Item("IP")
+            ControllerName = ControllerList.Rows(a).Item("TagName")
             ' Any failure while building progress text is ignored, so it can never stop the
             ' upload.
             Try
-                progress = Me.GetLocalResourceObject("String90").ToString + " : " & ListCtrl.Rows(a).Item("TagName") & "(" & ControllerIP & ")" 'GetDateTime
+                progress = Me.GetLocalResourceObject("String90").ToString + " : " & ControllerList.Rows(a).Item("TagName") & "(" & ControllerIP & ")" 'GetDateTime
             Catch ex As Exception
 
             End Try
 
             ' Used only as a reachability probe: any nonzero result marks the controller as not
             ' connected.
-            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
+            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ControllerList.Rows(a).Item("DOORID")), DateTime, MessageDetail)
             If (Result1 <> 0) Then
                 dr_connected = False
             Else
@@ -300,7 +300,7 @@ Partial Public Class UploadStatus
                     End Try
 
                     ' Takes one argument more than FalcoQuickGetCardDb, passed here as 0.
-                    Result1 = cNetFalco.FalcoGetCardDb64(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), 0, Card, msg, MessageDetail)
+                    Result1 = cNetFalco.FalcoGetCardDb64(ControllerIP, ControllerPort, Val(ControllerList.Rows(a).Item("DOORID")), 0, Card, msg, MessageDetail)
                     If Result1 <> 0 Then
                         dr1 = Result.NewRow
                         dr1.Item("Log") = Me.GetLocalResourceObject("String27").ToString & Format(Val(rs.Item("CardNo").ToString), "0000000000") & " from controller : " & ControllerName
@@ -359,7 +359,7 @@ Partial Public Class UploadStatus
     Protected Sub UploadVisitorCard()
         Const ControllerPort As Integer = 2003
         Dim wfunc As Integer
-        Dim ListCtrl As DataTable
+        Dim ControllerList As DataTable
         Dim dr As DataRow
         Dim Result As New DataTable("DResult")
         Result.Columns.Add("Log", GetType(System.String))
@@ -371,22 +371,22 @@ Partial Public Class UploadStatus
         Dim CredentialId As String
         Dim dr_connected As Boolean = False
 
-        ListCtrl = Session("DController")
+        ControllerList = Session("DController")
         Try
-        For a As Integer = 0 To ListCtrl.Rows.Count - 1       ' RA.controller
+        For a As Integer = 0 To ControllerList.Rows.Count - 1       ' RA.controller
             Dim ControllerIP As String
             Dim ControllerName As String
-            ControllerIP = ListCtrl.Rows(a).Item("IP")
-            ControllerName = ListCtrl.Rows(a).Item("TagName")
+            ControllerIP = ControllerList.Rows(a).Item("IP")
+            ControllerName = ControllerList.Rows(a).Item("TagName")
             Try
-                progress = Me.GetLocalResourceObject("String90").ToString + " : " & ListCtrl.Rows(a).Item("TagName") & "(" & ControllerIP & ")"
+                progress = Me.GetLocalResourceObject("String90").ToString + " : " & ControllerList.Rows(a).Item("TagName") & "(" & ControllerIP & ")"
             Catch ex As Exception
 
             End Try
 
             ' Any nonzero result marks the controller as not connected, and it gets a single
             ' failure row.
-            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), DateTime, MessageDetail)
+            Result1 = cNetFalco.FalcoGetDateTime(ControllerIP, ControllerPort, Val(ControllerList.Rows(a).Item("DOORID")), DateTime, MessageDetail)
             If (Result1 <> 0) Then
                 dr_connected = False
             Else
@@ -438,7 +438,7 @@ Partial Public Class UploadStatus
 
                     ' A failed read logs the String33 text and the String49 status; a successful
                     ' one always adds a row.
-                    Result1 = cNetFalco.FalcoQuickGetVisitorCardDb(ControllerIP, ControllerPort, Val(ListCtrl.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
+                    Result1 = cNetFalco.FalcoQuickGetVisitorCardDb(ControllerIP, ControllerPort, Val(ControllerList.Rows(a).Item("DOORID")), Card, msg, MessageDetail)
                     If Result1 <> 0 Then
                         dr = Result.NewRow
                         dr.Item("Log") = Me.GetLocalResourceObject("String33").ToString & Format(Val(rs.Item("CardNo").ToString), "0000000000") & " from controller : " & ControllerName

@@ -18,13 +18,13 @@ Partial Public Class UploadStatus
         Dim iErr As Integer
         Dim result As DataTable
         result = New DataTable("DResult")
-        Dim dsNS As DataRow
+        Dim LogRow As DataRow
         result.Columns.Add("Log", GetType(String))
         result.Columns.Add("Status", GetType(String))
         Dim ipAdd As String
         Dim nFalcoClass As New TorteRix.FalcoCommandClient
         iErr = 0
-        Dim isTemasOK As Boolean = False
+        Dim isControllerOK As Boolean = False
         Dim sMessage As String
         Dim Dt As DataTable
         sMessage = ""
@@ -49,12 +49,12 @@ Partial Public Class UploadStatus
             iErr = nFalcoClass.FalcoGetDateTime(ipAdd, 2003, Val(Dt.Rows(i)("DOORID")), cStamp, sMessage)
 
             If iErr <> 0 Then
-                isTemasOK = False
+                isControllerOK = False
             Else
-                isTemasOK = True
+                isControllerOK = True
             End If
 
-            If isTemasOK = True Then
+            If isControllerOK = True Then
                 Dim Temp As NetFalcoLibrary.NetFalco.nRackAccessParameter
                 ' Each reachable controller gets its own connection, which is opened and closed
                 ' inside this iteration.
@@ -77,43 +77,43 @@ Partial Public Class UploadStatus
                     addRA.Dispose()
                     addRA = Nothing
                     If iErr = 0 Then
-                        dsNS = result.NewRow()
-                        dsNS("Log") = "Fail to upload Rack Access [" & odr2("LiftID").ToString & "] from controller : " & tagname & " #" & sMessage
-                        dsNS("Status") = GetLocalResourceObject("String49").ToString()
-                        result.Rows.Add(dsNS)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = "Fail to upload Rack Access [" & odr2("LiftID").ToString & "] from controller : " & tagname & " #" & sMessage
+                        LogRow("Status") = GetLocalResourceObject("String49").ToString()
+                        result.Rows.Add(LogRow)
 
                     Else
-                        dsNS = result.NewRow()
-                        dsNS("Log") = "Rack Access :  [" & odr2("LiftID").ToString & "] : " & tagname
-                        dsNS("Status") = GetLocalResourceObject("String50").ToString()
-                        result.Rows.Add(dsNS)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = "Rack Access :  [" & odr2("LiftID").ToString & "] : " & tagname
+                        LogRow("Status") = GetLocalResourceObject("String50").ToString()
+                        result.Rows.Add(LogRow)
 
-                        dsNS = result.NewRow()
+                        LogRow = result.NewRow()
                         ' Format "00" pads to two digits, so 7 prints as "07" and 12 as "12". A
                         ' value over 99 prints in full. Val turns non-numeric text into 0.
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 1 : " + Format(Val(Temp.StartRackInterval1.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval1.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 2 : " + Format(Val(Temp.StartRackInterval2.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval2.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 3 : " + Format(Val(Temp.StartRackInterval3.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval3.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 4 : " + Format(Val(Temp.StartRackInterval4.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval4.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 5 : " + Format(Val(Temp.StartRackInterval5.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval5.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 6 : " + Format(Val(Temp.StartRackInterval6.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval6.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 1 : " + Format(Val(Temp.StartRackInterval1.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval1.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 2 : " + Format(Val(Temp.StartRackInterval2.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval2.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 3 : " + Format(Val(Temp.StartRackInterval3.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval3.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 4 : " + Format(Val(Temp.StartRackInterval4.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval4.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 5 : " + Format(Val(Temp.StartRackInterval5.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval5.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 6 : " + Format(Val(Temp.StartRackInterval6.ToString), "00") + ":" + Format(Val(Temp.EndRackInterval6.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
                     End If
 
 
@@ -125,10 +125,10 @@ Partial Public Class UploadStatus
             Else
                 ' The timestamp comes from the web server's clock, formatted with the current
                 ' culture.
-                dsNS = result.NewRow()
-                dsNS("Log") = GetLocalResourceObject("String99").ToString + tagname + " <<" + DateTime.Now.ToString + ">>"
-                dsNS("Status") = GetLocalResourceObject("String49").ToString()
-                result.Rows.Add(dsNS)
+                LogRow = result.NewRow()
+                LogRow("Log") = GetLocalResourceObject("String99").ToString + tagname + " <<" + DateTime.Now.ToString + ">>"
+                LogRow("Status") = GetLocalResourceObject("String49").ToString()
+                result.Rows.Add(LogRow)
 
             End If
         Next
@@ -148,13 +148,13 @@ Partial Public Class UploadStatus
         Dim iErr As Integer
         Dim result As DataTable
         result = New DataTable("DResult")
-        Dim dsNS As DataRow
+        Dim LogRow As DataRow
         result.Columns.Add("Log", GetType(String))
         result.Columns.Add("Status", GetType(String))
         Dim ipAdd As String
         Dim nFalcoClass As New TorteRix.FalcoCommandClient
         iErr = 0
-        Dim isTemasOK As Boolean = False
+        Dim isControllerOK As Boolean = False
         Dim sMessage As String
         Dim Dt As DataTable
         sMessage = ""
@@ -173,12 +173,12 @@ Partial Public Class UploadStatus
             iErr = nFalcoClass.FalcoGetDateTime(ipAdd, 2003, Val(Dt.Rows(i)("DOORID")), cStamp, sMessage)
 
             If iErr <> 0 Then
-                isTemasOK = False
+                isControllerOK = False
             Else
-                isTemasOK = True
+                isControllerOK = True
             End If
 
-            If isTemasOK = True Then
+            If isControllerOK = True Then
                 Using cn2 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 cn2.Open()
                 Dim Temp As New TorteRix.LiftAccessRangeStruct
@@ -191,41 +191,41 @@ Partial Public Class UploadStatus
                     ' and message but not the LiftID.
                     Dim xIRet As Integer = nFalcoClass.FalcoQuickGetLiftRangeSet(ipAdd, 2003, Val(Dt.Rows(i)("DOORID")), Val(odr2("LiftID").ToString), Temp, sMessage)
                     If xIRet <> 0 Then
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String42").ToString + tagname + " #" + sMessage
-                        dsNS("Status") = GetLocalResourceObject("String49").ToString()
-                        result.Rows.Add(dsNS)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String42").ToString + tagname + " #" + sMessage
+                        LogRow("Status") = GetLocalResourceObject("String49").ToString()
+                        result.Rows.Add(LogRow)
                     Else
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String34").ToString + " [" + odr2("LiftID").ToString + "] : " + tagname
-                        dsNS("Status") = GetLocalResourceObject("String50").ToString()
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String34").ToString + " [" + odr2("LiftID").ToString + "] : " + tagname
+                        LogRow("Status") = GetLocalResourceObject("String50").ToString()
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
                         ' Each range prints as start:end. For example, start 8 and end 17 prints
                         ' "08:17".
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 1 : " + Format(Val(Temp.LiftStartRange1.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange1.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 2 : " + Format(Val(Temp.LiftStartRange2.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange2.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 3 : " + Format(Val(Temp.LiftStartRange3.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange3.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 4 : " + Format(Val(Temp.LiftStartRange4.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange4.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 5 : " + Format(Val(Temp.LiftStartRange5.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange5.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String76").ToString + " 6 : " + Format(Val(Temp.LiftStartRange6.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange6.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 1 : " + Format(Val(Temp.LiftStartRange1.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange1.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 2 : " + Format(Val(Temp.LiftStartRange2.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange2.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 3 : " + Format(Val(Temp.LiftStartRange3.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange3.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 4 : " + Format(Val(Temp.LiftStartRange4.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange4.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 5 : " + Format(Val(Temp.LiftStartRange5.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange5.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String76").ToString + " 6 : " + Format(Val(Temp.LiftStartRange6.ToString), "00") + ":" + Format(Val(Temp.LiftEndRange6.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
                     End If
 
                 Loop
@@ -234,10 +234,10 @@ Partial Public Class UploadStatus
                 cn2.Close()
                 End Using
             Else
-                dsNS = result.NewRow()
-                dsNS("Log") = GetLocalResourceObject("String99").ToString + tagname + " <<" + DateTime.Now.ToString + ">>"
-                dsNS("Status") = GetLocalResourceObject("String49").ToString()
-                result.Rows.Add(dsNS)
+                LogRow = result.NewRow()
+                LogRow("Log") = GetLocalResourceObject("String99").ToString + tagname + " <<" + DateTime.Now.ToString + ">>"
+                LogRow("Status") = GetLocalResourceObject("String49").ToString()
+                result.Rows.Add(LogRow)
             End If
         Next
 
@@ -255,13 +255,13 @@ Partial Public Class UploadStatus
         Dim iErr As Integer
         Dim result As DataTable
         result = New DataTable("DResult")
-        Dim dsNS As DataRow
+        Dim LogRow As DataRow
         result.Columns.Add("Log", GetType(String))
         result.Columns.Add("Status", GetType(String))
         Dim ipAdd As String
         Dim nFalcoClass As New TorteRix.FalcoCommandClient
         iErr = 0
-        Dim isTemasOK As Boolean = False
+        Dim isControllerOK As Boolean = False
         Dim sMessage As String
         Dim Dt As DataTable
         sMessage = ""
@@ -280,12 +280,12 @@ Partial Public Class UploadStatus
             iErr = nFalcoClass.FalcoGetDateTime(ipAdd, 2003, Val(Dt.Rows(i)("DOORID")), cStamp, sMessage)
 
             If iErr <> 0 Then
-                isTemasOK = False
+                isControllerOK = False
             Else
-                isTemasOK = True
+                isControllerOK = True
             End If
 
-            If isTemasOK = True Then
+            If isControllerOK = True Then
                 Using cn2 As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 cn2.Open()
                 Dim Temp As New TorteRix.HolidayTimesetStruct
@@ -296,30 +296,30 @@ Partial Public Class UploadStatus
                     ' The same Temp structure is passed for every holiday row of this controller.
                     Dim xIRet As Integer = nFalcoClass.FalcoQuickGetHolidayTimeSet(ipAdd, 2003, Val(Dt.Rows(i)("DOORID")), Val(odr2("HolNo").ToString), Temp, sMessage)
                     If xIRet <> 0 Then
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String43").ToString + " [" + odr2("Desc").ToString + "] : " + tagname
-                        dsNS("Status") = GetLocalResourceObject("String49").ToString()
-                        result.Rows.Add(dsNS)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String43").ToString + " [" + odr2("Desc").ToString + "] : " + tagname
+                        LogRow("Status") = GetLocalResourceObject("String49").ToString()
+                        result.Rows.Add(LogRow)
                     Else
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String77").ToString + " [" + odr2("Desc").ToString + "]  : " + tagname
-                        dsNS("Status") = GetLocalResourceObject("String50").ToString()
-                        result.Rows.Add(dsNS)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String77").ToString + " [" + odr2("Desc").ToString + "]  : " + tagname
+                        LogRow("Status") = GetLocalResourceObject("String50").ToString()
+                        result.Rows.Add(LogRow)
 
-                        dsNS = result.NewRow()
+                        LogRow = result.NewRow()
                         ' CStr applies no padding, so holiday 3 prints as "3".
-                        dsNS("Log") = GetLocalResourceObject("String73").ToString + CStr(Temp.HolidayNo)
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String73").ToString + CStr(Temp.HolidayNo)
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
                         ' Printed day first, then month. Day 5 of month 12 prints as "05/12".
-                        dsNS("Log") = GetLocalResourceObject("String74").ToString + Format(Val(Temp.HolidayDay.ToString), "00") + "/" + Format(Val(Temp.HolidayMon.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
-                        dsNS = result.NewRow()
-                        dsNS("Log") = GetLocalResourceObject("String75").ToString + Format(Val(Temp.HolidayTimeSet.ToString), "00")
-                        dsNS("Status") = ""
-                        result.Rows.Add(dsNS)
+                        LogRow("Log") = GetLocalResourceObject("String74").ToString + Format(Val(Temp.HolidayDay.ToString), "00") + "/" + Format(Val(Temp.HolidayMon.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
+                        LogRow = result.NewRow()
+                        LogRow("Log") = GetLocalResourceObject("String75").ToString + Format(Val(Temp.HolidayTimeSet.ToString), "00")
+                        LogRow("Status") = ""
+                        result.Rows.Add(LogRow)
                     End If
 
                 Loop
@@ -328,10 +328,10 @@ Partial Public Class UploadStatus
                 cn2.Close()
                 End Using
             Else
-                dsNS = result.NewRow()
-                dsNS("Log") = GetLocalResourceObject("String99").ToString + tagname + " <<" + DateTime.Now.ToString + ">>"
-                dsNS("Status") = GetLocalResourceObject("String49").ToString()
-                result.Rows.Add(dsNS)
+                LogRow = result.NewRow()
+                LogRow("Log") = GetLocalResourceObject("String99").ToString + tagname + " <<" + DateTime.Now.ToString + ">>"
+                LogRow("Status") = GetLocalResourceObject("String49").ToString()
+                result.Rows.Add(LogRow)
             End If
         Next
 

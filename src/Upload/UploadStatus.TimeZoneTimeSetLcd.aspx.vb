@@ -21,7 +21,7 @@ Partial Public Class UploadStatus
         Dim DRowDResult As DataRow
         DResult.Columns.Add("Log", GetType(String))
         DResult.Columns.Add("Status", GetType(String))
-        Dim FingerClient As New FalcoCommandClient
+        Dim FalcoClient As New FalcoCommandClient
         Dim RVal As Integer = 0
         Dim IsConnected As Boolean = False
         Dim Msg As String = ""
@@ -44,7 +44,7 @@ Partial Public Class UploadStatus
             End Try
             ' The returned date is not used later. A nonzero result marks the controller
             ' unreachable, and no zones are queried for it. Val turns a non-numeric DOORID into 0.
-            RVal = FingerClient.FalcoGetDateTime(IP, 2003, Val(DTController.Rows(i)("DOORID")), DT1, Msg)
+            RVal = FalcoClient.FalcoGetDateTime(IP, 2003, Val(DTController.Rows(i)("DOORID")), DT1, Msg)
             If RVal <> 0 Then
                 IsConnected = False
             Else
@@ -56,16 +56,16 @@ Partial Public Class UploadStatus
                 Using conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 conn.Open()
                 Dim TZ As TorteRix.TimezoneStruct = Nothing
-                ' Assigning the structure to Object boxes it. The member reads on vnil below are
+                ' Assigning the structure to Object boxes it. The member reads on Boxed below are
                 ' late-bound, so a misspelt field compiles and fails only when that branch runs.
-                Dim vnil As Object = TZ
+                Dim Boxed As Object = TZ
                 Dim cmd As New SqlCommand("select * from TimeZone ", conn)
                 Using dr As SqlDataReader = cmd.ExecuteReader
                 While dr.Read
-                    With FingerClient
+                    With FalcoClient
                         ' Zone numbers come from the database, not the device. Every TimeZone row
                         ' is asked for on every controller.
-                        If .FalcoQuickGetTimeZone(IP, 2003, Val(DTController.Rows(i)("DOORID")), Val(dr("TZNo").ToString), vnil, Msg) <> 0 Then
+                        If .FalcoQuickGetTimeZone(IP, 2003, Val(DTController.Rows(i)("DOORID")), Val(dr("TZNo").ToString), Boxed, Msg) <> 0 Then
                             DRowDResult = DResult.NewRow
                             ' Replace swaps every "1" in the resource text for the zone number.
                             ' For zone 5, each "1" in the text becomes "5".
@@ -77,13 +77,13 @@ Partial Public Class UploadStatus
                             ' For zone 1 the logged day values are always 1, whatever the device
                             ' returned.
                             If Val(dr("TZNo").ToString) = 1 Then
-                                vnil.MonTimeSet = 1
-                                vnil.TueTimeSet = 1
-                                vnil.WedTimeSet = 1
-                                vnil.ThuTimeSet = 1
-                                vnil.FriTimeSet = 1
-                                vnil.SatTimeSet = 1
-                                vnil.SunTimeSet = 1
+                                Boxed.MonTimeSet = 1
+                                Boxed.TueTimeSet = 1
+                                Boxed.WedTimeSet = 1
+                                Boxed.ThuTimeSet = 1
+                                Boxed.FriTimeSet = 1
+                                Boxed.SatTimeSet = 1
+                                Boxed.SunTimeSet = 1
                             End If
                             DRowDResult("Log") = Me.GetLocalResourceObject("String55").ToString & dr("TZNo").ToString & "  : " & TagName
                             DRowDResult("Status") = Me.GetLocalResourceObject("String50").ToString
@@ -91,31 +91,31 @@ Partial Public Class UploadStatus
 
                             DRowDResult = DResult.NewRow
                             ' "00" pads to two digits, so 3 is shown as "03" and 12 as "12".
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String78").ToString & Format(Val(vnil.MonTimeSet), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String78").ToString & Format(Val(Boxed.MonTimeSet), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String79").ToString & Format(Val(vnil.TueTimeSet), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String79").ToString & Format(Val(Boxed.TueTimeSet), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String80").ToString & Format(Val(vnil.WedTimeSet), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String80").ToString & Format(Val(Boxed.WedTimeSet), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String81").ToString & Format(Val(vnil.ThuTimeSet), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String81").ToString & Format(Val(Boxed.ThuTimeSet), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String82").ToString & Format(Val(vnil.FriTimeSet), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String82").ToString & Format(Val(Boxed.FriTimeSet), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String83").ToString & Format(Val(vnil.SatTimeSet), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String83").ToString & Format(Val(Boxed.SatTimeSet), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String84").ToString & Format(Val(vnil.SunTimeSet), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String84").ToString & Format(Val(Boxed.SunTimeSet), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
 
@@ -139,7 +139,7 @@ Partial Public Class UploadStatus
         Finally
         ' The client serves every controller in the loop, so it is released only after the last
         ' one.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(FingerClient)
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoClient)
         End Try
         ' This replaces any log left in the session by an earlier run.
         Session("DResult") = DResult
@@ -155,7 +155,7 @@ Partial Public Class UploadStatus
         Dim DRowDResult As DataRow
         DResult.Columns.Add("Log", GetType(String))
         DResult.Columns.Add("Status", GetType(String))
-        Dim FingerClient As New FalcoCommandClient
+        Dim FalcoClient As New FalcoCommandClient
         Dim RVal As Integer = 0
         Dim IsConnected As Boolean = False
         Dim Msg As String = ""
@@ -173,7 +173,7 @@ Partial Public Class UploadStatus
             Catch ex As Exception
             End Try
             ' The date is read only as a reachability check. The value itself is not used.
-            RVal = FingerClient.FalcoGetDateTime(IP, 2003, Val(DTController.Rows(i)("DOORID")), DT1, Msg)
+            RVal = FalcoClient.FalcoGetDateTime(IP, 2003, Val(DTController.Rows(i)("DOORID")), DT1, Msg)
             If RVal <> 0 Then
                 IsConnected = False
             Else
@@ -183,12 +183,12 @@ Partial Public Class UploadStatus
                 Using conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 conn.Open()
                 Dim TS As TorteRix.TimesetStruct = Nothing
-                Dim vnil As Object = TS
+                Dim Boxed As Object = TS
                 Dim cmd As New SqlCommand("select * from TimeSet", conn)
                 Using dr As SqlDataReader = cmd.ExecuteReader
                 While dr.Read
-                    With FingerClient
-                        If .FalcoQuickGetTimeset(IP, 2003, Val(DTController.Rows(i)("DOORID")), Val(dr("TSNo").ToString), vnil, Msg) <> 0 Then
+                    With FalcoClient
+                        If .FalcoQuickGetTimeset(IP, 2003, Val(DTController.Rows(i)("DOORID")), Val(dr("TSNo").ToString), Boxed, Msg) <> 0 Then
                             DRowDResult = DResult.NewRow
                             ' Every "1" in the resource text is replaced by the time set number,
                             ' as in the zone log.
@@ -211,12 +211,12 @@ Partial Public Class UploadStatus
                             DRowDResult = DResult.NewRow
                             ' Hours and minutes are padded separately. For example, 7 and 5 log as
                             ' "07:05".
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String46").ToString & Format(Val(vnil.StartTimeHour1), "00") & ":" & Format(Val(vnil.StartTimeMin1), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String46").ToString & Format(Val(Boxed.StartTimeHour1), "00") & ":" & Format(Val(Boxed.StartTimeMin1), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
 
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String47").ToString & Format(Val(vnil.EndTimeHour1), "00") & ":" & Format(Val(vnil.EndTimeMin1), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String47").ToString & Format(Val(Boxed.EndTimeHour1), "00") & ":" & Format(Val(Boxed.EndTimeMin1), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
 
@@ -226,12 +226,12 @@ Partial Public Class UploadStatus
                             DResult.Rows.Add(DRowDResult)
 
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String46").ToString & Format(Val(vnil.StartTimeHour2), "00") & ":" & Format(Val(vnil.StartTimeMin2), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String46").ToString & Format(Val(Boxed.StartTimeHour2), "00") & ":" & Format(Val(Boxed.StartTimeMin2), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
 
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String47").ToString & Format(Val(vnil.EndTimeHour2), "00") & ":" & Format(Val(vnil.EndTimeMin2), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String47").ToString & Format(Val(Boxed.EndTimeHour2), "00") & ":" & Format(Val(Boxed.EndTimeMin2), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
 
@@ -241,12 +241,12 @@ Partial Public Class UploadStatus
                             DResult.Rows.Add(DRowDResult)
 
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String46").ToString & Format(Val(vnil.StartTimeHour3), "00") & ":" & Format(Val(vnil.StartTimeMin3), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String46").ToString & Format(Val(Boxed.StartTimeHour3), "00") & ":" & Format(Val(Boxed.StartTimeMin3), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
 
                             DRowDResult = DResult.NewRow
-                            DRowDResult("Log") = Me.GetLocalResourceObject("String47").ToString & Format(Val(vnil.EndTimeHour3), "00") & ":" & Format(Val(vnil.EndTimeMin3), "00")
+                            DRowDResult("Log") = Me.GetLocalResourceObject("String47").ToString & Format(Val(Boxed.EndTimeHour3), "00") & ":" & Format(Val(Boxed.EndTimeMin3), "00")
                             DRowDResult("Status") = ""
                             DResult.Rows.Add(DRowDResult)
 
@@ -266,7 +266,7 @@ Partial Public Class UploadStatus
             End If
         Next i
         Finally
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(FingerClient)
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoClient)
         End Try
         Session("DResult") = DResult
     End Sub
@@ -281,7 +281,7 @@ Partial Public Class UploadStatus
         Dim DRowDResult As DataRow
         DResult.Columns.Add("Log", GetType(String))
         DResult.Columns.Add("Status", GetType(String))
-        Dim FingerClient As New FalcoCommandClient
+        Dim FalcoClient As New FalcoCommandClient
         Dim RVal As Integer = 0
         Dim IsConnected As Boolean = False
         Dim Msg As String = ""
@@ -301,7 +301,7 @@ Partial Public Class UploadStatus
                 progress = GetLocalResourceObject("String90").ToString & " : " & DTController.Rows(i)("TagName") & "(" & IP & ")"
             Catch ex As Exception
             End Try
-            RVal = FingerClient.FalcoGetDateTime(IP, 2003, Val(DTController.Rows(i)("DOORID")), DT1, Msg)
+            RVal = FalcoClient.FalcoGetDateTime(IP, 2003, Val(DTController.Rows(i)("DOORID")), DT1, Msg)
             If RVal <> 0 Then
                 IsConnected = False
             Else
@@ -314,7 +314,7 @@ Partial Public Class UploadStatus
             LCDMsg.ThirdLine = ""
 
             If IsConnected Then
-                RVal = FingerClient.FalcoGetLCDMessage(IP, 2003, Val(DTController.Rows(i)("DOORID")), LCDMsg, Msg)
+                RVal = FalcoClient.FalcoGetLCDMessage(IP, 2003, Val(DTController.Rows(i)("DOORID")), LCDMsg, Msg)
                 ' On a nonzero result the heading and status match the success branch, and the
                 ' three line labels are logged with no text.
                 If RVal <> 0 Then
@@ -371,7 +371,7 @@ Partial Public Class UploadStatus
         Next i
         Finally
         ' Released only after the loop, because every controller shares this client.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(FingerClient)
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(FalcoClient)
         End Try
         Session("DResult") = DResult
 

@@ -79,17 +79,17 @@ Partial Public Class fingerprintUtility
         ' becomes "0000000123". Val reads only leading digits, so a non-numeric value becomes
         ' "0000000000".
         mCmd.Parameters.AddWithValue("@CardNo", Format(Val(CardN), "0000000000"))
-        Dim mFPMode As Int64
+        Dim mUserID As Int64
         MR = mCmd.ExecuteReader
 
         If MR.Read Then
             ' A missing row, a NULL UserID or a non-numeric UserID all return 0.
-            mFPMode = CLng(Val(MR.Item("UserID").ToString))
+            mUserID = CLng(Val(MR.Item("UserID").ToString))
         End If
         MR.Close()
         mConn.Close()
 
-        Return mFPMode
+        Return mUserID
         End Using
     End Function
 

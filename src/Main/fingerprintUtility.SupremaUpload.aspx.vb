@@ -17,7 +17,7 @@ Partial Public Class fingerprintUtility
     ''' reported and no stop request is checked.
     ''' </summary>
     Public Sub UploadTmpSuprema(ByVal saveDB As Boolean, Optional ByRef e As Object = Nothing)
-        Dim i, go, udpHandle As Integer
+        Dim i, checkedCount, udpHandle As Integer
         Dim prg As Integer = 0
         Dim pos As String
         Dim ip As String
@@ -82,14 +82,14 @@ Partial Public Class fingerprintUtility
             Else
 
                 '--Check Device
-                go = 0
+                checkedCount = 0
                 For i = 0 To ChkBoxController.Items.Count - 1 Step 1
                     If ChkBoxController.Items(i).Selected = True Then
-                        go += 1
+                        checkedCount += 1
                     End If
                 Next
                 '--No Device Select
-                If go = 0 Then
+                If checkedCount = 0 Then
                     If Not e Is Nothing Then
                         prg = 98
                         Select Case Session("DL").ToString

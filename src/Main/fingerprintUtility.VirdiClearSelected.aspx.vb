@@ -22,8 +22,8 @@ Partial Public Class fingerprintUtility
     ''' resolved at run time.
     ''' </summary>
     Sub ClearTemplateVirdiSelected(Optional ByRef e As Object = Nothing)
-        Dim valueX As String = ""
-        Dim valueY As String = ""
+        Dim deviceIP As String = ""
+        Dim devicePort As String = ""
 
         Dim eventSucess As Boolean = False
         Dim intCounter As Integer = 1
@@ -174,11 +174,11 @@ Partial Public Class fingerprintUtility
                 If ChkBoxController.Items(i1).Selected = True Then
                     ' Item values are comma-separated. Field 0 is shown to the user and field 3 is
                     ' the terminal ID, so a value needs at least four fields.
-                    Dim valueXY() As String = ChkBoxController.Items(i1).Value.ToString.Split(",")
-                    valueX = valueXY(0)
-                    valueY = valueXY(1)
+                    Dim deviceFields() As String = ChkBoxController.Items(i1).Value.ToString.Split(",")
+                    deviceIP = deviceFields(0)
+                    devicePort = deviceFields(1)
 
-                    Dim StrID As String = valueXY(3)
+                    Dim StrID As String = deviceFields(3)
 
                     If Not e Is Nothing Then
                         ProgPosition += 5
@@ -187,13 +187,13 @@ Partial Public Class fingerprintUtility
                         End If
                         Select Case Session("DL").ToString
                             Case "en-US"
-                                e.UpdateProgress(ProgPosition, "Communicate with device : <" & valueX & ">")
+                                e.UpdateProgress(ProgPosition, "Communicate with device : <" & deviceIP & ">")
                             Case "pt-BR"
-                                e.UpdateProgress(ProgPosition, "Comunique-se com o dispositivo: <" & valueX & ">")
+                                e.UpdateProgress(ProgPosition, "Comunique-se com o dispositivo: <" & deviceIP & ">")
                             Case "es-ES"
-                                e.UpdateProgress(ProgPosition, "Comunicarse con el dispositivo: <" & valueX & ">")
+                                e.UpdateProgress(ProgPosition, "Comunicarse con el dispositivo: <" & deviceIP & ">")
                             Case "th-TH"
-                                e.UpdateProgress(ProgPosition, "Communicate with device : <" & valueX & ">")
+                                e.UpdateProgress(ProgPosition, "Communicate with device : <" & deviceIP & ">")
                             Case Else
                         End Select
                     End If

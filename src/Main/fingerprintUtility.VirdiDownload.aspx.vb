@@ -258,48 +258,48 @@ Partial Class fingerprintUtility
                                 End If
 
 
-                                Dim Virdi As String = MyData.Tables("Template").Rows(j)("Table47_01").ToString '' CARD ID
+                                Dim cardNo As String = MyData.Tables("Template").Rows(j)("Table47_01").ToString '' CARD ID
                                 Dim name As String = MyData.Tables("Template").Rows(j)("Table47_02").ToString
                                 Dim password As String = MyData.Tables("Template").Rows(j)("Table47_03").ToString
                                 Dim FPData As String = MyData.Tables("Template").Rows(j)("Table47_05").ToString
                                 Dim CardMode As String = MyData.Tables("Template").Rows(j)("Table47_06").ToString
 
-                                password = Val(Virdi)
+                                password = Val(cardNo)
 
                                 ' UserID is an Int32. Card numbers up to 2147483647 convert
                                 ' directly. Larger ones take the low four bytes of the number.
-                                If Val(Virdi) > 2147483647 Then
-                                    UserID = BitConverter.ToInt32(System.BitConverter.GetBytes(CLng(Val(Virdi))), 0)
+                                If Val(cardNo) > 2147483647 Then
+                                    UserID = BitConverter.ToInt32(System.BitConverter.GetBytes(CLng(Val(cardNo))), 0)
                                 Else
-                                    UserID = Val(Virdi)
+                                    UserID = Val(cardNo)
                                 End If
 
                                 ' Hex takes the Double from Val and rounds it to a whole number
                                 ' before converting.
-                                Dim strVirdi As String = Hex(Val(Virdi))
+                                Dim cardHex As String = Hex(Val(cardNo))
 
                                 ' When EnableVirdi34bit is "NO", the hex card number is
                                 ' left-padded to six digits, so 255 gives "FF" and then "0000FF".
                                 ' Longer values stay as they are. If the setting is neither "YES"
                                 ' nor "NO", nothing is padded but the Int32 UserID is still used.
                                 If UCase(ConfigurationManager.AppSettings("EnableVirdi34bit")) = "NO" Then
-                                    Select Case strVirdi.Length
+                                    Select Case cardHex.Length
                                         Case 1
-                                            strVirdi = "00000" + strVirdi
+                                            cardHex = "00000" + cardHex
                                         Case 2
-                                            strVirdi = "0000" + strVirdi
+                                            cardHex = "0000" + cardHex
                                         Case 3
-                                            strVirdi = "000" + strVirdi
+                                            cardHex = "000" + cardHex
                                         Case 4
-                                            strVirdi = "00" + strVirdi
+                                            cardHex = "00" + cardHex
                                         Case 5
-                                            strVirdi = "0" + strVirdi
+                                            cardHex = "0" + cardHex
                                     End Select
                                 End If
 
                                 'for 34 bit virdi
                                 If UCase(ConfigurationManager.AppSettings("EnableVirdi34bit")) = "YES" Then
-                                    objServerUserData.UserID = GetCardFPUserID(Virdi)
+                                    objServerUserData.UserID = GetCardFPUserID(cardNo)
                                 Else
                                     objServerUserData.UserID = UserID
                                 End If
@@ -308,26 +308,26 @@ Partial Class fingerprintUtility
                                 ' eight digits, so 255 gives "000000FF". Nine or more digits are
                                 ' passed unchanged.
                                 If UCase(ConfigurationManager.AppSettings("EnableVirdi34bit")) = "YES" Then
-                                    i2int64 = Val(Virdi)
-                                    Dim Hexstring1 As String = Hex(i2int64)
-                                    Select Case Hexstring1.Length
+                                    i2int64 = Val(cardNo)
+                                    Dim uniqueIDHex As String = Hex(i2int64)
+                                    Select Case uniqueIDHex.Length
                                         Case 1
-                                            Hexstring1 = "0000000" & Hexstring1
+                                            uniqueIDHex = "0000000" & uniqueIDHex
                                         Case 2
-                                            Hexstring1 = "000000" & Hexstring1
+                                            uniqueIDHex = "000000" & uniqueIDHex
                                         Case 3
-                                            Hexstring1 = "00000" & Hexstring1
+                                            uniqueIDHex = "00000" & uniqueIDHex
                                         Case 4
-                                            Hexstring1 = "0000" & Hexstring1
+                                            uniqueIDHex = "0000" & uniqueIDHex
                                         Case 5
-                                            Hexstring1 = "000" & Hexstring1
+                                            uniqueIDHex = "000" & uniqueIDHex
                                         Case 6
-                                            Hexstring1 = "00" & Hexstring1
+                                            uniqueIDHex = "00" & uniqueIDHex
                                         Case 7
-                                            Hexstring1 = "0" & Hexstring1
+                                            uniqueIDHex = "0" & uniqueIDHex
                                     End Select
 
-                                    objServerUserData.UniqueID = Hexstring1
+                                    objServerUserData.UniqueID = uniqueIDHex
                                 Else
                                     objServerUserData.UniqueID = ""
                                 End If
@@ -347,13 +347,13 @@ Partial Class fingerprintUtility
                                     End If
                                     Select Case Session("DL").ToString
                                         Case "en-US"
-                                            e.UpdateProgress(percentage, "Download Fingerprint : <" & Virdi & "> ")
+                                            e.UpdateProgress(percentage, "Download Fingerprint : <" & cardNo & "> ")
                                         Case "pt-BR"
-                                            e.UpdateProgress(percentage, "Baixar impressão digital : <" & Virdi & "> ")
+                                            e.UpdateProgress(percentage, "Baixar impressão digital : <" & cardNo & "> ")
                                         Case "es-ES"
-                                            e.UpdateProgress(percentage, "Descarga huella digital : <" & Virdi & "> ")
+                                            e.UpdateProgress(percentage, "Descarga huella digital : <" & cardNo & "> ")
                                         Case "th-TH"
-                                            e.UpdateProgress(percentage, "Download Fingerprint  : <" & Virdi & "> ")
+                                            e.UpdateProgress(percentage, "Download Fingerprint  : <" & cardNo & "> ")
                                     End Select
                                 End If
 
@@ -361,44 +361,44 @@ Partial Class fingerprintUtility
                                 ' Modes 0 to 8 each pass a different SetAuthType flag set along
                                 ' with the card data and PIN. Any other mode sets none of these
                                 ' three here, but the card is still sent.
-                                CardFPMode = GetCardFPMode(Virdi)
+                                CardFPMode = GetCardFPMode(cardNo)
                                 Select Case CardFPMode
                                     Case 0
                                         objServerUserData.SetAuthType(0, 1, 0, 0, 0, 0)
-                                        objServerUserData.SetCardData(-1, strVirdi)    '-1 card setting is alway -1  , strVirdi   card data is sequencial of same user id
-                                        objServerUserData.Password = GetCardPin(Virdi)
+                                        objServerUserData.SetCardData(-1, cardHex)    '-1 card setting is alway -1  , cardHex   card data is sequencial of same user id
+                                        objServerUserData.Password = GetCardPin(cardNo)
                                     Case 1
                                         objServerUserData.SetAuthType(1, 1, 0, 1, 0, 0)
-                                        objServerUserData.SetCardData(-1, strVirdi)    '-1 card setting is alway -1  , strVirdi   card data is sequencial of same user id
-                                        objServerUserData.Password = GetCardPin(Virdi)
+                                        objServerUserData.SetCardData(-1, cardHex)    '-1 card setting is alway -1  , cardHex   card data is sequencial of same user id
+                                        objServerUserData.Password = GetCardPin(cardNo)
                                     Case 2
                                         objServerUserData.SetAuthType(1, 1, 0, 0, 1, 0)
-                                        objServerUserData.SetCardData(-1, strVirdi)    '-1 card setting is alway -1  , strVirdi   card data is sequencial of same user id
-                                        objServerUserData.Password = GetCardPin(Virdi)
+                                        objServerUserData.SetCardData(-1, cardHex)    '-1 card setting is alway -1  , cardHex   card data is sequencial of same user id
+                                        objServerUserData.Password = GetCardPin(cardNo)
                                     Case 3
                                         objServerUserData.SetAuthType(1, 1, 0, 1, 1, 0)
-                                        objServerUserData.SetCardData(-1, strVirdi)    '-1 card setting is alway -1  , strVirdi   card data is sequencial of same user id
-                                        objServerUserData.Password = GetCardPin(Virdi)
+                                        objServerUserData.SetCardData(-1, cardHex)    '-1 card setting is alway -1  , cardHex   card data is sequencial of same user id
+                                        objServerUserData.Password = GetCardPin(cardNo)
                                     Case 4
                                         objServerUserData.SetAuthType(0, 1, 0, 1, 1, 0)
-                                        objServerUserData.SetCardData(-1, strVirdi)    '-1 card setting is alway -1  , strVirdi   card data is sequencial of same user id
-                                        objServerUserData.Password = GetCardPin(Virdi)
+                                        objServerUserData.SetCardData(-1, cardHex)    '-1 card setting is alway -1  , cardHex   card data is sequencial of same user id
+                                        objServerUserData.Password = GetCardPin(cardNo)
                                     Case 5
                                         objServerUserData.SetAuthType(0, 1, 0, 1, 0, 0)
-                                        objServerUserData.SetCardData(-1, strVirdi)    '-1 card setting is alway -1  , strVirdi   card data is sequencial of same user id
-                                        objServerUserData.Password = GetCardPin(Virdi)
+                                        objServerUserData.SetCardData(-1, cardHex)    '-1 card setting is alway -1  , cardHex   card data is sequencial of same user id
+                                        objServerUserData.Password = GetCardPin(cardNo)
                                     Case 6
                                         objServerUserData.SetAuthType(0, 0, 0, 1, 1, 0)
-                                        objServerUserData.SetCardData(-1, strVirdi)    '-1 card setting is alway -1  , strVirdi   card data is sequencial of same user id
-                                        objServerUserData.Password = GetCardPin(Virdi)
+                                        objServerUserData.SetCardData(-1, cardHex)    '-1 card setting is alway -1  , cardHex   card data is sequencial of same user id
+                                        objServerUserData.Password = GetCardPin(cardNo)
                                     Case 7
                                         objServerUserData.SetAuthType(0, 0, 0, 0, 1, 0)
-                                        objServerUserData.SetCardData(-1, strVirdi)    '-1 card setting is alway -1  , strVirdi   card data is sequencial of same user id
-                                        objServerUserData.Password = GetCardPin(Virdi)
+                                        objServerUserData.SetCardData(-1, cardHex)    '-1 card setting is alway -1  , cardHex   card data is sequencial of same user id
+                                        objServerUserData.Password = GetCardPin(cardNo)
                                     Case 8
                                         objServerUserData.SetAuthType(0, 0, 0, 1, 0, 0)
-                                        objServerUserData.SetCardData(-1, strVirdi)    '-1 card setting is alway -1  , strVirdi   card data is sequencial of same user id
-                                        objServerUserData.Password = GetCardPin(Virdi)
+                                        objServerUserData.SetCardData(-1, cardHex)    '-1 card setting is alway -1  , cardHex   card data is sequencial of same user id
+                                        objServerUserData.Password = GetCardPin(cardNo)
                                 End Select
 
                                 objServerUserData.SecurityLevel = 5

@@ -187,13 +187,13 @@ Partial Public Class FloorPlanAdd
     ''' Returns True when a MAP row already has this tag. Nothing is looked up as an empty tag.
     ''' </summary>
     Function CheckTag(strID As String) As Boolean
-        Dim fild, sqlWhere As String
+        Dim sqlSelect, sqlWhere As String
         Dim Check As Boolean = True
         Dim conn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         conn.Open()
-        fild = "Select PlanTag from MAP"
+        sqlSelect = "Select PlanTag from MAP"
         sqlWhere = " WHERE PlanTag=@PlanTag"
-        Dim cmd As New SqlCommand(fild & sqlWhere, conn)
+        Dim cmd As New SqlCommand(sqlSelect & sqlWhere, conn)
         cmd.Parameters.AddWithValue("@PlanTag", If(strID, ""))
         Dim Reader As SqlDataReader
         Reader = cmd.ExecuteReader()

@@ -163,7 +163,7 @@ Partial Public Class SystemConfig
 
     Sub CheckRecord()
         Dim objConn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
-        Dim no As Integer
+        Dim rowCount As Integer
         Dim strExec As String = ""
         Try
             objConn.Open()
@@ -172,11 +172,11 @@ Partial Public Class SystemConfig
             Dim objCmd As New SqlClient.SqlCommand(strExec, objConn)
             Dim objReader As SqlClient.SqlDataReader = objCmd.ExecuteReader()
             If objReader.Read Then
-                no = CInt(Val(objReader(0).ToString))
+                rowCount = CInt(Val(objReader(0).ToString))
             End If
             objReader.Close()
 
-            If no <= 0 Then
+            If rowCount <= 0 Then
                 strExec = "INSERT INTO Table39(Table39_01,Table39_02,Table39_03,Table39_04,Table39_05,Table39_06,Table39_07,Table39_08,Table39_09,Table39_10"
                 strExec &= ",Table39_11,Table39_12,Table39_13,Table39_14,Table39_15,Table39_16,Table39_17,Table39_18,Table39_19,Table39_20"
                 strExec &= ",Table39_21,Table39_22,Table39_23,Table39_24,Table39_25,Table39_26,Table39_27,Table39_28,Table39_29,Table39_30,Table39_31,Table39_32,Table39_33,Table39_34,Table39_35,Table39_36)"
@@ -223,7 +223,7 @@ Partial Public Class SystemConfig
             End If
 
         Catch ex As Exception
-            no = 0
+            rowCount = 0
             Throw
         Finally
             objConn.Close()
@@ -409,7 +409,7 @@ Partial Public Class SystemConfig
         Dim objCmd As SqlClient.SqlCommand
         Dim objConn As SqlClient.SqlConnection
         Dim strExec As String
-        Dim X As String
+        Dim facilityCodeFlag As String
         Dim msg As String
 
         strExec = "UPDATE Table39 set "
@@ -456,11 +456,11 @@ Partial Public Class SystemConfig
         strExec &= "Table39_32 = @Table39_32,"
         strExec &= "Table39_33 = @Table39_33,"
 
-        X = "0"
+        facilityCodeFlag = "0"
         If ChkFacilityCode.Checked Then
-            X = "1"
+            facilityCodeFlag = "1"
         Else
-            X = "0"
+            facilityCodeFlag = "0"
         End If
 
         strExec &= "Table39_34 = @Table39_34,"
@@ -505,7 +505,7 @@ Partial Public Class SystemConfig
         objCmd.Parameters.AddWithValue("@Table39_31", "" & txtSMTPPort.Text)
         objCmd.Parameters.AddWithValue("@Table39_32", "" & txtNoOfDay.Value)
         objCmd.Parameters.AddWithValue("@Table39_33", "" & txtNoOfRetry.Value)
-        objCmd.Parameters.AddWithValue("@Table39_34", X)
+        objCmd.Parameters.AddWithValue("@Table39_34", facilityCodeFlag)
         objCmd.Parameters.AddWithValue("@Table39_35", "" & cboFingerPrint.Text)
         objCmd.Parameters.AddWithValue("@Table39_36", "" & IIf(chkSMTPSSL.Checked, "TRUE", "FALSE"))
         objCmd.ExecuteNonQuery()

@@ -1193,8 +1193,7 @@ Partial Public Class Main
     End Sub
 
     Protected Sub btnUserWatch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUserWatch.Click
-        Dim sql As String = "SELECT TOP 1 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransaction Where (TrCode='CI' Or TrCode='C1' Or TrCode='CO' Or TrCode='C0') ORDER BY ID DESC"
-        Session("TGSQL2") = sql
+        Session("TGSQL2") = "SELECT TOP 1 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransaction Where (TrCode='CI' Or TrCode='C1' Or TrCode='CO' Or TrCode='C0') ORDER BY ID DESC"
         Response.Write("<script>")
         Response.Write("window.open('Group/CardUserInfo.aspx','_blank','width=300px,height=360px,toolbar=no,menubar=no,location=no,scrollbars =no')")
         Response.Write("</script>")

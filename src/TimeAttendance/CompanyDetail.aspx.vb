@@ -32,39 +32,39 @@ Partial Class CompanyDetail
     End Sub
 
     Protected Sub BtnEdit_Click(ByVal Sender As Object, ByVal e As EventArgs) Handles BtnEdit.Click
-        Dim strStaffWhere As String = ""
+        Dim strSQL As String = ""
         Dim cmd As SqlCommand
         Dim sqlconn As SqlConnection
         Dim trans As SqlTransaction
 
         ' Removes every row so the insert below leaves exactly one profile row, the one ShowData
         ' reads.
-        strStaffWhere = "Delete From Table41"
+        strSQL = "Delete From Table41"
 
         sqlconn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Try
         sqlconn.Open()
         trans = sqlconn.BeginTransaction()
-        cmd = New SqlCommand(strStaffWhere, sqlconn, trans)
+        cmd = New SqlCommand(strSQL, sqlconn, trans)
         cmd.ExecuteNonQuery()
         cmd.Dispose()
 
         ' No space is needed before VALUES because the column list ends in a parenthesis.
-        strStaffWhere = "INSERT INTO Table41(Table41_01,Table41_02,Table41_03,Table41_04,Table41_05,Table41_06,Table41_07,Table41_08,Table41_09,Table41_10)"
-        strStaffWhere = strStaffWhere + "VALUES (@Company,"
-        strStaffWhere = strStaffWhere + "@Roc,"
-        strStaffWhere = strStaffWhere + "@Phone,"
-        strStaffWhere = strStaffWhere + "@Fax,"
-        strStaffWhere = strStaffWhere + "@Email,"
-        strStaffWhere = strStaffWhere + "@URL,"
-        strStaffWhere = strStaffWhere + "@Add1,"
-        strStaffWhere = strStaffWhere + "@Add2,"
-        strStaffWhere = strStaffWhere + "@Add3,"
-        strStaffWhere = strStaffWhere + "@Add4)"
+        strSQL = "INSERT INTO Table41(Table41_01,Table41_02,Table41_03,Table41_04,Table41_05,Table41_06,Table41_07,Table41_08,Table41_09,Table41_10)"
+        strSQL = strSQL + "VALUES (@Company,"
+        strSQL = strSQL + "@Roc,"
+        strSQL = strSQL + "@Phone,"
+        strSQL = strSQL + "@Fax,"
+        strSQL = strSQL + "@Email,"
+        strSQL = strSQL + "@URL,"
+        strSQL = strSQL + "@Add1,"
+        strSQL = strSQL + "@Add2,"
+        strSQL = strSQL + "@Add3,"
+        strSQL = strSQL + "@Add4)"
 
         ' Placeholders map to Table41_01 to Table41_10 in the same order that ShowData reads them
         ' back.
-        cmd = New SqlCommand(strStaffWhere, sqlconn, trans)
+        cmd = New SqlCommand(strSQL, sqlconn, trans)
         cmd.Parameters.AddWithValue("@Company", txtCompany.Text)
         cmd.Parameters.AddWithValue("@Roc", txtRoc.Text)
         cmd.Parameters.AddWithValue("@Phone", txtPhone.Text)

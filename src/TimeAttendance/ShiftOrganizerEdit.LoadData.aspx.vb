@@ -118,14 +118,14 @@ Partial Public Class ShiftOrganizerEdit
         Dim SQLConn As New System.Data.SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Try
         SQLConn.Open()
-        Dim admin_command As System.Data.SqlClient.SqlCommand
+        Dim dutyCmd As System.Data.SqlClient.SqlCommand
         Dim strSQL As String
         strSQL = "Select * from DutyTable WHere DutyID=@DutyID"
-        admin_command = New SqlCommand(strSQL, SQLConn)
+        dutyCmd = New SqlCommand(strSQL, SQLConn)
         ' The duty shown is taken from the session, not from the page, so Session("DutyID") must
         ' be set before this runs.
-        admin_command.Parameters.AddWithValue("@DutyID", Session("DutyID"))
-        Dim SQLReader As SqlClient.SqlDataReader = admin_command.ExecuteReader()
+        dutyCmd.Parameters.AddWithValue("@DutyID", Session("DutyID"))
+        Dim SQLReader As SqlClient.SqlDataReader = dutyCmd.ExecuteReader()
         ' If no duty row matches, the name and description boxes keep their previous text.
         If SQLReader.Read() Then
             txtWorkTimeName.Text = SQLReader("Name").ToString
@@ -142,13 +142,13 @@ Partial Public Class ShiftOrganizerEdit
 
         strSQL = "Select * from DutySchedule WHere DutyID=@DutyID AND aYear=@aYear AND aMonth=@aMonth"
 
-        Dim admin_command2 As System.Data.SqlClient.SqlCommand = New SqlCommand(strSQL, SQLConn)
-        admin_command2.Parameters.AddWithValue("@DutyID", Session("DutyID"))
+        Dim scheduleCmd As System.Data.SqlClient.SqlCommand = New SqlCommand(strSQL, SQLConn)
+        scheduleCmd.Parameters.AddWithValue("@DutyID", Session("DutyID"))
         ' The year is sent as typed text, and an empty box becomes an empty string.
-        admin_command2.Parameters.AddWithValue("@aYear", If(cboYear.Text, ""))
+        scheduleCmd.Parameters.AddWithValue("@aYear", If(cboYear.Text, ""))
         ' The month is sent as two digits, so month 3 becomes "03".
-        admin_command2.Parameters.AddWithValue("@aMonth", Format(cboMonth.Value, "00"))
-        SQLReader = admin_command2.ExecuteReader()
+        scheduleCmd.Parameters.AddWithValue("@aMonth", Format(cboMonth.Value, "00"))
+        SQLReader = scheduleCmd.ExecuteReader()
 
         ' Days with no row keep whatever their controls already held. If a day has more than one
         ' row, the last row read wins.

@@ -93,7 +93,7 @@ Partial Class ShiftWorkTime
     End Sub
 
     Protected Sub ASPxButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ASPxButton1.Click
-        Dim Action As String
+        Dim DelID As String
         Dim cmd As SqlCommand
         Dim sqlconn As SqlConnection
 
@@ -104,15 +104,15 @@ Partial Class ShiftWorkTime
             lblError.Text = "No record selected for delete."
             Exit Sub
         Else
-            ' Action holds the WorkTimeID of the focused row, not an action name.
-            Action = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "WorkTimeID").ToString
+            ' DelID holds the WorkTimeID of the focused row.
+            DelID = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "WorkTimeID").ToString
             Session("DutyAction") = ""
 
             sqlconn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             sqlconn.Open()
             Try
                 cmd = New SqlCommand("Delete From DutyWorkTime Where WorkTimeID=@WorkTimeID", sqlconn)
-                cmd.Parameters.AddWithValue("@WorkTimeID", Action)
+                cmd.Parameters.AddWithValue("@WorkTimeID", DelID)
                 cmd.ExecuteNonQuery()
             Finally
                 sqlconn.Close()

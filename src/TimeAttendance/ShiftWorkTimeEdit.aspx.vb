@@ -61,13 +61,13 @@ Partial Public Class ShiftWorkTimeEdit
 
     Protected Sub ShowData()
         Dim oSQLConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim SQL As Data.SqlClient.SqlCommand
+        Dim cmd As Data.SqlClient.SqlCommand
         Dim rd As SqlDataReader
 
         oSQLConn.Open()
-        SQL = New SqlCommand("Select * from DutyWorkTime WHere WorkTimeID=@WorkTimeID", oSQLConn)
-        SQL.Parameters.AddWithValue("@WorkTimeID", Session("DutyID"))
-        rd = SQL.ExecuteReader
+        cmd = New SqlCommand("Select * from DutyWorkTime WHere WorkTimeID=@WorkTimeID", oSQLConn)
+        cmd.Parameters.AddWithValue("@WorkTimeID", Session("DutyID"))
+        rd = cmd.ExecuteReader
 
         ' If no row has this ID, the fields keep the defaults from InitialField.
         If rd.Read Then
@@ -105,7 +105,7 @@ Partial Public Class ShiftWorkTimeEdit
 
     Protected Sub BtnEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnEdit.Click
         Dim oSQLConn As SqlConnection
-        Dim SQL As Data.SqlClient.SqlCommand
+        Dim cmd As Data.SqlClient.SqlCommand
         Dim OTVal As Integer
         Dim strSQLStatement As String = Nothing
 
@@ -160,26 +160,26 @@ Partial Public Class ShiftWorkTimeEdit
         oSQLConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         oSQLConn.Open()
         Try
-        SQL = New SqlCommand(strSQLStatement, oSQLConn)
-        SQL.Parameters.AddWithValue("@WorkTimeName", txtWorkTimeName.Text)
-        SQL.Parameters.AddWithValue("@WorkTimeDesc", txtDesc.Text)
-        SQL.Parameters.AddWithValue("@GracePeriod_In", txtGPIn.Value)
-        SQL.Parameters.AddWithValue("@GracePeriod_Out", txtGPOut.Value)
-        SQL.Parameters.AddWithValue("@Min_Lapse_Hour", txtGPMin.Value)
-        SQL.Parameters.AddWithValue("@MinOT", txtOTMin.Value)
-        SQL.Parameters.AddWithValue("@OverTime", OTVal)
+        cmd = New SqlCommand(strSQLStatement, oSQLConn)
+        cmd.Parameters.AddWithValue("@WorkTimeName", txtWorkTimeName.Text)
+        cmd.Parameters.AddWithValue("@WorkTimeDesc", txtDesc.Text)
+        cmd.Parameters.AddWithValue("@GracePeriod_In", txtGPIn.Value)
+        cmd.Parameters.AddWithValue("@GracePeriod_Out", txtGPOut.Value)
+        cmd.Parameters.AddWithValue("@Min_Lapse_Hour", txtGPMin.Value)
+        cmd.Parameters.AddWithValue("@MinOT", txtOTMin.Value)
+        cmd.Parameters.AddWithValue("@OverTime", OTVal)
         ' Times are sent as the editor text, for example "09:00".
-        SQL.Parameters.AddWithValue("@TimeIn", txtTimeIn.Text)
-        SQL.Parameters.AddWithValue("@TimeOut", txtTimeOut.Text)
-        SQL.Parameters.AddWithValue("@LunchIn", txtLunchIn.Text)
-        SQL.Parameters.AddWithValue("@LunchOut", txtLunchOut.Text)
-        SQL.Parameters.AddWithValue("@BreakIn", txtBreakIn.Text)
-        SQL.Parameters.AddWithValue("@BreakOut", txtBreakOut.Text)
+        cmd.Parameters.AddWithValue("@TimeIn", txtTimeIn.Text)
+        cmd.Parameters.AddWithValue("@TimeOut", txtTimeOut.Text)
+        cmd.Parameters.AddWithValue("@LunchIn", txtLunchIn.Text)
+        cmd.Parameters.AddWithValue("@LunchOut", txtLunchOut.Text)
+        cmd.Parameters.AddWithValue("@BreakIn", txtBreakIn.Text)
+        cmd.Parameters.AddWithValue("@BreakOut", txtBreakOut.Text)
         ' Only the UPDATE has a WHERE on @WorkTimeID; the INSERT takes no ID.
         If Session("DutyAction") = "Edit" Then
-            SQL.Parameters.AddWithValue("@WorkTimeID", Session("DutyID"))
+            cmd.Parameters.AddWithValue("@WorkTimeID", Session("DutyID"))
         End If
-        SQL.ExecuteNonQuery()
+        cmd.ExecuteNonQuery()
         Finally
             oSQLConn.Close()
         End Try
@@ -202,16 +202,16 @@ Partial Public Class ShiftWorkTimeEdit
     ''' </summary>
     Function CheckWorkTime(ByVal aName As String) As Boolean
         Dim oSQLConn As SqlConnection
-        Dim SQL As SqlCommand
+        Dim cmd As SqlCommand
         Dim rd As SqlDataReader
         Dim Result As Boolean = True
 
         oSQLConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         oSQLConn.Open()
 
-        SQL = New SqlCommand("Select * from DutyWorkTime WHERE WorkTimeName=@WorkTimeName", oSQLConn)
-        SQL.Parameters.AddWithValue("@WorkTimeName", aName)
-        rd = SQL.ExecuteReader
+        cmd = New SqlCommand("Select * from DutyWorkTime WHERE WorkTimeName=@WorkTimeName", oSQLConn)
+        cmd.Parameters.AddWithValue("@WorkTimeName", aName)
+        rd = cmd.ExecuteReader
 
         If rd.Read Then
             Result = True

@@ -79,7 +79,7 @@ Public Class BreakReport
 
 
         Dim cn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
-        Dim sText As String = ""
+        Dim sCompanyName As String = ""
         ' If the connection or query fails, the error is discarded and the top margin is hidden,
         ' as for an empty name.
         Try
@@ -91,17 +91,17 @@ Public Class BreakReport
 
             ' Only the first column of the first row is used; further rows are ignored.
             If dr.Read() Then
-                sText = dr(0).ToString
+                sCompanyName = dr(0).ToString
             End If
             dr.Close()
 
             ' An empty or missing name hides the whole top margin, which also hides the print date
             ' and time.
-            If sText = "" Then
+            If sCompanyName = "" Then
                 Me.TopMargin.Visible = False
             Else
                 Me.TopMargin.Visible = True
-                Me.lblHeaderCompanyName.Text = sText
+                Me.lblHeaderCompanyName.Text = sCompanyName
             End If
 
         Catch ex As Exception

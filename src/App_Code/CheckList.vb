@@ -136,7 +136,7 @@ Public Class CheckList
         ' The connection string is read from appSettings "ConnStr", not from the connectionStrings
         ' section.
         Dim locconnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim str As String = ""
+        Dim sCompanyName As String = ""
         Dim locstrsql As String
         Dim locCommand As SqlCommand
         Dim locreader As SqlDataReader
@@ -148,20 +148,20 @@ Public Class CheckList
             locCommand = New SqlCommand(locstrsql, locconnection)
             locreader = locCommand.ExecuteReader
 
-            ' Only the first row of table41 is used. With no row or a NULL value, str stays "" and
+            ' Only the first row of table41 is used. With no row or a NULL value, sCompanyName stays "" and
             ' the margin band is hidden.
             If locreader.Read Then
-                str = locreader.Item(0).ToString
+                sCompanyName = locreader.Item(0).ToString
             End If
             locreader.Close()
 
             ' TopMargin holds both the company name and xrPageInfo1. Hiding it for an empty name
             ' also drops the printed date/time.
-            If str = "" Then
+            If sCompanyName = "" Then
                 Me.TopMargin.Visible = False
             Else
                 Me.TopMargin.Visible = True
-                Me.lblHeaderCompanyName.Text = str
+                Me.lblHeaderCompanyName.Text = sCompanyName
             End If
 
         Catch ex As Exception
@@ -211,7 +211,7 @@ Public Class CheckList
         Me.dfStatus.DataBindings.Add("Text", ainfo, "Status")
 
         Dim locconnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim str As String = ""
+        Dim sCompanyName As String = ""
         Dim locstrsql As String
         Dim locCommand As SqlCommand
         Dim locreader As SqlDataReader
@@ -224,15 +224,15 @@ Public Class CheckList
             locreader = locCommand.ExecuteReader
 
             If locreader.Read Then
-                str = locreader.Item(0).ToString
+                sCompanyName = locreader.Item(0).ToString
             End If
             locreader.Close()
 
-            If str = "" Then
+            If sCompanyName = "" Then
                 Me.TopMargin.Visible = False
             Else
                 Me.TopMargin.Visible = True
-                Me.lblHeaderCompanyName.Text = str
+                Me.lblHeaderCompanyName.Text = sCompanyName
             End If
 
         Catch ex As Exception

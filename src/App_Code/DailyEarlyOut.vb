@@ -80,8 +80,8 @@ Public Class DailyEarlyOut
         dfTimeOut.DataBindings.Add("Text", aInfo, "TimeOut")
 
         Dim oConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim sSQL, sVal As String
-        sVal = ""
+        Dim sSQL, sCompanyName As String
+        sCompanyName = ""
 
         Try
             oConn.Open()
@@ -91,15 +91,15 @@ Public Class DailyEarlyOut
             ' Only the first column of the first row is read. No row, or an empty value, hides the
             ' whole top margin band, which also hides the print date and time shown in it.
             If oDR.Read Then
-                sVal = oDR(0).ToString
+                sCompanyName = oDR(0).ToString
             End If
             oDR.Close()
 
-            If sVal = "" Then
+            If sCompanyName = "" Then
                 TopMargin.Visible = False
             Else
                 TopMargin.Visible = True
-                lblHeaderCompanyName.Text = sVal
+                lblHeaderCompanyName.Text = sCompanyName
             End If
         Catch ex As Exception
             TopMargin.Visible = False

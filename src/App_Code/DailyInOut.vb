@@ -76,7 +76,7 @@ Public Class DailyInOut
 
         ' Same company lookup as the DataSet overload. Keep the two in step.
         Dim conn As New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim dtStr As String = ""
+        Dim sCompanyName As String = ""
         Dim strSQL As String
 
         ' If any step fails, the error is dropped and TopMargin is hidden, as for an empty name.
@@ -90,17 +90,17 @@ Public Class DailyInOut
 
             mySqlDataR = mySqlCommand.ExecuteReader()
             If mySqlDataR.Read Then
-                dtStr = mySqlDataR.Item(0).ToString
+                sCompanyName = mySqlDataR.Item(0).ToString
             End If
             mySqlDataR.Close()
 
             ' No row, an empty value or a NULL value gives "" here. Hiding TopMargin then also
             ' hides xrPageInfo1, so the printed date/time disappears with the company name.
-            If dtStr = "" Then
+            If sCompanyName = "" Then
                 Me.TopMargin.Visible = False
             Else
                 Me.TopMargin.Visible = True
-                Me.lblHeaderCompanyName.Text = dtStr
+                Me.lblHeaderCompanyName.Text = sCompanyName
             End If
 
         Catch ex As Exception
@@ -165,7 +165,7 @@ Public Class DailyInOut
         'Lookup Company
         Dim conn As New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
 
-        Dim dtStr As String = ""
+        Dim sCompanyName As String = ""
         Dim strSQL As String
 
         Try
@@ -177,15 +177,15 @@ Public Class DailyInOut
 
             mySqlDataR = mySqlCommand.ExecuteReader()
             If mySqlDataR.Read Then
-                dtStr = mySqlDataR.Item(0).ToString
+                sCompanyName = mySqlDataR.Item(0).ToString
             End If
             mySqlDataR.Close()
 
-            If dtStr = "" Then
+            If sCompanyName = "" Then
                 Me.TopMargin.Visible = False
             Else
                 Me.TopMargin.Visible = True
-                Me.lblHeaderCompanyName.Text = dtStr
+                Me.lblHeaderCompanyName.Text = sCompanyName
             End If
 
         Catch ex As Exception

@@ -80,7 +80,7 @@ Public Class DailyLateness
         Me.dfTimeOut.DataBindings.Add("Text", aInfo, "TimeOut")
 
         Dim myConnection As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim mystr As String = ""
+        Dim sCompanyName As String = ""
 
         Try
             myConnection.Open()
@@ -90,20 +90,20 @@ Public Class DailyLateness
             Dim comm As New SqlCommand(mySQL, myConnection)
             Dim dr As SqlDataReader = comm.ExecuteReader()
 
-            ' Only the first row is read. If the table has no rows, mystr stays empty and the band
+            ' Only the first row is read. If the table has no rows, sCompanyName stays empty and the band
             ' is hidden.
             If dr.Read Then
-                mystr = dr.Item(0).ToString
+                sCompanyName = dr.Item(0).ToString
             End If
             dr.Close()
 
             ' An empty or missing company name hides the whole top margin band, which also holds
             ' the printed date and time, not just the company label.
-            If mystr = "" Then
+            If sCompanyName = "" Then
                 Me.TopMargin.Visible = False
             Else
                 Me.TopMargin.Visible = True
-                Me.lblHeaderCompanyName.Text = mystr
+                Me.lblHeaderCompanyName.Text = sCompanyName
             End If
 
         Catch ex As Exception

@@ -85,7 +85,7 @@ Public Class LunchReport
         dfTimeOut.DataBindings.Add("Text", aInfo, "TimeOut")
 
         Dim connection As SqlConnection = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
-        Dim sVal As String = ""
+        Dim sCompanyName As String = ""
         Try
             connection.Open()
             ' Only the first row's first column is used as the company name.
@@ -94,15 +94,15 @@ Public Class LunchReport
             Dim reader As SqlDataReader = command.ExecuteReader()
             If reader.Read() Then
                 ' A NULL value becomes "" here, so it is treated like no row.
-                sVal = reader.Item(0).ToString()
+                sCompanyName = reader.Item(0).ToString()
             End If
             reader.Close()
-            If sVal = "" Then
+            If sCompanyName = "" Then
                 ' This also hides the print date and time, which share the top margin band.
                 TopMargin.Visible = False
             Else
                 TopMargin.Visible = True
-                lblHeaderCompanyName.Text = sVal
+                lblHeaderCompanyName.Text = sCompanyName
             End If
 
         Catch ex As Exception

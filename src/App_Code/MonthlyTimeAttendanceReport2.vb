@@ -127,7 +127,7 @@ Public Class MonthlyTimeAttendanceReport2
         Dim MySQLConn = New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         Dim MySQLComm As SqlCommand
         Dim MySQLReader As SqlDataReader
-        Dim ComLogo As String = ""
+        Dim sCompanyName As String = ""
         Try
             MySQLConn.Open()
 
@@ -137,18 +137,18 @@ Public Class MonthlyTimeAttendanceReport2
             MySQLComm = New SqlCommand(sql_str, MySQLConn)
             MySQLReader = MySQLComm.ExecuteReader()
             If MySQLReader.Read Then
-                ComLogo = MySQLReader.Item(0).ToString()
+                sCompanyName = MySQLReader.Item(0).ToString()
             End If
             MySQLReader.Close()
 
 
             ' With no row, or an empty value, the top margin band is hidden rather than printed
             ' with the designer's placeholder text.
-            If ComLogo = "" Then
+            If sCompanyName = "" Then
                 Me.TopMargin.Visible = False
             Else
                 Me.TopMargin.Visible = True
-                lblHeaderCompanyName.Text = ComLogo
+                lblHeaderCompanyName.Text = sCompanyName
             End If
         Catch ex As Exception
             Me.TopMargin.Visible = False
@@ -1132,7 +1132,7 @@ Public Class MonthlyTimeAttendanceReport2
     Public Function ConvertMinToHour(ByVal aMin As Long) As String
         Dim tsint As TimeSpan
         Dim lngHours As Long
-        Dim strThings As String
+        Dim strTime As String
         ' This is the TimeSpan hours, minutes, seconds constructor, so aMin is passed as an
         ' Integer count of minutes.
         tsint = New TimeSpan(0, aMin, 0)
@@ -1140,12 +1140,12 @@ Public Class MonthlyTimeAttendanceReport2
         ' example, 1500 minutes would print as "01:00".
         If tsint.Days >= 1 Then
             lngHours = (tsint.Days * 24) + tsint.Hours
-            strThings = Format(lngHours, "00") + ":" + Format(tsint.Minutes, "00")
+            strTime = Format(lngHours, "00") + ":" + Format(tsint.Minutes, "00")
         Else
-            strThings = Format(tsint.Hours, "00") + ":" + Format(tsint.Minutes, "00")
+            strTime = Format(tsint.Hours, "00") + ":" + Format(tsint.Minutes, "00")
         End If
 
-        ConvertMinToHour = strThings
+        ConvertMinToHour = strTime
     End Function
 
     ''' <summary>

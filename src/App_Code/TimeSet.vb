@@ -71,7 +71,7 @@ Public Class TimeSet
         ' Instance of Connection
         Dim objConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
 
-        Dim m_Info As String = ""
+        Dim sCompanyName As String = ""
 
         Try
             objConn.Open()
@@ -81,16 +81,16 @@ Public Class TimeSet
             ' Only the first row is used; with no row the name stays empty.
             If Objdr.Read Then
                 ' A DBNull value gives an empty string, which also hides the margin.
-                m_Info = Objdr.Item(0).ToString
+                sCompanyName = Objdr.Item(0).ToString
             End If
             Objdr.Close()
 
             ' Any exception before this point hides the margin in the Catch below.
-            If m_Info = "" Then
+            If sCompanyName = "" Then
                 TopMargin.Visible = False
             Else
                 TopMargin.Visible = True
-                lblHeaderCompanyName.Text = m_Info
+                lblHeaderCompanyName.Text = sCompanyName
             End If
 
         Catch ex As Exception

@@ -13,8 +13,7 @@ Public Class vBadgeFront
         InitializeComponent()
         ' Read from the Badge folder under the application base directory; the Bitmap constructor
         ' throws if the file is missing or is not an image.
-        Dim logopath As String = System.AppDomain.CurrentDomain.BaseDirectory & "/Badge/v5.jpg"
-        xrPictureBox1.Image = New Bitmap(logopath)
+        xrPictureBox1.Image = New Bitmap(System.AppDomain.CurrentDomain.BaseDirectory & "/Badge/v5.jpg")
 
     End Sub
 

@@ -37,7 +37,7 @@ Public Class EditPassword
 
     Protected ReadOnly Property ApplicationInstance() As Global.System.Web.HttpApplication
         Get
-            Return CType(Me.Context.ApplicationInstance, Global.System.Web.HttpApplication)
+            Return Me.Context.ApplicationInstance
         End Get
     End Property
 

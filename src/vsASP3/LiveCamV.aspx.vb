@@ -87,10 +87,7 @@ Partial Public Class LiveCamV
 
     End Sub
     Public Function GetGuid() As String
-        Dim g As String
-        g = System.Guid.NewGuid().ToString
-
-        Return g
+        Return System.Guid.NewGuid().ToString
 
     End Function
 

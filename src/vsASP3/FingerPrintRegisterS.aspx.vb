@@ -155,12 +155,12 @@ Partial Public Class FingerPrintRegisterS
         ASPxImage1.ImageUrl = "Card/GetImage.aspx?CardNo=" & txtCardNo.Text & "&DD=" & Format(Now, "HH:mm:ss").ToString
 
         Dim result As Integer = BSSDK.BS_InitSDK()
-        If result <> 0 Then
+        If result <> BSSDK.BS_SUCCESS Then
             Exit Sub
         End If
         Dim udpHandle As Integer
         result = BSSDK.BS_OpenInternalUDP(udpHandle)
-        If result <> 0 Then
+        If result <> BSSDK.BS_SUCCESS Then
             Exit Sub
         End If
 
@@ -185,7 +185,7 @@ Partial Public Class FingerPrintRegisterS
 
         Try
             result = BSSDK.BS_OpenSocket(strIPAddress, Val(strPort), m_Handle)
-            If result = 0 Then
+            If result = BSSDK.BS_SUCCESS Then
                 isSDKOpen = True
                 ' The ID read from the reader is set back on the handle so the following calls
                 ' address that device.
@@ -209,7 +209,7 @@ Partial Public Class FingerPrintRegisterS
                 m_TemplateData = New Byte((4 * TEMPLATE_SIZE) - 1) {}
                 numOfTemplate += 1
                 result = BSSDK.BS_ScanTemplate(m_Handle, templateData)
-                If (result <> 0) Then
+                If (result <> BSSDK.BS_SUCCESS) Then
                     message += "Cannot scan the finger ! "
                 Else
                     ' The one scan fills the first two 384-byte slots, and slots 3 and 4 stay
@@ -262,7 +262,7 @@ Partial Public Class FingerPrintRegisterS
                     result = BSSDK.BS_EnrollUserBEPlus(m_Handle, ptrNew, m_TemplateData)
 
                     Marshal.FreeHGlobal(ptrNew)
-                    If result <> 0 Then
+                    If result <> BSSDK.BS_SUCCESS Then
                         message = message + "Cannot enroll the user"
 
                     End If

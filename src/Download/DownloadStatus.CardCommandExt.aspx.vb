@@ -704,7 +704,7 @@ Partial Class DownloadStatus
                                                "Download Card No from " & Session("StartCardNo").ToString & " to " & Session("EndCardNo").ToString & " to All Controller")
                     objAuditTrial = Nothing
                 End If
-                Dim strSql As String = "SELECT CardNo,PinCardNo,AccessLevel,DualCardGroup,RackAccessLevel,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01,NonExpired,ExpiryDate FROM CardDB Where CardNo >= @StartCardNo AND CardNo <= @EndCardNo"
+                Dim strSql As String = "SELECT CardNo,Status,PinCardNo,AccessLevel,DualCardGroup,RackAccessLevel,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01,NonExpired,ExpiryDate FROM CardDB Where CardNo >= @StartCardNo AND CardNo <= @EndCardNo"
                 Dim GarnetorConnection As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim GarnetorDataAdapter As New SqlDataAdapter(strSql, GarnetorConnection)
                 GarnetorDataAdapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Session("StartCardNo").ToString)
@@ -775,10 +775,11 @@ Partial Class DownloadStatus
                                         objCardDB64.PinNo = Val(GarnetorDataSet.Tables("Card").Rows(j)("PinCardNo").ToString)
                                         objCardDB64.DualCardGID = Val(GarnetorDataSet.Tables("Card").Rows(j)("DualCardGroup").ToString)
                                         objCardDB64.RackAccessLvl = Val(GarnetorDataSet.Tables("Card").Rows(j)("RackAccessLevel").ToString)
-                                        ' The card query in this branch does not select Status, so
-                                        ' the time zone is always looked up. Reading Status here
-                                        ' would fail on a missing column.
-                                        objCardDB64.AccessTimeZone = GetAccessLevelTZ(GarnetorDataSet.Tables("Controller").Rows(i)("TagName").ToString, GarnetorDataSet.Tables("Card").Rows(j)("AccessLevel").ToString)
+                                        If GarnetorDataSet.Tables("Card").Rows(j)("Status") = True Then
+                                            objCardDB64.AccessTimeZone = GetAccessLevelTZ(GarnetorDataSet.Tables("Controller").Rows(i)("TagName").ToString, GarnetorDataSet.Tables("Card").Rows(j)("AccessLevel").ToString)
+                                        Else
+                                            objCardDB64.AccessTimeZone = 0
+                                        End If
                                         objCardDB64.LiftAccessLvl = GetLiftAccessLevelTZ(GarnetorDataSet.Tables("Controller").Rows(i)("TagName").ToString, GarnetorDataSet.Tables("Card").Rows(j)("CardDB_01").ToString)
 
                                         Dim cardMode As String

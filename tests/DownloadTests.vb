@@ -152,6 +152,23 @@ Public Class DownloadTests
         b.Click(b.Name("BtnEdit"), Form(b, "DataGrid$SEL", RowOf(b, tag), "cboStartCardNo", card, "cboEndCardNo", card))
         Assert.Equal("RedirectTimer", RunJob(b))
         Assert.Empty(ResultLog(b, "Upload/UploadStatusResult.aspx"))
+
+        ' Renumbered while disabled, the card is written to the controllers with no time zone.
+        Db.Execute("UPDATE carddb SET status = false WHERE cardno = @p0", card)
+        Dim card2 = Format(Val(card) + 1, "0000000000")
+        Db.Execute("DELETE FROM carddb WHERE cardno = @p0", card2)
+        ' This job goes to every controller; those that other tests add bare get a door number.
+        Db.Execute("UPDATE controller SET controller_02 = '1' WHERE COALESCE(controller_02, '') = ''")
+        b.Get(Browser.Site & "Card/CardUserView.aspx")
+        b.Click(b.Name("buttonEdit"), Form(b, "DataGrid$FR", RowOf(b, card)))
+        b.Click(b.Name("BtnAdd"), Form(b, "TxtCardNo", CStr(Val(card2))))
+        b.Click(b.Name("ASPxButton2"))
+        Assert.EndsWith("Download/DownloadStatus.aspx", b.Url)
+        Assert.Equal("RedirectTimer", RunJob(b))
+        b.Get(Browser.Site & "Upload/Upload.aspx?DA=UCU")
+        b.Click(b.Name("BtnEdit"), Form(b, "DataGrid$SEL", RowOf(b, tag), "cboStartCardNo", card2, "cboEndCardNo", card2))
+        Assert.Equal("RedirectTimer", RunJob(b))
+        Assert.StartsWith("Card " & card2 & " | Time zone 00 |", ResultLog(b, "Upload/UploadStatusResult.aspx")(0))
     End Sub
 
     ' The rack levels go to the controller stand-in over NetFalcoLibrary's UDP and come back.

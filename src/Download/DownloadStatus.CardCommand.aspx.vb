@@ -646,9 +646,7 @@ Partial Class DownloadStatus
                     uti = Nothing
                 End If
 
-                ' This query has no Status column, so every card below gets its level's time zone
-                ' whether active or not.
-                SQLString = "SELECT CardNo,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01 FROM CardDB Where CardNo >= @StartCardNo AND CardNo <= @EndCardNo"
+                SQLString = "SELECT CardNo,Status,PinCardNo,AccessLevel,DualCardGroup,Name,Title,BirthDate,HireDate,Address,City,Region,PostalCode,Country,HomePhone,Extension,Notes,DepartmentID_,EmployeeSystemID,TitleOfCourtesy,AlarmCard,BypassAP,ReportMode,LiftID,GTCard,CardDB_01 FROM CardDB Where CardNo >= @StartCardNo AND CardNo <= @EndCardNo"
                 Dim SConnect As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
                 Dim CardAdapter As New SqlDataAdapter(SQLString, SConnect)
                 CardAdapter.SelectCommand.Parameters.AddWithValue("@StartCardNo", Convert.ToString(Session("StartCardNo")))
@@ -705,7 +703,11 @@ Partial Class DownloadStatus
                                             .CardNo = m_CardNo2
                                             .PinNo = CShort(Val(DataSet.Tables("Card").Rows(m)("PinCardNo").ToString))
                                             .DualCardGID = CShort(Val(DataSet.Tables("Card").Rows(m)("DualCardGroup").ToString))
-                                            .AccessTimeZone = GetAccessLevelTZ(DataSet.Tables("Controller").Rows(i)("TagName").ToString, DataSet.Tables("Card").Rows(m)("AccessLevel").ToString)
+                                            If DataSet.Tables("Card").Rows(m)("Status") = True Then
+                                                .AccessTimeZone = GetAccessLevelTZ(DataSet.Tables("Controller").Rows(i)("TagName").ToString, DataSet.Tables("Card").Rows(m)("AccessLevel").ToString)
+                                            Else
+                                                .AccessTimeZone = 0
+                                            End If
                                             .LiftAccessLvl = GetLiftAccessLevelTZ(DataSet.Tables("Controller").Rows(i)("TagName").ToString, DataSet.Tables("Card").Rows(m)("CardDB_01").ToString)
                                             Dim hex = "0" & IIf(DataSet.Tables("Card").Rows(m)("AlarmCard").ToString, "1", "0") & IIf(DataSet.Tables("Card").Rows(m)("BypassAP").ToString, "1", "0") & "0" & "0" & "0" & "0" & "0"
                                             .Mode = Bin_To_Dec(hex)

@@ -32,6 +32,21 @@ Public Class StartTests
         Assert.Equal("TRUE", CStr(Db.Scalar("SELECT SystemUser_04 FROM SystemUser WHERE UserID = @p0", id)))
         b.Login(id, "secret")
         Assert.Contains("disabled for security reasons", b.Html)
+        ' The count is the account's own: failures under another name don't add to it, and a new
+        ' session goes on with it.
+        Dim id2 = NewUser("secret")
+        b.Login(id2, "wrong")
+        For i = 1 To 2
+            b.Click(b.Name("btnLogin"), New Dictionary(Of String, String) From {{b.Name("txtUserName"), "other" & id2}, {b.Name("txtPass"), "wrong"}})
+        Next
+        Assert.DoesNotContain("temporary disabled", b.Html)
+        b = New Browser
+        b.Login(id2, "wrong")
+        Assert.DoesNotContain("temporary disabled", b.Html)
+        b = New Browser
+        b.Login(id2, "wrong")
+        Assert.Contains("temporary disabled", b.Html)
+        Assert.Equal("TRUE", CStr(Db.Scalar("SELECT SystemUser_04 FROM SystemUser WHERE UserID = @p0", id2)))
     End Sub
 
     <Fact>

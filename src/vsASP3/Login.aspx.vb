@@ -161,8 +161,8 @@ SkipIt:
                     txtUserName.Focus()
                     If txtUserName.Text = "SERVICEADMIN" Or txtUserName.Text = "FENMEVEX" Or txtUserName.Text = "CALDEBEX" Or txtUserName.Text = "JALRILIX" Or txtUserName.Text = "ALBETRO" Then
                     Else
-                        Session("NoOfTryLogin") = Session("NoOfTryLogin") + 1
-                        If Session("NoOfTryLogin") >= GetNoOfLoginRetry() Then
+                        Cache("NoOfTryLogin" & txtUserName.Text) = Cache("NoOfTryLogin" & txtUserName.Text) + 1
+                        If Cache("NoOfTryLogin" & txtUserName.Text) >= GetNoOfLoginRetry() Then
                             DisableUserAccount(txtUserName.Text)
                             If Session("DL") = "pt-BR" Then
                                 lblMsg.Text = "Esta conta foitemporariamente desativada, poisexcedeu o numero de tentativas validas de login. Por favor contate o administrador do sistema !"
@@ -173,7 +173,7 @@ SkipIt:
                             Dim au As New Utility
                             au.AuditTrial(Request.UserHostName.ToString(), txtUserName.Text, "System Login", "Login", lblMsg.Text)
                             au = Nothing
-                            Session("NoOfTryLogin") = 0
+                            Cache("NoOfTryLogin" & txtUserName.Text) = 0
                         End If
                     End If
 
@@ -181,6 +181,7 @@ SkipIt:
                 Else
                     Session("UpdatePassword") = False
                     Session("ChangePassword") = False
+                    Cache.Remove("NoOfTryLogin" & txtUserName.Text)
                     If txtUserName.Text = "SERVICEADMIN" Or txtUserName.Text = "FENMEVEX" Or txtUserName.Text = "CALDEBEX" Or txtUserName.Text = "JALRILIX" Or txtUserName.Text = "ALBETRO" Then
                     Else
                         If TRcd("SystemUser_04").ToString = "TRUE" Then
@@ -213,8 +214,8 @@ SkipIt:
                     Session("Username") = txtUserName.Text
                     Session("Role") = TRcd("Role").ToString
                     Session("RoleLevel") = TRcd("RoleLevel").ToString
-                    Cache("UserLastUpdateDate") = TRcd("SystemUser_05").ToString
-                    Cache("UserLastDayCount") = Val(TRcd("SystemUser_06").ToString)
+                    Session("UserLastUpdateDate") = TRcd("SystemUser_05").ToString
+                    Session("UserLastDayCount") = Val(TRcd("SystemUser_06").ToString)
 
 
                     Call UpdateUserLogin()
@@ -298,13 +299,13 @@ SkipIt:
         Try
             Dim dt As String
             dt = Format(Date.Now, "yyyy") & Format(Date.Now, "MM") & Format(Date.Now, "dd")
-            If Not Cache("UserLastUpdateDate") = dt Then
+            If Not Session("UserLastUpdateDate") = dt Then
 
                 Dim strSQL As String
                 strSQL = "UPDATE SystemUser set "
 
                 strSQL = strSQL & "SystemUser_05 = '" & dt & "',"
-                strSQL = strSQL & "SystemUser_06 = '" & Val(Cache("UserLastDayCount")) + 1 & "'"
+                strSQL = strSQL & "SystemUser_06 = '" & Val(Session("UserLastDayCount")) + 1 & "'"
 
                 strSQL = strSQL & " Where UserID=@UserID"
 
@@ -314,7 +315,7 @@ SkipIt:
                 cnADOcc.Open()
 
                 Dim cmdADO As New SqlCommand(strSQL, cnADOcc)
-                cmdADO.Parameters.AddWithValue("@UserID", Cache("Username") & "")
+                cmdADO.Parameters.AddWithValue("@UserID", Session("Username") & "")
                 cmdADO.ExecuteNonQuery()
                 cnADOcc.Close()
             End If

@@ -155,7 +155,7 @@ Public Class GuardTourTests
 
     <Fact>
     Public Sub UserEdit_AddsByButtonAndEditsAccessLevelByMenu()
-        Dim user = Unique("guard")
+        Dim user = Unique("guard") & "<1>"
         Dim b = LoggedIn("GTUserEdit.aspx?Mode=New")
         b.Click(b.Name("btnSave"), Form(b, "txtID", "", "txtPass", "x1"))
         Assert.Contains("alert('Please enter the User Name !')", b.Html)
@@ -164,12 +164,17 @@ Public Class GuardTourTests
         Dim id = Db.Scalar("SELECT id FROM gtuser WHERE userid=@p0", user)
         Assert.Equal("User", Str("SELECT accesslevel FROM gtuser WHERE id=@p0", id))
 
+        ' The page shows the name as typed and leaves the stored password out; saved blank, it stays.
         b.Get("GTUserEdit.aspx?Mode=Edit&ID=" & id.ToString())
-        Assert.Equal("x1", b.Value(b.Name("txtPass")))
-        PostEvent(b, "ASPxMenu2", "1", Form(b, "txtPass", "x2", "cboAccessLevel", "Admin"))
+        Assert.Contains("System User : " & Net.WebUtility.HtmlEncode(user) & " ", b.Html)
+        Assert.Equal("", b.Value(b.Name("txtPass")))
+        PostEvent(b, "ASPxMenu2", "1", Form(b, "cboAccessLevel", "Admin"))
         Assert.True(Closed(b))
-        Assert.Equal("x2", Str("SELECT password FROM gtuser WHERE id=@p0", id))
+        Assert.Equal("x1", Str("SELECT password FROM gtuser WHERE id=@p0", id))
         Assert.Equal("Admin", Str("SELECT accesslevel FROM gtuser WHERE id=@p0", id))
+        b.Get("GTUserEdit.aspx?Mode=Edit&ID=" & id.ToString())
+        PostEvent(b, "ASPxMenu2", "1", Form(b, "txtPass", "x2"))
+        Assert.Equal("x2", Str("SELECT password FROM gtuser WHERE id=@p0", id))
     End Sub
 
     <Fact>

@@ -40,9 +40,9 @@ Partial Class GuardTour_GTUserEdit
         oRs = oCmd.ExecuteReader
         If oRs.Read Then
             txtID.Text = oRs("UserID").ToString
-            txtPass.Text = oRs("Password").ToString
+            txtPass.Text = String.Empty
             cboAccessLevel.Text = oRs("AccessLevel").ToString
-            lblHeaderModule.Text = "System User : " & oRs("UserID").ToString & " &nbsp;&nbsp;"
+            lblHeaderModule.Text = "System User : " & Server.HtmlEncode(oRs("UserID").ToString) & " &nbsp;&nbsp;"
         End If
         oRs.Close()
         Finally
@@ -60,7 +60,7 @@ Partial Class GuardTour_GTUserEdit
             Page.RegisterClientScriptBlock("alert", "<script language=javascript>alert('Please enter the User Name !');</script>")
             SetFocus(txtID)
             Return False
-        ElseIf txtPass.Text = "" Then
+        ElseIf txtPass.Text = "" And Request.Params("Mode").ToString = "New" Then
             Page.RegisterClientScriptBlock("alert", "<script language=javascript>alert('Please enter the value for User Password !');</script>")
             SetFocus(txtPass)
             Return False
@@ -70,7 +70,7 @@ Partial Class GuardTour_GTUserEdit
         If Request.Params("Mode").ToString = "Edit" Then
             sSql = "UPDATE GTUser set "
             sSql = sSql & "UserID = @UserID,"
-            sSql = sSql & "Password = @Password,AccessLevel = @AccessLevel"
+            sSql = sSql & "Password = CASE WHEN @Password = '' THEN Password ELSE @Password END,AccessLevel = @AccessLevel"
             sSql = sSql & " where ID=@ID"
         ElseIf Request.Params("Mode").ToString = "New" Then
 

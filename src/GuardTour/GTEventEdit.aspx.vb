@@ -37,7 +37,7 @@ Partial Class GuardTour_GTEventEdit
         If dtr.Read() Then
             txtEventID.Text = dtr("EventID").ToString
             txtEventDesc.Text = dtr("EventDesc").ToString
-            lblHeaderModule.Text = "Event Code : " & dtr("EventID").ToString & " &nbsp;&nbsp;"
+            lblHeaderModule.Text = "Event Code : " & Server.HtmlEncode(dtr("EventID").ToString) & " &nbsp;&nbsp;"
         End If
         dtr.Close()
         Finally

@@ -222,7 +222,7 @@ Partial Public Class GuardTour_GTRouteEdit
             ASPxSpinEdit31.Value = Val(reader.Item("CPMin31"))
             ASPxSpinEdit32.Value = Val(reader.Item("CPMin32"))
             ' The header is set only when a row was found.
-            lblHeaderModule.Text = "Tour Route : " & reader.Item("RouteID").ToString & " &nbsp;&nbsp;"
+            lblHeaderModule.Text = "Tour Route : " & Server.HtmlEncode(reader.Item("RouteID").ToString) & " &nbsp;&nbsp;"
 
         End If
         reader.Close()

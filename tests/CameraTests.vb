@@ -107,6 +107,11 @@ Public Class CameraTests
 
         b.Click(b.Name("BtnEdit"), Form(b.Name("DataGrid$FR"), RowOf(b, name)))
         Assert.Equal("127.0.0.1", b.Value(b.Name("txtCamServerIP")))
+        ' The stored password is left out of the page; saved blank, it stays.
+        Assert.Equal("", b.Value(b.Name("txtPassword")))
+        b.Click(b.Name("BtnEdit"), Form(b.Name("txtCamServerIP"), "localhost"))
+        Assert.Equal("localhost|pw", CStr(Db.Scalar("SELECT table11_02 || '|' || table11_06 FROM table11 WHERE table11_01 = @p0", name)))
+        b.Click(b.Name("BtnEdit"), Form(b.Name("DataGrid$FR"), RowOf(b, name)))
         b.Click(b.Name("BtnEdit"), Form(b.Name("txtCamServerIP"), "localhost", b.Name("txtPassword"), "pw2"))
         Assert.Equal("localhost|pw2", CStr(Db.Scalar("SELECT table11_02 || '|' || table11_06 FROM table11 WHERE table11_01 = @p0", name)))
 

@@ -122,8 +122,7 @@ Partial Class CamServerEdit
             txtCamServerPort.Text = objread("Table11_03").ToString
             txtCamServerPlaybackPort.Text = objread("Table11_04").ToString
             txtLoginID.Text = objread("Table11_05").ToString
-            txtPassword.Text = objread("Table11_06").ToString
-            txtPassword.Attributes.Add("value", objread("Table11_06").ToString)
+            txtPassword.Text = String.Empty
         End If
 
         objread.Close()
@@ -155,7 +154,7 @@ Partial Class CamServerEdit
         ElseIf txtLoginID.Text = "" Then
             lblMessage.Text = Me.GetLocalResourceObject("String5").ToString
             SetFocus(txtLoginID)
-        ElseIf txtPassword.Text = "" Then
+        ElseIf txtPassword.Text = "" And Session("CamAction") <> "Edit" Then
             lblMessage.Text = Me.GetLocalResourceObject("String6").ToString
             SetFocus(txtPassword)
         Else
@@ -178,7 +177,7 @@ Partial Class CamServerEdit
                     strSQL = strSQL & "Table11_04 = @PlaybackPort,"
                 End If
                 strSQL = strSQL & "Table11_05 = @LoginID,"
-                strSQL = strSQL & "Table11_06 = @Password"
+                strSQL = strSQL & "Table11_06 = CASE WHEN @Password = '' THEN Table11_06 ELSE @Password END"
                 strSQL = strSQL & " Where Table11_01=@aID"
 
 
@@ -250,7 +249,16 @@ GoNext:
             If ConfigurationManager.AppSettings("CamServer") = "M" Then
                 Dim strScript As String = ""
                 Dim sSystemAddress As String = "http://" & txtCamServerIP.Text & ":" & txtCamServerPort.Text
-                _systemInfo = New SystemInfo(sSystemAddress, txtLoginID.Text, txtPassword.Text, AuthenticationType.Basic)
+                Dim sPassword As String = txtPassword.Text
+                If sPassword = "" And Session("CamAction") = "Edit" Then
+                    Using objconn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
+                        objconn.Open()
+                        Dim objcmd As New SqlCommand("Select Table11_06 from Table11 WHere Table11_01=@aID", objconn)
+                        objcmd.Parameters.AddWithValue("@aID", Session("aID") & "")
+                        sPassword = objcmd.ExecuteScalar() & ""
+                    End Using
+                End If
+                _systemInfo = New SystemInfo(sSystemAddress, txtLoginID.Text, sPassword, AuthenticationType.Basic)
 
                 If _systemInfo.IsConnected Then
                     strScript = "<script>"

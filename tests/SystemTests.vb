@@ -143,6 +143,7 @@ Public Class SystemTests
         Assert.EndsWith("/User/EditAppUser.aspx", b.Url)
         Assert.Equal(id, b.Fields()(b.Name("txtUserid")))
         Assert.Equal(second, b.Fields()(b.Name("txtRole")))
+        Assert.Equal("", b.Fields()(b.Name("txtPass")))
         b.Click(b.Name("BtnEdit"), Form(b, "CheckBox4", "on"))
         Assert.Equal("pw1|" & second & "|FALSE|TRUE|TRUE", DbText("SELECT Passwd || '|' || Role || '|' || SystemUser_01 || '|' || SystemUser_03 || '|' || SystemUser_04 FROM SystemUser WHERE UserID = @p0", id))
     End Sub

@@ -101,7 +101,7 @@ Partial Public Class EditAppUser
             txtUserid.Text = sqlread("UserID").ToString
             txtUserid.Enabled = False
 
-            txtPass.Attributes.Add("value", sqlread("Passwd").ToString)
+            txtPass.Text = String.Empty
             txtRole.SelectedValue = sqlread("Role").ToString
             If (sqlread("SystemUser_01").ToString = "TRUE") Then
                 CheckBox1.Checked = True
@@ -149,7 +149,7 @@ Partial Public Class EditAppUser
             SetFocus(txtUserid)
             Exit Sub
         End If
-        If (txtPass.Text = "") Then
+        If (txtPass.Text = "") And Not (Session("DAction") = "Edit") Then
 
             lblError.Text = GetLocalResourceObject("String2").ToString
             SetFocus(txtPass)
@@ -194,7 +194,7 @@ Partial Public Class EditAppUser
         If (Session("DAction") = "Edit") Then
 
             sqlStr = "UPDATE SystemUser set "
-            sqlStr = sqlStr & "Passwd = @Passwd,"
+            sqlStr = sqlStr & "Passwd = CASE WHEN @Passwd = '' THEN Passwd ELSE @Passwd END,"
             sqlStr = sqlStr & "Role = @Role,"
             If Not (IsNumeric(txtRole.SelectedItem.Value)) Then
                 roleLevel = "00"

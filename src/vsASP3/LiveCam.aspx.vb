@@ -37,8 +37,8 @@ Partial Public Class LiveCam
 #End Region
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim Url As String = "http://192.168.0.19:2005"
-        Dim sID As String = "admin"
-        Dim sPassword As String = "admin"
+        Dim sID As String = ""
+        Dim sPassword As String = ""
         Dim sCamName As String = "[cam1] Camera 1"
         Dim nCheck As Integer = Request.Url.ToString.IndexOf("?")
         If nCheck > 0 Then

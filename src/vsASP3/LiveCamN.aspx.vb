@@ -18,8 +18,8 @@ Public Partial Class LiveCamN
         SIP = "10.10.50.4"
         SPORT = "5150"
         SCamID = 0
-        SPass = "admin"
-        SAccount = "admin"
+        SPass = ""
+        SAccount = ""
         SCamName = "CAM1_1"
         l_index = Request.Url.ToString.IndexOf("?")
         If l_index > 0 Then

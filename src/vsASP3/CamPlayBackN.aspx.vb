@@ -43,8 +43,8 @@ Partial Class CamPlayBackN
             sPort = "5160"
             iRealCam = 0
             sCamID = 0
-            sID = "admin"
-            sPassword = "admin"
+            sID = ""
+            sPassword = ""
             sCamName = "axis1"
 
 

@@ -33,8 +33,8 @@ Public Class CamWatchN
         Dim exitCamID1 As Integer = 0
         Dim cameraID2 As Integer = 0
         Dim exitCamID2 As Integer = 0
-        Dim username As String = "admin"
-        Dim password As String = "admin"
+        Dim username As String = ""
+        Dim password As String = ""
         Dim cameraName As String = "axis1"
         Dim cameraName1 As String = "axis1"
         Dim cameraName2 As String = "axis1"

@@ -19,8 +19,8 @@ Partial Class Cam_CardTrack
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim strDefaultIPAdd As String = "http://192.168.0.19:2005"
-        Dim strDefaultUser As String = "admin"
-        Dim strDefaultPass As String = "admin"
+        Dim strDefaultUser As String = ""
+        Dim strDefaultPass As String = ""
         Dim strDefaultCamName As String = "[cam1] Camera 1"
         Dim strcardno As String = ""
         Dim SPControllerName As String = ""

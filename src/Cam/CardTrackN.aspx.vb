@@ -11,8 +11,8 @@ Partial Class Cam_CardTrackN
         Dim IP As String = "10.0.0.103"
         Dim sPort As String = "5150"
         Dim sCamID As String = "0"
-        Dim sID As String = "admin"
-        Dim sPassword As String = "admin"
+        Dim sID As String = ""
+        Dim sPassword As String = ""
         Dim sCamName As String = "axis1"
 
         Dim deviceName As String

@@ -62,7 +62,11 @@ Public Class StartTests
         Assert.Equal("old1", CStr(Db.Scalar("SELECT Passwd FROM SystemUser WHERE UserID = @p0", id)))
         b.Click(save, New Dictionary(Of String, String) From {{b.Name("txtOld"), "old1"}, {b.Name("txtNew"), "new1"}, {b.Name("txtNew2"), "new1"}})
         Assert.Equal("new1", CStr(Db.Scalar("SELECT Passwd FROM SystemUser WHERE UserID = @p0", id)))
-        b.Login(id, "new1")
+        ' A second change in the same session is checked against the password now stored.
+        b.Get(Browser.Site & "User/EditPassword.aspx")
+        b.Click(save, New Dictionary(Of String, String) From {{b.Name("txtOld"), "new1"}, {b.Name("txtNew"), "new2"}, {b.Name("txtNew2"), "new2"}})
+        Assert.Equal("new2", CStr(Db.Scalar("SELECT Passwd FROM SystemUser WHERE UserID = @p0", id)))
+        b.Login(id, "new2")
         Assert.Contains("/Main.aspx", b.Url)
     End Sub
 

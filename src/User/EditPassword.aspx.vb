@@ -103,6 +103,7 @@ Public Class EditPassword
             cmd.Parameters.AddWithValue("@UserID", Convert.ToString(Session("Username")))
             cmd.ExecuteNonQuery()
             conn.Close()
+            Session("Password") = txtNew.Text
             Session("ChangePassword") = False
             Popup.ShowOnPageLoad = True
         Catch ex As Exception

@@ -46,6 +46,8 @@ Partial Public Class Cam_CardTrackD
         ucam9 = ""
         cardno = ""
         username = ""
+        userid = ""
+        pwd = ""
         If Not Session("ctcardno") = "" Then
             cardno = Session("ctcardno")
         End If

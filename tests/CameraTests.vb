@@ -206,6 +206,7 @@ Public Class CameraTests
         Assert.Equal("20190605081530|20190605081531|4|16", Var(b, "StartTime") & "|" & Var(b, "EndTime") & "|" & Var(b, "sRealCamID") & "|" & Var(b, "sCamID"))
         b.Get(Browser.Site & "CamPlayBackD.aspx")
         Assert.Contains("<param name='PlaybackInitialDateTime' value='06/05/2019 08:15:30' />", b.Html)
+        Assert.Contains("<param name='AutoLoadCameras' value='NA:" & s.Exit & ",SV:" & s.Server & "' />", b.Html)
         b.Get(Browser.Site & "CamPlayBackV.aspx?Lang=en-US")
         Assert.Contains("NextivaSnapshotPlayBack.aspx?UID=", b.Html)
         Assert.Contains("CAMID=4&amp;DFROM=2019-06-05 08:15:29 AM", b.Html)

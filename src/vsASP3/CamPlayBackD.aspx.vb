@@ -83,7 +83,7 @@ Partial Public Class CamPlayBackD
         aCamConnStr = ""
         aCamConnStr = "NA:" & ServerName & ",AD:" & aCAMIP & ",PO:" & aCAMPORT & ",US:" & Convert.ToBase64String(RawAuth) & ",PW:" & Convert.ToBase64String(RawAuth2) & ",CM:1"
 
-        CamName = "NA:" & Cache("SCAMNAME") & ",SV:" & ServerName & ""
+        CamName = "NA:" & Cache("wCamName") & ",SV:" & ServerName & ""
         aCam = ""
 
         aCam += "<object classid='clsid:845981D8-8351-4942-9013-ED8784360912' codebase='XDigiPlayback.OCX#6,3,0,0' width=600 height=780 align=center hspace=0 vspace=0>"

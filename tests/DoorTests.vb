@@ -95,7 +95,13 @@ Public Class DoorTests
         b.Click(b.Name("buttonManualAdd"))
         b.Click(b.Name("BtnSave"), Form(b, "TxtTagName", "", "txtIP", "127.0.0.1"))
         Assert.Equal("Please enter the tag name.", Text(b, "lblNote"))
-        b.Click(b.Name("BtnSave"), Form(b, "TxtTagName", tag, "txtIP", "127.0.0.1", "txtDescription", "Manual door", "txtOpenTime", "6", "txtReleaseTime", "2", "txtPin1", "1234"))
+        ' A unit number that another controller has is refused.
+        Dim taken = AddController(NewTag("U"))
+        Dim unitNo = b.Value(b.Name("txtUnitNo"))
+        b.Click(b.Name("BtnSave"), Form(b, "TxtTagName", tag, "txtIP", "127.0.0.1", "txtUnitNo", CStr(Val(taken)), "txtPin1", "1234"))
+        Assert.Equal("This unit number is already used by another controller.", Text(b, "lblNote"))
+        Assert.Equal(0L, CLng(Db.Scalar("SELECT count(*) FROM controller WHERE tagname = @p0", tag)))
+        b.Click(b.Name("BtnSave"), Form(b, "TxtTagName", tag, "txtIP", "127.0.0.1", "txtUnitNo", unitNo, "txtDescription", "Manual door", "txtOpenTime", "6", "txtReleaseTime", "2", "txtPin1", "1234"))
         Assert.Contains("window.location = '../Download/Download.aspx?DA=DDP'", b.Html)
         Try
             Assert.Equal("Manual door", CStr(Db.Scalar("SELECT ""desc"" FROM controller WHERE tagname = @p0", tag)))

@@ -560,7 +560,7 @@ Partial Public Class EditController
                 SetFocus(txtIP)
                 Exit Sub
             End If
-            If CheckUnitNo(txtUnitNo.Text) = True Then
+            If CheckUnitNo(Format(txtUnitNo.Value, "0000")) = True Then
                 lblNote.Text = GetLocalResourceObject("String5").ToString()
                 SetFocus(txtUnitNo)
                 Exit Sub
@@ -924,8 +924,9 @@ Partial Public Class EditController
         Dim myReader As SqlDataReader
         Dim conn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         conn.Open()
-        cmd = New SqlCommand("Select UnitNo from Controller WHERE Controller_01<>@ip", conn)
+        cmd = New SqlCommand("Select UnitNo from Controller WHERE Controller_01<>@ip AND UnitNo=@UnitNo", conn)
         cmd.Parameters.AddWithValue("@ip", Session("DoorIP") & "")
+        cmd.Parameters.AddWithValue("@UnitNo", UnitNo)
         myReader = cmd.ExecuteReader()
         If myReader.Read() Then
             If myReader("UnitNo").ToString() = UnitNo Then

@@ -70,10 +70,8 @@ SkipIt:
         u = Nothing
         Session("Username") = ""
         Session("DAction") = ""
-        Cache("Username") = ""
         Response.Buffer = True
         If Not Page.IsPostBack Then
-            Session("NoOfTryLogin") = 0
             Call CheckSoftwareID()
             Try
                 If UCase(Title.ToString).Contains("FENMEVEX") Then
@@ -208,7 +206,6 @@ SkipIt:
 
 
                     lblMsg.Text = ""
-                    Cache("Username") = txtUserName.Text
                     Session("Password") = txtPass.Text
                     Cache("Role") = TRcd("Role").ToString
                     Session("Username") = txtUserName.Text

@@ -315,6 +315,10 @@ Public Class GroupTests
             Dim b = LoggedIn("Group/GroupCardAccess.aspx")
             b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("cboGroupNo")}, {b.Name("cboGroupNo"), lvl}})
             Dim row = RowOf(b, tag)
+            ' Confirmed without picking a zone, the editor keeps the row's own number.
+            Callback(b, "DataGrid", "#EDIT:" & row)
+            Callback(b, "DataGrid", "#UPDATE")
+            Assert.Equal(200, b.Status)
             Callback(b, "DataGrid", "#EDIT:" & row)
             Callback(b, "DataGrid", "#UPDATE", New Dictionary(Of String, String) From {{b.Name("DataGrid$E$TZ"), "01 - Free Access"}})
             b.Click(b.Name("BtnEdit"), Form(b, "DataGrid$SEL", row, "txtDesc", "Level " & lvl))

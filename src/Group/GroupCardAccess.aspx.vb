@@ -204,8 +204,8 @@ Partial Class GroupCardAccess
         For i As Integer = 0 To objDT.Rows.Count - 1
             If objDT.Rows(i).Item("TagName").ToString = e.Keys(0).ToString Then
                 ' Editor items read "TZNo - Descr", so the first three characters, trimmed, give
-                ' the number. For example, "05 - Night" gives "05".
-                objDT.Rows(i).Item("TZ") = Trim(e.NewValues("TZ").ToString.Substring(0, 3))
+                ' the number. For example, "05 - Night" gives "05", and an unchanged "05" stays.
+                objDT.Rows(i).Item("TZ") = Trim(Left(e.NewValues("TZ").ToString, 3))
             End If
         Next
         Session("GroupCard") = objDT

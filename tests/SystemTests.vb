@@ -224,6 +224,15 @@ Public Class SystemTests
         Assert.StartsWith("JPEG " & tag, b.Html)
         b.Get(Browser.Site & "FloorPlanEdit.aspx")
         Assert.Contains("GetEMap.aspx?TagPlan=" & tag, b.Html)
+        ' Edited with a new tag and a new image, the renamed plan gets the image.
+        Dim renamed = Unique("P")
+        b.Get(Browser.Site & "FloorPlan.aspx")
+        b.Click(b.Name("BtnEdit"), Form(b, "DataGrid$FR", RowOf(b, tag)))
+        Dim v = Form(b, "txtPlanTag", renamed)
+        v(b.Name("BtnSave")) = "Save"
+        b.PostWithFile(v, b.Name("FileUpload1"), "plan.jpg", System.Text.Encoding.ASCII.GetBytes("JPEG " & renamed))
+        b.Get(Browser.Site & "GetEMap.aspx?TagPlan=" & renamed)
+        Assert.StartsWith("JPEG " & renamed, b.Html)
     End Sub
 
     <Fact>

@@ -413,9 +413,13 @@ Public Class DoorTests
 
     <Fact>
     Public Sub LcdMessagesAreSavedAndHandedToTheDownload()
-        ' The first save inserts the row with Now written as en-US text (month first); the next one updates it.
+        ' The first save inserts the row with the time, here in Portuguese (day first); the next one updates it.
         Db.Execute("DELETE FROM tbllcdmessage")
-        Dim b = LoggedIn("Hardware/LCD.aspx")
+        Dim b As New Browser()
+        b.Get(Browser.Site & "Login.aspx")
+        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("cboLanguage")}, {"__EVENTARGUMENT", ""}, {b.Name("cboLanguage"), "pt-BR"}})
+        b.Click(b.Name("btnLogin"), Form(b, "txtUserName", "admin", "txtPass", "admin"))
+        b.Get(Browser.Site & "Hardware/LCD.aspx")
         b.Click(b.Name("BtnSave"), Form(b, "txtLCD1", "First", "txtLCD3", ""))
         Assert.True(PopupShown(b))
         Assert.InRange(CDate(Db.Scalar("SELECT expireddate FROM tbllcdmessage")), Now.AddMinutes(-5), Now.AddMinutes(1))

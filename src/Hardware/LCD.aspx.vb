@@ -98,9 +98,7 @@ Partial Public Class LCD
             sql = sql & "VALUES (@Message1,"
             sql = sql & "@Message2,"
             sql = sql & "@Message3,"
-            ' Now is turned into text using the culture set in InitializeCulture, so this
-            ' literal's date format follows Session("DL").
-            sql = sql & "'" & Now & "')"
+            sql = sql & "@ExpiredDate)"
 
             Dim audit As New Utility
             audit.AuditTrial(Request.UserHostName.ToString, Session("Username").ToString, "LCD", "LCD Message Display", "Update LCD Message")
@@ -115,6 +113,7 @@ Partial Public Class LCD
         cmdd.Parameters.AddWithValue("@Message1", txtLCD1.Text)
         cmdd.Parameters.AddWithValue("@Message2", txtLCD2.Text)
         cmdd.Parameters.AddWithValue("@Message3", txtLCD3.Text)
+        cmdd.Parameters.AddWithValue("@ExpiredDate", Now)
         cmdd.ExecuteNonQuery()
         conns.Close()
         Popup.ShowOnPageLoad = True

@@ -315,12 +315,12 @@ Partial Public Class UploadStatus
 
             If IsConnected Then
                 RVal = FalcoClient.FalcoGetLCDMessage(IP, 2003, Val(DTController.Rows(i)("DOORID")), LCDMsg, Msg)
-                ' On a nonzero result the heading and status match the success branch, and the
-                ' three line labels are logged with no text.
+                ' On a nonzero result the heading is logged as failed, and the three line labels
+                ' are logged with no text.
                 If RVal <> 0 Then
                     DRowDResult = DResult.NewRow
                     DRowDResult("Log") = Me.GetLocalResourceObject("String48").ToString & TagName
-                    DRowDResult("Status") = Me.GetLocalResourceObject("String50").ToString
+                    DRowDResult("Status") = Me.GetLocalResourceObject("String49").ToString
                     DResult.Rows.Add(DRowDResult)
 
                     DRowDResult = DResult.NewRow

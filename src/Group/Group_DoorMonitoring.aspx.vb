@@ -479,6 +479,7 @@ Public Class Group_DoorMonitoring
                 intTotalEntry = dtr(0)
             End If
             dtr.Close()
+            myConn.Close()
 
             ' The difference is negative when more CI/Ci than CO/C0 rows fall on today. For
             ' example, 12 and 15 give -3.

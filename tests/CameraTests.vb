@@ -147,8 +147,12 @@ Public Class CameraTests
         b.Get(url)
         Assert.Equal(server, Regex.Match(b.Html, "<option value=""([^""]*)"" selected=""selected"">").Groups(1).Value)
         Dim cam2 = Regex.Match(b.Html, "<option value=""([^""]+)"">\[cam2\] Camera 2").Groups(1).Value
+        ' Another user starting an add meanwhile leaves this edit an edit.
+        Dim other = LoggedIn("Cam/CameraView.aspx")
+        other.Click(other.Name("BtnAdd"))
         b.Click(b.Name("BtnEdit"), Form(b.Name("cboCamera"), cam2))
         Assert.Contains("window.close();", b.Html)
+        Assert.Equal(1L, CLng(Db.Scalar("SELECT count(*) FROM table16 WHERE table16_01 = @p0", server)))
         Assert.Equal(cam2, CStr(Db.Scalar("SELECT table16_03 FROM table16 WHERE table16_01 = @p0 AND table16_02 = '[cam2] Camera 2'", server)))
 
         b.Get(Browser.Site & "Cam/CameraView.aspx")

@@ -24,7 +24,7 @@ Partial Class CameraDEdit
 
         If Not Page.IsPostBack Then
             LoadCamServer()
-            Select Case Cache("CamAction")
+            Select Case Session("CamAction")
                 Case "Edit"
                     ShowData()
                 Case "Add"
@@ -99,7 +99,7 @@ Partial Class CameraDEdit
             Exit Sub
         End If
 
-        If Cache("CamAction") = "Edit" Then
+        If Session("CamAction") = "Edit" Then
 
             sSQL = "UPDATE Table16 set "
             sSQL = sSQL & "Table16_01 = @CamServer,"
@@ -124,9 +124,9 @@ Partial Class CameraDEdit
         Finally
             cn.Close()
         End Try
-        Cache("CamAction") = ""
-        Cache("aID") = ""
-        Cache("aID2") = ""
+        Session("CamAction") = ""
+        Session("aID") = ""
+        Session("aID2") = ""
         Response.Redirect("CameraView.aspx")
     End Sub
 

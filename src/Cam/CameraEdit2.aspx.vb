@@ -46,7 +46,7 @@ Partial Public Class CameraEdit2
                 btnCancel.Text = "Cancelar"
             End If
             LoadCamServer()
-            Select Case Cache("CamAction")
+            Select Case Session("CamAction")
                 Case "Edit"
                     ShowData()
                 Case "Add"
@@ -61,8 +61,8 @@ Partial Public Class CameraEdit2
         Try
         mySqlConnection.Open()
         Dim mySqlCommand As New SqlCommand("Select * from Table16 WHere Table16_01=@aID AND Table16_02=@aID2", mySqlConnection)
-        mySqlCommand.Parameters.AddWithValue("@aID", Convert.ToString(Cache("aID")))
-        mySqlCommand.Parameters.AddWithValue("@aID2", Convert.ToString(Cache("aID2")))
+        mySqlCommand.Parameters.AddWithValue("@aID", Convert.ToString(Session("aID")))
+        mySqlCommand.Parameters.AddWithValue("@aID2", Convert.ToString(Session("aID2")))
         Dim myDataReader As SqlDataReader
         myDataReader = mySqlCommand.ExecuteReader()
         If myDataReader.Read() Then
@@ -91,7 +91,7 @@ Partial Public Class CameraEdit2
         End If
         Dim mySqlCommand As SqlCommand
         Dim sSQL As String
-        If Cache("CamAction") = "Edit" Then
+        If Session("CamAction") = "Edit" Then
             sSQL = "UPDATE Table16 set "
             sSQL &= "Table16_01 = @Server,"
             sSQL &= "Table16_02 = @Camera,"
@@ -111,16 +111,16 @@ Partial Public Class CameraEdit2
         mySqlCommand.Parameters.AddWithValue("@Server", cboCamServer.Text)
         mySqlCommand.Parameters.AddWithValue("@Camera", If(cboCamera.Text, ""))
         mySqlCommand.Parameters.AddWithValue("@CameraId", Convert.ToString(cboCamera.Value))
-        mySqlCommand.Parameters.AddWithValue("@aID", Convert.ToString(Cache("aID")))
-        mySqlCommand.Parameters.AddWithValue("@aID2", Convert.ToString(Cache("aID2")))
+        mySqlCommand.Parameters.AddWithValue("@aID", Convert.ToString(Session("aID")))
+        mySqlCommand.Parameters.AddWithValue("@aID2", Convert.ToString(Session("aID2")))
         mySqlCommand.ExecuteNonQuery()
         Finally
         mySqlConnection.Close()
         End Try
 
-        Cache("CamAction") = ""
-        Cache("aID") = ""
-        Cache("aID2") = ""
+        Session("CamAction") = ""
+        Session("aID") = ""
+        Session("aID2") = ""
         Dim csname1 As [String] = "clientScript"
 
         Dim cstext1 As String = "<script language=javascript>window.close();</script>"

@@ -171,6 +171,12 @@ Public Class CameraTests
         Assert.Equal("http://127.0.0.1:8080", Var(b, "Url"))
         Assert.Equal("viewer", Var(b, "sID"))
         Assert.Equal(s.Entry, Var(b, "sCamName"))
+        ' Another operator's live view of another door leaves this operator's camera as it was.
+        Dim s2 As New Site()
+        s2.Transaction("2099/01/01", "10:00:00", "C0", True)
+        FromMain(s2, "BtnLive")
+        b.Get(Browser.Site & "LiveCam.aspx")
+        Assert.Equal(s.Entry, Var(b, "sCamName"))
         ' Opened with a camera name, the viewers look the camera up themselves.
         b.Get(Browser.Site & "LiveCam.aspx?CamID=" & s.Exit)
         Assert.Equal(s.Exit, Var(b, "sCamName"))
@@ -270,7 +276,7 @@ Public Class CameraTests
         ' The entry camera's id, and the exit camera's (4) as its bit.
         Assert.Equal("3|16", Var(b, "sCamID") & "|" & Var(b, "sExitCamID"))
         ' Each pair its own: the second's entry is the page's default "axis1" (no camera), the third's is
-        ' EntryCam1 as Main caches it for the watcher.
+        ' EntryCam1 as Main keeps it for the watcher.
         Assert.Equal("0|64|5|128", String.Join("|", {"sCamID1", "sExitCamID1", "sCamID2", "sExitCamID2"}.Select(Function(n) Var(b, n))))
     End Sub
 

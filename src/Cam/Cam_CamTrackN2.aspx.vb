@@ -27,9 +27,9 @@ Partial Public Class Cam_CamTrackN2
         str1 = "SELECT TOP 1 ID, TrDate, TrTime,TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, [Transaction], TrCode, TrController, TrName, IsAlarm, IsAcknowledged, Type, TrCamTag, TransacReason,TrCurrentPtr, TrFilename, TrPlateNo FROM tblTransaction Where CardNo=@CardNo ORDER BY ID DESC"
 
         Tmcmd = New SqlCommand(str1, tconn)
-        ' Appending "" turns a missing cache entry into an empty string, so the parameter is never
+        ' Appending "" turns a missing session entry into an empty string, so the parameter is never
         ' null.
-        Tmcmd.Parameters.AddWithValue("@CardNo", Cache("ctcardno") & "")
+        Tmcmd.Parameters.AddWithValue("@CardNo", Session("ctcardno") & "")
 
         TmReader = Tmcmd.ExecuteReader
 
@@ -43,11 +43,11 @@ Partial Public Class Cam_CamTrackN2
         TmReader.Close()
 
         ' A missing LastDateTime entry reads as an empty string.
-        TrdateTimeLast = Convert.ToString(Cache("LastDateTime"))
+        TrdateTimeLast = Convert.ToString(Session("LastDateTime"))
 
         If TrDateTime <> TrdateTimeLast Then
 
-            Cache("LastDateTime") = TrDateTime
+            Session("LastDateTime") = TrDateTime
 
             ' The next tick redirects to CardTrack.aspx.
             timer.Enabled = True

@@ -76,8 +76,8 @@ Partial Class Cam_CardTrack
         sConnection.Close()
         lbllocation.Text = Server.HtmlEncode(SPCardReader & " : " & strDefaultCamName & " : " & SPCardUnit)
 
-        If Not Cache("SCAMNAME") = "" Then
-            strDefaultCamName = Cache("SCAMNAME")
+        If Not Session("SCAMNAME") = "" Then
+            strDefaultCamName = Session("SCAMNAME")
         End If
 
         strShowMessage = "<script language='javascript'>"

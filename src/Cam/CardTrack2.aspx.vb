@@ -218,8 +218,8 @@ Public Class Cam_CardTrack2
         lbllocation4.Text = HttpUtility.HtmlEncode(sController3 & " : " & sCamName4 & " : " & sCtUnitNo3)
 
 
-        If Not Cache("SCAMNAME") = "" Then
-            sCamName = Cache("SCAMNAME")
+        If Not Session("SCAMNAME") = "" Then
+            sCamName = Session("SCAMNAME")
         End If
 
 

@@ -274,8 +274,8 @@ Partial Class Cam_CardTrack3
         reader.Close()
         conn.Close()
 
-        If Not Cache("SCAMNAME") = "" Then
-            camname = Cache("SCAMNAME")
+        If Not Session("SCAMNAME") = "" Then
+            camname = Session("SCAMNAME")
         End If
         ScriptCommand = "<script language='javascript'>"
         ScriptCommand &= "var Url = '" & JsString(camServerUrl) & "';"

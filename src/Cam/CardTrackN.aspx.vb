@@ -29,8 +29,8 @@ Partial Class Cam_CardTrackN
 
         Dim dr As SqlDataReader
 
-        If Not (Cache("ctcardno") = "") Then
-            cardno = Cache("ctcardno")
+        If Not (Session("ctcardno") = "") Then
+            cardno = Session("ctcardno")
         End If
 
 
@@ -59,7 +59,7 @@ Partial Class Cam_CardTrackN
 
 
             If Not Page.IsPostBack Then
-                Cache("LastDateTime") = dr("TrDateTime").ToString
+                Session("LastDateTime") = dr("TrDateTime").ToString
             End If
 
         End If
@@ -103,8 +103,8 @@ Partial Class Cam_CardTrackN
 
 
         '3. Show Site
-        If Not (Cache("SCAMNAME") = "") Then
-            sCamName = Cache("SCAMNAME")
+        If Not (Session("SCAMNAME") = "") Then
+            sCamName = Session("SCAMNAME")
         End If
 
         Dim script As String
@@ -166,7 +166,7 @@ Partial Class Cam_CardTrackN
 
 
         cmd = New SqlCommand(sSQL, cn)
-        cmd.Parameters.AddWithValue("@CardNo", Convert.ToString(Cache("ctcardno")))
+        cmd.Parameters.AddWithValue("@CardNo", Convert.ToString(Session("ctcardno")))
 
         dr = cmd.ExecuteReader
         If dr.Read Then
@@ -177,10 +177,10 @@ Partial Class Cam_CardTrackN
         dr.Close()
 
 
-        LastDateTime = Convert.ToString(Cache("LastDateTime"))
+        LastDateTime = Convert.ToString(Session("LastDateTime"))
 
         If TrDateTime <> LastDateTime Then
-            Cache("LastDateTime") = TrDateTime
+            Session("LastDateTime") = TrDateTime
             timer.Enabled = True
         End If
 

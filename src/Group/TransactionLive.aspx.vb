@@ -78,9 +78,9 @@ Partial Class TransactionLive
 
         If dr.Read Then
 
-            Cache.Item("URL") = "http://" & dr("Table11_02").ToString & ":" & dr("Table11_03").ToString
-            Cache.Item("SID") = dr("Table11_05").ToString
-            Cache.Item("SPASS") = dr("Table11_06").ToString
+            Session.Item("URL") = "http://" & dr("Table11_02").ToString & ":" & dr("Table11_03").ToString
+            Session.Item("SID") = dr("Table11_05").ToString
+            Session.Item("SPASS") = dr("Table11_06").ToString
         End If
         dr.Close()
 
@@ -90,15 +90,15 @@ Partial Class TransactionLive
         If dr.Read Then
 
             If StrTr = "CI" Then
-                Cache.Item("SCAMNAME") = dr("ExitCam").ToString
+                Session.Item("SCAMNAME") = dr("ExitCam").ToString
             ElseIf StrTr = "C0" Then
-                Cache.Item("SCAMNAME") = dr("EntryCam").ToString
+                Session.Item("SCAMNAME") = dr("EntryCam").ToString
             Else
-                Cache.Item("SCAMNAME") = dr("EntryCam").ToString
+                Session.Item("SCAMNAME") = dr("EntryCam").ToString
             End If
 
         Else
-            Cache.Item("SCAMNAME") = ""
+            Session.Item("SCAMNAME") = ""
         End If
         dr.Close()
         objConn.Close()
@@ -133,37 +133,37 @@ Partial Class TransactionLive
         If dr.Read Then
 
             If StrTr = "CI" Then
-                Cache.Item("SCAMNAME") = dr("ExitCam").ToString
+                Session.Item("SCAMNAME") = dr("ExitCam").ToString
             ElseIf StrTr = "C0" Then
-                Cache.Item("SCAMNAME") = dr("EntryCam").ToString
+                Session.Item("SCAMNAME") = dr("EntryCam").ToString
             Else
-                Cache.Item("SCAMNAME") = dr("EntryCam").ToString
+                Session.Item("SCAMNAME") = dr("EntryCam").ToString
             End If
 
         Else
-            Cache.Item("SCAMNAME") = ""
+            Session.Item("SCAMNAME") = ""
         End If
         dr.Close()
 
         cam = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", objConn)
-        cam.Parameters.AddWithValue("@CamName", Convert.ToString(Cache.Item("SCAMNAME")))
+        cam.Parameters.AddWithValue("@CamName", Convert.ToString(Session.Item("SCAMNAME")))
         dr = cam.ExecuteReader
 
         If dr.Read Then
 
 
-            Cache.Item("SIP") = dr("Table11_02").ToString
-            Cache.Item("SPORT") = dr("Table11_03").ToString
-            Cache.Item("SCAMID") = dr("Table16_03").ToString
+            Session.Item("SIP") = dr("Table11_02").ToString
+            Session.Item("SPORT") = dr("Table11_03").ToString
+            Session.Item("SCAMID") = dr("Table16_03").ToString
 
-            Cache.Item("SID") = dr("Table11_05").ToString
-            Cache.Item("SPASS") = dr("Table11_06").ToString
+            Session.Item("SID") = dr("Table11_05").ToString
+            Session.Item("SPASS") = dr("Table11_06").ToString
         Else
-            Cache.Item("SIP") = ""
-            Cache.Item("SPORT") = ""
-            Cache.Item("SCAMID") = ""
-            Cache.Item("SID") = ""
-            Cache.Item("SPASS") = ""
+            Session.Item("SIP") = ""
+            Session.Item("SPORT") = ""
+            Session.Item("SCAMID") = ""
+            Session.Item("SID") = ""
+            Session.Item("SPASS") = ""
         End If
 
         dr.Close()
@@ -201,29 +201,29 @@ Partial Class TransactionLive
         If dr.Read Then
 
             If StrTr = "CI" Then
-                Cache.Item("SCAMNAME") = dr("ExitCam").ToString
+                Session.Item("SCAMNAME") = dr("ExitCam").ToString
             ElseIf StrTr = "C0" Then
-                Cache.Item("SCAMNAME") = dr("EntryCam").ToString
+                Session.Item("SCAMNAME") = dr("EntryCam").ToString
             Else
-                Cache.Item("SCAMNAME") = dr("EntryCam").ToString
+                Session.Item("SCAMNAME") = dr("EntryCam").ToString
             End If
 
         Else
-            Cache.Item("SCAMNAME") = ""
+            Session.Item("SCAMNAME") = ""
         End If
         dr.Close()
 
         cmd = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", objConn)
-        cmd.Parameters.AddWithValue("@CamName", Convert.ToString(Cache.Item("SCAMNAME")))
+        cmd.Parameters.AddWithValue("@CamName", Convert.ToString(Session.Item("SCAMNAME")))
         dr = cmd.ExecuteReader
         If dr.Read Then
 
 
-            Cache.Item("DFServerName") = dr("Table11_01").ToString
-            Cache.Item("DFServerIP") = dr("Table11_02").ToString
-            Cache.Item("DFServerPort") = dr("Table11_03").ToString
-            Cache.Item("SID") = dr("Table11_05").ToString
-            Cache.Item("SPASS") = dr("Table11_06").ToString
+            Session.Item("DFServerName") = dr("Table11_01").ToString
+            Session.Item("DFServerIP") = dr("Table11_02").ToString
+            Session.Item("DFServerPort") = dr("Table11_03").ToString
+            Session.Item("SID") = dr("Table11_05").ToString
+            Session.Item("SPASS") = dr("Table11_06").ToString
 
 
         End If
@@ -289,9 +289,9 @@ Partial Class TransactionLive
 
         Dim StrUni As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
         If (StrUni = "") Then Exit Sub
-        Cache.Item("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-        Cache.Item("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-        Cache.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+        Session.Item("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+        Session.Item("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+        Session.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
 
 
         Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
@@ -301,21 +301,21 @@ Partial Class TransactionLive
         Dim dr As SqlDataReader = cmd2.ExecuteReader
         If dr.Read Then
 
-            Cache.Item("wCamName") = dr("EntryCam").ToString
-            Cache.Item("wCamName2") = dr("EntryCam1").ToString
-            Cache.Item("wCamName3") = dr("EntryCam2").ToString
+            Session.Item("wCamName") = dr("EntryCam").ToString
+            Session.Item("wCamName2") = dr("EntryCam1").ToString
+            Session.Item("wCamName3") = dr("EntryCam2").ToString
             'For Exit Trace
-            Cache.Item("wExitCam") = dr("ExitCam").ToString
-            Cache.Item("wExitCam1") = dr("ExitCam1").ToString
-            Cache.Item("wExitCam2") = dr("ExitCam2").ToString
+            Session.Item("wExitCam") = dr("ExitCam").ToString
+            Session.Item("wExitCam1") = dr("ExitCam1").ToString
+            Session.Item("wExitCam2") = dr("ExitCam2").ToString
 
         End If
 
         dr.Close()
 
 
-        Cache.Item("wExit") = Date.Today.ToString
-        Cache.Item("wEntry") = Date.Today.ToString
+        Session.Item("wExit") = Date.Today.ToString
+        Session.Item("wEntry") = Date.Today.ToString
 
         If DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "C0" Or DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "CO" Then
             ' GET ENTRY - EXIT DATE
@@ -326,10 +326,10 @@ Partial Class TransactionLive
             dr = cmd.ExecuteReader
 
             If dr.Read() Then
-                Cache.Item("wExit") = dr("TrDateTime").ToString
-                Cache.Item("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session.Item("wExit") = dr("TrDateTime").ToString
+                Session.Item("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
             Else
-                Cache.Item("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session.Item("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
             End If
 
         ElseIf DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "C1" Or DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "CI" Then
@@ -341,15 +341,15 @@ Partial Class TransactionLive
             dr = cmd.ExecuteReader
 
             If dr.Read() Then
-                Cache.Item("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
-                Cache.Item("wEntry") = dr("TrDateTime").ToString
+                Session.Item("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session.Item("wEntry") = dr("TrDateTime").ToString
             Else
-                Cache.Item("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session.Item("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
             End If
         End If
 
 
-        Cache.Item("wTime") = Cache.Item("wEntry")
+        Session.Item("wTime") = Session.Item("wEntry")
         dr.Close()
 
         objConn.Close()
@@ -366,9 +366,9 @@ Partial Class TransactionLive
         End If
         Dim StrUni As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
         If (StrUni = "") Then Exit Sub
-        Cache.Item("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-        Cache.Item("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-        Cache.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+        Session.Item("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+        Session.Item("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+        Session.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
 
 
         Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
@@ -379,16 +379,16 @@ Partial Class TransactionLive
         Dim dr As SqlDataReader = cmd2.ExecuteReader
         If dr.Read Then
 
-            Cache.Item("wCamName") = dr("EntryCam").ToString
+            Session.Item("wCamName") = dr("EntryCam").ToString
             'For Exit Trace
-            Cache.Item("wExitCam") = dr("ExitCam").ToString
+            Session.Item("wExitCam") = dr("ExitCam").ToString
         End If
 
         dr.Close()
 
 
-        Cache.Item("wExit") = Date.Today.ToString
-        Cache.Item("wEntry") = Date.Today.ToString
+        Session.Item("wExit") = Date.Today.ToString
+        Session.Item("wEntry") = Date.Today.ToString
 
         If DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "C0" Or DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "CO" Then
             ' GET ENTRY - EXIT DATE
@@ -399,10 +399,10 @@ Partial Class TransactionLive
             dr = cmd.ExecuteReader
 
             If dr.Read() Then
-                Cache.Item("wExit") = dr("TrDateTime").ToString
-                Cache.Item("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session.Item("wExit") = dr("TrDateTime").ToString
+                Session.Item("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
             Else
-                Cache.Item("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session.Item("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
             End If
         ElseIf DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "C1" Or DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "CI" Then
             ' GET ENTRY - EXIT DATE
@@ -413,15 +413,15 @@ Partial Class TransactionLive
             dr = cmd.ExecuteReader
 
             If dr.Read() Then
-                Cache.Item("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
-                Cache.Item("wEntry") = dr("TrDateTime").ToString
+                Session.Item("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session.Item("wEntry") = dr("TrDateTime").ToString
             Else
-                Cache.Item("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session.Item("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
             End If
         End If
 
 
-        Cache.Item("wTime") = Cache.Item("wEntry")
+        Session.Item("wTime") = Session.Item("wEntry")
         dr.Close()
 
         objConn.Close()
@@ -442,11 +442,11 @@ Partial Class TransactionLive
         End If
         Dim StrUni As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
         If (StrUni = "") Then Exit Sub
-        Cache.Item("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-        Cache.Item("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-        Cache.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-        Cache.Item("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-        Cache.Item("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+        Session.Item("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+        Session.Item("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+        Session.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+        Session.Item("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+        Session.Item("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
         Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
@@ -455,7 +455,7 @@ Partial Class TransactionLive
         Dim dr As SqlDataReader = cmd2.ExecuteReader
         If dr.Read Then
 
-            Cache.Item("wCamName") = dr("EntryCam").ToString
+            Session.Item("wCamName") = dr("EntryCam").ToString
         End If
         dr.Close()
 
@@ -473,11 +473,11 @@ Partial Class TransactionLive
         End If
         Dim StrUni As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
         If (StrUni = "") Then Exit Sub
-        Cache.Item("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-        Cache.Item("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-        Cache.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-        Cache.Item("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-        Cache.Item("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+        Session.Item("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+        Session.Item("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+        Session.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+        Session.Item("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+        Session.Item("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
         Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
@@ -486,7 +486,7 @@ Partial Class TransactionLive
         Dim dr As SqlDataReader = cmd2.ExecuteReader
         If dr.Read Then
 
-            Cache.Item("wCamName") = dr("EntryCam").ToString
+            Session.Item("wCamName") = dr("EntryCam").ToString
         End If
         dr.Close()
 
@@ -508,11 +508,11 @@ Partial Class TransactionLive
         Dim StrUni As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
         Dim StrTr As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
         If (StrUni = "") Then Exit Sub
-        Cache.Item("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-        Cache.Item("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-        Cache.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-        Cache.Item("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-        Cache.Item("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+        Session.Item("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+        Session.Item("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+        Session.Item("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+        Session.Item("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+        Session.Item("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
         Using objConn As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         objConn.Open()
@@ -521,11 +521,11 @@ Partial Class TransactionLive
         Dim dr As SqlDataReader = cmd2.ExecuteReader
         If dr.Read Then
             If StrTr = "CI" Then
-                Cache.Item("wCamName") = dr("ExitCam").ToString
+                Session.Item("wCamName") = dr("ExitCam").ToString
             ElseIf StrTr = "C0" Then
-                Cache.Item("wCamName") = dr("EntryCam").ToString
+                Session.Item("wCamName") = dr("EntryCam").ToString
             Else
-                Cache.Item("wCamName") = dr("EntryCam").ToString
+                Session.Item("wCamName") = dr("EntryCam").ToString
             End If
         End If
         dr.Close()
@@ -561,7 +561,7 @@ Partial Class TransactionLive
         Dim StrCardNo As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
         If (StrCardNo = "") Then Exit Sub
 
-        Cache.Item("ctcardno") = StrCardNo
+        Session.Item("ctcardno") = StrCardNo
         Dim StrPath As String = "http://"
         Dim strPort As String
         Dim StrScript As String

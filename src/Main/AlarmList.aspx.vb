@@ -314,33 +314,33 @@ Partial Class AlarmList
 
             If myReader2.Read() Then
                 If LController = "CI" Then
-                    Cache("SCAMNAME") = myReader2("ExitCam").ToString
+                    Session("SCAMNAME") = myReader2("ExitCam").ToString
                 ElseIf LController = "C0" Then
-                    Cache("SCAMNAME") = myReader2("EntryCam").ToString
+                    Session("SCAMNAME") = myReader2("EntryCam").ToString
                 Else
-                    Cache("SCAMNAME") = myReader2("EntryCam").ToString
+                    Session("SCAMNAME") = myReader2("EntryCam").ToString
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             myReader2.Close()
             'Get Camera URL
             Dim myCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Connection)
-            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
             If myReader.Read() Then
-                Cache("SIP") = myReader("Table11_02").ToString
-                Cache("SPORT") = myReader("Table11_03").ToString
-                Cache("SCAMID") = myReader("Table16_03").ToString
-                Cache("SID") = myReader("Table11_05").ToString
-                Cache("SPASS") = myReader("Table11_06").ToString
+                Session("SIP") = myReader("Table11_02").ToString
+                Session("SPORT") = myReader("Table11_03").ToString
+                Session("SCAMID") = myReader("Table16_03").ToString
+                Session("SID") = myReader("Table11_05").ToString
+                Session("SPASS") = myReader("Table11_06").ToString
 
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
 
             End If
             myReader.Close()
@@ -365,19 +365,19 @@ Partial Class AlarmList
             Dim myReader2 As SqlClient.SqlDataReader = myCommand2.ExecuteReader
 
             If myReader2.Read() Then
-                Cache("SCAMNAME") = myReader2("EntryCam").ToString
+                Session("SCAMNAME") = myReader2("EntryCam").ToString
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             myReader2.Close()
             'Get Camera URL
             Dim myCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Connection)
-            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
             If myReader.Read() Then
-                Cache("URL") = "http://" & myReader("Table11_02").ToString & ":" & myReader("Table11_03").ToString
-                Cache("SID") = myReader("Table11_05").ToString
-                Cache("SPASS") = myReader("Table11_06").ToString
+                Session("URL") = "http://" & myReader("Table11_02").ToString & ":" & myReader("Table11_03").ToString
+                Session("SID") = myReader("Table11_05").ToString
+                Session("SPASS") = myReader("Table11_06").ToString
 
             End If
             myReader.Close()
@@ -404,33 +404,33 @@ Partial Class AlarmList
 
             If myReader2.Read() Then
                 If LController = "CI" Then
-                    Cache("SCAMNAME") = myReader2("ExitCam").ToString
+                    Session("SCAMNAME") = myReader2("ExitCam").ToString
                 ElseIf LController = "C0" Then
-                    Cache("SCAMNAME") = myReader2("EntryCam").ToString
+                    Session("SCAMNAME") = myReader2("EntryCam").ToString
                 Else
-                    Cache("SCAMNAME") = myReader2("EntryCam").ToString
+                    Session("SCAMNAME") = myReader2("EntryCam").ToString
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             myReader2.Close()
             'Get Camera URL
             Dim myCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Connection)
-            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
             If myReader.Read() Then
-                Cache("SIP") = myReader("Table11_02").ToString
-                Cache("SPORT") = myReader("Table11_03").ToString
-                Cache("SCAMID") = myReader("Table16_03").ToString
-                Cache("SID") = myReader("Table11_05").ToString
-                Cache("SPASS") = myReader("Table11_06").ToString
+                Session("SIP") = myReader("Table11_02").ToString
+                Session("SPORT") = myReader("Table11_03").ToString
+                Session("SCAMID") = myReader("Table16_03").ToString
+                Session("SID") = myReader("Table11_05").ToString
+                Session("SPASS") = myReader("Table11_06").ToString
 
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
 
             End If
             myReader.Close()
@@ -458,41 +458,41 @@ Partial Class AlarmList
 
             If myReader2.Read() Then
                 If LController = "CI" Then
-                    Cache("SCAMNAME") = myReader2("ExitCam").ToString
+                    Session("SCAMNAME") = myReader2("ExitCam").ToString
                 ElseIf LController = "C0" Then
-                    Cache("SCAMNAME") = myReader2("EntryCam").ToString
+                    Session("SCAMNAME") = myReader2("EntryCam").ToString
                 Else
-                    Cache("SCAMNAME") = myReader2("EntryCam").ToString
+                    Session("SCAMNAME") = myReader2("EntryCam").ToString
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             myReader2.Close()
             'Get Camera URL
             Dim myCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand("select *,'http://' + Table11_02 + ':' + Table11_04 as aURL from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Connection)
-            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
             If myReader.Read() Then
 
-                Cache("SIP") = myReader("Table11_01").ToString()
-                Cache("SPORT") = myReader("Table11_03").ToString
-                Cache("SCAMID") = myReader("Table16_03").ToString
-                Cache("SID") = myReader("Table11_05").ToString
-                Cache("SPASS") = myReader("Table11_06").ToString
+                Session("SIP") = myReader("Table11_01").ToString()
+                Session("SPORT") = myReader("Table11_03").ToString
+                Session("SCAMID") = myReader("Table16_03").ToString
+                Session("SID") = myReader("Table11_05").ToString
+                Session("SPASS") = myReader("Table11_06").ToString
 
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
 
             End If
             myReader.Close()
             Connection.Close()
 
             Dim wURL = ""
-            wURL = "'LiveCam_ExacqVision.aspx?ServerName=" & Cache("SIP") & "&LoginID=" & Cache("SID") & "&LoginPwd=" & Cache("SPASS") & "&CamID=" & Cache("SCAMID") & "&CamName=" & Cache("SCAMNAME") & "&DoorName=" & "DN" & "&DoorIP=" & "DIP" & "&CardName=" & "CN" & "&CardNo=" & "" & "'" & ""
+            wURL = "'LiveCam_ExacqVision.aspx?ServerName=" & Session("SIP") & "&LoginID=" & Session("SID") & "&LoginPwd=" & Session("SPASS") & "&CamID=" & Session("SCAMID") & "&CamName=" & Session("SCAMNAME") & "&DoorName=" & "DN" & "&DoorIP=" & "DIP" & "&CardName=" & "CN" & "&CardNo=" & "" & "'" & ""
 
 
             Dim script2 As String
@@ -517,34 +517,34 @@ Partial Class AlarmList
 
             If myReader2.Read() Then
                 If LController = "CI" Then
-                    Cache("SCAMNAME") = myReader2("ExitCam").ToString
+                    Session("SCAMNAME") = myReader2("ExitCam").ToString
                 ElseIf LController = "C0" Then
-                    Cache("SCAMNAME") = myReader2("EntryCam").ToString
+                    Session("SCAMNAME") = myReader2("EntryCam").ToString
                 Else
-                    Cache("SCAMNAME") = myReader2("EntryCam").ToString
+                    Session("SCAMNAME") = myReader2("EntryCam").ToString
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             myReader2.Close()
             'Get Camera URL
             Dim myCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand("select *,'tcp://' + Table11_02 + ':' + Table11_04 as aURL from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Connection)
-            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
             If myReader.Read() Then
 
-                Cache("SIP") = myReader("aURL").ToString()
-                Cache("SPORT") = myReader("Table11_03").ToString
-                Cache("SCAMID") = myReader("Table16_03").ToString
-                Cache("SID") = myReader("Table11_05").ToString
-                Cache("SPASS") = myReader("Table11_06").ToString
+                Session("SIP") = myReader("aURL").ToString()
+                Session("SPORT") = myReader("Table11_03").ToString
+                Session("SCAMID") = myReader("Table16_03").ToString
+                Session("SID") = myReader("Table11_05").ToString
+                Session("SPASS") = myReader("Table11_06").ToString
 
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
 
             End If
             myReader.Close()
@@ -572,28 +572,28 @@ Partial Class AlarmList
             Dim myReader2 As SqlClient.SqlDataReader = myCommand2.ExecuteReader
 
             If myReader2.Read() Then
-                Cache("SCAMNAME") = myReader2("EntryCam").ToString
+                Session("SCAMNAME") = myReader2("EntryCam").ToString
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             myReader2.Close()
             'Get Camera URL
             Dim myCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Connection)
-            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
             If myReader.Read() Then
-                Cache("SIP") = myReader("Table11_02").ToString
-                Cache("SPORT") = myReader("Table11_03").ToString
-                Cache("SCAMID") = myReader("Table16_03").ToString
-                Cache("SID") = myReader("Table11_05").ToString
-                Cache("SPASS") = myReader("Table11_06").ToString
+                Session("SIP") = myReader("Table11_02").ToString
+                Session("SPORT") = myReader("Table11_03").ToString
+                Session("SCAMID") = myReader("Table16_03").ToString
+                Session("SID") = myReader("Table11_05").ToString
+                Session("SPASS") = myReader("Table11_06").ToString
 
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
 
             End If
             myReader.Close()
@@ -645,11 +645,11 @@ Partial Class AlarmList
         If Val(DataGrid.FocusedRowIndex) = -1 Then Exit Sub
         Dim LUnitNo = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
         If LUnitNo <> "" Then
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
             Dim Connection As New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             Connection.Open()
@@ -659,7 +659,7 @@ Partial Class AlarmList
             Dim myReader2 As SqlClient.SqlDataReader = myCommand2.ExecuteReader
 
             If myReader2.Read() Then
-                Cache("wCamName") = myReader2("EntryCam").ToString
+                Session("wCamName") = myReader2("EntryCam").ToString
             End If
 
             myReader2.Close()
@@ -679,11 +679,11 @@ Partial Class AlarmList
         Dim LController = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
 
         If LUnitNo <> "" Then
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
 
             Dim Connection As New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
@@ -695,11 +695,11 @@ Partial Class AlarmList
 
             If myReader2.Read() Then
                 If LController = "CI" Then
-                    Cache("wCamName") = myReader2("ExitCam").ToString
+                    Session("wCamName") = myReader2("ExitCam").ToString
                 ElseIf LController = "C0" Then
-                    Cache("wCamName") = myReader2("EntryCam").ToString
+                    Session("wCamName") = myReader2("EntryCam").ToString
                 Else
-                    Cache("wCamName") = myReader2("EntryCam").ToString
+                    Session("wCamName") = myReader2("EntryCam").ToString
                 End If
             End If
 
@@ -720,11 +720,11 @@ Partial Class AlarmList
         Dim LController = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
 
         If LUnitNo <> "" Then
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
             Dim Connection As New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             Connection.Open()
@@ -735,11 +735,11 @@ Partial Class AlarmList
 
             If myReader2.Read() Then
                 If LController = "CI" Then
-                    Cache("wCamName") = myReader2("ExitCam").ToString
+                    Session("wCamName") = myReader2("ExitCam").ToString
                 ElseIf LController = "C0" Then
-                    Cache("wCamName") = myReader2("EntryCam").ToString
+                    Session("wCamName") = myReader2("EntryCam").ToString
                 Else
-                    Cache("wCamName") = myReader2("EntryCam").ToString
+                    Session("wCamName") = myReader2("EntryCam").ToString
                 End If
             End If
 
@@ -759,11 +759,11 @@ Partial Class AlarmList
         Dim LUnitNo = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
         Dim LController = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
         If LUnitNo <> "" Then
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
 
             Dim Connection As New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
@@ -775,31 +775,31 @@ Partial Class AlarmList
 
             If myReader2.Read() Then
                 If LController = "CI" Then
-                    Cache("wCamName") = myReader2("ExitCam").ToString
+                    Session("wCamName") = myReader2("ExitCam").ToString
                 ElseIf LController = "C0" Then
-                    Cache("wCamName") = myReader2("EntryCam").ToString
+                    Session("wCamName") = myReader2("EntryCam").ToString
                 Else
-                    Cache("wCamName") = myReader2("EntryCam").ToString
+                    Session("wCamName") = myReader2("EntryCam").ToString
                 End If
             End If
             myReader2.Close()
 
             Dim myCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand("select *,'http://' + Table11_02 + ':' + Table11_04 as aURL from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Connection)
-            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("wCamName")))
+            myCommand.Parameters.AddWithValue("@CamName", Convert.ToString(Session("wCamName")))
             Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
             If myReader.Read() Then
-                Cache("SIP") = myReader("Table11_01").ToString
-                Cache("SPORT") = myReader("Table11_03").ToString
-                Cache("SCAMID") = myReader("Table16_03").ToString
-                Cache("SID") = myReader("Table11_05").ToString
-                Cache("SPASS") = myReader("Table11_06").ToString
+                Session("SIP") = myReader("Table11_01").ToString
+                Session("SPORT") = myReader("Table11_03").ToString
+                Session("SCAMID") = myReader("Table16_03").ToString
+                Session("SID") = myReader("Table11_05").ToString
+                Session("SPASS") = myReader("Table11_06").ToString
 
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
 
             End If
             myReader.Close()
@@ -807,9 +807,9 @@ Partial Class AlarmList
 
             Dim wURL = ""
             Try
-                Dim wFrom = CDate(Cache("wTime")).AddSeconds(-10)
-                Dim wTo = CDate(Cache("wTime")).AddSeconds(10)
-                wURL = "'PlayCam_ExacqVision.aspx?ServerName=" & Main.QueryValue(Cache("SIP")) & "&LoginID=" & Main.QueryValue(Cache("SID")) & "&LoginPwd=" & Main.QueryValue(Cache("SPASS")) & "&CamID=" & Main.QueryValue(Cache("SCAMID")) & "&CamName=" & Main.QueryValue(Cache("wCamName")) & "&DoorName=" & Main.QueryValue(Cache("wDoor")) & "&DoorIP=" & Main.QueryValue(Cache("wDoor")) & "&CardName=" & Main.QueryValue(Cache("wName")) & "&CardNo=" & Main.QueryValue(Cache("wCardNo")) & "&TrxType=" & Main.QueryValue(Cache("wTransaction")) & "&DayFrom=" & Format(wFrom, "dd") & "&MonthFrom=" & Format(wFrom, "MM") & "&YearFrom=" & Format(wFrom, "yyyy") & "&HourFrom=" & Format(wFrom, "HH") & "&MinFrom=" & Format(wFrom, "mm") & "&SecFrom=" & Format(wFrom, "ss") & "&DayTo=" & Format(wTo, "dd") & "&MonthTo=" & Format(wTo, "MM") & "&YearTo=" & Format(wTo, "yyyy") & "&HourTo=" & Format(wTo, "HH") & "&MinTo=" & Format(wTo, "mm") & "&SecTo=" & Format(wTo, "ss") & "' " & ""
+                Dim wFrom = CDate(Session("wTime")).AddSeconds(-10)
+                Dim wTo = CDate(Session("wTime")).AddSeconds(10)
+                wURL = "'PlayCam_ExacqVision.aspx?ServerName=" & Main.QueryValue(Session("SIP")) & "&LoginID=" & Main.QueryValue(Session("SID")) & "&LoginPwd=" & Main.QueryValue(Session("SPASS")) & "&CamID=" & Main.QueryValue(Session("SCAMID")) & "&CamName=" & Main.QueryValue(Session("wCamName")) & "&DoorName=" & Main.QueryValue(Session("wDoor")) & "&DoorIP=" & Main.QueryValue(Session("wDoor")) & "&CardName=" & Main.QueryValue(Session("wName")) & "&CardNo=" & Main.QueryValue(Session("wCardNo")) & "&TrxType=" & Main.QueryValue(Session("wTransaction")) & "&DayFrom=" & Format(wFrom, "dd") & "&MonthFrom=" & Format(wFrom, "MM") & "&YearFrom=" & Format(wFrom, "yyyy") & "&HourFrom=" & Format(wFrom, "HH") & "&MinFrom=" & Format(wFrom, "mm") & "&SecFrom=" & Format(wFrom, "ss") & "&DayTo=" & Format(wTo, "dd") & "&MonthTo=" & Format(wTo, "MM") & "&YearTo=" & Format(wTo, "yyyy") & "&HourTo=" & Format(wTo, "HH") & "&MinTo=" & Format(wTo, "mm") & "&SecTo=" & Format(wTo, "ss") & "' " & ""
 
                 Dim script As String
                 script = "<script>window.open(" & wURL & ",'_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')" & "<" & "/script>"
@@ -827,11 +827,11 @@ Partial Class AlarmList
         Dim LController = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
 
         If LUnitNo <> "" Then
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
             Dim Connection As New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             Connection.Open()
@@ -842,11 +842,11 @@ Partial Class AlarmList
 
             If myReader2.Read() Then
                 If LController = "CI" Then
-                    Cache("wCamName") = myReader2("ExitCam").ToString
+                    Session("wCamName") = myReader2("ExitCam").ToString
                 ElseIf LController = "C0" Then
-                    Cache("wCamName") = myReader2("EntryCam").ToString
+                    Session("wCamName") = myReader2("EntryCam").ToString
                 Else
-                    Cache("wCamName") = myReader2("EntryCam").ToString
+                    Session("wCamName") = myReader2("EntryCam").ToString
                 End If
             End If
 
@@ -865,11 +865,11 @@ Partial Class AlarmList
         If Val(DataGrid.FocusedRowIndex) = -1 Then Exit Sub
         Dim LUnitNo = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
         If LUnitNo <> "" Then
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
             Dim Connection As New SqlClient.SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
             Connection.Open()
 
@@ -878,7 +878,7 @@ Partial Class AlarmList
             Dim myReader2 As SqlClient.SqlDataReader = myCommand2.ExecuteReader
 
             If myReader2.Read() Then
-                Cache("wCamName") = myReader2("EntryCam").ToString
+                Session("wCamName") = myReader2("EntryCam").ToString
             End If
             myReader2.Close()
             Connection.Close()

@@ -196,25 +196,25 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("SCAMNAME") = oReader("ExitCam").ToString()
+                    Session("SCAMNAME") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 Else
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             oReader.Close()
 
 
             Dim Cm As New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Cn)
-            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             oReader = Cm.ExecuteReader
             If oReader.Read Then
-                Cache("URL") = "http://" & oReader("Table11_02").ToString & ":" & oReader("Table11_03").ToString
-                Cache("SID") = oReader("Table11_05").ToString
-                Cache("SPASS") = oReader("Table11_06").ToString
+                Session("URL") = "http://" & oReader("Table11_02").ToString & ":" & oReader("Table11_03").ToString
+                Session("SID") = oReader("Table11_05").ToString
+                Session("SPASS") = oReader("Table11_06").ToString
             End If
             oReader.Close()
             Cn.Close()
@@ -244,31 +244,31 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("SCAMNAME") = oReader("ExitCam").ToString()
+                    Session("SCAMNAME") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 Else
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             oReader.Close()
             Dim Cm As New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Cn)
-            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             oReader = Cm.ExecuteReader
             If oReader.Read Then
-                Cache("SIP") = oReader("Table11_02").ToString
-                Cache("SPORT") = oReader("Table11_03").ToString
-                Cache("SCAMID") = oReader("Table16_03").ToString
-                Cache("SID") = oReader("Table11_05").ToString
-                Cache("SPASS") = oReader("Table11_06").ToString
+                Session("SIP") = oReader("Table11_02").ToString
+                Session("SPORT") = oReader("Table11_03").ToString
+                Session("SCAMID") = oReader("Table16_03").ToString
+                Session("SID") = oReader("Table11_05").ToString
+                Session("SPASS") = oReader("Table11_06").ToString
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
             End If
             oReader.Close()
             Cn.Close()
@@ -301,31 +301,31 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("SCAMNAME") = oReader("ExitCam").ToString()
+                    Session("SCAMNAME") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 Else
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             oReader.Close()
             Dim Cm As New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Cn)
-            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             oReader = Cm.ExecuteReader
             If oReader.Read Then
-                Cache("SIP") = oReader("Table11_02").ToString
-                Cache("SPORT") = oReader("Table11_03").ToString
-                Cache("SCAMID") = oReader("Table16_03").ToString
-                Cache("SID") = oReader("Table11_05").ToString
-                Cache("SPASS") = oReader("Table11_06").ToString
+                Session("SIP") = oReader("Table11_02").ToString
+                Session("SPORT") = oReader("Table11_03").ToString
+                Session("SCAMID") = oReader("Table16_03").ToString
+                Session("SID") = oReader("Table11_05").ToString
+                Session("SPASS") = oReader("Table11_06").ToString
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
             End If
             oReader.Close()
             Cn.Close()
@@ -354,31 +354,31 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("SCAMNAME") = oReader("ExitCam").ToString()
+                    Session("SCAMNAME") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 Else
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             oReader.Close()
             Dim Cm As New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Cn)
-            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             oReader = Cm.ExecuteReader
             If oReader.Read Then
-                Cache("SIP") = oReader("Table11_02").ToString
-                Cache("SPORT") = oReader("Table11_03").ToString
-                Cache("SCAMID") = oReader("Table16_03").ToString
-                Cache("SID") = oReader("Table11_05").ToString
-                Cache("SPASS") = oReader("Table11_06").ToString
+                Session("SIP") = oReader("Table11_02").ToString
+                Session("SPORT") = oReader("Table11_03").ToString
+                Session("SCAMID") = oReader("Table16_03").ToString
+                Session("SID") = oReader("Table11_05").ToString
+                Session("SPASS") = oReader("Table11_06").ToString
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
             End If
             oReader.Close()
             Cn.Close()
@@ -406,31 +406,31 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("SCAMNAME") = oReader("ExitCam").ToString()
+                    Session("SCAMNAME") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 Else
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             oReader.Close()
             Dim Cm As New SqlCommand("select *,'tcp://' + Table11_02 + ':' + Table11_04 as aURL from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Cn)
-            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             oReader = Cm.ExecuteReader
             If oReader.Read Then
-                Cache("SIP") = oReader("aURL").ToString
-                Cache("SPORT") = oReader("Table11_03").ToString
-                Cache("SCAMID") = oReader("Table16_03").ToString
-                Cache("SID") = oReader("Table11_05").ToString
-                Cache("SPASS") = oReader("Table11_06").ToString
+                Session("SIP") = oReader("aURL").ToString
+                Session("SPORT") = oReader("Table11_03").ToString
+                Session("SCAMID") = oReader("Table16_03").ToString
+                Session("SID") = oReader("Table11_05").ToString
+                Session("SPASS") = oReader("Table11_06").ToString
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
             End If
             oReader.Close()
             Cn.Close()
@@ -460,36 +460,36 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("SCAMNAME") = oReader("ExitCam").ToString()
+                    Session("SCAMNAME") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 Else
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             oReader.Close()
             Dim Cm As New SqlCommand("select *,'http://' + Table11_02 + ':' + Table11_04 as aURL from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Cn)
-            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             oReader = Cm.ExecuteReader
             If oReader.Read Then
-                Cache("SIP") = oReader("Table11_01").ToString
-                Cache("SPORT") = oReader("Table11_03").ToString
-                Cache("SCAMID") = oReader("Table16_03").ToString
-                Cache("SID") = oReader("Table11_05").ToString
-                Cache("SPASS") = oReader("Table11_06").ToString
+                Session("SIP") = oReader("Table11_01").ToString
+                Session("SPORT") = oReader("Table11_03").ToString
+                Session("SCAMID") = oReader("Table16_03").ToString
+                Session("SID") = oReader("Table11_05").ToString
+                Session("SPASS") = oReader("Table11_06").ToString
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
             End If
             oReader.Close()
             Cn.Close()
             Dim sScript As String = ""
-            sScript = "'LiveCam_ExacqVision.aspx?ServerName=" & QueryValue(Cache("SIP")) & "&LoginID=" & QueryValue(Cache("SID")) & "&LoginPwd=" & QueryValue(Cache("SPASS")) & "&CamID=" & QueryValue(Cache("SCAMID")) & "&CamName=" & QueryValue(Cache("SCAMNAME")) & "&DoorName=" & "DN" & "&DoorIP=" & "DIP" & "&CardName=" & "CN" & "&CardNo=" & "" & "'" & ""
+            sScript = "'LiveCam_ExacqVision.aspx?ServerName=" & QueryValue(Session("SIP")) & "&LoginID=" & QueryValue(Session("SID")) & "&LoginPwd=" & QueryValue(Session("SPASS")) & "&CamID=" & QueryValue(Session("SCAMID")) & "&CamName=" & QueryValue(Session("SCAMNAME")) & "&DoorName=" & "DN" & "&DoorIP=" & "DIP" & "&CardName=" & "CN" & "&CardNo=" & "" & "'" & ""
             sScript = "<script>window.open(" & sScript & ",'_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')</script>"
 
             Me.Page.RegisterClientScriptBlock("SetLive", sScript)
@@ -517,25 +517,25 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("SCAMNAME") = oReader("ExitCam").ToString()
+                    Session("SCAMNAME") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 Else
-                    Cache("SCAMNAME") = oReader("EntryCam").ToString()
+                    Session("SCAMNAME") = oReader("EntryCam").ToString()
                 End If
             Else
-                Cache("SCAMNAME") = ""
+                Session("SCAMNAME") = ""
             End If
             oReader.Close()
             Dim Cm As New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Cn)
-            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("SCAMNAME")))
+            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Session("SCAMNAME")))
             oReader = Cm.ExecuteReader
             If oReader.Read Then
-                Cache("DFServerName") = oReader("Table11_01").ToString
-                Cache("DFServerIP") = oReader("Table11_02").ToString
-                Cache("DFServerPort") = oReader("Table11_03").ToString
-                Cache("SID") = oReader("Table11_05").ToString
-                Cache("SPASS") = oReader("Table11_06").ToString
+                Session("DFServerName") = oReader("Table11_01").ToString
+                Session("DFServerIP") = oReader("Table11_02").ToString
+                Session("DFServerPort") = oReader("Table11_03").ToString
+                Session("SID") = oReader("Table11_05").ToString
+                Session("SPASS") = oReader("Table11_06").ToString
             End If
             oReader.Close()
             Cn.Close()
@@ -590,9 +590,9 @@ Partial Public Class Main
 
         If Not sUnitNo = "" Then
 
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
 
             sqlConn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             sqlConn.Open()
@@ -601,17 +601,17 @@ Partial Public Class Main
 
             oDr = Cm.ExecuteReader
             If oDr.Read Then
-                Cache("wCamName") = oDr("EntryCam").ToString
-                Cache("wCamName2") = oDr("EntryCam1").ToString
-                Cache("wCamName3") = oDr("EntryCam2").ToString
-                Cache("wExitCam") = oDr("ExitCam").ToString
-                Cache("wExitCam1") = oDr("ExitCam1").ToString
-                Cache("wExitCam2") = oDr("ExitCam2").ToString
+                Session("wCamName") = oDr("EntryCam").ToString
+                Session("wCamName2") = oDr("EntryCam1").ToString
+                Session("wCamName3") = oDr("EntryCam2").ToString
+                Session("wExitCam") = oDr("ExitCam").ToString
+                Session("wExitCam1") = oDr("ExitCam1").ToString
+                Session("wExitCam2") = oDr("ExitCam2").ToString
             End If
             oDr.Close()
 
-            Cache("wExit") = DateTime.Today.ToString
-            Cache("wEntry") = DateTime.Today.ToString
+            Session("wExit") = DateTime.Today.ToString
+            Session("wEntry") = DateTime.Today.ToString
             Dim strSql As String = ""
             If DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "C0" Or DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "CO" Then
                 strSql = "SELECT TOP 1 ID, TrDate+' '+TrTime as TrDateTime, CardNo, UnitNo, TrCode FROM tblTransaction Where UnitNo=@UnitNo AND CardNo=@CardNo AND (TrCode='CI' Or TrCode='C1') ORDER BY ID DESC"
@@ -621,10 +621,10 @@ Partial Public Class Main
                 oDr = Cm.ExecuteReader
 
                 If oDr.Read Then
-                    Cache("wExit") = oDr("TrDateTime").ToString()
-                    Cache("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
+                    Session("wExit") = oDr("TrDateTime").ToString()
+                    Session("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
                 Else
-                    Cache("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
+                    Session("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
                 End If
 
             ElseIf DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "C1" Or DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "CI" Then
@@ -634,14 +634,14 @@ Partial Public Class Main
                 Cm2.Parameters.AddWithValue("@CardNo", DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString)
                 oDr = Cm2.ExecuteReader
                 If oDr.Read Then
-                    Cache("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
-                    Cache("wEntry") = oDr("TrDateTime").ToString()
+                    Session("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
+                    Session("wEntry") = oDr("TrDateTime").ToString()
                 Else
-                    Cache("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
+                    Session("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
                 End If
             End If
 
-            Cache("wTime") = Cache("wEntry")
+            Session("wTime") = Session("wEntry")
             oDr.Close()
 
             sqlConn.Close()
@@ -669,9 +669,9 @@ Partial Public Class Main
 
         If Not sUnitNo = "" Then
 
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
 
             sqlConn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             sqlConn.Open()
@@ -680,18 +680,18 @@ Partial Public Class Main
 
             oDr = Cm.ExecuteReader
             If oDr.Read Then
-                Cache("wCamName") = oDr("EntryCam").ToString
-                Cache("wExitCam") = oDr("ExitCam").ToString
-                Cache("wCamName1") = oDr("EntryCam1").ToString
-                Cache("wExitCam1") = oDr("ExitCam1").ToString
-                Cache("wCamName2") = oDr("EntryCam2").ToString
-                Cache("wExitCam2") = oDr("ExitCam2").ToString
+                Session("wCamName") = oDr("EntryCam").ToString
+                Session("wExitCam") = oDr("ExitCam").ToString
+                Session("wCamName1") = oDr("EntryCam1").ToString
+                Session("wExitCam1") = oDr("ExitCam1").ToString
+                Session("wCamName2") = oDr("EntryCam2").ToString
+                Session("wExitCam2") = oDr("ExitCam2").ToString
             End If
             oDr.Close()
 
 
-            Cache("wExit") = DateTime.Today.ToString
-            Cache("wEntry") = DateTime.Today.ToString
+            Session("wExit") = DateTime.Today.ToString
+            Session("wEntry") = DateTime.Today.ToString
             Dim strSql As String = ""
             If DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "C0" Or DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "CO" Then
 
@@ -701,10 +701,10 @@ Partial Public Class Main
                 Cm1.Parameters.AddWithValue("@CardNo", DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString)
                 oDr = Cm1.ExecuteReader
                 If oDr.Read Then
-                    Cache("wExit") = oDr("TrDateTime").ToString()
-                    Cache("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
+                    Session("wExit") = oDr("TrDateTime").ToString()
+                    Session("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
                 Else
-                    Cache("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
+                    Session("wEntry") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
                 End If
 
             ElseIf DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "C1" Or DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString = "CI" Then
@@ -714,14 +714,14 @@ Partial Public Class Main
                 Cm2.Parameters.AddWithValue("@CardNo", DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString)
                 oDr = Cm2.ExecuteReader
                 If oDr.Read Then
-                    Cache("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
-                    Cache("wEntry") = oDr("TrDateTime").ToString()
+                    Session("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
+                    Session("wEntry") = oDr("TrDateTime").ToString()
                 Else
-                    Cache("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
+                    Session("wExit") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString()
                 End If
             End If
 
-            Cache("wTime") = Cache("wEntry")
+            Session("wTime") = Session("wEntry")
 
             oDr.Close()
 
@@ -750,11 +750,11 @@ Partial Public Class Main
 
         If Not sUnitNo = "" Then
 
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
             Dim Cn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             Cn.Open()
@@ -764,11 +764,11 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("wCamName") = oReader("ExitCam").ToString()
+                    Session("wCamName") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 Else
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 End If
 
             End If
@@ -795,11 +795,11 @@ Partial Public Class Main
 
         If Not sUnitNo = "" Then
 
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
             Dim Cn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             Cn.Open()
             Dim oCommand As New SqlCommand("Select * from Controller where UnitNo=@UnitNo", Cn)
@@ -808,11 +808,11 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("wCamName") = oReader("ExitCam").ToString()
+                    Session("wCamName") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 Else
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 End If
 
             End If
@@ -840,11 +840,11 @@ Partial Public Class Main
 
         If Not sUnitNo = "" Then
 
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
             Dim Cn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             Cn.Open()
             Dim oCommand As New SqlCommand("Select * from Controller where UnitNo=@UnitNo", Cn)
@@ -853,11 +853,11 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("wCamName") = oReader("ExitCam").ToString()
+                    Session("wCamName") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 Else
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 End If
 
             End If
@@ -884,11 +884,11 @@ Partial Public Class Main
 
         If Not sUnitNo = "" Then
 
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
             Dim Cn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             Cn.Open()
             Dim oCommand As New SqlCommand("Select * from Controller where UnitNo=@UnitNo", Cn)
@@ -897,11 +897,11 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("wCamName") = oReader("ExitCam").ToString()
+                    Session("wCamName") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 Else
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 End If
 
             End If
@@ -927,11 +927,11 @@ Partial Public Class Main
 
         If Not sUnitNo = "" Then
 
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
             Dim Cn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             Cn.Open()
@@ -941,11 +941,11 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("wCamName") = oReader("ExitCam").ToString()
+                    Session("wCamName") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 Else
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 End If
 
             End If
@@ -953,20 +953,20 @@ Partial Public Class Main
 
             oReader.Close()
             Dim Cm As New SqlCommand("select *,'http://' + Table11_02 + ':' + Table11_04 as aURL from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", Cn)
-            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("wCamName")))
+            Cm.Parameters.AddWithValue("@CamName", Convert.ToString(Session("wCamName")))
             oReader = Cm.ExecuteReader
             If oReader.Read Then
-                Cache("SIP") = oReader("Table11_01").ToString
-                Cache("SPORT") = oReader("Table11_03").ToString
-                Cache("SCAMID") = oReader("Table16_03").ToString
-                Cache("SID") = oReader("Table11_05").ToString
-                Cache("SPASS") = oReader("Table11_06").ToString
+                Session("SIP") = oReader("Table11_01").ToString
+                Session("SPORT") = oReader("Table11_03").ToString
+                Session("SCAMID") = oReader("Table16_03").ToString
+                Session("SID") = oReader("Table11_05").ToString
+                Session("SPASS") = oReader("Table11_06").ToString
             Else
-                Cache("SIP") = ""
-                Cache("SPORT") = ""
-                Cache("SCAMID") = ""
-                Cache("SID") = ""
-                Cache("SPASS") = ""
+                Session("SIP") = ""
+                Session("SPORT") = ""
+                Session("SCAMID") = ""
+                Session("SID") = ""
+                Session("SPASS") = ""
             End If
             oReader.Close()
             Cn.Close()
@@ -975,12 +975,12 @@ Partial Public Class Main
             Dim hDateTime As DateTime
 
             Try
-                lDateTime = CDate(Cache("wTime")).AddSeconds(-10)
-                hDateTime = CDate(Cache("wTime")).AddSeconds(10)
+                lDateTime = CDate(Session("wTime")).AddSeconds(-10)
+                hDateTime = CDate(Session("wTime")).AddSeconds(10)
 
 
                 sScript = ""
-                sScript = "'PlayCam_ExacqVision.aspx?ServerName=" & QueryValue(Cache("SIP")) & "&LoginID=" & QueryValue(Cache("SID")) & "&LoginPwd=" & QueryValue(Cache("SPASS")) & "&CamID=" & QueryValue(Cache("SCAMID")) & "&CamName=" & QueryValue(Cache("wCamName")) & "&DoorName=" & QueryValue(Cache("wDoor")) & "&DoorIP=" & QueryValue(Cache("wDoor")) & "&CardName=" & QueryValue(Cache("wName")) & "&CardNo=" & QueryValue(Cache("wCardNo")) & "&TrxType=" & QueryValue(Cache("wTransaction")) & "&DayFrom=" & Format(lDateTime, "dd") & "&MonthFrom=" & Format(lDateTime, "MM") & "&YearFrom=" & Format(lDateTime, "yyyy") & "&HourFrom=" & Format(lDateTime, "HH") & "&MinFrom=" & Format(lDateTime, "mm") & "&SecFrom=" & Format(lDateTime, "ss") & "&DayTo=" & Format(hDateTime, "dd") & "&MonthTo=" & Format(hDateTime, "MM") & "&YearTo=" & Format(hDateTime, "yyyy") & "&HourTo=" & Format(hDateTime, "HH") & "&MinTo=" & Format(hDateTime, "mm") & "&SecTo=" & Format(hDateTime, "ss") & "' " & ""
+                sScript = "'PlayCam_ExacqVision.aspx?ServerName=" & QueryValue(Session("SIP")) & "&LoginID=" & QueryValue(Session("SID")) & "&LoginPwd=" & QueryValue(Session("SPASS")) & "&CamID=" & QueryValue(Session("SCAMID")) & "&CamName=" & QueryValue(Session("wCamName")) & "&DoorName=" & QueryValue(Session("wDoor")) & "&DoorIP=" & QueryValue(Session("wDoor")) & "&CardName=" & QueryValue(Session("wName")) & "&CardNo=" & QueryValue(Session("wCardNo")) & "&TrxType=" & QueryValue(Session("wTransaction")) & "&DayFrom=" & Format(lDateTime, "dd") & "&MonthFrom=" & Format(lDateTime, "MM") & "&YearFrom=" & Format(lDateTime, "yyyy") & "&HourFrom=" & Format(lDateTime, "HH") & "&MinFrom=" & Format(lDateTime, "mm") & "&SecFrom=" & Format(lDateTime, "ss") & "&DayTo=" & Format(hDateTime, "dd") & "&MonthTo=" & Format(hDateTime, "MM") & "&YearTo=" & Format(hDateTime, "yyyy") & "&HourTo=" & Format(hDateTime, "HH") & "&MinTo=" & Format(hDateTime, "mm") & "&SecTo=" & Format(hDateTime, "ss") & "' " & ""
                 sScript = "<script>window.open(" & sScript & ",'_blank','resizable =yes,status=yes,toolbar=no,menubar=no,location=no')</script>"
                 Me.Page.RegisterClientScriptBlock("SetPB", sScript)
             Catch ex As Exception
@@ -1000,11 +1000,11 @@ Partial Public Class Main
 
         If Not sUnitNo = "" Then
 
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
             Dim Cn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             Cn.Open()
@@ -1014,11 +1014,11 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("wCamName") = oReader("ExitCam").ToString()
+                    Session("wCamName") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 Else
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 End If
 
             End If
@@ -1047,11 +1047,11 @@ Partial Public Class Main
 
         If Not sUnitNo = "" Then
 
-            Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
             Dim Cn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             Cn.Open()
@@ -1061,11 +1061,11 @@ Partial Public Class Main
             oReader = oCommand.ExecuteReader
             If oReader.Read Then
                 If sTrCode = "CI" Then
-                    Cache("wCamName") = oReader("ExitCam").ToString()
+                    Session("wCamName") = oReader("ExitCam").ToString()
                 ElseIf sTrCode = "C0" Then
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 Else
-                    Cache("wCamName") = oReader("EntryCam").ToString()
+                    Session("wCamName") = oReader("EntryCam").ToString()
                 End If
 
             End If
@@ -1096,11 +1096,11 @@ Partial Public Class Main
 
         If Not sUnitNo = "" Then
 
-            Cache("fCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-            Cache("fName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-            Cache("fDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-            Cache("fTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-            Cache("fTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+            Session("fCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+            Session("fName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+            Session("fDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+            Session("fTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+            Session("fTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
             sqlConn = New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
             sqlConn.Open()
@@ -1109,7 +1109,7 @@ Partial Public Class Main
 
             oDr = Cm.ExecuteReader
             If oDr.Read Then
-                Cache("wCamName") = oDr("EntryCam").ToString
+                Session("wCamName") = oDr("EntryCam").ToString
             End If
             oDr.Close()
 

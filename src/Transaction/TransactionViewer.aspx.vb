@@ -207,11 +207,11 @@ Partial Public Class TransactionViewer
             Dim strUnitNo As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
             Dim strTrCode As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
             If strUnitNo <> "" Then
-                Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-                Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-                Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-                Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-                Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+                Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+                Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+                Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+                Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
@@ -223,11 +223,11 @@ Partial Public Class TransactionViewer
                 srd = scmd.ExecuteReader
                 If srd.Read Then
                     If strTrCode = "CI" Then
-                        Cache("wCamName") = srd.Item("ExitCam").ToString
+                        Session("wCamName") = srd.Item("ExitCam").ToString
                     ElseIf strTrCode = "C0" Then
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     Else
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     End If
                 End If
                 srd.Close()
@@ -248,11 +248,11 @@ Partial Public Class TransactionViewer
             Dim strUnitNo As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
             Dim strTrCode As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
             If strUnitNo <> "" Then
-                Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-                Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-                Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-                Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-                Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+                Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+                Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+                Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+                Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
                 sconn.Open()
@@ -263,11 +263,11 @@ Partial Public Class TransactionViewer
                 srd = scmd.ExecuteReader
                 If srd.Read Then
                     If strTrCode = "CI" Then
-                        Cache("wCamName") = srd.Item("ExitCam").ToString
+                        Session("wCamName") = srd.Item("ExitCam").ToString
                     ElseIf strTrCode = "C0" Then
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     Else
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     End If
                 End If
                 srd.Close()
@@ -291,11 +291,11 @@ Partial Public Class TransactionViewer
             Dim strUnitNo As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
             Dim strTrCode As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
             If strUnitNo <> "" Then
-                Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-                Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-                Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-                Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-                Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+                Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+                Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+                Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+                Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
                 sconn.Open()
@@ -306,11 +306,11 @@ Partial Public Class TransactionViewer
                 srd = scmd.ExecuteReader
                 If srd.Read Then
                     If strTrCode = "CI" Then
-                        Cache("wCamName") = srd.Item("ExitCam").ToString
+                        Session("wCamName") = srd.Item("ExitCam").ToString
                     ElseIf strTrCode = "C0" Then
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     Else
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     End If
                 End If
                 srd.Close()
@@ -333,11 +333,11 @@ Partial Public Class TransactionViewer
             Dim strUnitNo As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
             Dim strTrCode As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
             If strUnitNo <> "" Then
-                Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-                Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-                Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-                Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-                Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+                Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+                Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+                Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+                Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
                 sconn.Open()
@@ -348,11 +348,11 @@ Partial Public Class TransactionViewer
                 srd = scmd.ExecuteReader
                 If srd.Read Then
                     If strTrCode = "CI" Then
-                        Cache("wCamName") = srd.Item("ExitCam").ToString
+                        Session("wCamName") = srd.Item("ExitCam").ToString
                     ElseIf strTrCode = "C0" Then
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     Else
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     End If
                 End If
                 srd.Close()
@@ -378,11 +378,11 @@ Partial Public Class TransactionViewer
             Dim strUnitNo As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
             Dim strTrCode As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
             If strUnitNo <> "" Then
-                Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-                Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-                Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-                Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-                Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+                Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+                Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+                Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+                Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
                 sconn = New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 sconn.Open()
                 Try
@@ -391,31 +391,31 @@ Partial Public Class TransactionViewer
                 srd = scmd.ExecuteReader
                 If srd.Read Then
                     If strTrCode = "CI" Then
-                        Cache("wCamName") = srd.Item("ExitCam").ToString
+                        Session("wCamName") = srd.Item("ExitCam").ToString
                     ElseIf strTrCode = "C0" Then
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     Else
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     End If
                 End If
                 srd.Close()
                 command = New SqlCommand("select *,'http://' + Table11_02 + ':' + Table11_04 as aURL from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", sconn)
-                command.Parameters.AddWithValue("@CamName", Convert.ToString(Cache("wCamName")))
+                command.Parameters.AddWithValue("@CamName", Convert.ToString(Session("wCamName")))
                 srd = command.ExecuteReader
                 If srd.Read Then
-                    Cache("SIP") = srd.Item("Table11_01").ToString
-                    Cache("SPORT") = srd.Item("Table11_03").ToString
-                    Cache("SCAMID") = srd.Item("Table16_03").ToString
-                    Cache("SID") = srd.Item("Table11_05").ToString
-                    Cache("SPASS") = srd.Item("Table11_06").ToString
+                    Session("SIP") = srd.Item("Table11_01").ToString
+                    Session("SPORT") = srd.Item("Table11_03").ToString
+                    Session("SCAMID") = srd.Item("Table16_03").ToString
+                    Session("SID") = srd.Item("Table11_05").ToString
+                    Session("SPASS") = srd.Item("Table11_06").ToString
 
 
                 Else
-                    Cache("SIP") = ""
-                    Cache("SPORT") = ""
-                    Cache("SCAMID") = ""
-                    Cache("SID") = ""
-                    Cache("SPASS") = ""
+                    Session("SIP") = ""
+                    Session("SPORT") = ""
+                    Session("SCAMID") = ""
+                    Session("SID") = ""
+                    Session("SPASS") = ""
                 End If
                 srd.Close()
                 Finally
@@ -423,11 +423,11 @@ Partial Public Class TransactionViewer
                 End Try
 
                 Try
-                    Dim fromdt As DateTime = CDate(Cache("wTime")).AddSeconds(-10)
-                    Dim todt As DateTime = CDate(Cache("wTime")).AddSeconds(10)
+                    Dim fromdt As DateTime = CDate(Session("wTime")).AddSeconds(-10)
+                    Dim todt As DateTime = CDate(Session("wTime")).AddSeconds(10)
 
                     Dim pbstr As String = ""
-                    pbstr = "'../PlayCam_ExacqVision.aspx?ServerName=" & UrlParam(Cache("SIP")) & "&LoginID=" & UrlParam(Cache("SID")) & "&LoginPwd=" & UrlParam(Cache("SPASS")) & "&CamID=" & UrlParam(Cache("SCAMID")) & "&CamName=" & UrlParam(Cache("wCamName")) & "&DoorName=" & UrlParam(Cache("wDoor")) & "&DoorIP=" & UrlParam(Cache("wDoor")) & "&CardName=" & UrlParam(Cache("wName")) & "&CardNo=" & UrlParam(Cache("wCardNo")) & "&TrxType=" & UrlParam(Cache("wTransaction")) & "&DayFrom=" & Format(fromdt, "dd") & "&MonthFrom=" & Format(fromdt, "MM") & "&YearFrom=" & Format(fromdt, "yyyy") & "&HourFrom=" & Format(fromdt, "HH") & "&MinFrom=" & Format(fromdt, "mm") & "&SecFrom=" & Format(fromdt, "ss") & "&DayTo=" & Format(todt, "dd") & "&MonthTo=" & Format(todt, "MM") & "&YearTo=" & Format(todt, "yyyy") & "&HourTo=" & Format(todt, "HH") & "&MinTo=" & Format(todt, "mm") & "&SecTo=" & Format(todt, "ss") & "' " & ""
+                    pbstr = "'../PlayCam_ExacqVision.aspx?ServerName=" & UrlParam(Session("SIP")) & "&LoginID=" & UrlParam(Session("SID")) & "&LoginPwd=" & UrlParam(Session("SPASS")) & "&CamID=" & UrlParam(Session("SCAMID")) & "&CamName=" & UrlParam(Session("wCamName")) & "&DoorName=" & UrlParam(Session("wDoor")) & "&DoorIP=" & UrlParam(Session("wDoor")) & "&CardName=" & UrlParam(Session("wName")) & "&CardNo=" & UrlParam(Session("wCardNo")) & "&TrxType=" & UrlParam(Session("wTransaction")) & "&DayFrom=" & Format(fromdt, "dd") & "&MonthFrom=" & Format(fromdt, "MM") & "&YearFrom=" & Format(fromdt, "yyyy") & "&HourFrom=" & Format(fromdt, "HH") & "&MinFrom=" & Format(fromdt, "mm") & "&SecFrom=" & Format(fromdt, "ss") & "&DayTo=" & Format(todt, "dd") & "&MonthTo=" & Format(todt, "MM") & "&YearTo=" & Format(todt, "yyyy") & "&HourTo=" & Format(todt, "HH") & "&MinTo=" & Format(todt, "mm") & "&SecTo=" & Format(todt, "ss") & "' " & ""
 
                     Dim strPB As String
 
@@ -452,11 +452,11 @@ Partial Public Class TransactionViewer
             Dim strUnitNo As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
             Dim strTrCode As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
             If strUnitNo <> "" Then
-                Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-                Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-                Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-                Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-                Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+                Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+                Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+                Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+                Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
 
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
@@ -468,11 +468,11 @@ Partial Public Class TransactionViewer
                 srd = scmd.ExecuteReader
                 If srd.Read Then
                     If strTrCode = "CI" Then
-                        Cache("wCamName") = srd.Item("ExitCam").ToString
+                        Session("wCamName") = srd.Item("ExitCam").ToString
                     ElseIf strTrCode = "C0" Then
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     Else
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     End If
                 End If
                 srd.Close()
@@ -495,11 +495,11 @@ Partial Public Class TransactionViewer
             Dim strUnitNo As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "UnitNo").ToString
             Dim strTrCode As String = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrCode").ToString
             If strUnitNo <> "" Then
-                Cache("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
-                Cache("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
-                Cache("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
-                Cache("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
-                Cache("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
+                Session("wCardNo") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "CardNo").ToString
+                Session("wName") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrName").ToString
+                Session("wDoor") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrController").ToString
+                Session("wTransaction") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "Transaction").ToString
+                Session("wTime") = DataGrid.GetRowValues(DataGrid.FocusedRowIndex, "TrDateTime").ToString
                 Dim sconn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                 Dim scmd As SqlCommand
                 sconn.Open()
@@ -510,11 +510,11 @@ Partial Public Class TransactionViewer
                 srd = scmd.ExecuteReader
                 If srd.Read Then
                     If strTrCode = "CI" Then
-                        Cache("wCamName") = srd.Item("ExitCam").ToString
+                        Session("wCamName") = srd.Item("ExitCam").ToString
                     ElseIf strTrCode = "C0" Then
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     Else
-                        Cache("wCamName") = srd.Item("EntryCam").ToString
+                        Session("wCamName") = srd.Item("EntryCam").ToString
                     End If
                 End If
                 srd.Close()

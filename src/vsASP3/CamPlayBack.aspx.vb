@@ -30,16 +30,16 @@ Partial Public Class CamPlayBack
             End If
         End If
 
-        txtDateTime.Text = Cache("wTime")
-        txtTransaction.Text = Cache("wTransaction")
-        txtDoor.Text = Cache("wDoor")
+        txtDateTime.Text = Session("wTime")
+        txtTransaction.Text = Session("wTransaction")
+        txtDoor.Text = Session("wDoor")
 
         Dim strUrl As String = "http://192.168.0.9:2005"
         Dim sSID As String = "YOUR_USER_ID"
         Dim sPassword As String = "YOUR_PASSWORD"
         Dim sCamName As String = "[cam2] Camera 1"
-        If Not (Cache("wCamName") = "") Then
-            sCamName = Cache("wCamName")
+        If Not (Session("wCamName") = "") Then
+            sCamName = Session("wCamName")
         End If
 
         Dim dr1 As SqlDataReader
@@ -65,7 +65,7 @@ Partial Public Class CamPlayBack
         conn1.Close()
         End Try
 
-        Dim script As String = "<script language='javascript'>var sTime = '" & JsString(Cache("wTime")) & "';" & "</script>"
+        Dim script As String = "<script language='javascript'>var sTime = '" & JsString(Session("wTime")) & "';" & "</script>"
         Me.Page.RegisterClientScriptBlock("email", script)
 
         script = "<script language='javascript'>var Url = '" & JsString(strUrl) & "';</script>"

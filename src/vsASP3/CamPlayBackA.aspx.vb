@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' The Avigilon playback window: the camera and time the caller put in the cache go to the viewer
+''' The Avigilon playback window: the camera and time the caller put in the session go to the viewer
 ''' control, as LiveCamA does for live video.
 ''' </summary>
 Partial Public Class CamPlayBackA
@@ -29,15 +29,15 @@ Partial Public Class CamPlayBackA
             lblTransaction.Text = "Evento :"
             lblDatetime.Text = "Data e Hora :"
         End If
-        txtDateTime.Text = Cache("wTime")
-        txtTransaction.Text = Cache("wTransaction")
-        txtDoor.Text = Cache("wDoor")
+        txtDateTime.Text = Session("wTime")
+        txtTransaction.Text = Session("wTransaction")
+        txtDoor.Text = Session("wDoor")
 
         Dim SQLConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
         Try
         SQLConn.Open()
         Dim SQLcmd As SqlCommand = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", SQLConn)
-        SQLcmd.Parameters.AddWithValue("@CamName", Cache("wCamName") & "")
+        SQLcmd.Parameters.AddWithValue("@CamName", Session("wCamName") & "")
         Dim dr As SqlDataReader = SQLcmd.ExecuteReader()
         If dr.Read Then
             SIP = dr("Table11_02").ToString
@@ -57,7 +57,7 @@ Partial Public Class CamPlayBackA
         txt += "avigilon.m_password='" & HttpUtility.JavaScriptStringEncode(SPASS) & "';"
         txt += "avigilon.m_ipaddress='" & HttpUtility.JavaScriptStringEncode(SIP) & "';"
         txt += "avigilon.m_CameraID='" & SCAMID & "' ;"
-        txt += "avigilon.RecordedDateTime='" & Cache("wTime") & "';"
+        txt += "avigilon.RecordedDateTime='" & Session("wTime") & "';"
         txt += "<" & "/script>"
         Me.Page.RegisterClientScriptBlock("SetVar2", txt)
     End Sub

@@ -36,11 +36,11 @@ Partial Public Class CamPlayBackD
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        txtDateTime.Text = CType(Cache.Item("wTime"), String)
-        txtTransaction.Text = CType(Cache.Item("wTransaction"), String)
-        txtDoor.Text = CType(Cache.Item("wDoor"), String)
+        txtDateTime.Text = CType(Session.Item("wTime"), String)
+        txtTransaction.Text = CType(Session.Item("wTransaction"), String)
+        txtDoor.Text = CType(Session.Item("wDoor"), String)
 
-        Dim DC As DateTime = CType(Cache.Item("wTime"), DateTime)
+        Dim DC As DateTime = CType(Session.Item("wTime"), DateTime)
         Dim CamName As String
         Dim conn As SqlConnection
         Dim cmd As SqlCommand
@@ -62,7 +62,7 @@ Partial Public Class CamPlayBackD
         Try
         conn.Open()
         cmd = New SqlCommand("select * from Table11 Inner Join Table16 ON Table11.Table11_01 = Table16.Table16_01 Where Table16.Table16_02=@CamName", conn)
-        cmd.Parameters.AddWithValue("@CamName", Convert.ToString(Cache.Item("wCamName")))
+        cmd.Parameters.AddWithValue("@CamName", Convert.ToString(Session.Item("wCamName")))
         Dim dr As SqlDataReader = cmd.ExecuteReader
         If dr.Read Then
             ServerName = dr("Table11_01").ToString
@@ -83,7 +83,7 @@ Partial Public Class CamPlayBackD
         aCamConnStr = ""
         aCamConnStr = "NA:" & ServerName & ",AD:" & aCAMIP & ",PO:" & aCAMPORT & ",US:" & Convert.ToBase64String(RawAuth) & ",PW:" & Convert.ToBase64String(RawAuth2) & ",CM:1"
 
-        CamName = "NA:" & Cache("wCamName") & ",SV:" & ServerName & ""
+        CamName = "NA:" & Session("wCamName") & ",SV:" & ServerName & ""
         aCam = ""
 
         aCam += "<object classid='clsid:845981D8-8351-4942-9013-ED8784360912' codebase='XDigiPlayback.OCX#6,3,0,0' width=600 height=780 align=center hspace=0 vspace=0>"

@@ -21,9 +21,9 @@ Partial Public Class CamPlayBackG
             End Try
         End If
         Try
-            txtDateTime.Text = Cache("wTime")
-            txtTransaction.Text = Cache("wTransaction")
-            txtDoor.Text = Cache("wDoor")
+            txtDateTime.Text = Session("wTime")
+            txtTransaction.Text = Session("wTransaction")
+            txtDoor.Text = Session("wDoor")
 
 
             Dim sPrivateIP As String
@@ -45,15 +45,15 @@ Partial Public Class CamPlayBackG
             Dim strStartTime As String
             Dim strEndTime As String
 
-            sTime = Cache("wTime")
+            sTime = Session("wTime")
             sTime = sTime.AddSeconds(-1)
             strStartTime = Format(sTime, "yyyyMMddHHmmss002")
             sTime = sTime.AddSeconds(1)
             strEndTime = Format(sTime, "yyyyMMddHHmmss002")
 
 
-            If Not Cache("wCamName") = "" Then
-                sCamName = Cache("wCamName")
+            If Not Session("wCamName") = "" Then
+                sCamName = Session("wCamName")
             End If
 
 
@@ -80,7 +80,7 @@ Partial Public Class CamPlayBackG
 
             Dim ScriptStmt As String
             ScriptStmt = "<script language='javascript'>"
-            ScriptStmt = ScriptStmt & "var sTime = '" & JsString(Cache("wTime")) & "';"
+            ScriptStmt = ScriptStmt & "var sTime = '" & JsString(Session("wTime")) & "';"
             ScriptStmt = ScriptStmt & "var vstarttime = '" & JsString(strStartTime) & "';"
             ScriptStmt = ScriptStmt & "var vendtime = '" & JsString(strEndTime) & "';"
             ScriptStmt = ScriptStmt & "var sIP = '" & JsString(sPrivateIP) & "';"

@@ -24,9 +24,9 @@ Partial Class CamPlayBackN
         End If
 
         Try
-            txtDateTime.Text = Cache("wTime")
-            txtTransaction.Text = Cache("wTransaction")
-            txtDoor.Text = Cache("wDoor")
+            txtDateTime.Text = Session("wTime")
+            txtTransaction.Text = Session("wTransaction")
+            txtDoor.Text = Session("wDoor")
 
             Dim sIP As String
             Dim sPort As String
@@ -52,13 +52,13 @@ Partial Class CamPlayBackN
             Dim strDateSp1 As String
             Dim strDateSp2 As String
 
-            dtTime = Cache("wTime")
+            dtTime = Session("wTime")
 
             strDateSp1 = Format(dtTime, "yyyyMMddHHmmss")
             strDateSp2 = Format(dtTime.AddSeconds(1), "yyyyMMddHHmmss")
 
-            If Not Cache("wCamName") = "" Then
-                sCamName = Cache("wCamName")
+            If Not Session("wCamName") = "" Then
+                sCamName = Session("wCamName")
             End If
 
             Dim conn As SqlConnection
@@ -89,7 +89,7 @@ Partial Class CamPlayBackN
 
             sScript = "<script language='javascript'>"
 
-            sScript = sScript & "var sTime = '" & Cache("wTime") & "';"
+            sScript = sScript & "var sTime = '" & Session("wTime") & "';"
             sScript = sScript & "var StartTime = '" & strDateSp1 & "';"
             sScript = sScript & "var EndTime = '" & strDateSp2 & "';"
 

@@ -14,24 +14,24 @@ Partial Public Class CamPlaybackV
                     lblDatetime.Text = "Data e Hora :"
                 End If
                 Try
-                    txtDateTime.Text = Cache("wTime")
-                    txtTransaction.Text = Cache("wTransaction")
-                    txtDoor.Text = Cache("wDoor")
+                    txtDateTime.Text = Session("wTime")
+                    txtTransaction.Text = Session("wTransaction")
+                    txtDoor.Text = Session("wDoor")
                     Dim aURL As String = ""
                     Dim SPASS As String = ""
                     Dim CAMID As Integer = 0
                     Dim SIP As String = ""
                     Dim SID As String = ""
                     Dim SCAMNAME As String = ""
-                    Dim D1 As Date = CType(Cache("wTime"), DateTime).AddSeconds(-1)
-                    Dim D2 As Date = CType(Cache("wTime"), DateTime).AddMinutes(5)
+                    Dim D1 As Date = CType(Session("wTime"), DateTime).AddSeconds(-1)
+                    Dim D2 As Date = CType(Session("wTime"), DateTime).AddMinutes(5)
 
                     cboDateFrom.Value = D1
                     cboDateProcess.Value = D1
                     cboDateTo.Value = D2
 
-                    If Not Cache("wCamName") = "" Then
-                        SCAMNAME = Cache("wCamName")
+                    If Not Session("wCamName") = "" Then
+                        SCAMNAME = Session("wCamName")
                     End If
                     Dim SQLConn As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
                     Try

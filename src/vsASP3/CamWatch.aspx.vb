@@ -25,11 +25,11 @@ Partial Public Class CamWatch
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        txtCardNo.Text = Cache("wCardNo")
-        txtName.Text = Cache("wName")
-        txtEntry.Text = Cache("wEntry")
-        TxtExit.Text = Cache("wExit")
-        txtDoor.Text = Cache("wDoor")
+        txtCardNo.Text = Session("wCardNo")
+        txtName.Text = Session("wName")
+        txtEntry.Text = Session("wEntry")
+        TxtExit.Text = Session("wExit")
+        txtDoor.Text = Session("wDoor")
 
         Dim PrivateIP As String = "http://192.168.0.9:2005"
         Dim PrivatePort As String
@@ -49,25 +49,25 @@ Partial Public Class CamWatch
         ExitCam1 = ""
         ExitCam2 = ""
 
-        If Not Cache("wCamName") = "" Then
-            CamName = Cache("wCamName")
+        If Not Session("wCamName") = "" Then
+            CamName = Session("wCamName")
         End If
-        If Not Cache("wCamName2") = "" Then
-            CamName2 = Cache("wCamName2")
+        If Not Session("wCamName2") = "" Then
+            CamName2 = Session("wCamName2")
         End If
-        If Not Cache("wCamName3") = "" Then
-            CamName3 = Cache("wCamName3")
+        If Not Session("wCamName3") = "" Then
+            CamName3 = Session("wCamName3")
         End If
 
 
-        If Not Cache("wExitCam") = "" Then
-            ExitCam = Cache("wExitCam")
+        If Not Session("wExitCam") = "" Then
+            ExitCam = Session("wExitCam")
         End If
-        If Not Cache("wExitCam1") = "" Then
-            ExitCam1 = Cache("wExitCam1")
+        If Not Session("wExitCam1") = "" Then
+            ExitCam1 = Session("wExitCam1")
         End If
-        If Not Cache("wExitCam2") = "" Then
-            ExitCam2 = Cache("wExitCam2")
+        If Not Session("wExitCam2") = "" Then
+            ExitCam2 = Session("wExitCam2")
         End If
 
 
@@ -90,7 +90,7 @@ Partial Public Class CamWatch
 
         Dim ScriptStmt As String
         ScriptStmt = "<script language='javascript'>"
-        ScriptStmt = ScriptStmt & "var sTime = '" & JsString(Cache("wTime")) & "';"
+        ScriptStmt = ScriptStmt & "var sTime = '" & JsString(Session("wTime")) & "';"
         ScriptStmt = ScriptStmt & "var Url = '" & JsString(PrivateIP) & "';"
         ScriptStmt = ScriptStmt & "var sID = '" & JsString(PlayerID) & "';"
         ScriptStmt = ScriptStmt & "var sPassword = '" & JsString(PlayerPassword) & "';"
@@ -161,11 +161,11 @@ Partial Public Class CamWatch
         End If
         dr1.Close()
 
-        If Not strTrDateTime = Convert.ToString(Cache("wExit")) Then
-            Cache("wCardNo") = strCardNo
-            Cache("wName") = strName
-            Cache("wDoor") = strController
-            Cache("wExit") = strTrDateTime
+        If Not strTrDateTime = Convert.ToString(Session("wExit")) Then
+            Session("wCardNo") = strCardNo
+            Session("wName") = strName
+            Session("wDoor") = strController
+            Session("wExit") = strTrDateTime
 
             Dim ss As SqlCommand
             Dim strSQL1 As String
@@ -173,7 +173,7 @@ Partial Public Class CamWatch
             ss.Parameters.AddWithValue("@UnitNo", strUnitNo)
             dr1 = ss.ExecuteReader
             If dr1.Read Then
-                Cache("wCamName") = dr1("EntryCam").ToString()
+                Session("wCamName") = dr1("EntryCam").ToString()
             End If
             dr1.Close()
 
@@ -183,8 +183,8 @@ Partial Public Class CamWatch
             ss.Parameters.AddWithValue("@CardNo", If(strCardNo, ""))
             dr1 = ss.ExecuteReader
             If dr1.Read Then
-                Cache("wEntry") = dr1("TrDateTime").ToString()
-                Cache("wTime") = dr1("TrDateTime").ToString()
+                Session("wEntry") = dr1("TrDateTime").ToString()
+                Session("wTime") = dr1("TrDateTime").ToString()
             End If
             dr1.Close()
 

@@ -17,11 +17,11 @@ Public Class CamWatchN
                 lbl5.Text = "Horario de Saida :"
             End If
         End If
-        txtCardNo.Text = Cache("wCardNo")
-        txtName.Text = Cache("wName")
-        txtEntry.Text = Cache("wEntry")
-        TxtExit.Text = Cache("wExit")
-        txtDoor.Text = Cache("wDoor")
+        txtCardNo.Text = Session("wCardNo")
+        txtName.Text = Session("wName")
+        txtEntry.Text = Session("wEntry")
+        TxtExit.Text = Session("wExit")
+        txtDoor.Text = Session("wDoor")
 
 
         Dim camranIp As String = "10.0.0.103"
@@ -43,31 +43,31 @@ Public Class CamWatchN
         Dim exitCam2 As String = ""
 
         'PRIMARY CAMERA NAME
-        If Not (Cache("wCamName") = "") Then
-            cameraName = Cache("wCamName")
+        If Not (Session("wCamName") = "") Then
+            cameraName = Session("wCamName")
         End If
         'PRIMARY CAMERA EXIT
-        If Not (Cache("wExitCam") = "") Then
-            exitCam = Cache("wExitCam")
+        If Not (Session("wExitCam") = "") Then
+            exitCam = Session("wExitCam")
         End If
         'SECONDARY CAMERA NAME
-        If Not (Cache("wCamName1") = "") Then
-            cameraName1 = Cache("wCamName1")
+        If Not (Session("wCamName1") = "") Then
+            cameraName1 = Session("wCamName1")
         End If
         'SECONDARY CAMERA EXIT
-        If Not (Cache("wExitCam1") = "") Then
-            exitCam1 = Cache("wExitCam1")
+        If Not (Session("wExitCam1") = "") Then
+            exitCam1 = Session("wExitCam1")
         End If
         'TERTIARY CAMERA NAME
-        If Not (Cache("wCamName2") = "") Then
-            cameraName2 = Cache("wCamName2")
+        If Not (Session("wCamName2") = "") Then
+            cameraName2 = Session("wCamName2")
         End If
         'TERTIARY CAMERA EXIT
-        If Not (Cache("wExitCam2") = "") Then
-            exitCam2 = Cache("wExitCam2")
+        If Not (Session("wExitCam2") = "") Then
+            exitCam2 = Session("wExitCam2")
         End If
 
-        Dim dt As DateTime = CDate(Cache("wEntry"))
+        Dim dt As DateTime = CDate(Session("wEntry"))
         Dim v_entryTime As String = Format(dt, "yyyyMMddHHmmss")
         Dim v_exitTime As String = Format(dt.AddSeconds(1), "yyyyMMddHHmmss")
 
@@ -203,11 +203,11 @@ Public Class CamWatchN
         reader.Close()
 
 
-        If (v_Entry <> CStr(Cache("wExit"))) Then
-            Cache("wCardNo") = cardNo
-            Cache("wName") = v_name
-            Cache("wDoor") = controller
-            Cache("wExit") = v_Entry
+        If (v_Entry <> CStr(Session("wExit"))) Then
+            Session("wCardNo") = cardNo
+            Session("wName") = v_name
+            Session("wDoor") = controller
+            Session("wExit") = v_Entry
 
             Dim Cmdsql1 As SqlCommand
             Dim sql1 As String
@@ -216,7 +216,7 @@ Public Class CamWatchN
             Cmd2.Parameters.AddWithValue("@unitNo", camID)
             reader = Cmd2.ExecuteReader()
             If reader.Read() Then
-                Cache("wCamName") = reader("EntryCam").ToString
+                Session("wCamName") = reader("EntryCam").ToString
             End If
             reader.Close()
 
@@ -228,8 +228,8 @@ Public Class CamWatchN
             reader = Cmdsql1.ExecuteReader()
 
             If ((reader).Read()) Then
-                Cache("wEntry") = reader("TrDateTime").ToString
-                Cache("wTime") = reader("TrDateTime").ToString
+                Session("wEntry") = reader("TrDateTime").ToString
+                Session("wTime") = reader("TrDateTime").ToString
             End If
             reader.Close()
             conn.Close()

@@ -11,8 +11,8 @@ Partial Class FalcoLook
             Dim sName As String
 
             Dim Rd As SqlClient.SqlDataReader
-            sCardNo = Cache.Item("fCardNo")
-            sName = Cache.Item("fCardName")
+            sCardNo = Session.Item("fCardNo")
+            sName = Session.Item("fCardName")
             Dim imgBytes() As Byte = Nothing
 
             Dim cn As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
@@ -47,8 +47,8 @@ Partial Class FalcoLook
         Dim sID As String = "admin2"
         Dim sPassword As String = "PASSWORD_PLACEHOLDER"
         Dim sCamName As String = "[cam2] Camera 1"
-        If Not Cache.Item("wCamName") = "" Then
-            sCamName = Cache.Item("wCamName")
+        If Not Session.Item("wCamName") = "" Then
+            sCamName = Session.Item("wCamName")
         End If
 
         Dim cn2 As New SqlConnection(System.Configuration.ConfigurationManager.AppSettings("ConnStr"))
@@ -70,7 +70,7 @@ Partial Class FalcoLook
         cn2.Close()
         End Try
 
-        Dim msg As String = "<script language='javascript'>var sTime = '" & System.Web.HttpUtility.JavaScriptStringEncode(Convert.ToString(Cache.Item("wTime"))) & "';" & "</script>"
+        Dim msg As String = "<script language='javascript'>var sTime = '" & System.Web.HttpUtility.JavaScriptStringEncode(Convert.ToString(Session.Item("wTime"))) & "';" & "</script>"
         Page.RegisterClientScriptBlock("email", msg)
 
         msg = "<script language='javascript'>var Url = '" + System.Web.HttpUtility.JavaScriptStringEncode(sUrl) + "';</script>"

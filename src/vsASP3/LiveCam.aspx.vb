@@ -58,17 +58,17 @@ Partial Public Class LiveCam
             SqlConn.Close()
             End Using
         Else
-            If Not Cache("URL") = "" Then
-                Url = Cache("URL")
+            If Not Session("URL") = "" Then
+                Url = Session("URL")
             End If
-            If Not Cache("SID") = "" Then
-                sID = Cache("SID")
+            If Not Session("SID") = "" Then
+                sID = Session("SID")
             End If
-            If Not Cache("SPASS") = "" Then
-                sPassword = Cache("SPASS")
+            If Not Session("SPASS") = "" Then
+                sPassword = Session("SPASS")
             End If
-            If Not Cache("SCAMNAME") = "" Then
-                sCamName = Cache("SCAMNAME")
+            If Not Session("SCAMNAME") = "" Then
+                sCamName = Session("SCAMNAME")
             End If
         End If
         Dim mScript As String

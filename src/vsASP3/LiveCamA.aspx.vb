@@ -33,23 +33,23 @@ Partial Public Class LiveCamA
             SQLConn.Close()
             End Using
         Else
-            If Not Cache("SIP") = "" Then
-                SIP = Cache("SIP")
+            If Not Session("SIP") = "" Then
+                SIP = Session("SIP")
             End If
-            If Not Cache("SPORT") = "" Then
-                SPORT = Cache("SPORT")
+            If Not Session("SPORT") = "" Then
+                SPORT = Session("SPORT")
             End If
-            If Not Cache("SCAMID") = "" Then
-                SCAMID = Cache("SCAMID")
+            If Not Session("SCAMID") = "" Then
+                SCAMID = Session("SCAMID")
             End If
-            If Not Cache("SID") = "" Then
-                SID = Cache("SID")
+            If Not Session("SID") = "" Then
+                SID = Session("SID")
             End If
-            If Not Cache("SPASS") = "" Then
-                SPASS = Cache("SPASS")
+            If Not Session("SPASS") = "" Then
+                SPASS = Session("SPASS")
             End If
-            If Not Cache("SCAMNAME") = "" Then
-                SCAMNAME = Cache("SCAMNAME")
+            If Not Session("SCAMNAME") = "" Then
+                SCAMNAME = Session("SCAMNAME")
             End If
         End If
         txt = "<script language='javascript'>"

@@ -30,24 +30,24 @@ Partial Public Class LiveCamD
                 myReader3 = myCommand3.ExecuteReader()
 
                 If myReader3.Read Then
-                    Cache("DFServerName") = myReader3.Item("Table11_01").ToString
-                    Cache("DFServerIP") = myReader3.Item("Table11_02").ToString
-                    Cache("DFServerPort") = myReader3.Item("Table11_03").ToString
-                    Cache("SID") = myReader3.Item("Table11_05").ToString
-                    Cache("SPASS") = myReader3.Item("Table11_06").ToString
-                    Cache("SCAMNAME") = Convert.ToString(Request.Params("CamID"))
+                    Session("DFServerName") = myReader3.Item("Table11_01").ToString
+                    Session("DFServerIP") = myReader3.Item("Table11_02").ToString
+                    Session("DFServerPort") = myReader3.Item("Table11_03").ToString
+                    Session("SID") = myReader3.Item("Table11_05").ToString
+                    Session("SPASS") = myReader3.Item("Table11_06").ToString
+                    Session("SCAMNAME") = Convert.ToString(Request.Params("CamID"))
                 End If
 
                 myReader3.Close()
                 myConnection3.Close()
 
-                Dim aid = System.Text.Encoding.UTF8.GetBytes(Cache("SID").ToString)
-                Dim pass = System.Text.Encoding.UTF8.GetBytes(Cache("SPASS").ToString)
+                Dim aid = System.Text.Encoding.UTF8.GetBytes(Session("SID").ToString)
+                Dim pass = System.Text.Encoding.UTF8.GetBytes(Session("SPASS").ToString)
 
                 Dim playerObject = ""
-                Dim strPlayerConnection As String = "NA:" & Cache("DFServerName").ToString & ",AD:" & Cache("DFServerIP").ToString & ",PO:" & Cache("DFServerPort").ToString & ",US:" & Convert.ToBase64String(aid) & ",PW:" & Convert.ToBase64String(pass) & ",CM:1"
+                Dim strPlayerConnection As String = "NA:" & Session("DFServerName").ToString & ",AD:" & Session("DFServerIP").ToString & ",PO:" & Session("DFServerPort").ToString & ",US:" & Convert.ToBase64String(aid) & ",PW:" & Convert.ToBase64String(pass) & ",CM:1"
 
-                Dim TestString1 As String = "NA:" & Cache("SCAMNAME") & ",SV:" & Cache("DFServerName") & ""
+                Dim TestString1 As String = "NA:" & Session("SCAMNAME") & ",SV:" & Session("DFServerName") & ""
 
                 playerObject += "<object classid='clsid:EAFD7012-D574-4C21-BB0B-EF6A7A96E70C' codebase='XDigiLive.OCX#6,3,0,0' width=780 height=600 align=center hspace=0 vspace=0>"
                 playerObject += "<param name='ConnectionString' value='" & AttributeValue(strPlayerConnection) & "' />"
@@ -62,13 +62,13 @@ Partial Public Class LiveCamD
 
 
             Else
-                Dim aid = System.Text.Encoding.UTF8.GetBytes(Cache("SID").ToString)
-                Dim pass = System.Text.Encoding.UTF8.GetBytes(Cache("SPASS").ToString)
+                Dim aid = System.Text.Encoding.UTF8.GetBytes(Session("SID").ToString)
+                Dim pass = System.Text.Encoding.UTF8.GetBytes(Session("SPASS").ToString)
 
                 Dim playerObject = ""
-                Dim strPlayerConnection As String = "NA:" & Cache("DFServerName").ToString & ",AD:" & Cache("DFServerIP").ToString & ",PO:" & Cache("DFServerPort").ToString & ",US:" & Convert.ToBase64String(aid) & ",PW:" & Convert.ToBase64String(pass) & ",CM:1"
+                Dim strPlayerConnection As String = "NA:" & Session("DFServerName").ToString & ",AD:" & Session("DFServerIP").ToString & ",PO:" & Session("DFServerPort").ToString & ",US:" & Convert.ToBase64String(aid) & ",PW:" & Convert.ToBase64String(pass) & ",CM:1"
 
-                Dim TestString1 As String = "NA:" & Cache("SCAMNAME") & ",SV:" & Cache("DFServerName") & ""
+                Dim TestString1 As String = "NA:" & Session("SCAMNAME") & ",SV:" & Session("DFServerName") & ""
 
                 playerObject += "<object classid='clsid:EAFD7012-D574-4C21-BB0B-EF6A7A96E70C' codebase='XDigiLive.OCX#6,3,0,0' width=780 height=600 align=center hspace=0 vspace=0>"
                 playerObject += "<param name='ConnectionString' value='" & AttributeValue(strPlayerConnection) & "' />"

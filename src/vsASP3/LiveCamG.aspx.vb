@@ -81,28 +81,28 @@ Partial Class LiveCamG
             End Try
         Else
 
-            If Not Cache("SIP") = "" Then
-                SIP = Cache("SIP")
+            If Not Session("SIP") = "" Then
+                SIP = Session("SIP")
             End If
 
-            If Not Cache("SPORT") = "" Then
-                SPORT = Cache("SPORT")
+            If Not Session("SPORT") = "" Then
+                SPORT = Session("SPORT")
             End If
 
-            If Not Cache("SCAMID") = "" Then
-                sCamID = Cache("SCAMID")
+            If Not Session("SCAMID") = "" Then
+                sCamID = Session("SCAMID")
             End If
 
-            If Not Cache("SID") = "" Then
-                sID = Cache("SID")
+            If Not Session("SID") = "" Then
+                sID = Session("SID")
             End If
 
-            If Not Cache("SPASS") = "" Then
-                sPassword = Cache("SPASS")
+            If Not Session("SPASS") = "" Then
+                sPassword = Session("SPASS")
             End If
 
-            If Not Cache("SCAMNAME") = "" Then
-                sCamName = Cache("SCAMNAME")
+            If Not Session("SCAMNAME") = "" Then
+                sCamName = Session("SCAMNAME")
             End If
         End If
 

@@ -41,23 +41,23 @@ Public Partial Class LiveCamN
             myRS.Close()
             End Using
         Else
-            If Not Cache("SIP") = "" Then
-                SIP = Cache("SIP")
+            If Not Session("SIP") = "" Then
+                SIP = Session("SIP")
             End If
-            If Not Cache("SPORT") = "" Then
-                SPORT = Cache("SPORT")
+            If Not Session("SPORT") = "" Then
+                SPORT = Session("SPORT")
             End If
-            If Not Cache("SCAMID") = "" Then
-                SCamID = Cache("SCAMID")
+            If Not Session("SCAMID") = "" Then
+                SCamID = Session("SCAMID")
             End If
-            If Not Cache("SID") = "" Then
-                SAccount = Cache("SID")
+            If Not Session("SID") = "" Then
+                SAccount = Session("SID")
             End If
-            If Not Cache("SPASS") = "" Then
-                SPass = Cache("SPASS")
+            If Not Session("SPASS") = "" Then
+                SPass = Session("SPASS")
             End If
-            If Not Cache("SCAMNAME") = "" Then
-                SCamName = Cache("SCAMNAME")
+            If Not Session("SCAMNAME") = "" Then
+                SCamName = Session("SCAMNAME")
             End If
         End If
         myShellString = "<script language='javascript'>"

@@ -18,27 +18,27 @@ Partial Public Class LiveCamV
                 Dim drd As SqlDataReader
                 drd = cmduser.ExecuteReader
                 If drd.Read Then
-                    Cache("SIP") = drd("aURL").ToString
-                    Cache("SPORT") = drd("Table11_03").ToString
-                    Cache("SCAMID") = drd("Table16_03").ToString
-                    Cache("SID") = drd("Table11_05").ToString
-                    Cache("SPASS") = drd("Table11_06").ToString
+                    Session("SIP") = drd("aURL").ToString
+                    Session("SPORT") = drd("Table11_03").ToString
+                    Session("SCAMID") = drd("Table16_03").ToString
+                    Session("SID") = drd("Table11_05").ToString
+                    Session("SPASS") = drd("Table11_06").ToString
                 Else
-                    Cache("SIP") = ""
-                    Cache("SPORT") = ""
-                    Cache("SCAMID") = ""
-                    Cache("SID") = ""
-                    Cache("SPASS") = ""
+                    Session("SIP") = ""
+                    Session("SPORT") = ""
+                    Session("SCAMID") = ""
+                    Session("SID") = ""
+                    Session("SPASS") = ""
                 End If
                 drd.Close()
                 scon.Close()
                 End Using
 
                 GUID.Value = GetGuid()
-                hURL.Value = Cache("SIP")
-                hSID.Value = Cache("SID")
-                hSPASS.Value = Cache("SPASS")
-                hCAMID.Value = Cache("SCAMID")
+                hURL.Value = Session("SIP")
+                hSID.Value = Session("SID")
+                hSPASS.Value = Session("SPASS")
+                hCAMID.Value = Session("SCAMID")
                 If Val(ConfigurationManager.AppSettings("VerintInterval")) <= 1000 Then
                     timer.Interval = 1000
                 Else
@@ -53,10 +53,10 @@ Partial Public Class LiveCamV
             Else
 
                 GUID.Value = GetGuid()
-                hURL.Value = Cache("SIP")
-                hSID.Value = Cache("SID")
-                hSPASS.Value = Cache("SPASS")
-                hCAMID.Value = Cache("SCAMID")
+                hURL.Value = Session("SIP")
+                hSID.Value = Session("SID")
+                hSPASS.Value = Session("SPASS")
+                hCAMID.Value = Session("SCAMID")
                 If Val(ConfigurationManager.AppSettings("VerintInterval")) <= 1000 Then
                     timer.Interval = 1000
                 Else

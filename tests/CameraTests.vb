@@ -177,6 +177,8 @@ Public Class CameraTests
         FromMain(s2, "BtnLive")
         b.Get(Browser.Site & "LiveCam.aspx")
         Assert.Equal(s.Entry, Var(b, "sCamName"))
+        ' A viewer opened before any camera was picked shows an empty player.
+        Assert.Contains("value='NA:,AD:,PO:,US:,PW:,CM:1'", LoggedIn("LiveCamD.aspx").Html)
         ' Opened with a camera name, the viewers look the camera up themselves.
         b.Get(Browser.Site & "LiveCam.aspx?CamID=" & s.Exit)
         Assert.Equal(s.Exit, Var(b, "sCamName"))

@@ -41,11 +41,11 @@ Partial Public Class LiveCamD
                 myReader3.Close()
                 myConnection3.Close()
 
-                Dim aid = System.Text.Encoding.UTF8.GetBytes(Session("SID").ToString)
-                Dim pass = System.Text.Encoding.UTF8.GetBytes(Session("SPASS").ToString)
+                Dim aid = System.Text.Encoding.UTF8.GetBytes(Convert.ToString(Session("SID")))
+                Dim pass = System.Text.Encoding.UTF8.GetBytes(Convert.ToString(Session("SPASS")))
 
                 Dim playerObject = ""
-                Dim strPlayerConnection As String = "NA:" & Session("DFServerName").ToString & ",AD:" & Session("DFServerIP").ToString & ",PO:" & Session("DFServerPort").ToString & ",US:" & Convert.ToBase64String(aid) & ",PW:" & Convert.ToBase64String(pass) & ",CM:1"
+                Dim strPlayerConnection As String = "NA:" & Convert.ToString(Session("DFServerName")) & ",AD:" & Convert.ToString(Session("DFServerIP")) & ",PO:" & Convert.ToString(Session("DFServerPort")) & ",US:" & Convert.ToBase64String(aid) & ",PW:" & Convert.ToBase64String(pass) & ",CM:1"
 
                 Dim TestString1 As String = "NA:" & Session("SCAMNAME") & ",SV:" & Session("DFServerName") & ""
 
@@ -62,11 +62,11 @@ Partial Public Class LiveCamD
 
 
             Else
-                Dim aid = System.Text.Encoding.UTF8.GetBytes(Session("SID").ToString)
-                Dim pass = System.Text.Encoding.UTF8.GetBytes(Session("SPASS").ToString)
+                Dim aid = System.Text.Encoding.UTF8.GetBytes(Convert.ToString(Session("SID")))
+                Dim pass = System.Text.Encoding.UTF8.GetBytes(Convert.ToString(Session("SPASS")))
 
                 Dim playerObject = ""
-                Dim strPlayerConnection As String = "NA:" & Session("DFServerName").ToString & ",AD:" & Session("DFServerIP").ToString & ",PO:" & Session("DFServerPort").ToString & ",US:" & Convert.ToBase64String(aid) & ",PW:" & Convert.ToBase64String(pass) & ",CM:1"
+                Dim strPlayerConnection As String = "NA:" & Convert.ToString(Session("DFServerName")) & ",AD:" & Convert.ToString(Session("DFServerIP")) & ",PO:" & Convert.ToString(Session("DFServerPort")) & ",US:" & Convert.ToBase64String(aid) & ",PW:" & Convert.ToBase64String(pass) & ",CM:1"
 
                 Dim TestString1 As String = "NA:" & Session("SCAMNAME") & ",SV:" & Session("DFServerName") & ""
 

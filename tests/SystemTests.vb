@@ -233,6 +233,10 @@ Public Class SystemTests
         b.PostWithFile(v, b.Name("FileUpload1"), "plan.jpg", System.Text.Encoding.ASCII.GetBytes("JPEG " & renamed))
         b.Get(Browser.Site & "GetEMap.aspx?TagPlan=" & renamed)
         Assert.StartsWith("JPEG " & renamed, b.Html)
+        ' A tag typed with an apostrophe is stored without it, and so is its image.
+        AddPlan(b, renamed & "'s", image)
+        b.Get(Browser.Site & "GetEMap.aspx?TagPlan=" & renamed & "s")
+        Assert.StartsWith("JPEG " & tag, b.Html)
     End Sub
 
     <Fact>

@@ -131,10 +131,9 @@ Partial Public Class FloorPlanAdd
         ' The image is written only when a file with a name and non-zero length was posted.
         If (Not (FileUpload1.PostedFile) Is Nothing) AndAlso ((FileUpload1.PostedFile.FileName.Trim.Length > 0) And (FileUpload1.PostedFile.ContentLength > 0)) AndAlso (FileUpload1.HasFile) Then
             stream = FileUpload1.PostedFile.InputStream
-            ' Add stores the image under the new tag. Edit uses the tag as just saved, which the
-            ' edit may have renamed.
+            ' Both store the image under the tag as just saved, which an edit may have renamed.
             If Session("DAction") = "Add" Then
-                sPlanTag = txtPlanTag.Text
+                sPlanTag = txtPlanTag.Text.Replace("'", "")
             Else
                 sPlanTag = txtPlanTag.Text.Replace("'", "")
             End If

@@ -433,11 +433,11 @@ Public Class Group_DoorMonitoring
             Dim intTotalEntry As Integer
             Dim intTotalExit As Integer
             Dim myConn As New SqlConnection(AppSettings("ConnStr"))
-            myConn.Open()
 
             Dim strDoorID As String = ""
             ' A missing DoorID throws here, and the Catch leaves all counts unset.
             strDoorID = Request.Params("DoorID").ToString
+            myConn.Open()
             Dim SQLCntEntry As String
             Dim SQLCntExit As String
             If Not Request.Params("DoorID").ToString.Contains("ALL") Then
@@ -523,15 +523,15 @@ Public Class Group_DoorMonitoring
 
                 chkboxController.Items.Add(item)
             End While
-            ' With no DoorID this throws, and the outer Catch skips closing dtr and myConn.
+            dtr.Close()
+            myConn.Close()
+            ' With no DoorID this throws, and the outer Catch leaves every box unticked.
             If Request.Params("DoorID").ToString.Contains("ALL") Then
                 For Each item2 In chkboxController.Items
                     item2.Selected = True
                 Next
             End If
 
-            dtr.Close()
-            myConn.Close()
         Catch ex As Exception
 
         End Try

@@ -131,12 +131,8 @@ Partial Public Class FloorPlanAdd
         ' The image is written only when a file with a name and non-zero length was posted.
         If (Not (FileUpload1.PostedFile) Is Nothing) AndAlso ((FileUpload1.PostedFile.FileName.Trim.Length > 0) And (FileUpload1.PostedFile.ContentLength > 0)) AndAlso (FileUpload1.HasFile) Then
             stream = FileUpload1.PostedFile.InputStream
-            ' Both store the image under the tag as just saved, which an edit may have renamed.
-            If Session("DAction") = "Add" Then
-                sPlanTag = txtPlanTag.Text.Replace("'", "")
-            Else
-                sPlanTag = txtPlanTag.Text.Replace("'", "")
-            End If
+            ' The image goes to the row under the tag as just saved, which an edit may have renamed.
+            sPlanTag = txtPlanTag.Text.Replace("'", "")
             iImageSize = FileUpload1.PostedFile.ContentLength
             ReDim bImageBytes(iImageSize)
             iBytesRead = stream.Read(bImageBytes, 0, iImageSize)

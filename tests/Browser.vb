@@ -15,9 +15,11 @@ Public Class Browser
         client = New HttpClient(handler) With {.Timeout = TimeSpan.FromSeconds(90)}
     End Sub
 
-    ' Logs in on Login.aspx; the page the site lands on is then in Html.
-    Public Function Login(Optional user As String = "admin", Optional password As String = "admin") As String
+    ' Logs in on Login.aspx, in the language picked from its list if one is given; the page the site
+    ' lands on is then in Html.
+    Public Function Login(Optional user As String = "admin", Optional password As String = "admin", Optional language As String = Nothing) As String
         [Get](Site & "Login.aspx")
+        If language IsNot Nothing Then Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", Name("cboLanguage")}, {"__EVENTARGUMENT", ""}, {Name("cboLanguage"), language}})
         Return Click(Name("btnLogin"), New Dictionary(Of String, String) From {{Name("txtUserName"), user}, {Name("txtPass"), password}})
     End Function
 
@@ -133,9 +135,9 @@ Public Module Pages
         Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
     End Function
 
-    Public Function LoggedIn(page As String, Optional user As String = "admin", Optional password As String = "admin") As Browser
+    Public Function LoggedIn(page As String, Optional user As String = "admin", Optional password As String = "admin", Optional language As String = Nothing) As Browser
         Dim b As New Browser()
-        b.Login(user, password)
+        b.Login(user, password, language)
         b.Get(Browser.Site & page)
         Assert.Equal(200, b.Status)
         Return b

@@ -415,11 +415,7 @@ Public Class DoorTests
     Public Sub LcdMessagesAreSavedAndHandedToTheDownload()
         ' The first save inserts the row with the time, here in Portuguese (day first); the next one updates it.
         Db.Execute("DELETE FROM tbllcdmessage")
-        Dim b As New Browser()
-        b.Get(Browser.Site & "Login.aspx")
-        b.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", b.Name("cboLanguage")}, {"__EVENTARGUMENT", ""}, {b.Name("cboLanguage"), "pt-BR"}})
-        b.Click(b.Name("btnLogin"), Form(b, "txtUserName", "admin", "txtPass", "admin"))
-        b.Get(Browser.Site & "Hardware/LCD.aspx")
+        Dim b = LoggedIn("Hardware/LCD.aspx", language:="pt-BR")
         b.Click(b.Name("BtnSave"), Form(b, "txtLCD1", "First", "txtLCD3", ""))
         Assert.True(PopupShown(b))
         Assert.InRange(CDate(Db.Scalar("SELECT expireddate FROM tbllcdmessage")), Now.AddMinutes(-5), Now.AddMinutes(1))

@@ -62,11 +62,7 @@ Public Class SystemTests
         Assert.Contains("href=""Report/ControllerReport.aspx""", b.Html)
         Assert.Contains("href=""Report/ReportFilter.aspx""", b.Html)
         ' in Portuguese each of the time zone and time set links bears its own caption
-        Dim p As New Browser()
-        p.Get(Browser.Site & "Login.aspx")
-        p.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", p.Name("cboLanguage")}, {"__EVENTARGUMENT", ""}, {p.Name("cboLanguage"), "pt-BR"}})
-        p.Click(p.Name("btnLogin"), Form(p, "txtUserName", "admin", "txtPass", "admin"))
-        p.Get(Browser.Site & "ControlPanel.aspx")
+        Dim p = LoggedIn("ControlPanel.aspx", language:="pt-BR")
         Assert.Matches("<a [^>]*id=""[^""]*_hp3"" href=""TimeZone/TimeZoneView.aspx""[^>]*>Zona de Horario</a>", p.Html)
         Assert.Matches("<a [^>]*id=""[^""]*_hp4"" href=""TimeSet/TimeSet.aspx""[^>]*>Configurar Horario</a>", p.Html)
     End Sub

@@ -214,6 +214,21 @@ Public Class DownloadTests
         Next
     End Sub
 
+    ' The reader mode picked on the hardware page goes to the controller and comes back on upload;
+    ' mode 8 sends the bits of mode 3 with the other reader mode.
+    <Fact>
+    Public Sub ReaderModeDownloadedComesBackOnUpload()
+        Dim tag = NewController()
+        Dim b = LoggedIn("Hardware/HardwarePara.aspx")
+        b.Click(b.Name("Button1"), Form(b, "cboMode", "8"))
+        PickAndStart(b, tag)
+        Assert.Equal("RedirectTimer", RunJob(b))
+        b.Get(Browser.Site & "Upload/Upload.aspx?DA=CHP")
+        PickAndStart(b, tag)
+        Assert.Equal("RedirectTimer", RunJob(b))
+        Assert.Contains("Mode : 8", ResultLog(b, "Upload/UploadStatusResult.aspx"))
+    End Sub
+
     ' A controller where nothing answers gets the "no link" row from a download and an upload,
     ' and the job goes on with the other.
     <Fact>

@@ -86,7 +86,7 @@ Partial Class UploadStatus
                         strMCode = "1"
                     ElseIf hwParam.FirstPartBit = 12 And hwParam.SecondPartBit = 24 And hwParam.ReaderMode2 = 26 Then
                         strMCode = "2"
-                    ElseIf hwParam.FirstPartBit = 16 And hwParam.SecondPartBit = 32 And hwParam.ReaderMode2 = 34 Then
+                    ElseIf hwParam.FirstPartBit = 16 And hwParam.SecondPartBit = 32 And hwParam.ReaderMode2 = 34 And hwParam.ReaderMode1 = 1 Then
                         strMCode = "3"
                     ElseIf hwParam.FirstPartBit = 16 And hwParam.SecondPartBit = 24 And hwParam.ReaderMode2 = 34 Then
                         strMCode = "4"
@@ -96,7 +96,7 @@ Partial Class UploadStatus
                         strMCode = "6"
                     ElseIf hwParam.FirstPartBit = 16 And hwParam.SecondPartBit = 16 And hwParam.ReaderMode2 = 32 Then
                         strMCode = "7"
-                    ElseIf hwParam.FirstPartBit = 16 And hwParam.SecondPartBit = 32 And hwParam.ReaderMode2 = 34 Then
+                    ElseIf hwParam.FirstPartBit = 16 And hwParam.SecondPartBit = 32 And hwParam.ReaderMode2 = 34 And hwParam.ReaderMode1 = 0 Then
                         strMCode = "8"
                     End If
 

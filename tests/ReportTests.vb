@@ -241,6 +241,34 @@ Public Class ReportTests
         Assert.Contains(expected, Text(b))
     End Sub
 
+    ' Report 20 names a person on the first row also when the first punch is a clock-out (CI).
+    <Fact>
+    Public Sub DailyInOut_NamesAPersonWhoseFirstPunchIsAClockOut()
+        Dim card = Unique()
+        Dim name = "TA " & card
+        AddWorker(card, name)
+        Dim monday = Week(card)
+        Punch(card, Format(monday, "yyyy/MM/dd"), "07:00:00", "CI", "DoorA")
+        Dim t = Text(RunReport("20", card, monday))
+        Assert.Contains(name, t)
+        Assert.Contains("S" & card.Substring(6), t)
+    End Sub
+
+    ' Report 21 takes each day's defined times from the card's roster: a day the roster leaves
+    ' out has none, not those of the day before.
+    <Fact>
+    Public Sub DailyInOutSummary_GivesADayOffTheRosterNoDefinedTimes()
+        Dim card = Unique()
+        Dim dutyId = CInt(Db.Scalar("INSERT INTO dutytable (name) VALUES (@p0) RETURNING dutyid", "Duty" & card))
+        Dim wtId = CInt(Db.Scalar("INSERT INTO dutyworktime (worktimename, timein, timeout, graceperiod_in, graceperiod_out, minot) VALUES (@p0, '06:47', '15:13', 0, 0, 0) RETURNING worktimeid", "WT" & card))
+        Db.Execute("INSERT INTO dutyschedule (dutyid, ayear, amonth, aday, dutyworktime, workday) VALUES (@p0, '2026', '03', '2', @p1, true)", dutyId, wtId)
+        Db.Execute("INSERT INTO carddb (cardno, name, employeesystemid, carddb_13) VALUES (@p0, @p1, @p2, 'DUTY')", card, "Duty " & card, dutyId)
+        Punch(card, "2026/03/02", "07:00:00", "C0", "DoorA") : Punch(card, "2026/03/03", "07:00:00", "C0", "DoorA")
+        Dim t = Text(RunReport("21", card, New Date(2026, 3, 2)))
+        Assert.Contains("Duty " & card, t)
+        Assert.Single(Regex.Matches(t, "06:47"))
+    End Sub
+
     <Fact>
     Public Sub ReportFilter_RefusesAnEmptyDate()
         Dim b = LoggedIn("Report/ReportFilter.aspx")

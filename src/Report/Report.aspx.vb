@@ -1603,7 +1603,9 @@ Partial Public Class Report
                 aRegion = ds.Tables(0).Rows(idx)("Region").ToString
                 aTrDate = ds.Tables(0).Rows(idx)("TrDate").ToString
                 aTrName = ds.Tables(0).Rows(idx)("TrName").ToString
-            Else
+                ' A CI that a block above has already added (a new person or a new day) keeps the
+                ' row as added there, with the staff number and name of a new person.
+            ElseIf nRow.RowState = DataRowState.Detached Then
                 If aTrName = ds.Tables(0).Rows(idx)("TrName") Then
                     nRow("StaffNo") = ""
                     nRow("Name") = ""
@@ -1616,9 +1618,6 @@ Partial Public Class Report
                 nRow("WorkOut") = ds.Tables(0).Rows(idx)("TrTime")
                 nRow("DepartmentCode") = ds.Tables(0).Rows(idx)("DepartmentCode")
                 nRow("Remarks") = ""
-                ' When the name-change block above has already added this same DataRow, this
-                ' second Add throws because the row already belongs to the table. The exception is
-                ' dropped, so the row appears only once.
                 Try
                     dt.Rows.Add(nRow)
                 Catch ex As Exception
@@ -1700,7 +1699,11 @@ Partial Public Class Report
 
             Dim i As Integer
             For i = 0 To dsrpt.Tables(0).Rows.Count - 1
-                ' Each row makes one GetCardDetail call, and each call opens its own connection.
+                ' Each row makes one GetCardDetail call, and each call opens its own connection. A day
+                ' it finds no schedule for keeps these empty.
+                aShift = ""
+                aSYIn = ""
+                aSYOut = ""
                 Call GetCardDetail(dsrpt.Tables(0).Rows(i)("CardNo").ToString, dsrpt.Tables(0).Rows(i)("TrDate").ToString, aShift, aSYIn, aSYOut)
 
 

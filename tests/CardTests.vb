@@ -198,6 +198,12 @@ Public Class CardTests
         Assert.EndsWith("Card/EditVisitor.aspx", b.Url)
         b.Click(b.Name("BtnEdit"), Form(Field(b, "txtName", "")))
         Assert.Contains("Please enter the visitor name.", b.Html)
+        ' A card holder's number is refused, also while no visitor is on record.
+        Dim held = NewCardNo()
+        AddCardInDb(held, "Held " & held)
+        Db.Execute("DELETE FROM visitordetails")
+        b.Click(b.Name("BtnEdit"), Form(Field(b, "txtName", "Visitor " & held), Field(b, "txtCardNo", held), Field(b, "txtCardPinNo", "0")))
+        Assert.Contains("already exists in the card or visitor database", b.Html)
         b.Click(b.Name("BtnEdit"), Form(Field(b, "txtName", "Visitor " & card), Field(b, "txtCardNo", card), Field(b, "txtCardPinNo", "0"), Field(b, "txtVisitPurpose", "Meeting")))
         Assert.Contains("Download the visitor card", b.Html)
         Assert.Equal("Visitor " & card, DbText("SELECT table12_03 FROM table12 WHERE table12_01 = @p0", card))

@@ -253,7 +253,7 @@ Partial Class EditVisitor
         Dim con As New SqlConnection(ConfigurationManager.AppSettings("ConnStr"))
         con.Open()
         Dim cmd As SqlCommand
-        cmd = New SqlCommand("Select * from CardDB,VisitorDetails WHERE CardDB.CardNo=@CardNo OR VisitorDetails.CardNo=@CardNo", con)
+        cmd = New SqlCommand("Select CardNo from CardDB WHERE CardNo=@CardNo UNION Select CardNo from VisitorDetails WHERE CardNo=@CardNo", con)
         ' The number is padded the same way as on save. True when a row comes back for it.
         cmd.Parameters.AddWithValue("@CardNo", Format(Val(crdno), "0000000000"))
         Dim odr As SqlDataReader
@@ -513,12 +513,12 @@ Partial Class EditVisitor
             Falco.Mon = CByte(txtMonth.Text)
             Falco.Day = CByte(txtDay.Text)
             Dim hr, min As Integer
-            ' PM hours have 12 added, e.g. 03 PM becomes 15.
+            ' The controller takes the hour from 0 to 23: 12 AM becomes 0, 03 PM 15 and 12 PM 12.
             If txtTimeShift.Text = "AM" Then
-                hr = CInt(txtHour.Text)
+                hr = CInt(txtHour.Text) Mod 12
                 min = CInt(txtMinute.Text)
             Else
-                hr = CInt(Val(txtHour.Text) + 12)
+                hr = CInt(Val(txtHour.Text) Mod 12 + 12)
                 min = CInt(Val(txtMinute.Text))
             End If
             Falco.Hour = hr

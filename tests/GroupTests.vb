@@ -65,6 +65,8 @@ Public Class GroupTests
     <Fact>
     Public Sub TimeZoneIsAddedEditedDeletedAndHandedToTheDownload()
         Dim desc = NewTag("TZ")
+        ' Opened with no add or edit in the session, the editor goes to the start page.
+        Assert.EndsWith("/Default.aspx", LoggedIn("TimeZone/EditTimeZone.aspx").Url)
         Dim b = LoggedIn("TimeZone/TimeZoneView.aspx")
         b.Click(b.Name("buttonAdd"))
         Assert.EndsWith("TimeZone/EditTimeZone.aspx", b.Url)

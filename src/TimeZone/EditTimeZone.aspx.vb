@@ -34,7 +34,7 @@ Public Class EditTimeZone
             If Session("DL") = "pt-BR" Then
                 Label12.Text = "Feriado"
             End If
-            Dim tzaction As String = Session("TZAction").ToString
+            Dim tzaction As String = Convert.ToString(Session("TZAction"))
             ' Any TZAction other than Edit or Add sends the user to the default page, so the
             ' cleared session after a save or cancel cannot reopen this form.
             If tzaction = "Edit" Then

@@ -413,6 +413,8 @@ Public Class Group_DoorMonitoring
                     End If
                 End If
             Catch ex As Exception
+            Finally
+                myConn.Close()
             End Try
 
         End If

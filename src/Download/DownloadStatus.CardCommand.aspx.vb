@@ -717,11 +717,10 @@ Partial Class DownloadStatus
                                             progress = GetLocalResourceObject("String91").ToString & " : " & DataSet.Tables("Card").Rows(m)("CardNo").ToString
                                         Catch ex As Exception
                                         End Try
-                                        ' The clear's result is overwritten by the set below, so
-                                        ' only the write decides the report row and a failed clear
-                                        ' leaves no row of its own.
+                                        ' A failed clear leaves the old card valid, so it fails the
+                                        ' report row as a failed write does.
                                         RRet = FalcoCmd.FalcoQuickClearCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), m_CardNo, ReturnStr)
-                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr)
+                                        RRet = FalcoCmd.FalcoQuickSetCardDb(DataSet.Tables("Controller").Rows(i)("Controller_01").ToString, ControllerPort, CInt(Val(DataSet.Tables("Controller").Rows(i)("Controller_02").ToString)), CardDBStruct, ReturnStr) Or RRet
                                         If RRet <> 0 Then
                                             dr = DReport.NewRow
                                             dr("Log") = Me.GetLocalResourceObject("String23").ToString & DataSet.Tables("Card").Rows(m)("CardNo").ToString & " to controller " & DataSet.Tables("Controller").Rows(i)("TagName").ToString

@@ -235,8 +235,12 @@ Partial Public Class fingerprintUtility
                 objUCSAPICOM = Nothing
 
             Catch ex As Exception
-                ' The exception is not rethrown, so the database erase below still runs after a
-                ' terminal failure.
+                ' The bar shows the exception, which is not rethrown, so the database erase below
+                ' still runs after a terminal failure.
+                If Not e Is Nothing Then
+                    e.UpdateProgress(98, ex.Message)
+                    Sleep(1000)
+                End If
                 If objUCSAPICOM IsNot Nothing Then
                     Try
                         objUCSAPICOM.ServerStop()

@@ -305,8 +305,12 @@ Partial Public Class fingerprintUtility
                 End If
             End If
         Catch ex As Exception
-            ' Any exception stops the server and is not reported. If it happens before the
-            ' database step, no rows are deleted.
+            ' Any exception ends the run: the bar shows it, and the server is stopped. If it
+            ' happens before the database step, no rows are deleted.
+            If Not e Is Nothing Then
+                e.UpdateProgress(98, ex.Message)
+                Thread.Sleep(1000)
+            End If
             If objUCSAPICOM IsNot Nothing Then
                 Try
                     objUCSAPICOM.ServerStop()

@@ -425,9 +425,11 @@ Public Class GroupTests
 
     <Fact>
     Public Sub DoorMonitorShowsTheNewestCardsAndReloadsOnANewOne()
-        Dim tag = NewTag("DM")
+        Dim tag = NewTag("DM"), other = NewTag("DM")
         Dim unit = FreeUnit(30000, 39999)
         AddController(tag, unit)
+        ' A door whose unit number is part of the selected one's is not ticked with it.
+        AddController(other, unit.Substring(1))
         Dim card = "8" & CStr(New Random().Next(100000000, 999999999))
         Dim today = DateTime.Now.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture)
         Dim ins = "INSERT INTO tbltransactionlive (trdate, trtime, cardno, unitno, ""transaction"", trcode, trcontroller, trname, isacknowledged) VALUES (@p0, @p1, @p2, @p3, 'Card', @p4, @p5, 'Monitor Test', 'Y')"
@@ -439,6 +441,8 @@ Public Class GroupTests
             b.Click(b.Name("btnView"), f)
             Assert.Contains("'" & unit & "'", b.Url)
             b.Get(Browser.Site & "Group/DoorMonitoring.aspx?DoorID='" & unit & "'")
+            Assert.True(b.Fields().ContainsKey(ListItem(b, "chkboxController", tag).Key))
+            Assert.False(b.Fields().ContainsKey(ListItem(b, "chkboxController", other).Key))
             Assert.Equal(card, Text(b, "lblCard4"))
             Assert.Equal("Monitor Test", Text(b, "lblName4"))
             Db.Execute(ins, today, "09:00:00", card, unit, "CO", tag)
@@ -449,7 +453,7 @@ Public Class GroupTests
             Assert.Equal(card, Text(b, "lblCard"))
         Finally
             Db.Execute("DELETE FROM tbltransactionlive WHERE unitno = @p0", unit)
-            Db.Execute("DELETE FROM controller WHERE tagname = @p0", tag)
+            Db.Execute("DELETE FROM controller WHERE tagname IN (@p0, @p1)", tag, other)
         End Try
     End Sub
 

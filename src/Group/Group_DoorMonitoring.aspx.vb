@@ -496,7 +496,8 @@ Public Class Group_DoorMonitoring
 
     ''' <summary>
     ''' Lists every controller, ordered by TagName, as a checkbox: the text is TagName and the value
-    ''' is UnitNo. A box is ticked when DoorID contains that UnitNo, or when DoorID contains "ALL".
+    ''' is UnitNo. A box is ticked when DoorID contains that UnitNo in quotes, or when DoorID contains
+    ''' "ALL".
     ''' </summary>
     Protected Sub LoadInfo()
         ' Clearing first keeps a repeat call from adding the controllers twice.
@@ -514,9 +515,9 @@ Public Class Group_DoorMonitoring
                 item.Text = dtr("TagName").ToString
                 item.Value = dtr("UnitNo").ToString
                 Try
-                    ' This is a substring test on the raw DoorID text. If DoorID is missing, the
-                    ' inner Catch leaves the item unticked.
-                    If Request.Params("DoorID").ToString.Contains(dtr("UnitNo").ToString) Then
+                    ' The UnitNo is looked for with its quotes, as btnView_Click lists it. If DoorID
+                    ' is missing, the inner Catch leaves the item unticked.
+                    If Request.Params("DoorID").ToString.Contains("'" & dtr("UnitNo").ToString & "'") Then
                         item.Selected = True
                     End If
                 Catch ex As Exception

@@ -261,6 +261,10 @@ Public Class FingerprintTests
             Dim html = Grid(Run(b, "Upload", {dev}))
             Assert.Contains(high, html)
             Assert.Contains(card2, html)
+            ' A template too short for its checksum ends the reader's run, and the bar says why.
+            Db.Execute("DELETE FROM table47")
+            NewCard(Convert.ToBase64String(New Byte(9) {}))
+            Assert.Contains("Index was outside the bounds of the array.", Run(b, "Download", {dev}))
         Finally
             SetBrand(old)
         End Try

@@ -245,8 +245,8 @@ Partial Public Class fingerprintUtility
                                 m_TemplateData = Convert.FromBase64String(strbytetemplate)
                                 ' The checksum covers only the first 384 decoded bytes. A template
                                 ' that decodes to fewer bytes throws here, the outer Catch closes
-                                ' the socket, and the remaining templates for this reader are
-                                ' skipped.
+                                ' the socket and shows the error, and the remaining templates for
+                                ' this reader are skipped.
                                 For k As Integer = 0 To 384 - 1
                                     ' A 16-bit sum that wraps at 65536, as on the enrolment page.
                                     fingerChecksum = CType(((CInt(fingerChecksum) + m_TemplateData(k)) And &HFFFF), UInt16)
@@ -325,6 +325,10 @@ Partial Public Class fingerprintUtility
                         BSSDK.BS_CloseSocket(m_Handle)
                     Catch ex As Exception
                         BSSDK.BS_CloseSocket(m_Handle)
+                        If Not (e Is Nothing) Then
+                            Call e.UpdateProgress(progress, ex.Message)
+                            Threading.Thread.Sleep(2000)
+                        End If
                     End Try
 
                 End If

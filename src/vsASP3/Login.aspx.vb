@@ -336,6 +336,7 @@ SkipIt:
 
             End If
             TRcd.Close()
+            cnADO.Close()
         Catch ex As Exception
             cnADO.Close()
         End Try
@@ -356,6 +357,7 @@ SkipIt:
 
             End If
             TRcd.Close()
+            cnADO.Close()
         Catch ex As Exception
             cnADO.Close()
         End Try

@@ -952,6 +952,7 @@ Public Class NetFalco
 
     Public Function JGetDoorParameterExt(ByVal IP As String, ByVal DoorID As Integer, ByRef param As nDoorParameterExt, ByRef err As String) As Boolean
         Dim bolReplyReceived As Boolean = False
+        ReceivedStatus = 0
         Dim arrayData(8) As Byte
 
         Try
@@ -995,6 +996,7 @@ Public Class NetFalco
 
     Public Function JClearDoorParameterExt(ByVal IP As String, ByVal DoorID As Integer, ByRef err As String) As Boolean
         Dim bolReplyReceived As Boolean = False
+        ReceivedStatus = 0
         Dim arrayData(8) As Byte
 
         Try
@@ -1144,6 +1146,7 @@ Public Class NetFalco
 
     Public Function JGetLiftZoneParameter(ByVal IP As String, ByVal DoorID As Integer, ByRef param As nLiftTimeZoneParameter, ByRef err As String) As Boolean
         Dim bolReplyReceived As Boolean = False
+        ReceivedStatus = 0
         Dim arrayData(8) As Byte
 
         Try
@@ -1187,6 +1190,7 @@ Public Class NetFalco
 
     Public Function JClearLiftZoneParameter(ByVal IP As String, ByVal DoorID As Integer, ByRef err As String) As Boolean
         Dim bolReplyReceived As Boolean = False
+        ReceivedStatus = 0
         Dim arrayData(8) As Byte
 
         Try
@@ -1323,6 +1327,7 @@ Public Class NetFalco
 
     Public Function JGetRackParameter(ByVal IP As String, ByVal DoorID As Integer, ByVal RackID As Integer, ByRef param As nRackAccessParameter, ByRef err As String) As Boolean
         Dim bolReplyReceived As Boolean = False
+        ReceivedStatus = 0
         Dim arrayData(10) As Byte
 
         Try
@@ -1371,6 +1376,7 @@ Public Class NetFalco
 
     Public Function JClearRackParameter(ByVal IP As String, ByVal DoorID As Integer, ByRef err As String) As Boolean
         Dim bolReplyReceived As Boolean = False
+        ReceivedStatus = 0
         Dim arrayData(8) As Byte
 
         Try
@@ -1578,6 +1584,7 @@ Public Class NetFalco
 
     Public Function JGetAlarmParameter(ByVal IP As String, ByVal DoorID As Integer, ByRef param As nAlarmParameter, ByRef err As String) As Boolean
         Dim bolReplyReceived As Boolean = False
+        ReceivedStatus = 0
         Dim arrayData(8) As Byte
 
         Try
@@ -1621,6 +1628,7 @@ Public Class NetFalco
 
     Public Function JPulseDoor(ByVal IP As String, ByVal DoorID As Integer, ByRef err As String) As Boolean
         Dim bolReplyReceived As Boolean = False
+        ReceivedStatus = 0
         Dim arrayData(8) As Byte
 
         Try
@@ -1663,6 +1671,7 @@ Public Class NetFalco
 
     Public Function JGetDateTime(ByVal IP As String, ByVal DoorID As Integer, ByRef param As nDateTime, ByRef err As String) As Boolean
         Dim bolReplyReceived As Boolean = False
+        ReceivedStatus = 0
         Dim arrayData(8) As Byte
 
         Try
@@ -1706,6 +1715,7 @@ Public Class NetFalco
 
     Public Function JSendDateTime(ByVal IP As String, ByVal DoorID As Integer, ByRef err As String) As Boolean
         Dim bolReplyReceived As Boolean = False
+        ReceivedStatus = 0
         Dim arrayData(15) As Byte
         Try
             arrayData(0) = &H0

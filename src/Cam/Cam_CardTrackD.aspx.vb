@@ -35,6 +35,8 @@ Partial Public Class Cam_CardTrackD
         Dim i As Integer
         Dim lblStr, connStr, Control, userid, pwd, strSQL, objectID As String
         Dim ucam1, ucam2, ucam3, ucam4, ucam5, ucam6, ucam7, ucam8, ucam9, cardno As String
+        ' A callback's answer is the panel alone; the viewer below is written for the page.
+        If Page.IsCallback Then Exit Sub
         ucam1 = ""
         ucam2 = ""
         ucam3 = ""
